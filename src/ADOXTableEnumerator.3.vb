@@ -1,0 +1,10 @@
+Option Strict On
+
+Imports Evvivia.Interface
+
+Partial Friend Class ADOXTableEnumerator
+
+    Implements IEnumerator(Of ADOXDataTable)
+
+
+End Class

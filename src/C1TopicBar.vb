@@ -1,0 +1,10 @@
+Option Compare Text
+
+Public Class C1TopicBar
+    Inherits C1.Win.C1Command.C1TopicBar
+
+    ''' <summary>
+    ''' WithEvents lets handlers in this class respond to events raised by US.
+    ''' </summary>
+    Private WithEvents US As VisualStyleClass
+End Class

@@ -1,0 +1,5 @@
+''' <summary>
+''' Module members are shared, so they need no instance to call.
+''' </summary>
+Public Module ConfigFunctions
+End Module

@@ -1,0 +1,17 @@
+Option Compare Text
+''' <summary>
+''' Event arguments carrying the command being handled. The property is read-only.
+''' </summary>
+Public Class ContextCommandEventArgs
+	Private _Command As RibbonMenu.ContextCommand
+
+	''' <summary>
+	''' 获取或者设置正在处理的命令。
+	''' </summary>
+	Public ReadOnly Property Command() As RibbonMenu.ContextCommand
+		Get
+
+		End Get
+	End Property
+
+End Class

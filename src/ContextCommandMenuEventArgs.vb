@@ -1,0 +1,17 @@
+Option Compare Text
+''' <summary>
+''' Event arguments carrying the submenu being handled. The property is read-only.
+''' </summary>
+Public Class ContextCommandMenuEventArgs
+	Private _CommandMenu As RibbonMenu.ContextCommandMenu
+
+	''' <summary>
+	''' 获取或者设置菜单
+	''' </summary>
+	Public ReadOnly Property CommandMenu() As RibbonMenu.ContextCommandMenu
+		Get
+
+		End Get
+	End Property
+
+End Class

@@ -1,0 +1,327 @@
+Option Compare Text
+
+Imports System.ComponentModel
+Imports System.Data.OleDb
+Imports System.Runtime.InteropServices.Marshal
+Imports ADODB
+
+''' <summary>
+''' 数据表
+''' </summary>
+Partial Public Class DataTable
+    ''' <summary>
+    ''' 采用DataTable保存数据
+    ''' </summary>
+    Private WithEvents _DataTable As System.Data.DataTable
+
+    ''' <summary>
+    ''' Declared WithEvents, so any Handles _Adapter bindings follow the field. Assigning a new
+    ''' adapter detaches them from the old one and attaches them to the new one.
+    ''' </summary>
+    Friend WithEvents _Adapter As Data.OleDb.OleDbDataAdapter
+
+    ''' <summary>
+    ''' 实际关联的DataTable
+    ''' </summary>
+    Public Property BaseTable() As System.Data.DataTable
+
+    Private _Cols As DataColCollection
+
+    '数据行
+    Friend _Rows As DataRowCollection
+
+
+    '数据库连接
+    Private _connection As OleDbConnection
+
+    '数据表所属的实际名称部分
+    Private _actualNamePart As String
+
+    '数据表的实际名称
+    Private _actualName As String
+
+    '设置
+    Private _setting As GridSettings
+
+    Private _lookAndFeel As GridAppearance
+
+    '启用数据变化记录，仅为在配置窗体中起效使用，不保存
+    Private _trackChanges As Boolean
+
+    ' <summary>
+    ' 启用排序
+    ' </summary>
+    Private _allowSort As Boolean
+
+    '启用筛选
+    Private _allowFilter As Boolean
+
+    '只读
+    Private _readOnly As Boolean
+
+    '数据加载时包含标题列的描述
+    Private _loadCaptionDescription As Boolean
+
+    '允许拖动列
+    Private _allowDragColumn As Boolean
+
+    '允许冻结列
+    Private _allowFreezeColumn As Boolean
+
+    '允许调整列宽
+    Private _allowResizeColumn As Boolean
+
+    '允许调整行大小
+    Private _allowResizeRow As Boolean
+
+    '自动新增行
+    Private _autoAddNew As Boolean
+
+    '启用视觉样式
+    Private _systemVisualStyle As Boolean
+
+    '允许降序排序
+    Private _allowDescendingSort As Boolean
+
+    '执行公式时是否提示错误
+    Private _showFormulaErrors As Boolean
+
+    '允许新增行
+    Private _allowAddNew As Boolean
+
+    '允许删除行
+    Private _allowDelete As Boolean
+
+    '提示是否允许删除行
+    Private _deleteRowPrompt As Boolean
+
+    '允许锁定行
+    Private _allowLockRow As Boolean
+
+    '允许解锁行
+    Private _allowUnlockRow As Boolean
+
+    '筛选条件
+    Private _filter As String
+
+    '加载时是否启用筛选
+    Private _applyFilterOnLoad As Boolean
+
+    '右停靠位置
+    Private _rightDockOrder As String
+
+    '下停靠位置
+    Private _bottomDockOrder As String
+
+    '上停靠位置
+    Private _topDockOrder As String
+
+    '左停靠位置
+    Private _leftDockOrder As String
+
+    '右浮动尺寸
+    Private _rightDockSize As Int32
+
+    '左浮动尺寸
+    Private _leftDockSize As Int32
+
+    '下浮动尺寸
+    Private _bottomDockSize As Int32
+
+    '上浮动尺寸
+    Private _topDockSize As Int32
+
+    '数据表停靠区域（控件保存在设置中）
+    Private _dockArea As Int32
+
+    '新载入时停靠区域
+    Private _newLoadDockArrange As DockArrageTypeEnum
+
+    '载入时自动停靠设置
+    Private _autoDockArrange As DockArrageTypeEnum
+
+    '自定义图标
+    Private _customImage As String
+
+    '在没有库文件时，是否只读
+    Private _readOnlyWithoutLibrary As Boolean
+
+    '软件功能
+    Private _softwareFeature As Boolean
+
+    'Table保存时，需通过数据库连接配置获取的数据库名与表名
+    Private _databaseName As String '数据库名
+    Private _tableName As String '表名 
+
+    '初始化窗体路径
+    Private _initFormPath As String
+
+    Private _loadPage As Int32
+
+    Private _loadReverse As Boolean
+
+    '最大显示行数
+    Private _loadTop As String
+
+    ' <summary>
+    ' 为所属表单创建的菜单项是否应允许访问
+    ' </summary>
+    Private _allowFormMenuAccess As Boolean
+
+    Friend _ownerAssembly As Reflection.Assembly
+    Friend _loadTicks As Int64
+    Friend _hasLoadedRows As Boolean
+
+    '创建适用于单行模式的鼠标进入与离开
+    Friend _mouseEnterCellMethod As Reflection.MethodInfo
+    ''' <summary>
+    ''' These MethodInfo fields stay Nothing until code in this assembly assigns them, so every
+    ''' caller has to allow for Nothing.
+    ''' </summary>
+    Friend _frdMouseEnterCellMethod As Reflection.MethodInfo
+    Friend _frdMouseLeaveCellMethod As Reflection.MethodInfo
+
+    '单行模式下要使用的事件
+    Friend _cellEnterMethod As Reflection.MethodInfo
+    Friend _cellLeaveMethod As Reflection.MethodInfo
+    Friend _beforeEditMethod As Reflection.MethodInfo
+    Friend _afterEditMethod As Reflection.MethodInfo
+    Friend _validateEditMethod As Reflection.MethodInfo
+    Friend _keyDownMethod As Reflection.MethodInfo
+    Friend _keyPressMethod As Reflection.MethodInfo
+    Friend _keyUpMethod As Reflection.MethodInfo
+    Friend _clickMethod As Reflection.MethodInfo
+    Friend _doubleClickMethod As Reflection.MethodInfo
+    Friend _mouseDownMethod As Reflection.MethodInfo
+    Friend _mouseUpMethod As Reflection.MethodInfo
+    Friend _mouseMoveMethod As Reflection.MethodInfo
+    Friend _gotFocusMethod As Reflection.MethodInfo
+    Friend _lostFocusMethod As Reflection.MethodInfo
+
+    ''' <summary>
+    ''' Like the other fields here, this defaults to False until it is set, so a table is
+    ''' treated as not created from a query unless something marks it.
+    ''' </summary>
+    Private _isQueryTable As Boolean
+
+    '通过查询语句创建的DataTable，保存原始的Command
+    Private _selectCommand As OleDbCommand
+    '通过查询语句创建的DataTable，保存原始的SelectCommandString
+    Private _selectCommandString As String
+
+    ''' <summary>
+    ''' Defaults to False, so string comparisons that read this flag are case-insensitive unless
+    ''' it is set. Option Compare Text already makes plain string comparisons in this file
+    ''' ignore case.
+    ''' </summary>
+    Friend _isCaseSensitive As Boolean
+
+    Friend _filterKey As String
+
+    Friend _rowLimit As Decimal
+
+    ''' <summary>
+    ''' The _frd* setters let code elsewhere in this assembly overwrite private settings that
+    ''' have no public setter. Each one only stores the value: there is no validation, no event
+    ''' and no redraw.
+    ''' </summary>
+    Friend WriteOnly Property _frdLookAndFeel() As GridAppearance
+        Set(ByVal value As GridAppearance)
+            _lookAndFeel = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Each dock side has its own order and size pair, and setting one side never adjusts the
+    ''' others. Sizes are stored as given, so zero or negative values pass through unchanged.
+    ''' </summary>
+    Friend WriteOnly Property _frdRightDockOrder() As String
+        Set(ByVal value As String)
+            _rightDockOrder = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property _frdRightDockSize() As Int32
+        Set(ByVal value As Int32)
+            _rightDockSize = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property _frdBottomDockOrder() As String
+        Set(ByVal value As String)
+            _bottomDockOrder = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property _frdBottomDockSize() As Int32
+        Set(ByVal value As Int32)
+            _bottomDockSize = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property _frdTopDockOrder() As String
+        Set(ByVal value As String)
+            _topDockOrder = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property _frdTopDockSize() As Int32
+        Set(ByVal value As Int32)
+            _topDockSize = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property _frdLeftDockOrder() As String
+        Set(ByVal value As String)
+            _leftDockOrder = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property _frdLeftDockSize() As Int32
+        Set(ByVal value As Int32)
+            _leftDockSize = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Clears only the cached row collection. _DataTable and _Adapter are left as they are, and
+    ''' any caller still holding the old _Rows keeps that stale collection.
+    ''' </summary>
+    Public Sub Refresh()
+        _Rows = Nothing
+    End Sub
+
+End Class
+
+''' <summary>
+''' 字段组
+''' </summary>
+Partial Public Class DataColCollection
+    Implements IEnumerable(Of DataCol)
+
+    ' <summary>
+    ' DataCol的所属DataTable
+    ' </summary>
+    Private _baseTable As System.Data.DataTable
+    ' <summary>
+    ' 所有的DataCol
+    ' </summary>
+    Private _items As Dictionary(Of String, DataCol)
+End Class
+
+''' <summary>
+''' 数据表集合
+''' </summary>
+Partial Public Class TableCollection
+    Implements IEnumerable(Of Table)
+
+    '集合成员
+    Private _tables As Dictionary(Of String, Table)
+End Class
+
+''' <summary>
+''' 数据表单文件组成部分
+''' </summary>
+Partial Friend Class DropFormSelector
+    Inherits StringConverter
+End Class

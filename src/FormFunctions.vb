@@ -1,0 +1,7 @@
+Imports C1.Win.C1Command
+Imports System.Windows.Forms
+
+Friend Class FormFunctions
+
+
+End Class

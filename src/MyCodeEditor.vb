@@ -1,0 +1,178 @@
+Option Compare Text
+
+Imports System.ComponentModel.Design
+
+''' <summary>
+''' Option Compare Text makes string comparisons in this file ignore case.
+''' </summary>
+Public Class MyCodeEditor
+
+    ''' <summary>
+    ''' Shared, so every editor instance reads and overwrites this one value.
+    ''' </summary>
+    Friend Shared FormName As String
+
+    ''' <summary>
+    ''' 保存撤销及重做所需信息的类，为一个修改记录
+    ''' </summary>
+    ''' <remarks></remarks>
+    Partial Private Class EditRecord
+        '开始选择位置
+        Friend SelectionStart As Integer
+        '选择长度
+        Friend SelectionLength As Integer
+        Friend OldText As String
+
+        ''' <summary>
+        ''' 重做
+        ''' </summary>
+        ''' <param name="Editor"></param>
+        ''' <remarks></remarks>
+        Friend Sub Redo(ByVal Editor As RichTextBox)
+            ' Redo runs through the same code as Undo, so any change to Undo also changes redo.
+            Undo(Editor)
+        End Sub
+    End Class
+
+
+    Dim CharList As List(Of Char)
+
+    Dim WordList1 As List(Of String)
+    Dim WordList2 As List(Of String)
+    Dim WordList3 As List(Of String)
+
+    Dim KeywordColor As Color '关键字颜色 
+    Dim CommentColor As Color '注释颜色
+    Dim SymbolColor As Color '符号与数字颜色
+    Dim StringColor As Color '字符串颜色
+    Dim MainCodeColor As Color '主窗体,保存主代码颜色
+    Dim OtherColor As Color
+
+    ''' <summary>
+    ''' The type applies to every name in the list, so all three are Boolean.
+    ''' </summary>
+    Dim Flag1, Flag2, Flag3 As Boolean
+    ''' <summary>
+    ''' Both lists are Nothing until they are created; neither is initialised here.
+    ''' </summary>
+    Dim UndoList, RedoList As List(Of EditRecord)
+    Dim TextValue1, HelpTopicID, TextValue2 As String
+    Private Counter1 As Integer
+
+    Private Counter2 As Integer
+    ''' <summary>
+    ''' 记录的开始标记
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private RecordStartFlag As Boolean = True
+
+
+    '保存当前表所属窗体数据集
+    Private FormDataSet As DataSet
+    Private Const strVar As String = "_@@@"
+    Private Const dateVar As String = "_$$$"
+    Private TextValue3 As String
+
+
+    '节点上的类，表示代码
+    Private Class CodeNode
+        Private mRow As DataRow
+        Sub New(ByVal row As DataRow)
+            mRow = row
+        End Sub
+
+        Public ReadOnly Property Name() As String
+
+        Public ReadOnly Property Row() As DataRow
+
+    End Class
+    
+    ''' <summary>
+    ''' 代码类型权限
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private Enum CodeScope
+            '成员代码
+            成员
+            '共享代码
+            共享
+            '独立代码
+            独立
+            '专有类型代码
+            类型
+            '集合代码
+            集合
+        End Enum
+
+    ''' <summary>
+    ''' 编辑器的源代码
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Property SourceCode() As String
+
+    ''' <summary>
+    ''' 获取当前的帮助主题ID
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public ReadOnly Property HelpID() As String
+        Get
+            ' Returns Nothing until a topic ID has been assigned.
+            Return HelpTopicID
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 编辑器内容是否已改变
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Friend Property Modified() As Boolean
+    Friend Category As String
+    Friend SubName As String
+    Friend Sender As String
+
+    ''' <summary>
+    ''' Key lookup uses the dictionary's own comparer, not Option Compare Text, so it stays
+    ''' case-sensitive unless a comparer is given when it is created.
+    ''' </summary>
+    Friend Formdic As Dictionary(Of String, DataRow)
+
+
+    Private Sub lstConfigs_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstConfigs.DoubleClick
+        O000lOlO()
+    End Sub
+
+    Private Sub ConfigPage_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfigPage.Enter
+        OO1O101()
+    End Sub
+
+    Private Sub indexBox_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles indexBox.GotFocus
+        OOlllllOl()
+    End Sub
+
+    Private Sub SelectAllMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectAllMenuItem.Click
+        OOO0()
+    End Sub
+
+    Private Sub lstFunctions_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFunctions.GotFocus
+        O100()
+    End Sub
+
+    Private Sub lstDynaItems_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstDynaItems.GotFocus
+        ShowEventsHelp()
+    End Sub
+
+    Private Sub MenuTree_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MenuTree.MouseUp
+        OO0OlOlO0lOO1()
+    End Sub
+
+    Private Sub SelectAllText(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Editor.SelectAll()
+    End Sub
+
+End Class

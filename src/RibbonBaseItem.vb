@@ -1,0 +1,67 @@
+Imports System.ComponentModel
+Imports System.Windows.Forms.Design
+Imports System.Drawing.Design
+''' <summary>
+''' Common base holding tooltip, enabled, visible, an item list and mouse events.
+''' QuickAccessToolbar and HiddenRibbonItem redeclare some of these to hide them.
+''' </summary>
+Friend Class RibbonBaseItem
+
+    Inherits RibbonItem2
+
+#Region "属性"
+
+    <Category("属性"), DisplayName("提示"), PropertyOrder(2)> _
+    Public Property ToolTip As String
+
+    ''' <summary>
+    ''' DefaultValue(True) marks the grid default and Reset value for Enabled and Visible. It
+    ''' does not initialise them.
+    ''' </summary>
+    <Category("属性"), DisplayName("可用"), PropertyOrder(3), DefaultValue(True)> _
+    Public Property Enabled As Boolean
+
+
+    <Category("属性"), DisplayName("可见"), PropertyOrder(4), DefaultValue(True)> _
+    Public Property Visible As Boolean
+
+
+    ''' <summary>
+    ''' The setter discards the value, and only the collection editor is attached.
+    ''' </summary>
+    <Category("属性"), DisplayName("项目"), PropertyOrder(5), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
+    Public WriteOnly Property Items As Hashtable
+
+        Set(ByVal value As Hashtable)
+        End Set
+    End Property
+#End Region
+
+#Region "事件"
+    <Category("事件"), IsEventProperty(True), Description("鼠标进入的时候执行。"), PropertyOrder(1), Editor(GetType(CodeEditor), GetType(UITypeEditor))> _
+    Public Property MouseEnter As EventString
+
+    ''' <summary>
+    ''' Write-only: the script is stored in _MouseLeave.
+    ''' </summary>
+    <Category("事件"), IsEventProperty(True), Description("鼠标离开的时候执行。"), PropertyOrder(2), Editor(GetType(CodeEditor), GetType(UITypeEditor))> _
+    Public WriteOnly Property MouseLeave As EventString
+        Set(ByVal value As EventString)
+            _MouseLeave = value
+        End Set
+    End Property
+
+#End Region
+
+#Region "Private"
+    Private mToolTip As String
+    Private mEnabled As Boolean
+    Private mVisible As Boolean
+
+    Private mMouseEnter As EventString
+    Private _MouseLeave As EventString
+
+#End Region
+
+
+End Class

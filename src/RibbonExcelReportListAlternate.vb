@@ -1,0 +1,23 @@
+Imports System.ComponentModel
+''' <summary>
+''' Uses the same "RibbonExcelReportList" code category as RibbonExcelReportList, with the same
+''' write-only Text.
+''' </summary>
+<CodeCategory("RibbonExcelReportList")> _
+Friend Class RibbonExcelReportListAlternate
+    Inherits ToolbarButton
+
+
+#Region "属性"
+    <Category("属性"), DisplayName("标题"), PropertyOrder(1.1)> _
+    Public WriteOnly Property Text As String
+        Set(ByVal value As String)
+            _Text = value
+        End Set
+    End Property
+#End Region
+
+#Region "Private"
+    Private _Text As String
+#End Region
+End Class

@@ -1,0 +1,23 @@
+Option Compare Text
+Imports System.ComponentModel
+
+''' <summary>
+''' Table list item for a ribbon group. It adds only a caption to the toolbar button settings.
+''' </summary>
+<CodeCategory("RibbonGroupTableList")> _
+Friend Class RibbonGroupTableList
+	Inherits ToolbarButton
+
+	Private _Text As String
+
+	<PropertyOrder(1.1)> _
+	<Category("属性")> _
+	<DisplayName("标题")> _
+	Public WriteOnly Property Text() As String
+		Set(ByVal value As String)
+			' The caption is write-only and is stored for use inside this class.
+			_Text = value
+		End Set
+	End Property
+
+End Class

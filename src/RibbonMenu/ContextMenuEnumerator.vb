@@ -1,0 +1,24 @@
+Option Compare Text
+Namespace RibbonMenu
+Partial Public Class ContextMenuEnumerator
+	Implements IEnumerator
+
+
+	''' <summary>
+	''' The collection being walked.
+	''' </summary>
+	Private _ContextMenus As ContextMenuCollection
+	Private _Position As Int32
+
+	#Region " Public Properties "
+
+	Public Sub Reset() Implements IEnumerator.Reset
+		' -1 means the enumerator sits before the first item, so MoveNext must run once before
+		' Current is read.
+		_Position = -1
+	End Sub
+
+	#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,57 @@
+Option Compare Text
+Namespace RibbonMenu
+''' <summary>
+''' Script-facing view of a ComponentOne item collection. Both Item overloads are default and return
+''' Object, so callers cast the result.
+''' </summary>
+Public Class RibbonItemCollection
+	Implements IEnumerable
+
+
+	''' <summary>
+	''' The wrapped ComponentOne collection. Lookups and Count refer to it.
+	''' </summary>
+	Private Ribbons As C1.Win.C1Ribbon.RibbonItemCollection
+
+	''' <summary>
+	''' 获取指定名称的菜单
+	''' </summary>
+	''' <param name="Name">菜单名称</param>
+	Default Public ReadOnly Property Item(ByVal Name As String) As Object
+		Get
+
+		End Get
+	End Property
+
+	''' <summary>
+	''' 获取指定索引的菜单
+	''' </summary>
+	''' <param name="Index"></param>
+	Default Public ReadOnly Property Item(ByVal Index As Integer) As Object
+		Get
+
+		End Get
+	End Property
+
+	''' <summary>
+	''' Gets a <see cref="Int32"/> value representing the number of items in the collection.
+	''' </summary>
+	Public ReadOnly Property Count() As Integer
+		Get
+
+		End Get
+	End Property
+
+	#Region " IEnumerable Members "
+
+	''' <summary>
+	''' Implements <c>GetEnumerator</c> from interface <see cref="IEnumerable"/>.
+	''' </summary>
+	Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
+
+	End Function
+
+	#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,25 @@
+Option Compare Text
+Imports System.Windows.Forms
+
+Public Class SplitterMovingInfo
+    Implements IUndoBase
+
+#Region "IUndo 接口"
+
+
+    Public Sub UnDo() Implements IUndoBase.UnDo
+        Me._ControlHolder.TableLayout.FireInProperty = True
+        ' The split position is written in DesignerInDesigner mode, and Normal is restored before
+        ' the layout reset.
+        Me._ControlHolder.TableLayout.Form.CurrentAction = FormActionEnum.DesignerInDesigner
+        Me._ControlHolder.SplitPosition = Me._Pos
+        Me._ControlHolder.Form.CurrentAction = FormActionEnum.Normal
+        Me._ControlHolder.ResetLayout()
+        Me._ControlHolder.TableLayout.FireInProperty = False
+        Me._ControlHolder.TableLayout.FireHolderPropertyChanged()
+    End Sub
+#End Region
+
+    Private _ControlHolder As ControlHolder
+    Private _Pos As Integer
+End Class

@@ -1,0 +1,68 @@
+Option Compare Text
+Imports System.Drawing.Drawing2D
+Imports System.ComponentModel
+Imports System.Windows.Forms
+Imports System.Data
+Imports System.Drawing
+Imports Evvivia.Const
+''' <summary>
+''' Child design window. It holds the form's controls, property and event objects, and undo list,
+''' and it handles tab-order setting.
+''' </summary>
+Public Class frmChild
+    Implements InterfaceTabindexHandler
+    Public RootRow As DataRow
+
+
+    Private OrigianlCursor As Boolean
+    Private MovePoint As Point
+    Private Recter As Rectangle
+    Private CopyRect As Rectangle
+
+    Private _currentTabOrder As Integer
+    Private _maxTabOrder As Integer
+    Friend ListContols As List(Of ControlHolder)
+    Friend PropertyObjects As Dictionary(Of String, Object)
+    Friend EventsObjects As Dictionary(Of String, Object)
+    Friend ListConrolProperty As Dictionary(Of String, PropertyBase)
+    Friend MyFormProperty As FormProperty
+    Friend UndoInfo As List(Of IUndoBase)
+    Friend SelctedLLines As List(Of ControlHolder)
+    Private PropertyChangedInfo As FormPropertyChangedInfo
+#Region "TabOrder"
+    ''' <summary>
+    ''' Write-only through the interface: callers push the value in and the form keeps it.
+    ''' </summary>
+    Public WriteOnly Property CurrentTabOrder() As Integer Implements InterfaceTabindexHandler.CurrentTabOrder
+        Set(ByVal value As Integer)
+            _currentTabOrder = value
+        End Set
+    End Property
+   
+    Public WriteOnly Property MaxTabOrder() As Integer Implements InterfaceTabindexHandler.MaxTabOrder
+        Set(ByVal value As Integer)
+            Me._maxTabOrder = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' Start receives the form itself as well as its controls, while Stop needs only the controls.
+    ''' </summary>
+    Public Sub StartSetTabOrder() Implements InterfaceTabindexHandler.StartSetTabOrder
+        FormFunctions.StartSetTabOrder(Me, Me.Controls)
+    End Sub
+    Public Sub StopSetTabOrder() Implements InterfaceTabindexHandler.StopSetTabOrder
+        FormFunctions.StopSetTabOrder(Me.Controls)
+    End Sub
+#End Region
+
+
+    ''' <summary>
+    ''' Mirrors the window caption, so changing Text changes what DisplayName reports.
+    ''' </summary>
+    ReadOnly Property DisplayName() As String
+        Get
+            Return Me.Text
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,27 @@
+Imports System.Windows.Forms
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmDockSeting
+    Inherits System.Windows.Forms.Form
+
+    'Form 重写 Dispose，以清理组件列表。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Windows 窗体设计器所必需
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbDockArea As System.Windows.Forms.ComboBox
+    Friend WithEvents chkTitle As System.Windows.Forms.CheckBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents chkAutoOpen As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAutoHide As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowCaption As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAllowClose As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,7 @@
+Option Compare Text
+
+''' <summary>
+''' Dialog for distinct column values; its controls come from the designer partial.
+''' </summary>
+Public Class frmGetUnique
+End Class

@@ -1,0 +1,11 @@
+Option Compare Text
+Imports C1.Win.C1Input
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class frmJoinColumnSelecter
+    Inherits DropDownForm
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents tre As System.Windows.Forms.TreeView
+End Class

@@ -1,0 +1,73 @@
+#Region "Imports 引入的命名空间"
+
+Imports System.ComponentModel
+
+#End Region
+
+#Region "RecordGrid 和 PictureViewer 的记录定位导航器,高度依赖于Datagrid控件的内置行为"
+
+Partial Public Class RecordGrid
+    Inherits C1.Win.C1FlexGrid.C1FlexGrid
+#Region "Designer"
+    Friend Table As Table
+
+    Friend Names As List(Of String)
+
+    Friend WithEvents DataTable As DataTable
+    Friend WithEvents DataView As MyDataView
+
+    Friend Yes As Boolean
+
+    ''' <summary>
+    ''' Both fields are WithEvents, so setting them to Nothing detaches this grid's handlers
+    ''' from the old view and table.
+    ''' </summary>
+    Friend Sub ClearSetting()
+        DataView = Nothing
+        DataTable = Nothing
+    End Sub
+
+
+#End Region
+
+
+    ''' <summary>
+    ''' Every time the grid is entered, the view is refreshed again.
+    ''' </summary>
+    Private Sub RecordGrid_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+        RefreshView()
+    End Sub
+
+    Public ReadOnly Property DroppedDown As Boolean
+
+End Class
+#End Region
+
+#Region "TabPage，只用于子表的可见性设置"
+
+Partial Public Class ChildTableTabPage
+    Inherits C1.Win.C1Command.C1DockingTabPage
+
+
+    ''' <summary>
+    ''' Because this field is WithEvents, assigning another table moves this page's event
+    ''' handlers to it.
+    ''' </summary>
+    Friend WithEvents Table As Table
+
+    Private Sub InitializeComponent()
+        InitializeTabPage()
+    End Sub
+
+End Class
+
+#End Region
+
+Friend Module Complie
+
+    Private RandCount As Integer = 65
+
+    Private Sub tt()
+    End Sub
+
+End Module
