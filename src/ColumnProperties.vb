@@ -36,20 +36,20 @@ Friend Class ColumnProperties
     <DisplayName("默认值"), Category("基本属性"), PropertyOrder(0.11)> Public Property DefaultValue As String
     ''' <summary>
     ''' Stored as BooleanEnum rather than Boolean so the column can stay at
-    ''' BooleanEnum.DefaultValue instead of being forced on or off.
+    ''' BooleanEnum.Default instead of being forced on or off.
     ''' </summary>
     <Category("基本属性"), Description("选择本列时，是否自动关闭或打开中文输入模式，等于模拟Shift健。")> _
-    <PropertyOrder(0.2), DisplayName("中文输入"), DefaultValue(BooleanEnum.DefaultValue)> Public Property ImeMode() As BooleanEnum
+    <PropertyOrder(0.2), DisplayName("中文输入"), DefaultValue(BooleanEnum.Default)> Public Property ImeMode() As BooleanEnum
     <PropertyOrder(2), Category("基本属性"), DisplayName("输入掩码")> Public Property EditMask() As String
-    <DisplayName("数据对齐"), Category("基本属性"), DefaultValue(TextAlignEnum.DefaultValue), PropertyOrder(4)> Public Property TextAlign() As TextAlignEnum
-    <Category("基本属性"), DisplayName("标题对齐"), PropertyOrder(5), DefaultValue(TextAlignEnum.DefaultValue)> Public Property TextAlignFixed() As TextAlignEnum
+    <DisplayName("数据对齐"), Category("基本属性"), DefaultValue(TextAlignEnum.Default), PropertyOrder(4)> Public Property TextAlign() As TextAlignEnum
+    <Category("基本属性"), DisplayName("标题对齐"), PropertyOrder(5), DefaultValue(TextAlignEnum.Default)> Public Property TextAlignFixed() As TextAlignEnum
     '记录窗口
     <Category("记录窗口"), Description("在记录窗口显示的缩写标题。"), PropertyOrder(6), DisplayName("缩写标题")> Public Property ShortCaption As String
     <Category("记录窗口"), PropertyOrder(6.1), DisplayName("行高倍数")> Public Property RecordRowHeight As Integer
-    <Category("记录窗口"), PropertyOrder(7), Description("是否在记录窗口显示此列。"), DisplayName("在记录窗口显示"), DefaultValue(BooleanEnum.DefaultValue)> Public Property ShowInRecordGrid() As BooleanEnum
+    <Category("记录窗口"), PropertyOrder(7), Description("是否在记录窗口显示此列。"), DisplayName("在记录窗口显示"), DefaultValue(BooleanEnum.Default)> Public Property ShowInRecordGrid() As BooleanEnum
     <Category("基本属性"), Description("对于日期列或者数值列，是否自动显示下拉日历或下拉计算器来输入数据。"), DisplayName("使用内置输入器"), PropertyOrder(9), DefaultValue(False)> Public Property UsetBuildInEditor As Boolean
     '显示设置
-    <Category("基本属性"), DisplayName("日期时间格式"), PropertyOrder(20), DefaultValue(DateTimeFormatEnum.DefaultValue)> Public Property DateTimeFormat As DateTimeFormatEnum
+    <Category("基本属性"), DisplayName("日期时间格式"), PropertyOrder(20), DefaultValue(DateTimeFormatEnum.Default)> Public Property DateTimeFormat As DateTimeFormatEnum
     ''' <summary>
     ''' Holds two display texts separated by a semicolon, as in the description's 男;女 example.
     ''' </summary>
@@ -74,11 +74,11 @@ Friend Class ColumnProperties
     <PropertyOrder(8.22), Category("扩展"), DisplayName("来源目录"), Description("指定增加文件时，默认从什么目录选择文件。"), Editor(GetType(FolderSelector), GetType(Drawing.Design.UITypeEditor))> Public Property SourceFolder As String
     ''' <summary>
     ''' AutoCopyAttachFile and AutoDeleteAttachFile share order 8.3, so PropertyOrder does not
-    ''' fix which of them comes first. The copy flag defaults to BooleanEnum.True, while the
-    ''' delete flag defaults to BooleanEnum.DefaultValue.
+    ''' fix which of them comes first. The copy flag defaults to BooleanEnum.TrueString, while the
+    ''' delete flag defaults to BooleanEnum.Default.
     ''' </summary>
-    <PropertyOrder(8.3), Category("扩展"), DisplayName("自动复制附件"), Description("在文件列或者图片列中，增加项目的时候，是否自动将该项目对应的文件复制到本地。"), DefaultValue(BooleanEnum.True)> Public Property AutoCopyAttachFile As BooleanEnum
-    <PropertyOrder(8.3), Description("在文件列或者图片列中，删除某项目的时候，是否自动删除该项目对应的文件，该属性仅对复制到本地的文件有效"), Category("扩展"), DisplayName("自动删除附件"), DefaultValue(BooleanEnum.DefaultValue)> Public Property AutoDeleteAttachFile As BooleanEnum
+    <PropertyOrder(8.3), Category("扩展"), DisplayName("自动复制附件"), Description("在文件列或者图片列中，增加项目的时候，是否自动将该项目对应的文件复制到本地。"), DefaultValue(BooleanEnum.TrueString)> Public Property AutoCopyAttachFile As BooleanEnum
+    <PropertyOrder(8.3), Description("在文件列或者图片列中，删除某项目的时候，是否自动删除该项目对应的文件，该属性仅对复制到本地的文件有效"), Category("扩展"), DisplayName("自动删除附件"), DefaultValue(BooleanEnum.Default)> Public Property AutoDeleteAttachFile As BooleanEnum
     ''' <summary>
     ''' Follows the Windows Forms file dialog Filter syntax: description|pattern pairs joined by
     ''' |, so a valid value has an odd number of bars. "Text files (*.txt)|*.txt|All files
@@ -96,7 +96,7 @@ Friend Class ColumnProperties
     <PropertyOrder(5), DisplayName("自定义货币符号"), Category("数值格式"), Description("货币符号默认为人民币符号，可利用此属性设置为其他货币符号。")> Public Property CurrencySymbol As String
 
     '列窗口
-    <PropertyOrder(15), DisplayName("停靠位置"), Category("列窗口"), DefaultValue(DockAreaEnum.DefaultValue)> Public Property DockArea As DockAreaEnum
+    <PropertyOrder(15), DisplayName("停靠位置"), Category("列窗口"), DefaultValue(DockAreaEnum.Default)> Public Property DockArea As DockAreaEnum
     <PropertyOrder(16), DisplayName("独立停靠"), Category("列窗口"), DefaultValue(False)> Public Property DockTitle As Boolean
     <PropertyOrder(17), DisplayName("自动打开"), Category("列窗口"), DefaultValue(True), Description("打开项目的时候，是否自动打开此列窗口！")> Public Property AutoOpen As Boolean
     <PropertyOrder(18), DisplayName("自动隐藏"), Category("列窗口"), DefaultValue(False)> Public Property AutoHide As Boolean
@@ -161,8 +161,8 @@ Friend Class ColumnProperties
     <PropertyOrder(11), DisplayName("下拉高度"), Category("列表项目"), Description("指定下拉列表的高度，设为0使用默认高度"), MergableProperty(False), DefaultValue(0)> Public Property DropDownHeight As Integer
     <PropertyOrder(12), DisplayName("最多显示项目数"), Category("列表项目"), Description("每次最多显示的下拉项目数，超出范围的项目需要滚动才能显示"), MergableProperty(False), DefaultValue(11)> Public Property MaxDropDownItems As Integer
 
-    <PropertyOrder(7), DisplayName("数据字典"), Category("字典"), Description("通过数据字典，可将数据显示为描述性的文本。"), DefaultValue(DataMapTypeEnum.DefaultValue)> Public Property DataMapType As DataMapTypeEnum
-    <PropertyOrder(8), DisplayName("图形字典"), Category("字典"), Description("通过图片字典，可将数据显示为图形"), DefaultValue(ImageMapTypeEnum.DefaultValue)> Public Property ImageMapType As ImageMapTypeEnum
+    <PropertyOrder(7), DisplayName("数据字典"), Category("字典"), Description("通过数据字典，可将数据显示为描述性的文本。"), DefaultValue(DataMapTypeEnum.None)> Public Property DataMapType As DataMapTypeEnum
+    <PropertyOrder(8), DisplayName("图形字典"), Category("字典"), Description("通过图片字典，可将数据显示为图形"), DefaultValue(ImageMapTypeEnum.None)> Public Property ImageMapType As ImageMapTypeEnum
     <PropertyOrder(9), DisplayName("文本和图形"), Category("字典"), Description("如果设置了图形字典，在单元格中是同时显示文字和图形，还是仅仅显示图形。"), DefaultValue(True)> Public Property ImageAndText As Boolean
 
     ''' <summary>

@@ -91,7 +91,7 @@ Friend Class TextBoxProperty
     ''' <summary>
     ''' 是否只读
     ''' </summary>
-    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("是否禁止用户修改。"), DefaultValue(BooleanEnum.False), MergableProperty(True)> _
+    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("是否禁止用户修改。"), DefaultValue(BooleanEnum.FalseString), MergableProperty(True)> _
     Public Property [ReadOnly]() As BooleanEnum
         Get
             Return _ReadOnly
@@ -220,7 +220,7 @@ Friend Class TextBoxProperty
     ''' <summary>
     ''' 中文输入
     ''' </summary>
-    <PropertyOrder(3), DisplayName("中文输入"), Category("输入控制"), DefaultValue(BooleanEnum.False), MergableProperty(True)> _
+    <PropertyOrder(3), DisplayName("中文输入"), Category("输入控制"), DefaultValue(BooleanEnum.FalseString), MergableProperty(True)> _
     Public Property ImeMode() As BooleanEnum
         Get
             Return _ImeMode
@@ -435,7 +435,7 @@ Friend Class TimeSpanBoxProperty
     ''' <summary>
     ''' 是否只读
     ''' </summary>
-    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("是否禁止用户修改。"), DefaultValue(BooleanEnum.False), MergableProperty(True)> _
+    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("是否禁止用户修改。"), DefaultValue(BooleanEnum.FalseString), MergableProperty(True)> _
     Public Property [ReadOnly]() As BooleanEnum
         Get
             Return _ReadOnly
@@ -625,7 +625,7 @@ Friend Class DateTimePickerProperty
     ''' <summary>
     ''' 是否只读
     ''' </summary>
-    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("禁止用户修改。"), DefaultValue(BooleanEnum.False), MergableProperty(True)> _
+    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("禁止用户修改。"), DefaultValue(BooleanEnum.FalseString), MergableProperty(True)> _
     Public Property [ReadOnly]() As BooleanEnum
         Get
             Return _ReadOnly
@@ -847,7 +847,7 @@ Friend Class NumericComboBoxProperty
     ''' <summary>
     ''' 是否只读
     ''' </summary>
-    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("禁止用户修改。"), DefaultValue(BooleanEnum.False), MergableProperty(True)> _
+    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("禁止用户修改。"), DefaultValue(BooleanEnum.FalseString), MergableProperty(True)> _
     Public Property [ReadOnly]() As BooleanEnum
         Get
             Return _ReadOnly
@@ -1050,7 +1050,7 @@ Friend Class CheckBoxProperty
     ''' <summary>
     ''' 是否只读
     ''' </summary>
-    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("是否禁止用户修改。"), DefaultValue(BooleanEnum.False), MergableProperty(True)> _
+    <PropertyOrder(2.3), DisplayName("只读"), Category("基本"), Description("是否禁止用户修改。"), DefaultValue(BooleanEnum.FalseString), MergableProperty(True)> _
     Public Property [ReadOnly]() As BooleanEnum
         Get
             Return _ReadOnly

@@ -78,7 +78,7 @@ Friend Class LineProperty
     ''' <returns></returns>
     ''' <remarks></remarks>
     <Category("外观")> _
-    <DefaultValue(CType((LineDirection.Horizontal), LineDirectionEnum))> _
+    <DefaultValue(LineDirectionEnum.Horizontal)> _
         <MergableProperty(True)> _
         <DisplayName("方向")> _
       <PropertyOrder(2.1)> _
