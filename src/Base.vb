@@ -26,4 +26,14 @@ Public Interface InterfaceTabindexHandler
   Sub StopSetTabOrder()
 #End Region
 
+  ''' <summary>
+  ''' 设置顺序时下一个控件得到的 Tab 序号
+  ''' </summary>
+  WriteOnly Property CurrentTabOrder() As Integer
+
+  ''' <summary>
+  ''' 设置顺序的控件中最大的 Tab 序号
+  ''' </summary>
+  WriteOnly Property MaxTabOrder() As Integer
+
 End Interface

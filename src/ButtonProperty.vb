@@ -80,13 +80,11 @@ Friend Class ButtonProperty
     <PropertyOrder(3.21)> _
     Public Property TextAlign() As System.Drawing.ContentAlignment
         Get
-            ' TextAlign and ImageAlign cast ParentControl itself, while the style properties cast
-            ' ParentControl.Control. ParentControl must itself be a Button for these two.
-            Dim ButtonCtl As System.Windows.Forms.Button = CType(Me.ParentControl, System.Windows.Forms.Button)
+            Dim ButtonCtl As System.Windows.Forms.Button = CType(Me.ParentControl.Control, System.Windows.Forms.Button)
             Return ButtonCtl.TextAlign
         End Get
         Set(ByVal value As System.Drawing.ContentAlignment)
-            Dim ButtonCtl As System.Windows.Forms.Button = CType(Me.ParentControl, System.Windows.Forms.Button)
+            Dim ButtonCtl As System.Windows.Forms.Button = CType(Me.ParentControl.Control, System.Windows.Forms.Button)
             ButtonCtl.TextAlign = value
         End Set
     End Property
@@ -104,11 +102,11 @@ Friend Class ButtonProperty
       <PropertyOrder(3.3)> _
     Public Property ImageAlign() As System.Drawing.ContentAlignment
         Get
-            Dim btn As System.Windows.Forms.Button = CType(Me.ParentControl, System.Windows.Forms.Button)
+            Dim btn As System.Windows.Forms.Button = CType(Me.ParentControl.Control, System.Windows.Forms.Button)
             Return btn.ImageAlign
         End Get
         Set(ByVal value As System.Drawing.ContentAlignment)
-            Dim btn As System.Windows.Forms.Button = CType(Me.ParentControl, System.Windows.Forms.Button)
+            Dim btn As System.Windows.Forms.Button = CType(Me.ParentControl.Control, System.Windows.Forms.Button)
             btn.ImageAlign = value
         End Set
     End Property

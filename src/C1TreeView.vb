@@ -5,7 +5,7 @@
 Friend Class HostContext
 
 #Region "组件代码"
-  Public Document As PropertyHolder
+  Public Document As ControlHolder
   Public HostControl As System.Windows.Forms.Control
 #End Region
 End Class
@@ -31,11 +31,11 @@ Friend Class TreeViewUndoAction
   '增加后插入位置
   Private insertIndex As Integer
   '控件
-  Private holder As PropertyHolder
+  Private holder As ControlHolder
 #End Region
 
 #Region "构造函数"
-  Public Sub New(ByVal host As PropertyHolder, ByVal node As System.Windows.Forms.TreeNode, ByVal parent As System.Windows.Forms.TreeNode, ByVal tree As System.Windows.Forms.TreeView, ByVal index As Integer)
+  Public Sub New(ByVal host As ControlHolder, ByVal node As System.Windows.Forms.TreeNode, ByVal parent As System.Windows.Forms.TreeNode, ByVal tree As System.Windows.Forms.TreeView, ByVal index As Integer)
     addedNode = node
     parentNode = parent
     ownerTreeView = tree
@@ -70,7 +70,7 @@ Friend Class NodeCollectionUndoAction
   '删除节点
   Private deletedNode As TreeNode
   '控件
-  Private holder As PropertyHolder
+  Private holder As ControlHolder
   ' deletedNode节点的父结点的子节集合,是父对象,因为deletedNode移除后,父对象也就没有了.所以用变量保存
   Private parentNodes As TreeNodeCollection
   '删除节点插入位置
@@ -78,7 +78,7 @@ Friend Class NodeCollectionUndoAction
 #End Region
 
 #Region "构造函数"
-  Public Sub New(ByVal host As PropertyHolder, ByVal node As TreeNode, ByVal nodes As TreeNodeCollection, ByVal index As Integer)
+  Public Sub New(ByVal host As ControlHolder, ByVal node As TreeNode, ByVal nodes As TreeNodeCollection, ByVal index As Integer)
     deletedNode = node
     parentNodes = nodes
 
@@ -113,13 +113,13 @@ Friend Class NodeUndoAction
   '移动节点
   Private movedNode As TreeNode
   '控件
-  Private holder As PropertyHolder
+  Private holder As ControlHolder
   '插入位置 
   Private insertIndex As Integer
 #End Region
 
 #Region "构造函数"
-  Public Sub New(ByVal host As PropertyHolder, ByVal node As TreeNode, ByVal index As Integer)
+  Public Sub New(ByVal host As ControlHolder, ByVal node As TreeNode, ByVal index As Integer)
     movedNode = node
 
     insertIndex = index

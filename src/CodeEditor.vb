@@ -134,7 +134,38 @@ End Class
 ''' before use.
 ''' </summary>
 Public Class PropertyBase
-    Friend _Holder As PropertyHolder
+    Friend _Holder As ControlHolder
+
+    ''' <summary>
+    ''' 撤消或重做时为 True
+    ''' </summary>
+    Friend IsUndoRedo As Boolean
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal h As ControlHolder)
+        _Holder = h
+    End Sub
+
+    ''' <summary>
+    ''' 名称: 控件宿主的名称
+    ''' </summary>
+    Public Overridable Property Name() As String
+        Get
+            Return _Holder.Name
+        End Get
+        Set(ByVal value As String)
+            _Holder.Name = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 把属性的新值交给控件宿主记下
+    ''' </summary>
+    Protected Sub SetProperty(ByVal propertyName As String, ByVal value As Object)
+        _Holder.OnPropertyValueChanged(propertyName, value, Nothing)
+    End Sub
 End Class
 
 ''' <summary>

@@ -127,6 +127,106 @@ Partial Public Class ControlHolder
     Public ReadOnly Property ParentHolder() As ControlHolder
 #End Region
 
+#Region "设计器"
+
+    ''' <summary>
+    ''' 宿主所在的设计窗口
+    ''' </summary>
+    <Browsable(False)> _
+    Public ReadOnly Property TableLayout() As frmChild
+        Get
+            Return TryCast(Me.FindForm(), frmChild)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 宿主所在窗口的设计模型
+    ''' </summary>
+    <Browsable(False)> _
+    Public ReadOnly Property Form() As FormModel
+        Get
+            Return Me.TableLayout.Form
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 设计的组件: 控件, 或工具栏项这类不是控件的组件
+    ''' </summary>
+    <Browsable(False)> _
+    Public Property Component() As System.ComponentModel.Component
+
+    ''' <summary>
+    ''' 设计的对象: 有嵌套控件时是该控件, 否则是 Component
+    ''' </summary>
+    <Browsable(False)> _
+    Public ReadOnly Property Control() As Object
+        Get
+            If _ChildControl IsNot Nothing Then
+                Return _ChildControl
+            End If
+            Return Component
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 正在操作的树节点
+    ''' </summary>
+    <Browsable(False)> _
+    Public Property OprateTreeNode() As TreeNode
+
+    ''' <summary>
+    ''' 设计器中设计的子节点
+    ''' </summary>
+    <Browsable(False)> _
+    Public Property InDesignerChildren() As TreeNodeCollection
+
+    ''' <summary>
+    ''' 所在的工具栏项, 它的 ControlHolder 是工具栏的宿主
+    ''' </summary>
+    <Browsable(False)> _
+    Public Property InToolStrip() As Object
+
+    ''' <summary>
+    ''' 撤消步骤改动树时为 True
+    ''' </summary>
+    <Browsable(False)> _
+    Public Property OOl0l0O01() As Boolean
+
+    ''' <summary>
+    ''' 嵌套的分区控件的分隔位置
+    ''' </summary>
+    Public WriteOnly Property SplitPosition() As Integer
+        Set(ByVal value As Integer)
+            CType(_ChildControl, SplitContainer).SplitterDistance = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 按嵌套控件重新放置宿主: 嵌套控件的位置移到宿主上, 宿主的大小跟随嵌套控件
+    ''' </summary>
+    Public Sub ResetLayout()
+        If _ChildControl Is Nothing Then
+            Return
+        End If
+        Me.Bounds = New Rectangle(Me.Left + _ChildControl.Left, Me.Top + _ChildControl.Top, _ChildControl.Width, _ChildControl.Height)
+        _ChildControl.Location = Point.Empty
+    End Sub
+
+    ''' <summary>
+    ''' 属性值改变后, 把新值写入控件的设置行
+    ''' </summary>
+    Public Sub OnPropertyValueChanged(ByVal propertyName As String, ByVal newValue As Object, ByVal oldValue As Object)
+        If _DataRow IsNot Nothing AndAlso _DataRow.Table.Columns.Contains(propertyName) Then
+            If newValue Is Nothing Then
+                _DataRow(propertyName) = DBNull.Value
+            Else
+                _DataRow(propertyName) = newValue
+            End If
+        End If
+    End Sub
+
+#End Region
+
 #Region "事件"
     ''' <summary>
     ''' Handlers receive the holder itself as sender, typed as ControlHolder rather than Object.

@@ -308,12 +308,12 @@ Imports System.ComponentModel
             ' must already sit on such a form, because FindForm returns Nothing for a control with
             ' no form.
             Dim c As System.Windows.Forms.Control = Me.ParentControl.Control
-            Dim t As System.Windows.Forms.ToolTip = CType(c.FindForm(), Form).tooltip
+            Dim t As System.Windows.Forms.ToolTip = CType(c.FindForm(), frmChild).tooltip
             Return t.GetToolTip(c)
         End Get
         Set(ByVal value As String)
             Dim c As System.Windows.Forms.Control = Me.ParentControl.Control
-            Dim t As System.Windows.Forms.ToolTip = CType(c.FindForm(), Form).tooltip
+            Dim t As System.Windows.Forms.ToolTip = CType(c.FindForm(), frmChild).tooltip
             ' Nothing and the empty string both clear the tip, because SetToolTip with Nothing
             ' removes the control's entry.
             If Not value Is Nothing AndAlso value <> "" Then
@@ -854,5 +854,53 @@ Imports System.ComponentModel
 
         End Set
     End Property
+
+#Region "设计器"
+    ''' <summary>
+    ''' 控件的宿主
+    ''' </summary>
+    <Browsable(False)> _
+    Friend ReadOnly Property ParentControl() As ControlHolder
+        Get
+            Return Me._Holder
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 宿主中设计的控件
+    ''' </summary>
+    <Browsable(False)> _
+    Friend ReadOnly Property Control() As Object
+        Get
+            Return Me.ParentControl.Control
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 图标文件, 带 "Images\" 前缀
+    ''' </summary>
+    <Browsable(False)> _
+    Public Property ImageFile() As String
+
+    ''' <summary>
+    ''' 控件所在的设计窗口
+    ''' </summary>
+    Friend Function GetWindow() As frmChild
+        Return Me.ParentControl.TableLayout
+    End Function
+
+    Private ReadOnly Property _Window2() As frmChild
+        Get
+            Return GetWindow()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 标记窗口的设计已改动
+    ''' </summary>
+    Friend Sub DocumentChanged()
+        GetWindow().IsChanged = True
+    End Sub
+#End Region
 
 End Class

@@ -418,6 +418,25 @@ Public Class DeleteControlInfo
         End Get
     End Property
 
+    ''' <summary>
+    ''' 撤消删除: 控件宿主放回原来的容器, 属性表、变量和命令放回窗口
+    ''' </summary>
+    Public Sub Undo() Implements IUndoBase.Undo
+        For Each pair As ParentChildPair In mParentChildTree
+            pair.Parent.Controls.Add(pair.Holder)
+            mForm.ListContols.Add(pair.Holder)
+        Next
+        For Each item As KeyValuePair(Of String, PropertyBase) In ListConrolProperty
+            mForm.ListConrolProperty(item.Key) = item.Value
+        Next
+        For Each item As KeyValuePair(Of String, Object) In tmpVariable
+            mForm.PropertyObjects(item.Key) = item.Value
+        Next
+        For Each item As KeyValuePair(Of String, Object) In tmpCommand
+            mForm.EventsObjects(item.Key) = item.Value
+        Next
+    End Sub
+
 End Class
 
 ''' <summary>
@@ -439,6 +458,15 @@ Public Class PropertyChangedInfo
     End Property
 
     Dim m As List(Of Pair)
+
+    ''' <summary>
+    ''' 撤消属性改变: 每个对象的该属性恢复为原值
+    ''' </summary>
+    Public Sub Undo() Implements IUndoBase.Undo
+        For Each p As Pair In m
+            CallByName(p.Key, mPropertyName, CallType.Set, p.Value)
+        Next
+    End Sub
 
     ''' <summary>
     ''' An immutable key and value pair: both members are set only inside the class and exposed
@@ -525,8 +553,15 @@ Partial Public Class CustomCheckBox
         SetReadOnly()
     End Sub
 
-    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnly
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
         SetReadOnly()
+    End Sub
+
+    ''' <summary>
+    ''' 只读时用户不能点选改变勾选状态
+    ''' </summary>
+    Private Sub SetReadOnly()
+        Me.AutoCheck = (ReadOnlyPro <> BooleanEnum.TrueString)
     End Sub
 End Class
 
@@ -1231,7 +1266,7 @@ Public Class CustomDateTimePicker
     ''' Re-applies the current ReadOnly value without changing it, for callers working through
     ''' SetReadOnlyInterFace.
     ''' </summary>
-    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnly
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
         CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)
     End Sub
 
@@ -1253,6 +1288,21 @@ End Class
 ''' </summary>
 <Global.Microsoft.VisualBasic.HideModuleName()> _
 Public Module CreaterFunctions
+
+    ''' <summary>
+    ''' 设置控件是否只读: TrueString 只读, FalseString 和 Default 可编辑。
+    ''' 输入框设 ReadOnly, 其它控件设 Enabled。
+    ''' </summary>
+    Public Sub SetReadOnly(ByVal ctl As Control, ByVal value As BooleanEnum)
+        Dim isReadOnly As Boolean = (value = BooleanEnum.TrueString)
+        If TypeOf ctl Is C1TextBox Then
+            CType(ctl, C1TextBox).ReadOnly = isReadOnly
+        ElseIf TypeOf ctl Is TextBoxBase Then
+            CType(ctl, TextBoxBase).ReadOnly = isReadOnly
+        Else
+            ctl.Enabled = Not isReadOnly
+        End If
+    End Sub
 
     ''' <summary>
     ''' Binding settings are write-only from outside; the stored values are read only inside the
@@ -1384,8 +1434,15 @@ Partial Public Class CustomRadioButton
         End Set
     End Property
 
-    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnly
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
         SetReadOnly()
+    End Sub
+
+    ''' <summary>
+    ''' 只读时用户不能点选改变选中状态
+    ''' </summary>
+    Private Sub SetReadOnly()
+        Me.AutoCheck = (ReadOnlyPro <> BooleanEnum.TrueString)
     End Sub
 End Class
 
@@ -1421,7 +1478,7 @@ Public Class CustomNumericComboBox
         End Set
     End Property
 
-    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnly
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
         CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)
     End Sub
 
@@ -1528,6 +1585,15 @@ Public Class AddControlInfo
     ''' </summary>
     Public Sub New(ByVal mControlHolder As ControlHolder)
         Me.ControlHolderPro = mControlHolder
+    End Sub
+
+    ''' <summary>
+    ''' 撤消添加: 控件宿主从容器和窗口的控件表中移去
+    ''' </summary>
+    Public Sub Undo() Implements IUndoBase.Undo
+        Dim form As frmChild = Me.ControlHolderPro.TableLayout
+        Me.ControlHolderPro.Parent.Controls.Remove(Me.ControlHolderPro)
+        form.ListContols.Remove(Me.ControlHolderPro)
     End Sub
 
 End Class

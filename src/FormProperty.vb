@@ -25,6 +25,22 @@ Friend Class FormProperty
     End Property
 
     ''' <summary>
+    ''' 窗口的控件宿主
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> _
+    Friend Property ControlHolder() As ControlHolder
+
+    ''' <summary>
+    ''' 设计中的窗口
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> _
+    Friend ReadOnly Property Component() As System.Windows.Forms.Control
+        Get
+            Return Me.ControlHolder.TableLayout
+        End Get
+    End Property
+
+    ''' <summary>
     ''' 与窗口关联的打印页设置，仅在设计时指定，在生成程序后不能直接访问，页面设置通过代码进行。
     ''' </summary>
     <OnlyForDesigner(True)> _

@@ -214,10 +214,10 @@ Public Class DeleteTreeNodeInfo
 
                 If CType(_OwnerHolder.Control, ToolStripItem).Visible = False Then
                     CType(_OwnerHolder.Control, ToolStripItem).Visible = True
-                    CType(_OwnerHolder.ControlParent.Control, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
+                    CType(_OwnerHolder.ParentHolder.Control, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
 
                 Else
-                    CType(_OwnerHolder.ControlParent.Component, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
+                    CType(_OwnerHolder.ParentHolder.Component, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
                 End If
 
             Case Else
@@ -288,10 +288,10 @@ Public Class TreeNodeParentChangedInfo
                 If CType(_OwnerHolder.Control, ToolStripItem).Visible = False Then
                     CType(_OwnerHolder.Control, ToolStripItem).Visible = True
 
-                    CType(_OwnerHolder.ControlParent.Control, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
+                    CType(_OwnerHolder.ParentHolder.Control, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
 
                 Else
-                    CType(_OwnerHolder.ControlParent.Component, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
+                    CType(_OwnerHolder.ParentHolder.Component, ToolStrip).Items.Remove(CType(_OwnerHolder.Control, ToolStripItem))
                 End If
             Case Else
         End Select

@@ -5,6 +5,11 @@
 ''' </summary>
 Public Interface SetReadOnlyInterFace
   Sub SetReadOnlyProperty()
+
+  ''' <summary>
+  ''' 是否只读: Default 为不只读
+  ''' </summary>
+  Property [ReadOnly]() As BooleanEnum
 End Interface
 #End Region
 

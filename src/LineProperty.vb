@@ -59,14 +59,11 @@ Friend Class LineProperty
     <PropertyOrder(2.0)> _
     Public Overrides Property ForeColor() As System.Drawing.Color
         Get
-            ' This cast uses ParentControl itself, while Ditection, Thickness and DashStyle cast
-            ' ParentControl.Control. ParentControl must itself be a LineControl for the color to
-            ' work.
-            Dim Line As LineControl = CType(Me.ParentControl, LineControl)
+            Dim Line As LineControl = CType(Me.ParentControl.Control, LineControl)
             Return Line.LineColor
         End Get
         Set(ByVal value As System.Drawing.Color)
-            Dim Line As LineControl = CType(Me.ParentControl, LineControl)
+            Dim Line As LineControl = CType(Me.ParentControl.Control, LineControl)
             Line.LineColor = value
         End Set
     End Property

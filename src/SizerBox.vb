@@ -50,3 +50,8 @@ Partial Friend Class SizerBox
 #End Region
 
 End Class
+
+''' <summary>
+''' 调整尺寸事件的处理函数: 参数是鼠标的偏移量
+''' </summary>
+Friend Delegate Sub ResizeControlEventHandler(ByVal sender As Object, ByVal offset As Point)

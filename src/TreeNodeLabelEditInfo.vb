@@ -10,4 +10,11 @@ Private _Holder As ControlHolder
 Private _NodeText As String
 #End Region
 
+''' <summary>
+''' 撤消节点文字的编辑: 恢复原来的文字
+''' </summary>
+Public Sub Undo() Implements IUndoBase.Undo
+_Node.Text = _NodeText
+End Sub
+
 End Class

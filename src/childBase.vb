@@ -16,7 +16,7 @@ Public Class CustomTextBox
     ''' </summary>
     <LocalizedDescription("BooleanEnumReadOnly"), LocalizedDefaultValue(BooleanEnum.Default), _
     LocalizedCategory("CatBehavior"), DefaultValue(BooleanEnum.Default)> _
-    Public Property [ReadOnly]() As BooleanEnum
+    Public Property [ReadOnly]() As BooleanEnum Implements SetReadOnlyInterFace.ReadOnly
 
     Private Sub CustomTextBox_ControlAdded(ByVal sender As Object, ByVal e As System.EventArgs)
         CreaterFunctions.SetReadOnly(Me, [ReadOnly])

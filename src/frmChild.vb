@@ -55,6 +55,51 @@ Public Class frmChild
     End Sub
 #End Region
 
+#Region "设计"
+    ''' <summary>
+    ''' 窗口的主表
+    ''' </summary>
+    Friend MainTable As Table
+
+    ''' <summary>
+    ''' 属性的改变由属性代码引发时为 True
+    ''' </summary>
+    Friend FireInProperty As Boolean
+
+    ''' <summary>
+    ''' 分区面板固定后为 True: 窗口改变大小时要重算布局
+    ''' </summary>
+    Friend IsFireCalculateResize As Boolean
+
+    ''' <summary>
+    ''' 窗口设计已改动
+    ''' </summary>
+    Friend IsChanged As Boolean
+
+    ''' <summary>
+    ''' 窗口中控件的提示
+    ''' </summary>
+    Friend tooltip As New ToolTip
+
+    ''' <summary>
+    ''' 窗口的设计模型
+    ''' </summary>
+    Friend ReadOnly Property Form() As FormModel
+        Get
+            Return Me.MyFormProperty.Form
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 控件宿主的属性改变后发生
+    ''' </summary>
+    Friend Event HolderPropertyChanged As EventHandler
+
+    Friend Sub FireHolderPropertyChanged()
+        RaiseEvent HolderPropertyChanged(Me, EventArgs.Empty)
+    End Sub
+#End Region
+
 
     ''' <summary>
     ''' Mirrors the window caption, so changing Text changes what DisplayName reports.
