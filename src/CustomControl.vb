@@ -846,6 +846,13 @@ Public Class CustomCheckedComboBox
     End Property
 #End Region
 
+
+    ''' <summary>
+    ''' 按当前的 ReadOnly 重新设置只读状态
+    ''' </summary>
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)
+    End Sub
 End Class
 
 ''' <summary>
@@ -1123,6 +1130,13 @@ Public Class CustomComboBox
     End Sub
 #End Region
 
+
+    ''' <summary>
+    ''' 按当前的 ReadOnly 重新设置只读状态
+    ''' </summary>
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)
+    End Sub
 End Class
 
 <Description("图片")> _
