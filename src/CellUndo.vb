@@ -12,4 +12,13 @@ Partial Friend Class CellUndo
     Public Sub Redo() Implements UndoBase.Redo
         Undo()
     End Sub
+
+    ''' <summary>
+    ''' 把单元格换回记录的值，并记下被换下的值，供再次调用时换回
+    ''' </summary>
+    Public Sub Undo() Implements UndoBase.Undo
+        Dim current As Object = _Row(_Col)
+        _Row(_Col) = _Value
+        _Value = current
+    End Sub
 End Class

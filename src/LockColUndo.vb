@@ -12,6 +12,16 @@ Partial Public Class LockColUndo
 
 #Region "方法"
 
+    ''' <summary>
+    ''' 把各列的锁定状态设回记录的状态；记录随之取反，供再次调用时恢复
+    ''' </summary>
+    Public Sub Undo() Implements UndoBase.Undo
+        For i As Integer = 0 To _cols.Count - 1
+            _cols(i).Locked = _lockStates(i)
+            _lockStates(i) = Not _lockStates(i)
+        Next
+    End Sub
+
     Public Sub Redo() Implements UndoBase.Redo
         ' Redo reuses Undo, so running Undo again must also reapply the change.
         Undo()

@@ -25,4 +25,23 @@ Partial Public Class LockRowUndo
 #End Region
 
 
+#Region "方法"
+
+    ''' <summary>
+    ''' 把各行的锁定列换回记录的值，并记下被换下的值，供重做时换回
+    ''' </summary>
+    Public Sub Undo() Implements UndoBase.Undo
+        For i As Integer = 0 To _rows.Count - 1
+            Dim current As Object = _rows(i)(SysLockKey)
+            _rows(i)(SysLockKey) = _values(i)
+            _values(i) = current
+        Next
+    End Sub
+
+    Public Sub Redo() Implements UndoBase.Redo
+        Undo()
+    End Sub
+
+#End Region
+
 End Class

@@ -27,7 +27,7 @@ Friend Class PrintGrid
     Private EndRow As Integer
     Private GridLine As LineDef
     Private Cols As List(Of String)
-    Private ProcessForm As frmPrintProcess
+    Private ProcessForm As frmProcess
     Private Cancelled As Boolean
 
     ''' <summary>

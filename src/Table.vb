@@ -118,7 +118,7 @@ Partial Public Class Table
     '运行期间发生错误时，处理类所在的程序集，仅在单独调试表时有效。
     Friend _ownerAssembly As System.Reflection.Assembly
 
-    Private _printProgressForm As frmPrintProcess '打印进度条窗体
+    Private _printProgressForm As frmProcess '打印进度条窗体
     Private _printPageCount As Int32
     Private _navigator As TableNavigator
 

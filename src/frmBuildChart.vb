@@ -79,7 +79,7 @@ Public Class frmBuildChart
 
         ' The column is looked up by the selected item's text. A name that doesn't resolve leaves
         ' the axis inputs as they are.
-        Dim col As Column = Me.CurrentTable.Columns(CStr(Me.lstX.SelectedItem))
+        Dim col As Col = Me.CurrentTable.Columns(CStr(Me.lstX.SelectedItem))
         If col Is Nothing Then Exit Sub
 
         ' Only Integer, Currency and Numeric columns enable the X range and interval inputs. Date,

@@ -8,5 +8,14 @@ Partial Public Module Sort
         SortCurrentColumn(False)
     End Sub
 
+    ''' <summary>
+    ''' 按当前列排序当前表，descending 为 True 时降序
+    ''' </summary>
+    Private Sub SortCurrentColumn(ByVal descending As Boolean)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.View Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
+        table.View.Sort = ColumnReference(table.CurrentColName) & If(descending, " DESC", " ASC")
+    End Sub
+
 End Module
 End Namespace

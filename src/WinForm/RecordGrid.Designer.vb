@@ -2,6 +2,6 @@ Namespace WinForm
     Partial Class RecordGrid
         Inherits Control
 
-        Private _BaseGrid As GridControl
+        Private _BaseGrid As Evvivia.RecordGrid
     End Class
 End Namespace

@@ -1,0 +1,233 @@
+Option Compare Text
+
+''' <summary>
+''' 数据表控件：表间关系、行列、标签、显示及配置窗体中设置的选项
+''' </summary>
+Partial Public Class Table
+
+#Region "表间关系"
+    '上级表，主表的上级表为Nothing，在引擎中赋值
+    Friend _parentTable As Table
+
+    ''' <summary>
+    ''' 所属主表，即上级表链最顶端的表；本表就是主表时为Nothing
+    ''' </summary>
+    Public ReadOnly Property MainTable() As Table
+        Get
+            Dim t As Table = _parentTable
+            If t Is Nothing Then Return Nothing
+            Do While t._parentTable IsNot Nothing
+                t = t._parentTable
+            Loop
+            Return t
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 判断本表是否为指定表的下级表（子表、孙表……）
+    ''' </summary>
+    Public Function IsChildOf(ByVal table As Table) As Boolean
+        Dim t As Table = _parentTable
+        Do While t IsNot Nothing
+            If t Is table Then Return True
+            t = t._parentTable
+        Loop
+        Return False
+    End Function
+#End Region
+
+#Region "数据"
+    '只读，在引擎中赋值
+    Friend _readOnly As Boolean
+
+    '标签
+    Private _tags As New List(Of Tag)
+
+    ''' <summary>
+    ''' 是否只读
+    ''' </summary>
+    Public ReadOnly Property [ReadOnly]() As Boolean
+        Get
+            Return _readOnly
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 本表的标签
+    ''' </summary>
+    Public ReadOnly Property Tags() As List(Of Tag)
+        Get
+            Return _tags
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 本表所显示的数据视图
+    ''' </summary>
+    Friend ReadOnly Property View() As RelatedDataView
+        Get
+            Return _View
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 视图所基于的DataTable，未绑定数据时为Nothing
+    ''' </summary>
+    Friend ReadOnly Property BaseTable() As System.Data.DataTable
+        Get
+            If _View Is Nothing Then Return Nothing
+            Dim dv As DataView = TryCast(_View.List, DataView)
+            If dv Is Nothing Then Return Nothing
+            Return dv.Table
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 字段集合
+    ''' </summary>
+    Public ReadOnly Property Columns() As ColCollection
+        Get
+            If _cols Is Nothing Then _cols = New ColCollection(Me)
+            Return _cols
+        End Get
+    End Property
+
+    Public Function GetEnumerator() As IEnumerator(Of Row) Implements IEnumerable(Of Row).GetEnumerator
+        If _rows Is Nothing Then _rows = New RowCollection(Me)
+        Return _rows.GetEnumerator()
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+#End Region
+
+#Region "显示"
+    ''' <summary>
+    ''' 显示本表：切换到本表所在的页面，设为当前表，并使其表格获得焦点
+    ''' </summary>
+    Public Sub Show()
+        If _grid IsNot Nothing Then
+            Dim page As TabPage = TryCast(_grid.Parent, TabPage)
+            If page IsNot Nothing Then
+                Dim tabs As TabControl = TryCast(page.Parent, TabControl)
+                If tabs IsNot Nothing Then tabs.SelectedTab = page
+            End If
+        End If
+        GlobalProperties.CurrentTable = Me
+        If _grid IsNot Nothing Then _grid.FocusGrid()
+    End Sub
+
+    ''' <summary>
+    ''' 表格中当前单元格所在列的名称，没有当前单元格时为Nothing
+    ''' </summary>
+    Friend ReadOnly Property CurrentColName() As String
+        Get
+            If _grid Is Nothing OrElse _grid.CurrentCell Is Nothing Then Return Nothing
+            Return _grid.Columns(_grid.CurrentCell.ColumnIndex).DataPropertyName
+        End Get
+    End Property
+#End Region
+
+#Region "配置窗体中设置的选项"
+    Private _filterTreeColumns As String
+    Private _loadTreeColumns As String
+    Private _loadTreePageRows As Integer
+    Private _autoOpenLoadTree As Boolean
+    Private _autoOpenFilterTree As Boolean
+
+    ''' <summary>
+    ''' Write-only setters that just store the value, with no refresh, like SpillNode.
+    ''' </summary>
+    Public WriteOnly Property GroupAboveData() As Boolean
+        Set(ByVal value As Boolean)
+            _groupAboveData = value
+        End Set
+    End Property
+
+    Public WriteOnly Property TreeVisible() As Boolean
+        Set(ByVal value As Boolean)
+            _treeVisible = value
+        End Set
+    End Property
+
+    Public WriteOnly Property MergeSort() As String
+        Set(ByVal value As String)
+            _mergeSort = value
+        End Set
+    End Property
+
+    Public WriteOnly Property MergeMode() As MergeModeEnum
+        Set(ByVal value As MergeModeEnum)
+            _mergeMode = value
+        End Set
+    End Property
+
+    Public WriteOnly Property DockArea() As DockAreaEnum
+        Set(ByVal value As DockAreaEnum)
+            _dockArea = value
+        End Set
+    End Property
+
+    Public WriteOnly Property DockTitle() As Boolean
+        Set(ByVal value As Boolean)
+            _dockTitle = value
+        End Set
+    End Property
+
+    Public WriteOnly Property AutoOpen() As Boolean
+        Set(ByVal value As Boolean)
+            _autoOpen = value
+        End Set
+    End Property
+
+    Public WriteOnly Property AutoHide() As Boolean
+        Set(ByVal value As Boolean)
+            _autoHide = value
+        End Set
+    End Property
+
+    Public WriteOnly Property AllowClose() As Boolean
+        Set(ByVal value As Boolean)
+            _allowClose = value
+        End Set
+    End Property
+
+    Public WriteOnly Property ShowCaption() As Boolean
+        Set(ByVal value As Boolean)
+            _showCaption = value
+        End Set
+    End Property
+
+    Public WriteOnly Property FilterTreeColumns() As String
+        Set(ByVal value As String)
+            _filterTreeColumns = value
+        End Set
+    End Property
+
+    Public WriteOnly Property LoadTreeColumns() As String
+        Set(ByVal value As String)
+            _loadTreeColumns = value
+        End Set
+    End Property
+
+    Public WriteOnly Property LoadTreePageRows() As Integer
+        Set(ByVal value As Integer)
+            _loadTreePageRows = value
+        End Set
+    End Property
+
+    Public WriteOnly Property AutoOpenLoadTree() As Boolean
+        Set(ByVal value As Boolean)
+            _autoOpenLoadTree = value
+        End Set
+    End Property
+
+    Public WriteOnly Property AutoOpenFilterTree() As Boolean
+        Set(ByVal value As Boolean)
+            _autoOpenFilterTree = value
+        End Set
+    End Property
+#End Region
+
+End Class
