@@ -64,4 +64,46 @@ Partial Public Class C1FlexDataGrid
 #End Region
 
 
+#Region "单元格编辑"
+
+    ''' <summary>
+    ''' 编辑单元格之前：记下单元格的原值，供撤销；key 为引发编辑的按键，不是按键引发时为Nothing
+    ''' </summary>
+    Friend Sub BeforeEditCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs, ByVal key As System.Windows.Forms.KeyEventArgs)
+        Undo = Nothing
+        If Table Is Nothing OrElse e.Row < 0 OrElse e.Col < 0 Then Exit Sub
+        Dim drv As DataRowView = TryCast(Rows(e.Row).DataBoundItem, DataRowView)
+        If drv Is Nothing Then Exit Sub
+        Undo = New CellUndo(Table, drv.Row, Columns(e.Col).DataPropertyName)
+    End Sub
+
+    ''' <summary>
+    ''' 开始编辑单元格：允许结束编辑；由鼠标引发（key 为Nothing）时记下单击时间
+    ''' </summary>
+    Friend Sub StartEditCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs, ByVal key As System.Windows.Forms.KeyEventArgs)
+        AllowEndEdit = True
+        If key Is Nothing Then LastMouseClickTime = Now
+    End Sub
+
+    ''' <summary>
+    ''' True：记下各列的宽度并把各列收到最窄；False：把记下的宽度还给各列
+    ''' </summary>
+    Friend Sub SetColWidth0(ByVal collapse As Boolean)
+        If collapse Then
+            ReDim ColumnsWidth(Columns.Count - 1)
+            For i As Integer = 0 To Columns.Count - 1
+                ColumnsWidth(i) = Columns(i).Width
+                Columns(i).Width = Columns(i).MinimumWidth
+            Next
+        ElseIf ColumnsWidth IsNot Nothing Then
+            For i As Integer = 0 To Math.Min(Columns.Count, ColumnsWidth.Length) - 1
+                Columns(i).Width = ColumnsWidth(i)
+            Next
+            ColumnsWidth = Nothing
+        End If
+    End Sub
+
+#End Region
+
+
 End Class

@@ -7,6 +7,16 @@ Partial Friend Class CellUndo
     Private _Value As Object
 
     ''' <summary>
+    ''' 记下行 row 中列 col 现在的值
+    ''' </summary>
+    Friend Sub New(ByVal table As Table, ByVal row As DataRow, ByVal col As String)
+        _Table = table
+        _Row = row
+        _Col = col
+        _Value = row(col)
+    End Sub
+
+    ''' <summary>
     ''' Redo runs exactly the same step as Undo, so any change to Undo also changes redo.
     ''' </summary>
     Public Sub Redo() Implements UndoBase.Redo

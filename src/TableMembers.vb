@@ -119,6 +119,15 @@ Partial Public Class Table
     End Sub
 
     ''' <summary>
+    ''' 本表所在的表格，未显示时为Nothing
+    ''' </summary>
+    Friend ReadOnly Property Grid() As FoxGrid
+        Get
+            Return _grid
+        End Get
+    End Property
+
+    ''' <summary>
     ''' 表格中当前单元格所在列的名称，没有当前单元格时为Nothing
     ''' </summary>
     Friend ReadOnly Property CurrentColName() As String
