@@ -41,4 +41,17 @@ Partial Friend Class C1DockArea
         UpdateDock()
     End Sub
 
+    ''' <summary>
+    ''' 按停靠尺寸设置停靠区域的宽（左右停靠）或高（上下停靠）
+    ''' </summary>
+    Private Sub UpdateDock()
+        If _DockSize <= 0 Then Exit Sub
+        Select Case Dock
+            Case DockStyle.Left, DockStyle.Right
+                Width = _DockSize
+            Case DockStyle.Top, DockStyle.Bottom
+                Height = _DockSize
+        End Select
+    End Sub
+
 End Class

@@ -51,4 +51,11 @@ Partial Public Class C1MainPage
     Private Sub US_StyleChange()
         UpdateCurrentStyleClass()
     End Sub
+
+    ''' <summary>
+    ''' 按当前风格重绘本页及其中的控件
+    ''' </summary>
+    Private Sub UpdateCurrentStyleClass()
+        Invalidate(True)
+    End Sub
 End Class

@@ -10,4 +10,12 @@ Partial Public Class ChildTableNavPage
     Private Sub RefreshContent()
         UpdateContent()
     End Sub
+
+    ''' <summary>
+    ''' 以子表的标题作为本页的标题，并重绘本页
+    ''' </summary>
+    Private Sub UpdateContent()
+        If Table IsNot Nothing Then Text = Table._displayName
+        Invalidate(True)
+    End Sub
 End Class

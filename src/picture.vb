@@ -38,6 +38,14 @@ Partial Public Class RecordGrid
         RefreshView()
     End Sub
 
+    ''' <summary>
+    ''' 重新绑定到数据视图并重绘
+    ''' </summary>
+    Private Sub RefreshView()
+        DataSource = DataView
+        Refresh()
+    End Sub
+
     Public ReadOnly Property DroppedDown As Boolean
 
 End Class
@@ -57,6 +65,13 @@ Partial Public Class ChildTableTabPage
 
     Private Sub InitializeComponent()
         InitializeTabPage()
+    End Sub
+
+    ''' <summary>
+    ''' 以子表的标题作为本页的标题
+    ''' </summary>
+    Private Sub InitializeTabPage()
+        If Table IsNot Nothing Then Text = Table._displayName
     End Sub
 
 End Class
