@@ -17,7 +17,7 @@ Friend Class BarCodeProperty
     ''' Declared WithEvents, so a method can handle this control's events through a Handles
     ''' clause.
     ''' </summary>
-    Private WithEvents Bar As BarcodeControl
+    Private WithEvents Bar As CustomBarCode
 
     Private _code As String
     Private _humanReadableText As String

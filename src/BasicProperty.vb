@@ -380,10 +380,9 @@ Friend Class PictureBoxProperty
     ''' Sheet for a picture box. pb must be assigned before use, because the image setter and
     ''' every getter below dereference it.
     ''' </summary>
-    Private pb As ImageViewState
+    Private pb As CustomPictureBox
     Private _file As String
     Private _bindingfield As String
-    Private _beforegetimage As EventString
 
     '图片
     <Category("基本"), DisplayName("图片"), MergableProperty(True), Editor(GetType(ImageSelector), GetType(System.Drawing.Design.UITypeEditor))> _

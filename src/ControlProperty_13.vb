@@ -1254,7 +1254,7 @@ Friend Class SplitContainerProperty
     ''' <summary>
     ''' 分区容器
     ''' </summary>
-    Private _SplitContainer As SplitContainerControl
+    Private _SplitContainer As CustomSplitContainer
 
 #End Region
 
@@ -1407,7 +1407,7 @@ Friend Class SplitContainerProperty
             ' The field, Panel1 and the recorded property are updated in that order. If Panel1
             ' throws, the field already holds the new value.
             _Panel1IsAutoScroll = Value
-            _SplitContainer.Panel1.IsAutoScroll = Value
+            _SplitContainer.Panel1.AutoScroll = Value
             SetProperty("Panel1IsAutoScroll", Value)
         End Set
     End Property
@@ -1463,7 +1463,7 @@ Friend Class SplitContainerProperty
             ' The field, Panel2 and the recorded property are updated in that order. If Panel2
             ' throws, the field already holds the new value.
             _Panel2IsAutoScroll = Value
-            _SplitContainer.Panel2.IsAutoScroll = Value
+            _SplitContainer.Panel2.AutoScroll = Value
 
             SetProperty("Panel2IsAutoScroll", Value)
         End Set

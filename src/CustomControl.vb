@@ -587,7 +587,7 @@ Public Class CustomCheckedComboBox
     Dim MultiEditor As frmMultiValueEditor
     Public Event ItemCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs)
 
-    Public Event SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Public Event SelectedIndexChanged(ByVal sender As Object, ByVal e As CheckedListBoxSelectEventArgs)
 
     ''' <summary>
     ''' 用于发生于至少有一项文本需要重新绘制的时间。

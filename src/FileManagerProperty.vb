@@ -14,6 +14,14 @@ Partial Friend Class FileManagerProperty
     Private _CommandVisible As Boolean
     Private _OpenEnabled As Boolean
     Private _EventCode As EventString
+    Private _Visible As Boolean
+    Private _TabIndex As Integer
+    Private _Left As Integer
+    Private _Top As Integer
+    Private _Width As Integer
+    Private _Height As Integer
+    Private _Anchor As System.Windows.Forms.AnchorStyles
+    Private _Dock As DockStyle
 
     ''' <summary>
     ''' This is not mergeable, so a multi-selection can never bind several file managers to one

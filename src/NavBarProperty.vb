@@ -7,6 +7,13 @@ Partial Friend Class NavBarProperty
     ''' sheets do.
     ''' </summary>
     Private _Settings As NavBarSettings
+    Private _ButtonFont As Font
+    Private _ButtonHeight As Integer
+    Private _ButtonImageSize As System.Drawing.Size
+    Private _HeaderFont As Font
+    Private _HeaderHeight As Integer
+    Private _StackButtonCount As Integer
+    Private _StripHeight As Integer
 
     <Category("外观"), PropertyOrder(4), DisplayName("按钮字体"), System.ComponentModel.DefaultValue("宋体,9"), System.ComponentModel.MergableProperty(True)> _
     Public Property ButtonFont() As Font

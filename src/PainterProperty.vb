@@ -52,6 +52,6 @@ Class PainterProperty
         End Set
     End Property
 
-    Private painter As PainterControl
+    Private painter As CustomPainter
 
 End Class

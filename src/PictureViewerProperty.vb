@@ -16,6 +16,16 @@ Partial Friend Class PictureViewerProperty
     Private _EventCode As EventString
     Private _Printable As Boolean
     Private _NewPage As Boolean
+    Private _AutoSize As Boolean
+    Private _BackColor As System.Drawing.Color
+    Private _Visible As Boolean
+    Private _TabIndex As Integer
+    Private _Left As Integer
+    Private _Top As Integer
+    Private _Width As Integer
+    Private _Height As Integer
+    Private _Anchor As System.Windows.Forms.AnchorStyles
+    Private _Dock As DockStyle
 
     ''' <summary>
     ''' MergableProperty(False) hides the binding when several controls are selected, so one edit

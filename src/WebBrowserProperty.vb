@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Class WebBrowserProperty
     Inherits ControlPropertyBase
 
-    Private browser As WebBrowserControl
+    Private browser As CustomWebBrowser
 
 
     <DefaultValue(2)> _
