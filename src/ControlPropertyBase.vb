@@ -889,7 +889,7 @@ Imports System.ComponentModel
         Return Me.ParentControl.TableLayout
     End Function
 
-    Private ReadOnly Property _Window2() As frmChild
+    Friend ReadOnly Property _Window2() As frmChild
         Get
             Return GetWindow()
         End Get

@@ -1198,7 +1198,7 @@ Friend Class CheckBoxProperty
         End Get
         Set(ByVal Value As String)
             _ImageFile = Value
-            SetProperty("ImageFile", ImagePath)
+            SetProperty("ImageFile", Value)
 
         End Set
     End Property
