@@ -19,10 +19,6 @@ Friend Class BarCodeProperty
     ''' </summary>
     Private WithEvents Bar As BarcodeControl
 
-    Private _code As String
-    Private _humanReadableText As String
-    Private _text As String
-
 #Region "数据绑定"
     ''' <summary>
     ''' The grid edits this through BindingFieldPropertyEditor. It carries the same label 条码内容

@@ -383,7 +383,6 @@ Friend Class PictureBoxProperty
     Private pb As ImageViewState
     Private _file As String
     Private _bindingfield As String
-    Private _beforegetimage As EventString
 
     '图片
     <Category("基本"), DisplayName("图片"), MergableProperty(True), Editor(GetType(ImageSelector), GetType(System.Drawing.Design.UITypeEditor))> _

@@ -46,32 +46,5 @@ End Class
 ''' Checked at 1.2 sits between the inherited title (1.1) and shortcut (1.3). CheckedChanged at 1.1
 ''' comes after the inherited events at 0.1 and 0.2.
 ''' </summary>
-<CodeCategory("RibbonCheckBox"), HelpID("1118")> Friend Class RibbonCheckBox
-    Inherits RibbonButton
-    Private sChecked As Boolean
-    Private sCheckedChanged As EventString
-
-    <Category("属性"), DisplayName("选中"), DefaultValue(False), PropertyOrder(1.2)> Public WriteOnly Property Checked() As Boolean
-        Set(ByVal value As Boolean)
-            sChecked = value
-        End Set
-    End Property
-
-    <Description("选中状态改变后执行。"), Category("事件"), PropertyOrder(1.1), IsEventProperty(True), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> Public WriteOnly Property CheckedChanged() As EventString
-        Set(ByVal value As EventString)
-            Me.sCheckedChanged = value
-        End Set
-    End Property
-
-    ''' <summary>
-    ''' Hidden from the grid. Writes are discarded and reads always return Nothing.
-    ''' </summary>
-    <Browsable(False)> Public Property LargeImage() As String
-        Set(ByVal value As String)
-
-        End Set
-        Get
-            Return Nothing
-        End Get
-    End Property
+Partial Friend Class RibbonCheckBox
 End Class
