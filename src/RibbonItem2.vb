@@ -12,4 +12,17 @@ Friend Class RibbonItem2
 
 #End Region
 
+    ''' <summary>
+    ''' 获取或设置名称
+    ''' </summary>
+    <System.ComponentModel.DisplayName("名称"), System.ComponentModel.Category("属性"), OnlyForDesigner(True), PropertyOrder(1)> _
+    Public Property Name() As String
+        Get
+            Return _name
+        End Get
+        Set(ByVal value As String)
+            _name = value
+        End Set
+    End Property
+
 End Class

@@ -44,6 +44,7 @@ Public Class ContextCommandCollection
 	''' Lets scripts walk the commands with For Each.
 	''' </summary>
 	Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
+		Return New ContextCommandEnumerator(Me)
 	End Function
 #End Region
 

@@ -12,7 +12,7 @@ Public Class ContextMenuCollection
 	''' Option Compare Text does not change that. Dictionary promises no order, so index positions
 	''' are not a stable identity.
 	''' </summary>
-	Private Menus As Dictionary(Of String, ContextMenuSet)
+	Private Menus As Dictionary(Of String, C1ContextMenu)
 
 #Region " Properties "
 
@@ -51,7 +51,7 @@ Public Class ContextMenuCollection
 	''' Implements <c>GetEnumerator</c> from interface <see cref="IEnumerable"/>.
 	''' </summary>
 	Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-
+		Return New ContextMenuEnumerator(Me)
 	End Function
 
 #End Region

@@ -12,6 +12,22 @@ Partial Public Class ContextMenuEnumerator
 
 	#Region " Public Properties "
 
+	Friend Sub New(ByVal coll As ContextMenuCollection)
+		_ContextMenus = coll
+		Reset()
+	End Sub
+
+	Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
+		_Position += 1
+		Return _Position < _ContextMenus.Count
+	End Function
+
+	Public ReadOnly Property Current() As Object Implements IEnumerator.Current
+		Get
+			Return _ContextMenus(_Position)
+		End Get
+	End Property
+
 	Public Sub Reset() Implements IEnumerator.Reset
 		' -1 means the enumerator sits before the first item, so MoveNext must run once before
 		' Current is read.

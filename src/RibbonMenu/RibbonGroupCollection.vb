@@ -50,7 +50,7 @@ Public Class RibbonGroupCollection
 	''' Implements <c>GetEnumerator</c> from interface <see cref="IEnumerable"/>.
 	''' </summary>
 	Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-
+		Return New RibbonGroupEnumerator(Me)
 	End Function
 
 	#End Region

@@ -7,6 +7,22 @@ Partial Public Class RibbonGroupEnumerator
 	Private Groups As RibbonGroupCollection
 	Private Position As Int32
 
+	Friend Sub New(ByVal coll As RibbonGroupCollection)
+		Groups = coll
+		Reset()
+	End Sub
+
+	Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
+		Position += 1
+		Return Position < Groups.Count
+	End Function
+
+	Public ReadOnly Property Current() As Object Implements IEnumerator.Current
+		Get
+			Return Groups(Position)
+		End Get
+	End Property
+
 	Public Sub Reset() Implements IEnumerator.Reset
 		' -1 means the enumerator sits before the first group, so MoveNext must run once before
 		' Current is read.

@@ -48,7 +48,7 @@ Public Class RibbonItemCollection
 	''' Implements <c>GetEnumerator</c> from interface <see cref="IEnumerable"/>.
 	''' </summary>
 	Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-
+		Return New RibbonItemEnumerator(Me)
 	End Function
 
 	#End Region

@@ -11,6 +11,28 @@ Namespace RibbonMenu
     ''' </summary>
     Private ribbonTabs As C1.Win.C1Ribbon.RibbonTabCollection
 #End Region
+
+    ''' <summary>
+    ''' 获取Ribbon的功能区数量
+    ''' </summary>
+    Public ReadOnly Property Count() As Integer
+      Get
+        Return ribbonTabs.Count
+      End Get
+    End Property
+
+    ''' <summary>
+    ''' 获取指定索引的功能区
+    ''' </summary>
+    Public ReadOnly Property Item(ByVal Index As Integer) As C1.Win.C1Ribbon.RibbonTab
+      Get
+        Return ribbonTabs(Index)
+      End Get
+    End Property
+
+    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+      Return New RibbonTabEnumerator(Me)
+    End Function
   End Class
 
 #End Region
