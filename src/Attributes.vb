@@ -90,6 +90,15 @@ Public NotInheritable Class FileFilterAttribute
     Public Sub New(ByVal filter As String)
         _Filter = filter
     End Sub
+
+    ''' <summary>
+    ''' 由 OpenFileSelector 和 SaveFileSelector 读取。
+    ''' </summary>
+    Public ReadOnly Property Filter() As String
+        Get
+            Return _Filter
+        End Get
+    End Property
 End Class
 
 ''' <summary>
