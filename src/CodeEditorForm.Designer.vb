@@ -9,6 +9,6 @@ Partial Friend Class CodeEditorForm
     Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents Button5 As System.Windows.Forms.Button
-    Friend WithEvents MyCodeEditor1 As CodeEditorControl
+    Friend WithEvents MyCodeEditor1 As MyCodeEditor
 
 End Class
