@@ -14,8 +14,8 @@ Public Class frmColumnsSelector
     Private Sub frmColumnsSelector_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim selected() As String = (Cols & "").Split("|"c)
         TextBox1.Text = Cols
-        For Each c As Col In mTable.Cols
-            CheckedListBox1.Items.Add(c.Name, selected.Contains(c.Name))
+        For Each c As DataColumn In mTable.BaseTable.Columns
+            CheckedListBox1.Items.Add(c.ColumnName, selected.Contains(c.ColumnName))
         Next
     End Sub
 
