@@ -24,7 +24,7 @@ Namespace RibbonMenu
     ''' <summary>
     ''' 获取指定索引的功能区
     ''' </summary>
-    Public ReadOnly Property Item(ByVal Index As Integer) As C1.Win.C1Ribbon.RibbonTab
+    Public ReadOnly Property Item(ByVal Index As Integer) As TabPage
       Get
         Return ribbonTabs(Index)
       End Get
