@@ -380,7 +380,7 @@ Friend Class PictureBoxProperty
     ''' Sheet for a picture box. pb must be assigned before use, because the image setter and
     ''' every getter below dereference it.
     ''' </summary>
-    Private pb As ImageViewState
+    Private pb As CustomPictureBox
     Private _file As String
     Private _bindingfield As String
 
