@@ -26,7 +26,7 @@ Partial Public Class Book
 
     Private _currentRow As Integer
 
-    Private _marks As Dictionary(Of String, Object)
+    Private _marks As New Dictionary(Of String, Object)
     ''' <summary>
     ''' Starts as False, which matches the default stated for MergeFree.
     ''' </summary>
@@ -123,6 +123,14 @@ Partial Public Class Book
         End Get
 
     End Property
+
+    ''' <summary>
+    ''' 返回包装本工作簿全部工作表的集合。
+    ''' </summary>
+    Private Function GetSheets() As SheetCollection
+        Return New SheetCollection(Me._book.Sheets)
+
+    End Function
 
     ''' <summary>
     ''' Reads and writes the C1XLBook setting directly, so Book keeps no value of its own.

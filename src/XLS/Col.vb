@@ -10,6 +10,11 @@ Partial Public Class Col
     ''' </summary>
     Friend XLCol As C1.C1Excel.XLColumn
 
+    Friend Sub New(ByVal Column As C1.C1Excel.XLColumn)
+        Me.XLCol = Column
+
+    End Sub
+
 #End Region
 
 #Region "属性"

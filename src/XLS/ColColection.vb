@@ -61,5 +61,22 @@ Partial Public Class ColColection
 
 #End Region
 
+#Region "实现方法"
+
+    ''' <summary>
+    ''' 返回一个能迭代集合的对象
+    ''' </summary>
+    Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of Col) Implements System.Collections.Generic.IEnumerable(Of Col).GetEnumerator
+        Return New ColEnumerator(_columns)
+
+    End Function
+
+    Private Function GetEnumeratorNonGeneric() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
+        Return GetEnumerator()
+
+    End Function
+
+#End Region
+
 End Class
 End Namespace

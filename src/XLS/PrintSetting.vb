@@ -12,6 +12,15 @@ Public Class PrintSetting
 
 #End Region
 
+#Region "声明"
+
+    Friend Sub New(ByVal Settings As C1.C1Excel.XLPrintSettings)
+        Me._settings = Settings
+
+    End Sub
+
+#End Region
+
 #Region "属性"
 
     ''' <summary>

@@ -53,5 +53,22 @@ Partial Public Class ReportCollection
 
 #End Region
 
+#Region "实现方法"
+
+    ''' <summary>
+    ''' 返回一个能迭代集合的对象
+    ''' </summary>
+    Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of Report) Implements System.Collections.Generic.IEnumerable(Of Report).GetEnumerator
+        Return _reports.Values.GetEnumerator()
+
+    End Function
+
+    Private Function GetEnumeratorNonGeneric() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
+        Return GetEnumerator()
+
+    End Function
+
+#End Region
+
 End Class
 End Namespace

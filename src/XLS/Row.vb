@@ -10,6 +10,11 @@ Partial Public Class Row
     ''' </summary>
     Friend XLRow As C1.C1Excel.XLRow
 
+    Friend Sub New(ByVal Row As C1.C1Excel.XLRow)
+        Me.XLRow = Row
+
+    End Sub
+
 #End Region
 
 #Region "属性"

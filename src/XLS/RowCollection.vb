@@ -61,6 +61,23 @@ Partial Public Class RowCollection
 
 #End Region
 
+#Region "实现方法"
+
+    ''' <summary>
+    ''' 返回一个能迭代集合的对象
+    ''' </summary>
+    Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of Row) Implements System.Collections.Generic.IEnumerable(Of Row).GetEnumerator
+        Return New RowEnumerater(_rows)
+
+    End Function
+
+    Private Function GetEnumeratorNonGeneric() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
+        Return GetEnumerator()
+
+    End Function
+
+#End Region
+
 End Class
 
 End Namespace

@@ -13,6 +13,15 @@ Public Class SheetCollection
 
 #End Region
 
+#Region "声明"
+
+    Friend Sub New(ByVal Sheets As C1.C1Excel.XLSheetCollection)
+        Me._sheets = Sheets
+
+    End Sub
+
+#End Region
+
 #Region "索引"
 
     ''' <summary>

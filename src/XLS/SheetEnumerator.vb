@@ -12,6 +12,16 @@ Partial Public Class SheetEnumerator
 
 #End Region
 
+#Region "声明"
+
+    Friend Sub New(ByVal Sheets As C1.C1Excel.XLSheetCollection)
+        Me._sheets = Sheets
+        Me.Reset()
+
+    End Sub
+
+#End Region
+
 #Region "属性"
 
     ''' <summary>
@@ -44,9 +54,23 @@ Partial Public Class SheetEnumerator
 
 #Region "实现接口方法"
 
+    Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
+        Me._index += 1
+        Return Me._index < _sheets.Count
+
+    End Function
+
     Public Sub Reset() Implements System.Collections.IEnumerator.Reset
 
         Me._index = -1
+    End Sub
+
+    Public Sub Dispose() Implements System.IDisposable.Dispose
+        If Not Me._disposedValue Then
+            Me._sheets = Nothing
+            Me._disposedValue = True
+        End If
+
     End Sub
 
 #End Region
