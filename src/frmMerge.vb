@@ -1,5 +1,5 @@
 Friend Class frmMerge
-    Private _Connection As System.Data.OleDb.OleDbConnection
+    Private _Connection As New System.Data.OleDb.OleDbConnection
 
     ''' <summary>
     ''' This writes into the existing _Connection, so that object must be created before this

@@ -12,4 +12,20 @@ Friend Class frmOuterTablePreview
         ShowPreview()
     End Sub
 
+    ''' <summary>
+    ''' 执行 TextBox1 中的查询语句，并在 C1FlexGrid1 中显示结果。
+    ''' </summary>
+    Private Sub ShowPreview()
+        Dim dt As New System.Data.DataTable
+        Try
+            Using da As New OleDbDataAdapter(TextBox1.Text, cn)
+                da.Fill(dt)
+            End Using
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "预览", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End Try
+        C1FlexGrid1.DataSource = dt
+    End Sub
+
 End Class

@@ -1,6 +1,6 @@
 Public Class frmQuickExport
     Private _FileName As String
-    Private _Exporter As Exporter
+    Private _Exporter As TableExporter
 
     ''' <summary>
     ''' Setting DialogResult on a modally shown form closes it, and ShowDialog returns Cancel.

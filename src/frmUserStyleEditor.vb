@@ -1,7 +1,7 @@
 Option Compare Text
 Friend Class frmUserStyleEditor
 
-    Private TableUserStyle As DataTable
+    Private TableUserStyle As System.Data.DataTable
     Private dv As System.Data.DataView
     ''' <summary>
     ''' WithEvents lets Handles clauses subscribe to Cm's events.
@@ -20,6 +20,14 @@ Friend Class frmUserStyleEditor
     ''' </summary>
     Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
         Call AcceptChange()
+    End Sub
+
+    ''' <summary>
+    ''' 结束当前样式的编辑并接受全部更改。
+    ''' </summary>
+    Private Sub AcceptChange()
+        Cm.EndCurrentEdit()
+        TableUserStyle.AcceptChanges()
     End Sub
 
 End Class
