@@ -32,7 +32,7 @@ Public Class frmBuildChart
         Dim en As IEnumerator
         Dim txt As ComboBox
 
-        en = [Enum].GetValues(GetType(ChartInterpolationEnum)).GetEnumerator
+        en = [Enum].GetValues(GetType(FitTypeEnum)).GetEnumerator
         Do While en.MoveNext
             Dim s As New ListItem
             s.Text = en.Current.ToString
