@@ -176,4 +176,20 @@ Friend Class CodeEditor
     Inherits UITypeEditor
     Private edSvc As IWindowsFormsEditorService
     Private EditorForm As CodeEditorForm
+
+    Public Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As UITypeEditorEditStyle
+        Return UITypeEditorEditStyle.Modal
+    End Function
+
+    ''' <summary>
+    ''' 在 CodeEditorForm 中编辑事件脚本；确定时返回新的 EventString，取消时返回原值。
+    ''' </summary>
+    Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
+        edSvc = provider.GetService(GetType(IWindowsFormsEditorService))
+        If edSvc Is Nothing Then Return value
+        If EditorForm Is Nothing Then EditorForm = New CodeEditorForm
+        EditorForm.MyCodeEditor1.Editor.Text = If(value Is Nothing, "", value.ToString)
+        If edSvc.ShowDialog(EditorForm) = DialogResult.OK Then Return New EventString(EditorForm.MyCodeEditor1.Editor.Text)
+        Return value
+    End Function
 End Class

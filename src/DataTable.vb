@@ -324,4 +324,15 @@ End Class
 ''' </summary>
 Partial Friend Class DropFormSelector
     Inherits StringConverter
+
+    Public Overrides Function GetStandardValuesSupported(ByVal context As ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' 列出程序的窗口名称（GlobalProperties.Forms）。
+    ''' </summary>
+    Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
+        Return New StandardValuesCollection(GlobalProperties.Forms.Cast(Of Form).Select(Function(f) f.Name).ToArray)
+    End Function
 End Class

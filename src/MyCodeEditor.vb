@@ -32,6 +32,19 @@ Public Class MyCodeEditor
             ' Redo runs through the same code as Undo, so any change to Undo also changes redo.
             Undo(Editor)
         End Sub
+
+        ''' <summary>
+        ''' 撤销：把记录范围内的文本换回 OldText，并记下被换掉的文本，再调用一次即恢复
+        ''' </summary>
+        ''' <param name="Editor"></param>
+        ''' <remarks></remarks>
+        Friend Sub Undo(ByVal Editor As RichTextBox)
+            Editor.Select(SelectionStart, SelectionLength)
+            Dim current As String = Editor.SelectedText
+            Editor.SelectedText = OldText
+            SelectionLength = Len(OldText)
+            OldText = current
+        End Sub
     End Class
 
 
@@ -173,6 +186,64 @@ Public Class MyCodeEditor
 
     Private Sub SelectAllText(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Editor.SelectAll()
+    End Sub
+
+    ''' <summary>
+    ''' 双击配置项：把选中的名称插入到光标处
+    ''' </summary>
+    Private Sub O000lOlO()
+        If lstConfigs.SelectedItem Is Nothing Then Return
+        Editor.SelectedText = lstConfigs.SelectedItem.ToString
+        Editor.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' 进入配置页：列出 ConfigFunctions 的公共成员
+    ''' </summary>
+    Private Sub OO1O101()
+        If lstConfigs.Items.Count > 0 Then Return
+        For Each m As Reflection.MethodInfo In GetType(ConfigFunctions).GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
+            If Not m.IsSpecialName AndAlso Not lstConfigs.Items.Contains(m.Name) Then lstConfigs.Items.Add(m.Name)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 索引框获得焦点时全选，输入即替换原来的查找文字
+    ''' </summary>
+    Private Sub OOlllllOl()
+        indexBox.SelectAll()
+    End Sub
+
+    Private Sub OOO0()
+        SelectAllText(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' 函数列表获得焦点时列出 CommonFunction 的公共函数
+    ''' </summary>
+    Private Sub O100()
+        If lstFunctions.Items.Count > 0 Then Return
+        For Each m As Reflection.MethodInfo In GetType(CommonFunction).GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
+            If Not m.IsSpecialName AndAlso Not lstFunctions.Items.Contains(m.Name) Then lstFunctions.Items.Add(m.Name)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 勾选"显示说明"时，在 lblDescription 中显示选中的提示项
+    ''' </summary>
+    Private Sub ShowEventsHelp()
+        lblDescription.Visible = chkShowDynaHelp.Checked
+        If lstDynaItems.SelectedItem IsNot Nothing Then lblDescription.Text = lstDynaItems.SelectedItem.ToString
+    End Sub
+
+    ''' <summary>
+    ''' 单击菜单树的末级节点：把节点名称插入到光标处
+    ''' </summary>
+    Private Sub OO0OlOlO0lOO1()
+        Dim node As TreeNode = MenuTree.SelectedNode
+        If node Is Nothing OrElse node.Nodes.Count > 0 Then Return
+        Editor.SelectedText = node.Text
+        Editor.Focus()
     End Sub
 
 End Class
