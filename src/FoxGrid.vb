@@ -9,6 +9,38 @@ Public Class FoxGrid
     '嵌套调用BeginUpdate的层数
     Private _updateCount As Integer
 
+    '脚本使用的菜单
+    Private _applicationMenu As New RibbonMenu.ApplicationMenu
+    Private _qat As New RibbonMenu.Qat
+    Private _configBar As New RibbonMenu.ConfigBar
+
+    ''' <summary>
+    ''' 应用程序菜单
+    ''' </summary>
+    Public ReadOnly Property ApplicationMenu() As RibbonMenu.ApplicationMenu
+        Get
+            Return _applicationMenu
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 快速访问工具栏
+    ''' </summary>
+    Public ReadOnly Property Qat() As RibbonMenu.Qat
+        Get
+            Return _qat
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 配置工具栏
+    ''' </summary>
+    Public ReadOnly Property ConfigBar() As RibbonMenu.ConfigBar
+        Get
+            Return _configBar
+        End Get
+    End Property
+
     ''' <summary>
     ''' 开始成批修改：暂停布局，直到与之配对的EndUpdate
     ''' </summary>

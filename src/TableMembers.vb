@@ -5,6 +5,17 @@ Option Compare Text
 ''' </summary>
 Partial Public Class Table
 
+#Region "构造"
+    ''' <summary>
+    ''' 为数据表建立表，表名即数据表名。
+    ''' </summary>
+    Friend Sub New(ByVal dataTable As DataTable)
+        _View = New RelatedDataView
+        _View.DataSource = dataTable.BaseTable
+        _displayName = dataTable.BaseTable.TableName
+    End Sub
+#End Region
+
 #Region "表间关系"
     '上级表，主表的上级表为Nothing，在引擎中赋值
     Friend _parentTable As Table
@@ -104,16 +115,14 @@ Partial Public Class Table
 
 #Region "显示"
     ''' <summary>
-    ''' 显示本表：切换到本表所在的页面，设为当前表，并使其表格获得焦点
+    ''' 显示本表：选中主窗口中本表的页面，设为当前表，并使表格获得焦点
     ''' </summary>
     Public Sub Show()
-        If _grid IsNot Nothing Then
-            Dim page As TabPage = TryCast(_grid.Parent, TabPage)
-            If page IsNot Nothing Then
-                Dim tabs As TabControl = TryCast(page.Parent, TabControl)
-                If tabs IsNot Nothing Then tabs.SelectedTab = page
+        For Each page As TabPage In MainForm.Instance.tabControl1.TabPages
+            If TypeOf page Is C1MainTablePage AndAlso CType(page, C1MainTablePage).Table Is Me Then
+                MainForm.Instance.tabControl1.SelectedTab = page
             End If
-        End If
+        Next
         GlobalProperties.CurrentTable = Me
         If _grid IsNot Nothing Then _grid.FocusGrid()
     End Sub
