@@ -127,6 +127,646 @@ Public Class DataCol
             _autoComplete = value
         End Set
     End Property
+
+#Region "列属性"
+
+    ''' <summary>
+    ''' 缩写标题
+    ''' </summary>
+    Public WriteOnly Property ShortCaption() As String
+        Set(ByVal value As String)
+            _shortCaption = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 在记录窗口显示
+    ''' </summary>
+    Public WriteOnly Property ShowInRecordGrid() As BooleanEnum
+        Set(ByVal value As BooleanEnum)
+            _showInRecordGrid = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许编辑
+    ''' </summary>
+    Public WriteOnly Property AllowEdit() As Boolean
+        Set(ByVal value As Boolean)
+            _allowEdit = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 禁止重复
+    ''' </summary>
+    Public WriteOnly Property Unique() As Boolean
+        Set(ByVal value As Boolean)
+            _unique = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 输入掩码
+    ''' </summary>
+    Public WriteOnly Property EditMask() As String
+        Set(ByVal value As String)
+            _editMask = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 中文输入
+    ''' </summary>
+    Public WriteOnly Property ImeMode() As BooleanEnum
+        Set(ByVal value As BooleanEnum)
+            _imeMode = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自动删除附件
+    ''' </summary>
+    Public WriteOnly Property AutoDeleteAttachFile() As BooleanEnum
+        Set(ByVal value As BooleanEnum)
+            _autoDeleteAttachFile = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自动复制附件
+    ''' </summary>
+    Public WriteOnly Property AutoCopyAttachFile() As BooleanEnum
+        Set(ByVal value As BooleanEnum)
+            _autoCopyAttachFile = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 逻辑格式
+    ''' </summary>
+    Public WriteOnly Property BooleanFormat() As String
+        Set(ByVal value As String)
+            _booleanFormat = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 日期时间格式
+    ''' </summary>
+    Public WriteOnly Property DateTimeFormat() As DateTimeFormatEnum
+        Set(ByVal value As DateTimeFormatEnum)
+            _dateTimeFormat = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 最大小数位数
+    ''' </summary>
+    Public WriteOnly Property Decimals() As Integer
+        Set(ByVal value As Integer)
+            _decimals = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 固定小数位数
+    ''' </summary>
+    Public WriteOnly Property FixedDecimals() As Boolean
+        Set(ByVal value As Boolean)
+            _fixedDecimals = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 显示千位分隔符
+    ''' </summary>
+    Public WriteOnly Property ThousandSeparator() As Boolean
+        Set(ByVal value As Boolean)
+            _thousandSeparator = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 按百分比格式显示
+    ''' </summary>
+    Public WriteOnly Property PercentStyle() As Boolean
+        Set(ByVal value As Boolean)
+            _percentStyle = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 显示货币符号
+    ''' </summary>
+    Public WriteOnly Property ShowCurrencySymbol() As Boolean
+        Set(ByVal value As Boolean)
+            _showCurrencySymbol = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 固定整数位数
+    ''' </summary>
+    Public WriteOnly Property FixedDigits() As Integer
+        Set(ByVal value As Integer)
+            _fixedDigits = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自定义货币符号
+    ''' </summary>
+    Public WriteOnly Property CurrencySymbol() As String
+        Set(ByVal value As String)
+            _currencySymbol = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典
+    ''' </summary>
+    Public WriteOnly Property DataMapType() As DataMapTypeEnum
+        Set(ByVal value As DataMapTypeEnum)
+            _dataMapType = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 图形字典
+    ''' </summary>
+    Public WriteOnly Property ImageMapType() As ImageMapTypeEnum
+        Set(ByVal value As ImageMapTypeEnum)
+            _imageMapType = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据对齐
+    ''' </summary>
+    Public WriteOnly Property TextAlign() As TextAlignEnum
+        Set(ByVal value As TextAlignEnum)
+            _textAlign = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 标题对齐
+    ''' </summary>
+    Public WriteOnly Property TextAlignFixed() As TextAlignEnum
+        Set(ByVal value As TextAlignEnum)
+            _textAlignFixed = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 文本和图形
+    ''' </summary>
+    Public WriteOnly Property ImageAndText() As Boolean
+        Set(ByVal value As Boolean)
+            _imageAndText = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典内容
+    ''' </summary>
+    Public WriteOnly Property DataMap() As String
+        Set(ByVal value As String)
+            _dataMap = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 图形字典内容
+    ''' </summary>
+    Public WriteOnly Property ImageMap() As String
+        Set(ByVal value As String)
+            _imageMap = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典来源表
+    ''' </summary>
+    Public WriteOnly Property DataMapTable() As String
+        Set(ByVal value As String)
+            _dataMapTable = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典列表列
+    ''' </summary>
+    Public WriteOnly Property DataMapListColumns() As String
+        Set(ByVal value As String)
+            _dataMapListColumns = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典值列
+    ''' </summary>
+    Public WriteOnly Property DataMapValueColumn() As String
+        Set(ByVal value As String)
+            _dataMapValueColumn = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典显示列
+    ''' </summary>
+    Public WriteOnly Property DataMapListColumn() As String
+        Set(ByVal value As String)
+            _dataMapListColumn = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典筛选条件
+    ''' </summary>
+    Public WriteOnly Property DataMapFilter() As String
+        Set(ByVal value As String)
+            _dataMapFilter = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据字典排序
+    ''' </summary>
+    Public WriteOnly Property DataMapSort() As String
+        Set(ByVal value As String)
+            _dataMapSort = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自定义项目
+    ''' </summary>
+    Public WriteOnly Property ComboList() As String
+        Set(ByVal value As String)
+            _comboList = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 过滤条件
+    ''' </summary>
+    Public WriteOnly Property DataFilter() As String
+        Set(ByVal value As String)
+            _dataFilter = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 排序方式
+    ''' </summary>
+    Public WriteOnly Property DataSort() As String
+        Set(ByVal value As String)
+            _dataSort = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许直接输入
+    ''' </summary>
+    Public WriteOnly Property AllowEditValue() As Boolean
+        Set(ByVal value As Boolean)
+            _allowEditValue = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 目录树文件
+    ''' </summary>
+    Public WriteOnly Property TreeFile() As String
+        Set(ByVal value As String)
+            _treeFile = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据接收列
+    ''' </summary>
+    Public WriteOnly Property TreeReceiveCols() As String
+        Set(ByVal value As String)
+            _treeReceiveCols = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 目录树表
+    ''' </summary>
+    Public Property TreeSourceTable() As String
+        Get
+            Return _treeSourceTable
+        End Get
+        Set(ByVal value As String)
+            _treeSourceTable = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 目录树列
+    ''' </summary>
+    Public WriteOnly Property TreeBuildCols() As String
+        Set(ByVal value As String)
+            _treeBuildCols = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 过滤条件
+    ''' </summary>
+    Public WriteOnly Property TreeFilter() As String
+        Set(ByVal value As String)
+            _treeFilter = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据来源列
+    ''' </summary>
+    Public WriteOnly Property TreeSourceCols() As String
+        Set(ByVal value As String)
+            _treeSourceCols = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 分割内容
+    ''' </summary>
+    Public WriteOnly Property TreeSeparateContent() As Boolean
+        Set(ByVal value As Boolean)
+            _treeSeparateContent = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 路径分割符
+    ''' </summary>
+    Public WriteOnly Property TreePathSeparator() As Char
+        Set(ByVal value As Char)
+            _treePathSeparator = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 内容分割符
+    ''' </summary>
+    Public WriteOnly Property TreeContentSeparator() As Char
+        Set(ByVal value As Char)
+            _treeContentSeparator = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 多列显示
+    ''' </summary>
+    Public WriteOnly Property MultiColumn() As Boolean
+        Set(ByVal value As Boolean)
+            _multiColumn = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 每列宽度
+    ''' </summary>
+    Public WriteOnly Property ColumnWidth() As Integer
+        Set(ByVal value As Integer)
+            _columnWidth = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 目录树宽度
+    ''' </summary>
+    Public WriteOnly Property DropDownWidth() As Integer
+        Set(ByVal value As Integer)
+            _dropDownWidth = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 目录树高度
+    ''' </summary>
+    Public WriteOnly Property DropDownHeight() As Integer
+        Set(ByVal value As Integer)
+            _dropDownHeight = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 多列数据字典
+    ''' </summary>
+    Public WriteOnly Property MultiDataMap() As String
+        Set(ByVal value As String)
+            _multiDataMap = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 多列数据字典自动生成键值
+    ''' </summary>
+    Public WriteOnly Property MultiDataMapAutoKeys() As Boolean
+        Set(ByVal value As Boolean)
+            _multiDataMapAutoKeys = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 多列数据字典显示列
+    ''' </summary>
+    Public WriteOnly Property MultiDataMapDisplayCol() As Integer
+        Set(ByVal value As Integer)
+            _multiDataMapDisplayCol = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 多列数据字典值列
+    ''' </summary>
+    Public WriteOnly Property MultiDataMapValueCol() As Integer
+        Set(ByVal value As Integer)
+            _multiDataMapValueCol = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 扩展列类型
+    ''' </summary>
+    Public WriteOnly Property ExtendColumnType() As ExtendColumnTypeEnum
+        Set(ByVal value As ExtendColumnTypeEnum)
+            _extendColumnType = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 远程文件
+    ''' </summary>
+    Public WriteOnly Property Remote() As Boolean
+        Set(ByVal value As Boolean)
+            _remote = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 服务器地址
+    ''' </summary>
+    Public WriteOnly Property Host() As String
+        Set(ByVal value As String)
+            _host = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 用户名
+    ''' </summary>
+    Public WriteOnly Property Account() As String
+        Set(ByVal value As String)
+            _account = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 用户密码
+    ''' </summary>
+    Public WriteOnly Property Password() As String
+        Set(ByVal value As String)
+            _password = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 根目录
+    ''' </summary>
+    Public WriteOnly Property RootDir() As String
+        Set(ByVal value As String)
+            _rootDir = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 文件类型筛选
+    ''' </summary>
+    Public WriteOnly Property FileFilter() As String
+        Set(ByVal value As String)
+            _fileFilter = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 存放目录
+    ''' </summary>
+    Public WriteOnly Property DefaultFolder() As String
+        Set(ByVal value As String)
+            _defaultFolder = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 使用内置输入器
+    ''' </summary>
+    Public WriteOnly Property UsetBuildInEditor() As Boolean
+        Set(ByVal value As Boolean)
+            _usetBuildInEditor = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 停靠位置
+    ''' </summary>
+    Public WriteOnly Property DockArea() As DockAreaEnum
+        Set(ByVal value As DockAreaEnum)
+            _dockArea = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 独立停靠
+    ''' </summary>
+    Public WriteOnly Property DockTitle() As Boolean
+        Set(ByVal value As Boolean)
+            _dockTitle = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自动隐藏
+    ''' </summary>
+    Public WriteOnly Property AutoHide() As Boolean
+        Set(ByVal value As Boolean)
+            _autoHide = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 显示标题
+    ''' </summary>
+    Public WriteOnly Property ShowCaption() As Boolean
+        Set(ByVal value As Boolean)
+            _showCaption = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许关闭
+    ''' </summary>
+    Public WriteOnly Property AllowClose() As Boolean
+        Set(ByVal value As Boolean)
+            _allowClose = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自定义图标
+    ''' </summary>
+    Public WriteOnly Property CustomImage() As String
+        Set(ByVal value As String)
+            _customImage = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自动打开
+    ''' </summary>
+    Public WriteOnly Property AutoOpen() As Boolean
+        Set(ByVal value As Boolean)
+            _autoOpen = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 默认值：交给所包装的DataColumn，空文本表示没有默认值
+    ''' </summary>
+    Public WriteOnly Property DefaultValue() As String
+        Set(ByVal value As String)
+            If value = "" Then
+                _baseColumn.DefaultValue = DBNull.Value
+            Else
+                _baseColumn.DefaultValue = value
+            End If
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 列名，即所包装DataColumn的列名
+    ''' </summary>
+    Public ReadOnly Property Name() As String
+        Get
+            Return _baseColumn.ColumnName
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 列所在的数据表：项目数据表中BaseTable为本列所在表的那一个，找不到时为Nothing
+    ''' </summary>
+    Public ReadOnly Property DataTable() As DataTable
+        Get
+            Return GlobalProperties.DataTables.FirstOrDefault(Function(t) t.BaseTable Is _baseColumn.Table)
+        End Get
+    End Property
+#End Region
 End Class
 
 ''' <summary>

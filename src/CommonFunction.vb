@@ -1,5 +1,6 @@
 Option Compare Text
 Imports System.Collections.Generic
+Imports System.Drawing.Printing
 
 Public Module CommonFunction
 
@@ -11,5 +12,16 @@ Public Module CommonFunction
 
 
     Public ReadOnly SystemColumnNames As List(Of String)
+
+    ''' <summary>
+    ''' 本机已安装的打印机名称
+    ''' </summary>
+    Public Function GetInstalledPrinters() As List(Of String)
+        Dim printers As New List(Of String)
+        For Each name As String In PrinterSettings.InstalledPrinters
+            printers.Add(name)
+        Next
+        Return printers
+    End Function
 
 End Module

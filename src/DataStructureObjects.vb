@@ -3,18 +3,18 @@
 ''' and the properties read-only, so only this class replaces them.
 ''' </summary>
 Class DataStructureObjects
-    Private _Tables As ADOXTableCollection
+    Private _Tables As ADOXTables
     Private _Catalog As ADOX.Catalog
     Private _Connection As ADODB.Connection
     Private DsSystem As DataSet
-    Friend tblTables As DataTable
-    Friend tblColumns As DataTable
+    Friend tblTables As System.Data.DataTable
+    Friend tblColumns As System.Data.DataTable
     Dim DataBasePath As String
     Dim CreateSolutionTable As Boolean
     Dim UsePublicComand As Boolean
     Private OleDbConnection1 As OleDb.OleDbConnection
 
-    Friend ReadOnly Property Tables() As ADOXTableCollection
+    Friend ReadOnly Property Tables() As ADOXTables
         Get
             Return _Tables
         End Get

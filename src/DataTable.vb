@@ -220,6 +220,30 @@ Partial Public Class DataTable
 
     Friend _rowLimit As Decimal
 
+    '标题
+    Private _caption As String
+
+    '允许分别调整行高
+    Private _allowResizeSingleRow As Boolean
+
+    '允许复制粘贴
+    Private _allowClipBoard As Boolean
+
+    '允许初始化
+    Private _allowInitialize As Boolean
+
+    '允许重定向
+    Private _allowRedirect As Boolean
+
+    '按回车键向下移动
+    Private _enterKeyActionDown As Boolean
+
+    '按Tab键向下移动
+    Private _tabKeyActionDown As Boolean
+
+    '启用多层表头
+    Private _multiRowHeader As Boolean
+
     ''' <summary>
     ''' The _frd* setters let code elsewhere in this assembly overwrite private settings that
     ''' have no public setter. Each one only stores the value: there is no validation, no event
@@ -283,6 +307,217 @@ Partial Public Class DataTable
         End Set
     End Property
 
+#Region "选项"
+
+    ''' <summary>
+    ''' 标题
+    ''' </summary>
+    Public WriteOnly Property Caption() As String
+        Set(ByVal value As String)
+            _caption = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许拖动列
+    ''' </summary>
+    Public WriteOnly Property AllowDragColumn() As Boolean
+        Set(ByVal value As Boolean)
+            _allowDragColumn = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许冻结列
+    ''' </summary>
+    Public WriteOnly Property AllowFreezeColumn() As Boolean
+        Set(ByVal value As Boolean)
+            _allowFreezeColumn = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许调整列宽
+    ''' </summary>
+    Public WriteOnly Property AllowResizeColumn() As Boolean
+        Set(ByVal value As Boolean)
+            _allowResizeColumn = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许调整行高
+    ''' </summary>
+    Public WriteOnly Property AllowResizeRow() As Boolean
+        Set(ByVal value As Boolean)
+            _allowResizeRow = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许分别调整行高
+    ''' </summary>
+    Public WriteOnly Property AllowResizeSingleRow() As Boolean
+        Set(ByVal value As Boolean)
+            _allowResizeSingleRow = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许编辑：存为只读标志的反值
+    ''' </summary>
+    Public WriteOnly Property AllowEdit() As Boolean
+        Set(ByVal value As Boolean)
+            _readOnly = Not value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许增加行
+    ''' </summary>
+    Public WriteOnly Property AllowAddNew() As Boolean
+        Set(ByVal value As Boolean)
+            _allowAddNew = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自动增加行
+    ''' </summary>
+    Public WriteOnly Property AutoAddNew() As Boolean
+        Set(ByVal value As Boolean)
+            _autoAddNew = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许删除行
+    ''' </summary>
+    Public WriteOnly Property AllowDelete() As Boolean
+        Set(ByVal value As Boolean)
+            _allowDelete = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许锁定行
+    ''' </summary>
+    Public WriteOnly Property AllowLockRow() As Boolean
+        Set(ByVal value As Boolean)
+            _allowLockRow = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许解锁行
+    ''' </summary>
+    Public WriteOnly Property AllowUnlockRow() As Boolean
+        Set(ByVal value As Boolean)
+            _allowUnlockRow = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许复制粘贴
+    ''' </summary>
+    Public WriteOnly Property AllowClipBoard() As Boolean
+        Set(ByVal value As Boolean)
+            _allowClipBoard = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许初始化
+    ''' </summary>
+    Public WriteOnly Property AllowInitialize() As Boolean
+        Set(ByVal value As Boolean)
+            _allowInitialize = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 允许重定向
+    ''' </summary>
+    Public WriteOnly Property AllowRedirect() As Boolean
+        Set(ByVal value As Boolean)
+            _allowRedirect = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 删除行需要确认
+    ''' </summary>
+    Public WriteOnly Property DeleteRowPrompt() As Boolean
+        Set(ByVal value As Boolean)
+            _deleteRowPrompt = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 按回车键向下移动
+    ''' </summary>
+    Public WriteOnly Property EnterKeyActionDown() As Boolean
+        Set(ByVal value As Boolean)
+            _enterKeyActionDown = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 按Tab键向下移动
+    ''' </summary>
+    Public WriteOnly Property TabKeyActionDown() As Boolean
+        Set(ByVal value As Boolean)
+            _tabKeyActionDown = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 使用界面风格
+    ''' </summary>
+    Public WriteOnly Property SystemVisualStyle() As Boolean
+        Set(ByVal value As Boolean)
+            _systemVisualStyle = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 启用多层表头
+    ''' </summary>
+    Public WriteOnly Property MultiRowHeader() As Boolean
+        Set(ByVal value As Boolean)
+            _multiRowHeader = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 自定义图标
+    ''' </summary>
+    Public WriteOnly Property CustomImage() As String
+        Set(ByVal value As String)
+            _customImage = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 数据表名称，即BaseTable的表名
+    ''' </summary>
+    Public ReadOnly Property Name() As String
+        Get
+            Return BaseTable.TableName
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 字段组
+    ''' </summary>
+    Public ReadOnly Property DataCols() As DataColCollection
+        Get
+            Return _Cols
+        End Get
+    End Property
+
+#End Region
+
     ''' <summary>
     ''' Clears only the cached row collection. _DataTable and _Adapter are left as they are, and
     ''' any caller still holding the old _Rows keeps that stale collection.
@@ -307,6 +542,14 @@ Partial Public Class DataColCollection
     ' 所有的DataCol
     ' </summary>
     Private _items As Dictionary(Of String, DataCol)
+
+    Public Function GetEnumerator() As IEnumerator(Of DataCol) Implements IEnumerable(Of DataCol).GetEnumerator
+        Return _items.Values.GetEnumerator
+    End Function
+
+    Private Function GetNonGenericEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
 End Class
 
 ''' <summary>

@@ -10,34 +10,34 @@ Public Class DockSetting
 
     Public WriteOnly Property RightDockOrder() As String
         Set(ByVal value As String)
-            Table.RightDockOrder = value
+            Table._frdRightDockOrder = value
         End Set
     End Property
 
     Public WriteOnly Property BottomDockOrder() As String
         Set(ByVal value As String)
-            Table.BottomDockOrder = value
+            Table._frdBottomDockOrder = value
         End Set
     End Property
 
     <DefaultValue("")>
     Public WriteOnly Property LeftDockOrder() As String
         Set(ByVal value As String)
-            Table.LeftDockOrder = value
+            Table._frdLeftDockOrder = value
         End Set
     End Property
 
     <DefaultValue(0)>
     Public WriteOnly Property RightDockSize() As Integer
         Set(ByVal value As Integer)
-            Table.RightDockSize = value
+            Table._frdRightDockSize = value
         End Set
     End Property
 
     <DefaultValue(0)>
     Public WriteOnly Property BottomDockSize() As Integer
         Set(ByVal value As Integer)
-            Table.BottomDockSize = value
+            Table._frdBottomDockSize = value
         End Set
     End Property
 
@@ -47,7 +47,7 @@ Public Class DockSetting
     <DefaultValue(200)>
     Public WriteOnly Property LeftDockSize() As Integer
         Set(ByVal value As Integer)
-            Table.LeftDockSize = value
+            Table._frdLeftDockSize = value
         End Set
     End Property
 End Class

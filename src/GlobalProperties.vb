@@ -90,15 +90,15 @@ Public Module GlobalProperties
     Private _ProjectPath As String
     Public ReadOnly Property ProjectPath() As String
         Get
-            ' Recomputed by CommonFunctions on every read rather than held in this module.
-            Return CommonFunctions.GetProjectPath()
+            ' Recomputed by CommonFunction on every read rather than held in this module.
+            Return CommonFunction.GetProjectPath()
         End Get
     End Property
 
     Private _AttachPath As String
     Public ReadOnly Property AttachPath() As String
         Get
-            Return CommonFunctions.GetAttachPath()
+            Return CommonFunction.GetAttachPath()
         End Get
     End Property
 
@@ -347,7 +347,7 @@ Public Module GlobalProperties
 
     Public ReadOnly Property ComputerId() As String
         Get
-            Return CommonFunctions.GetComputerId()
+            Return CommonFunction.GetComputerId()
         End Get
     End Property
 
@@ -360,7 +360,7 @@ Public Module GlobalProperties
 #Region "打印"
     Public ReadOnly Property InstalledPrinters() As List(Of String)
         Get
-            Return CommonFunctions.GetInstalledPrinters()
+            Return CommonFunction.GetInstalledPrinters()
         End Get
     End Property
 

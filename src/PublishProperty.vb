@@ -1,0 +1,5 @@
+''' <summary>
+''' 发布设置
+''' </summary>
+Friend Class PublishProperty
+End Class

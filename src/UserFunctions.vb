@@ -1,0 +1,5 @@
+''' <summary>
+''' 自定义函数
+''' </summary>
+Public Class UserFunctions
+End Class
