@@ -40,7 +40,7 @@ Friend Module FriendProperties
     Friend LockedRowImage As Image
     Friend LockedImage As Image
     Friend ClipMode As Boolean
-    Friend AppConfigTable As DataTable
+    Friend AppConfigTable As System.Data.DataTable
     Friend RecentFiles As List(Of String)
     Friend RecentFilesListCount As Integer
     Friend ShowFileNameInTitleBar As Boolean

@@ -90,15 +90,15 @@ Public Module GlobalProperties
     Private _ProjectPath As String
     Public ReadOnly Property ProjectPath() As String
         Get
-            ' Recomputed by CommonFunctions on every read rather than held in this module.
-            Return CommonFunctions.GetProjectPath()
+            ' Recomputed by CommonFunction on every read rather than held in this module.
+            Return CommonFunction.GetProjectPath()
         End Get
     End Property
 
     Private _AttachPath As String
     Public ReadOnly Property AttachPath() As String
         Get
-            Return CommonFunctions.GetAttachPath()
+            Return CommonFunction.GetAttachPath()
         End Get
     End Property
 
@@ -347,7 +347,7 @@ Public Module GlobalProperties
 
     Public ReadOnly Property ComputerId() As String
         Get
-            Return CommonFunctions.GetComputerId()
+            Return CommonFunction.GetComputerId()
         End Get
     End Property
 
@@ -360,7 +360,7 @@ Public Module GlobalProperties
 #Region "打印"
     Public ReadOnly Property InstalledPrinters() As List(Of String)
         Get
-            Return CommonFunctions.GetInstalledPrinters()
+            Return CommonFunction.GetInstalledPrinters()
         End Get
     End Property
 
@@ -389,6 +389,15 @@ Public Module GlobalProperties
         End Get
     End Property
 
+
+    ''' <summary>
+    ''' 唯一的主窗口实例，任何线程读到的都是同一个窗口。
+    ''' </summary>
+    Friend ReadOnly Property MainForm() As MainForm
+        Get
+            Return Global.Evvivia.MainForm.Instance
+        End Get
+    End Property
 
     Public ReadOnly Property BaseMainForm() As Form
         Get
@@ -435,4 +444,25 @@ Public Module GlobalProperties
             Return _FoxSMS
         End Get
     End Property
+
+    ''' <summary>
+    ''' 程序启动时调用一次：记下命令行参数，并建立上面交给脚本的各个集合和对象。
+    ''' </summary>
+    Friend Sub Initialize(ByVal args As System.Collections.ObjectModel.ReadOnlyCollection(Of String))
+        _OpenFileArgs = New List(Of Object)(args)
+        _DataTables = New DataTableCollection
+        _Tables = New TableCollection
+        _Forms = Application.OpenForms
+        _Reports = New ReportCollection
+        _Functions = New UserFunctions
+        _HardWareInfo = New HardWare
+        _Connections = New ConnectionCollection
+        _FileWatcher = New FileSystemWatcher
+        _MyPorts = New MyPortCollections
+        _ContextMenus = New Evvivia.RibbonMenu.ContextMenuCollection
+        _RibbonTabs = New Evvivia.RibbonMenu.RibbonTabCollection
+        _StatusBar = New Evvivia.RibbonMenu.StatusBar
+        _Vars = New VarsCollection
+        _Timers = New TimerCollection
+    End Sub
 End Module

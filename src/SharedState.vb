@@ -14,22 +14,22 @@ Friend Module SharedState
     Private _aloneViews As List(Of RelatedDataView)
     Private _outerDataConnections As Dictionary(Of String, OleDbConnection)
     Private _outerConnectionSettings As Dictionary(Of String, OuterConnectionSetting)
-    Private _c1ContextMenus As Dictionary(Of String, ContextMenuSet)
+    Private _c1ContextMenus As Dictionary(Of String, C1ContextMenu)
     Private _sysImageList As System.Windows.Forms.ImageList
     ''' <summary>
     ''' Each shared editor field holds one instance and is Nothing until assigned.
     ''' </summary>
-    Private _sharedTimeSpanEditor As TimeSpanEditor
-    Private _sharedDateEditor As DateEditor
-    Private _sharedNumericEditor As NumericEditor
-    Private _sharedSimpleDateEditor As SimpleDateEditor
-    Private _sharedShortTimeEditor As ShortTimeEditor
-    Private _sharedLongTimeEditor As LongTimeEditor
-    Private _sharedDateTimeEditor As DateTimeEditor
-    Private _sharedDateLongTimeEditor As DateLongTimeEditor
-    Private _sharedTextEditor As TextEditor2
-    Private _sharedSimpleDateTimeEditor As SimpleDateTimeEditor
-    Private _sharedSimpleDateLongTimeEditor As SimpleDateLongTimeEditor
+    Private _sharedTimeSpanEditor As C1TimeEditor
+    Private _sharedDateEditor As BuildInDateEditor
+    Private _sharedNumericEditor As BuiltInNumericEditor
+    Private _sharedSimpleDateEditor As BuildinSimpleDateEditor
+    Private _sharedShortTimeEditor As BuildinShortTimeEditor
+    Private _sharedLongTimeEditor As BuildinLongTimeEditor
+    Private _sharedDateTimeEditor As BuildInDateTimeEditor
+    Private _sharedDateLongTimeEditor As BuildinDateLongTimeEditor
+    Private _sharedTextEditor As BuildInTextEditor
+    Private _sharedSimpleDateTimeEditor As SimpleBuildInDateTimeEditor
+    Private _sharedSimpleDateLongTimeEditor As BuildinSimpleDateLongTimeEditor
 
     ''' <summary>
     ''' ReadOnly: can only be assigned in its declaration or in the module's constructor.
