@@ -33,6 +33,17 @@ Public Class Col
             Return ColumnDataType.String
         End Get
     End Property
+
+    ''' <summary>
+    ''' 列宽：表格中对应列的宽度，表格未显示该列时为新列的默认宽度100
+    ''' </summary>
+    Public ReadOnly Property Width() As Integer
+        Get
+            Dim grid As FoxGrid = _table.Grid
+            If grid IsNot Nothing AndAlso grid.Columns.Contains(_dataColumn.ColumnName) Then Return grid.Columns(_dataColumn.ColumnName).Width
+            Return 100
+        End Get
+    End Property
 End Class
 
 ''' <summary>

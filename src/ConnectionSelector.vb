@@ -13,9 +13,7 @@ Friend Class ConnectionSelector
 
     Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
         Dim names As New List(Of String)
-        For Each c As Object In GlobalProperties.Connections
-            names.Add(c.Name)
-        Next
+        names.AddRange(GlobalProperties.Connections.Keys)
         Return New StandardValuesCollection(names)
     End Function
 End Class

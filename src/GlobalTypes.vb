@@ -19,6 +19,7 @@ End Class
 ''' 外部数据源的连接集合
 ''' </summary>
 Public Class ConnectionCollection
+    Inherits Dictionary(Of String, OleDb.OleDbConnection)
 End Class
 
 ''' <summary>

@@ -30,7 +30,40 @@ Public Module ProjectFunction
     ''' 创建一个工程
     ''' </summary>
     Public Function CreateProject(ByVal path As String) As Boolean
-
+        Try
+            Using ds As New DataSet("Project")
+                ds.WriteXml(path, XmlWriteMode.WriteSchema)
+            End Using
+            Return True
+        Catch ex As IO.IOException
+            Return False
+        Catch ex As UnauthorizedAccessException
+            Return False
+        End Try
     End Function
+
+    ''' <summary>
+    ''' 打开项目文件：文件中的每个数据表成为一个 DataTable 和一个 Table。
+    ''' </summary>
+    Friend Sub OpenProject(ByVal path As String)
+        OpeningProjectFile = path
+        Try
+            Dim ds As New DataSet
+            ds.ReadXml(path, XmlReadMode.ReadSchema)
+            GlobalProperties.ProjectFile = path
+            _projectSettings = New ProjectSettings
+            If ds.ExtendedProperties.Contains("PublishDate") Then
+                _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
+            End If
+            For Each bt As System.Data.DataTable In ds.Tables
+                Dim dt As New DataTable
+                dt.BaseTable = bt
+                GlobalProperties.DataTables.Add(bt.TableName, dt)
+                GlobalProperties.Tables.Add(New Table(dt))
+            Next
+        Finally
+            OpeningProjectFile = Nothing
+        End Try
+    End Sub
 
 End Module

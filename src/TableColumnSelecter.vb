@@ -34,7 +34,7 @@ Public Class TableColumnSelecter
                 For Each name As String In frm.Cols.Split("|"c)
                     If name = "" Then Continue For
                     result.Add(name)
-                    result.Add(If(widths.ContainsKey(name), widths(name), CStr(tb.Cols(name).Width)))
+                    result.Add(If(widths.ContainsKey(name), widths(name), CStr(tb.Columns(name).Width)))
                 Next
                 Return String.Join("|", result.ToArray)
             End If

@@ -128,12 +128,15 @@ Partial Public Class Table
     End Sub
 
     ''' <summary>
-    ''' 本表所在的表格，未显示时为Nothing
+    ''' 本表所在的表格，未显示时为Nothing；主窗口显示本表时赋值
     ''' </summary>
-    Friend ReadOnly Property Grid() As FoxGrid
+    Friend Property Grid() As FoxGrid
         Get
             Return _grid
         End Get
+        Set(ByVal value As FoxGrid)
+            _grid = value
+        End Set
     End Property
 
     ''' <summary>
