@@ -390,6 +390,15 @@ Public Module GlobalProperties
     End Property
 
 
+    ''' <summary>
+    ''' 唯一的主窗口实例，任何线程读到的都是同一个窗口。
+    ''' </summary>
+    Friend ReadOnly Property MainForm() As MainForm
+        Get
+            Return Global.Evvivia.MainForm.Instance
+        End Get
+    End Property
+
     Public ReadOnly Property BaseMainForm() As Form
         Get
             Return MainForm
@@ -435,4 +444,25 @@ Public Module GlobalProperties
             Return _FoxSMS
         End Get
     End Property
+
+    ''' <summary>
+    ''' 程序启动时调用一次：记下命令行参数，并建立上面交给脚本的各个集合和对象。
+    ''' </summary>
+    Friend Sub Initialize(ByVal args As System.Collections.ObjectModel.ReadOnlyCollection(Of String))
+        _OpenFileArgs = New List(Of Object)(args)
+        _DataTables = New DataTableCollection
+        _Tables = New TableCollection
+        _Forms = Application.OpenForms
+        _Reports = New ReportCollection
+        _Functions = New UserFunctions
+        _HardWareInfo = New HardWare
+        _Connections = New ConnectionCollection
+        _FileWatcher = New FileSystemWatcher
+        _MyPorts = New MyPortCollections
+        _ContextMenus = New Evvivia.RibbonMenu.ContextMenuCollection
+        _RibbonTabs = New Evvivia.RibbonMenu.RibbonTabCollection
+        _StatusBar = New Evvivia.RibbonMenu.StatusBar
+        _Vars = New VarsCollection
+        _Timers = New TimerCollection
+    End Sub
 End Module

@@ -14,7 +14,7 @@ Friend Module SharedState
     Private _aloneViews As List(Of RelatedDataView)
     Private _outerDataConnections As Dictionary(Of String, OleDbConnection)
     Private _outerConnectionSettings As Dictionary(Of String, OuterConnectionSetting)
-    Private _c1ContextMenus As Dictionary(Of String, ContextMenuSet)
+    Private _c1ContextMenus As Dictionary(Of String, C1ContextMenu)
     Private _sysImageList As System.Windows.Forms.ImageList
     ''' <summary>
     ''' Each shared editor field holds one instance and is Nothing until assigned.
