@@ -9,7 +9,7 @@ Public Class RecordGridProperty
     ''' <summary>
     ''' 隐藏成员
     ''' </summary>
-    Private _hiddenSetting As GridSetting
+    Private _hiddenSetting As GridSettings
 
     ''' <summary>
     ''' 实际的绑定对象

@@ -78,6 +78,7 @@ Public Class StartTests
                         ctx.Response.Close()
                     Next
                 End Sub)
+            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
             Using form As New MainForm()
                 form.Show()
                 form._UpdatePath = prefix & "update.zip"
