@@ -1,6 +1,6 @@
 ' Stand-in for the outside barcode control library Neodynamic.WinControls.BarcodeProfessional. It
-' holds only what the program uses: the control as an inheritable base (of CustomBarCode), which
-' draws its Code text plainly and no bars, and the enums the barcode property sheet
+' holds only what the program uses: the control as an inheritable base (of CustomBarCode), a plain
+' control that draws no bars, and the enums the barcode property sheet
 ' (src/BarCodeProperty.vb) uses as property types. The sheet names no enum member and writes its
 ' defaults as numbers, so each enum has one member for 0 (an unset value) and one for each other
 ' default the sheet writes, each named after its number.
@@ -12,24 +12,6 @@ Namespace Neodynamic.WinControls.BarcodeProfessional
     ''' </summary>
     Public Class BarcodeProfessional
         Inherits Control
-
-        Private _code As String = ""
-
-        Public Property Code As String
-            Get
-                Return _code
-            End Get
-            Set(ByVal value As String)
-                _code = value
-                Invalidate()
-            End Set
-        End Property
-
-        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            MyBase.OnPaint(e)
-            TextRenderer.DrawText(e.Graphics, _code, Font, ClientRectangle, ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
-        End Sub
-
     End Class
 
     Public Enum Symbology
