@@ -152,10 +152,13 @@ Public Module GlobalProperties
     End Property
 
     Private _Relations As DataRelationCollection
-    Public ReadOnly Property Relations() As DataRelationCollection
+    Public Property Relations() As DataRelationCollection
         Get
             Return _Relations
         End Get
+        Friend Set(ByVal value As DataRelationCollection)
+            _Relations = value
+        End Set
     End Property
 
     Private _Connections As ConnectionCollection

@@ -51,6 +51,7 @@ Public Module ProjectFunction
             Dim ds As New DataSet
             ds.ReadXml(path, XmlReadMode.ReadSchema)
             GlobalProperties.ProjectFile = path
+            GlobalProperties.Relations = ds.Relations
             _projectSettings = New ProjectSettings
             If ds.ExtendedProperties.Contains("PublishDate") Then
                 _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
