@@ -47,17 +47,17 @@ Partial Public Class C1FlexDataGrid
 
 #Region "单元格编辑"
 
-    Private Sub C1FlexDataGrid_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub C1FlexDataGrid_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.BeforeEdit
         Me.BeforeEditCell(sender, e, Nothing)
     End Sub
 
 
-    Private Sub C1FlexDataGrid_EditMouseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub C1FlexDataGrid_EditMouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EditMouseUp
         Me.SetColWidth0(False)
     End Sub
 
 
-    Private Sub C1FlexDataGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub C1FlexDataGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
         Me.StartEditCell(sender, e, Nothing)
     End Sub
 

@@ -14,7 +14,7 @@ Partial Public Module Sort
     Private Sub SortCurrentColumn(ByVal descending As Boolean)
         Dim table As Table = GlobalProperties.CurrentTable
         If table Is Nothing OrElse table.View Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
-        table.View.Sort = ColumnReference(table.CurrentColName) & If(descending, " DESC", " ASC")
+        table.View.ApplySort(table.View.GetItemProperties(Nothing)(table.CurrentColName), If(descending, ComponentModel.ListSortDirection.Descending, ComponentModel.ListSortDirection.Ascending))
     End Sub
 
 End Module

@@ -1,0 +1,110 @@
+Imports System.IO
+Imports System.Reflection
+Imports Evvivia
+
+Public Class TableJobTests
+
+    Private Shared Function WriteProject() As String
+        Dim ds As New System.Data.DataSet("Project")
+        Dim orders = ds.Tables.Add("订单")
+        orders.Columns.Add("产品", GetType(String))
+        orders.Columns.Add("数量", GetType(Integer))
+        orders.Rows.Add("PD01", 3)
+        orders.Rows.Add("PD02", 5)
+        orders.Rows.Add("XPD01", 3)
+        orders.Rows.Add("A*B", DBNull.Value)
+        orders.Rows.Add("PD01", 7)
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Opens a project as the program does, puts the grid's current cell on (row, col) and runs the command.
+    ''' Returns the visible values of the current column, in view order.
+    ''' </summary>
+    Private Shared Function RunOnCell(ByVal row As Integer, ByVal col As Integer, ByVal command As Action) As List(Of String)
+        Dim path = WriteProject()
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Try
+            Using form As New MainForm()
+                form.Show()
+                form.Grid.CurrentCell = form.Grid(col, row)
+                Dim t = GlobalProperties.CurrentTable
+                Dim name = t.CurrentColName
+                command()
+                Return t.View.Cast(Of System.Data.DataRowView)().Select(Function(r) r(name).ToString()).ToList()
+            End Using
+        Finally
+            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
+            File.Delete(path)
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub StringFiltersMatchTheCurrentCellInTheCurrentColumn()
+        Assert.Equal({"PD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.StartsWith))
+        Assert.Equal({"PD02", "XPD01", "A*B"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.NotStartsWith))
+        Assert.Equal({"PD01", "XPD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.EndsWith))
+        Assert.Equal({"PD01", "XPD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.Contains))
+        Assert.Equal({"PD02", "A*B"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.NotContains))
+    End Sub
+
+    <Fact>
+    Public Sub WildcardsInTheCellAreMatchedLiterally()
+        Assert.Equal({"A*B"}, RunOnCell(3, 0, AddressOf Syscmd.Filter.Contains))
+        Assert.Equal({"PD01", "PD02", "XPD01", "PD01"}, RunOnCell(3, 0, AddressOf Syscmd.Filter.NotEndsWith))
+    End Sub
+
+    <Fact>
+    Public Sub SameValueAndNullFiltersAndSortWorkOnTheCurrentColumn()
+        Assert.Equal({"5", "7"}, RunOnCell(0, 1, AddressOf Syscmd.Filter.HideSameValues))
+        Assert.Equal({"3", "3"}, RunOnCell(0, 1, AddressOf Syscmd.Filter.ShowRedundantValues))
+        Assert.Equal({""}, RunOnCell(0, 1, AddressOf Syscmd.Filter.Null))
+        Assert.Equal(4, RunOnCell(0, 1, AddressOf Syscmd.Filter.NotNull).Count)
+        Assert.Equal({"", "3", "3", "5", "7"}, RunOnCell(0, 1, AddressOf Syscmd.Sort.Ascending))
+    End Sub
+
+    <Fact>
+    Public Sub EditingACellRecordsAnUndoThatSwapsTheValueBackAndForth()
+        Dim path = WriteProject()
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Try
+            Using form As New MainForm()
+                form.Show()
+                form.Grid.CurrentCell = form.Grid(1, 1)
+                Assert.True(form.Grid.BeginEdit(False))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                Dim undo = CType(GetType(C1FlexDataGrid).GetField("Undo", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.Grid), UndoBase)
+                Assert.NotNull(undo)
+                Dim row = GlobalProperties.DataTables("订单").BaseTable.Rows(1)
+                row("数量") = 9
+                undo.Undo()
+                Assert.Equal(5, row("数量"))
+                undo.Redo()
+                Assert.Equal(9, row("数量"))
+            End Using
+        Finally
+            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DataTablesAreFoundByNameOrIndexAndAnUnknownNameIsNothing()
+        Dim path = WriteProject()
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Try
+            Using form As New MainForm()
+                form.Show()
+                Assert.Same(GlobalProperties.DataTables(0), GlobalProperties.DataTables("订单"))
+                Assert.Null(GlobalProperties.DataTables("客户"))
+                Assert.Null(GlobalProperties.Tables("客户"))
+            End Using
+        Finally
+            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
+            File.Delete(path)
+        End Try
+    End Sub
+End Class
