@@ -19,15 +19,19 @@ Public Class frmBuildChart
         Me.GroupBox7.Left = Me.GroupBox4.Left
 
         Dim Item As ChartLabelItem
-        ' Each label item becomes one line ending in a newline. Setting Text raises
-        ' Header_TextChanged, which rebuilds the label items from this text, so items with empty
-        ' content do not survive the round trip.
+        ' Each label item becomes one line ending in a newline. The text is set once, after the
+        ' loop: setting Text raises Header_TextChanged, which rebuilds the label items from this
+        ' text, so items with empty content do not survive the round trip.
+        Dim lines As String = ""
         For Each Item In MainForm.Chart.Header.LabelItems
-            Me.HeaderText.Text &= Item.Content & Environment.NewLine
+            lines &= Item.Content & Environment.NewLine
         Next
+        Me.HeaderText.Text = lines
+        lines = ""
         For Each Item In MainForm.Chart.Footer.LabelItems
-            Me.FooterText.Text &= Item.Content & Environment.NewLine
+            lines &= Item.Content & Environment.NewLine
         Next
+        Me.FooterText.Text = lines
 
         Dim en As IEnumerator
         Dim txt As ComboBox
@@ -286,10 +290,9 @@ Public Class frmBuildChart
 
 #Region "二次坐标轴"
 
-    Private Sub AxisY2Min_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxisY2Min.ValueChanged
+    Private Sub AxixY2Minor_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxixY2Minor.ValueChanged
 
-        ' AxixY2MinorMark is enabled only while AxisY2Min is non-zero.
-        Me.AxixY2MinorMark.Enabled = Not (Me.AxisY2Min.Value = 0)
+        Me.AxixY2MinorMark.Enabled = Not (Me.AxixY2Minor.Value = 0)
     End Sub
 
     Private Sub AxixY2Major_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxixY2Major.ValueChanged

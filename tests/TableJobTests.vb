@@ -2,6 +2,9 @@ Imports System.IO
 Imports System.Reflection
 Imports Evvivia
 
+' GlobalProperties and the main window are shared by the whole process: test classes that open projects must not run at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class TableJobTests
 
     Private Shared Function WriteProject() As String
