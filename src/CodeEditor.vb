@@ -167,6 +167,15 @@ Public Class DataCol
     End Property
 
     ''' <summary>
+    ''' 锁定
+    ''' </summary>
+    Public WriteOnly Property Locked() As Boolean
+        Set(ByVal value As Boolean)
+            _locked = value
+        End Set
+    End Property
+
+    ''' <summary>
     ''' 输入掩码
     ''' </summary>
     Public WriteOnly Property EditMask() As String

@@ -319,6 +319,16 @@ Partial Public Class DataTable
     End Property
 
     ''' <summary>
+    ''' 程序集校验串：原样存下
+    ''' </summary>
+    Public WriteOnly Property AsmCrcString() As String
+        Set(ByVal value As String)
+            _asmCrcString = value
+        End Set
+    End Property
+    Private _asmCrcString As String
+
+    ''' <summary>
     ''' 允许拖动列
     ''' </summary>
     Public WriteOnly Property AllowDragColumn() As Boolean
@@ -369,6 +379,15 @@ Partial Public Class DataTable
     Public WriteOnly Property AllowEdit() As Boolean
         Set(ByVal value As Boolean)
             _readOnly = Not value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 只读
+    ''' </summary>
+    Public WriteOnly Property [ReadOnly]() As Boolean
+        Set(ByVal value As Boolean)
+            _readOnly = value
         End Set
     End Property
 
