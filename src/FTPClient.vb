@@ -21,4 +21,13 @@ Public Class FTPClient
             _MakerDir = Value
         End Set
     End Property
+
+    ''' <summary>
+    ''' 打开FTP管理窗口，按本客户端的设置管理文件
+    ''' </summary>
+    Public Sub OpenManager()
+        Using frm As New frmFTPDialog(Me)
+            frm.ShowDialog()
+        End Using
+    End Sub
 End Class

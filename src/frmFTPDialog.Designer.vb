@@ -22,7 +22,6 @@ Partial Class frmFTPDialog
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFTPDialog))
         Me.C1FlexGrid1 = New C1.Win.C1FlexGrid.C1FlexGrid()
         Me.btnUpload = New System.Windows.Forms.Button()
         Me.btnDownload = New System.Windows.Forms.Button()
@@ -43,45 +42,64 @@ Partial Class frmFTPDialog
         '
         'btnUpload
         '
-        resources.ApplyResources(Me.btnUpload, "btnUpload")
+        Me.btnUpload.Location = New System.Drawing.Point(336, 11)
+        Me.btnUpload.Size = New System.Drawing.Size(75, 23)
+        Me.btnUpload.TabIndex = 1
+        Me.btnUpload.Text = "上传"
         Me.btnUpload.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnUpload.Name = "btnUpload"
         Me.btnUpload.UseVisualStyleBackColor = True
         '
         'btnDownload
         '
-        resources.ApplyResources(Me.btnDownload, "btnDownload")
+        Me.btnDownload.Location = New System.Drawing.Point(336, 40)
+        Me.btnDownload.Size = New System.Drawing.Size(75, 23)
+        Me.btnDownload.TabIndex = 2
+        Me.btnDownload.Text = "下载"
         Me.btnDownload.Name = "btnDownload"
         Me.btnDownload.UseVisualStyleBackColor = True
         '
         'btnRename
         '
-        resources.ApplyResources(Me.btnRename, "btnRename")
+        Me.btnRename.Location = New System.Drawing.Point(336, 69)
+        Me.btnRename.Size = New System.Drawing.Size(75, 23)
+        Me.btnRename.TabIndex = 3
+        Me.btnRename.Text = "重命名"
         Me.btnRename.Name = "btnRename"
         Me.btnRename.UseVisualStyleBackColor = True
         '
         'btnDelete
         '
-        resources.ApplyResources(Me.btnDelete, "btnDelete")
+        Me.btnDelete.Location = New System.Drawing.Point(336, 98)
+        Me.btnDelete.Size = New System.Drawing.Size(75, 23)
+        Me.btnDelete.TabIndex = 4
+        Me.btnDelete.Text = "删除"
         Me.btnDelete.Name = "btnDelete"
         Me.btnDelete.UseVisualStyleBackColor = True
         '
         'btnClose
         '
-        resources.ApplyResources(Me.btnClose, "btnClose")
+        Me.btnClose.Location = New System.Drawing.Point(336, 156)
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
+        Me.btnClose.TabIndex = 5
+        Me.btnClose.Text = "关闭"
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnClose.Name = "btnClose"
         Me.btnClose.UseVisualStyleBackColor = True
         '
         'btnMakeDir
         '
-        resources.ApplyResources(Me.btnMakeDir, "btnMakeDir")
+        Me.btnMakeDir.Location = New System.Drawing.Point(336, 127)
+        Me.btnMakeDir.Size = New System.Drawing.Size(75, 23)
+        Me.btnMakeDir.TabIndex = 6
+        Me.btnMakeDir.Text = "新建目录"
         Me.btnMakeDir.Name = "btnMakeDir"
         Me.btnMakeDir.UseVisualStyleBackColor = True
         '
         'frmFTPDialog
         '
-        resources.ApplyResources(Me, "$this")
+        Me.ClientSize = New System.Drawing.Size(421, 190)
+        Me.Text = "FTP管理"
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.btnMakeDir)
         Me.Controls.Add(Me.btnClose)

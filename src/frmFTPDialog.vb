@@ -5,6 +5,13 @@ Friend Class frmFTPDialog
     Private WithEvents ftp As FTPClient
     Private dir As String
 
+    ''' <summary>
+    ''' 管理 client 设置所指的FTP服务器上的文件
+    ''' </summary>
+    Friend Sub New(ByVal client As FTPClient)
+        InitializeComponent()
+        ftp = client
+    End Sub
 
     ''' <summary>
     ''' btnClose also has DialogResult OK, so closing this way reports OK.
