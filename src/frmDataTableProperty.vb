@@ -34,6 +34,13 @@ Friend Class frmDataTableProperty
     End Sub
 
     ''' <summary>
+    ''' 在 txtCode 中写出脚本按表名取得本表的代码样例
+    ''' </summary>
+    Private Sub SetCodeModel()
+        txtCode.Text = "Dim dt As DataTable = DataTables(""" & m_TableName & """)"
+    End Sub
+
+    ''' <summary>
     ''' Raised after a PropertyGrid has already written the value, so this only records that
     ''' something changed.
     ''' </summary>

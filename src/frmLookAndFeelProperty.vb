@@ -25,4 +25,13 @@ Friend Class frmLookAndFeelProperty
         ApplyChanges()
     End Sub
 
+    ''' <summary>
+    ''' 把所设外观交给显示本数据表的各个表格
+    ''' </summary>
+    Private Sub ApplyChanges()
+        For Each t As Table In GlobalProperties.Tables
+            If t.Grid IsNot Nothing AndAlso t.BaseTable Is _Table.BaseTable Then t.Grid.lf = _Property
+        Next
+    End Sub
+
 End Class

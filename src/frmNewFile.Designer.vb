@@ -32,4 +32,5 @@ Partial Class frmNewFile
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents btnMoveDown As System.Windows.Forms.Button
     Friend WithEvents btnMoveUp As System.Windows.Forms.Button
+    Friend WithEvents lstTemplates As System.Windows.Forms.ListBox
 End Class

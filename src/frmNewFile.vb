@@ -14,4 +14,15 @@ Partial Friend Class frmNewFile
         GetDescription()
     End Sub
 
+    ''' <summary>
+    ''' 在 lblDescription 中列出所选模板（项目文件）所含的表
+    ''' </summary>
+    Private Sub GetDescription()
+        lblDescription.Text = ""
+        If lstTemplates.SelectedIndex < 0 Then Return
+        Dim ds As New DataSet
+        ds.ReadXmlSchema(CStr(lstTemplates.SelectedItem))
+        lblDescription.Text = String.Join("、", (From t As System.Data.DataTable In ds.Tables Select t.TableName).ToArray)
+    End Sub
+
 End Class

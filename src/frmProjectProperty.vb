@@ -17,6 +17,13 @@ Friend Class frmProjectProperty
         Call SaveProperties()
     End Sub
 
+    ''' <summary>
+    ''' 属性有改动时，把所设属性存为当前项目的属性
+    ''' </summary>
+    Private Sub SaveProperties()
+        If Grid1Changed OrElse Grid3Changed Then CurrentProjectProperty = CurrentProperty
+    End Sub
+
 
     Private Sub PropertyGrid1_PropertyValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged
         Grid1Changed = True
