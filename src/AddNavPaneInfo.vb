@@ -11,9 +11,9 @@ Public Class AddNavPaneInfo
 
 #Region "IUndo 接口"
     Private Sub UnDo() Implements IUndoBase.UnDo
-        Debug.Assert(CInt(Me._NavPanel.Tag) >= 0 AndAlso CInt(Me._NavPanel.Tag) < Me._NavBar.Panels.Count)
         ' Taken before Remove, since IndexOf returns -1 once the panel is gone.
         Me._NavPanel.Tag = Me._NavBar.Panels.IndexOf(Me._NavPanel)
+        Debug.Assert(CInt(Me._NavPanel.Tag) >= 0 AndAlso CInt(Me._NavPanel.Tag) < Me._NavBar.Panels.Count)
         Me._NavBar.Panels.Remove(Me._NavPanel)
         Me._NavPanel.Parent = Nothing
     End Sub

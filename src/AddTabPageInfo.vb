@@ -12,9 +12,9 @@ Public Class AddTabPageInfo
 #Region "IUndo 接口"
 
     Private Sub UnDo() Implements IUndoBase.UnDo
-        Debug.Assert(CInt(Me._TabPage.Tag) >= 0 AndAlso CInt(Me._TabPage.Tag) < Me._C1DockingTab.TabPages.Count)
         ' Taken before Remove, since IndexOf returns -1 once the page is gone.
         Me._TabPage.Tag = Me._C1DockingTab.TabPages.IndexOf(Me._TabPage)
+        Debug.Assert(CInt(Me._TabPage.Tag) >= 0 AndAlso CInt(Me._TabPage.Tag) < Me._C1DockingTab.TabPages.Count)
         Me._C1DockingTab.TabPages.Remove(Me._TabPage)
         Me._TabPage.Parent = Nothing
     End Sub

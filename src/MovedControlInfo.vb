@@ -8,18 +8,18 @@ Public Class MovedControlInfo
 #Region "IUndo 接口"
 
     ''' <summary>
-    ''' CObj makes these calls late-bound. The runtime type of _Control must expose TableLayout,
-    ''' Form and ResetLayout, or a MissingMemberException is thrown.
+    ''' 撤消移动: 控件宿主回到原来的位置; 在编辑器中设计时什么也不做
     ''' </summary>
     Private Sub UnDo() Implements IUndoBase.UnDo
-        CObj(Me._Control).TableLayout.FireInProperty = True
-        If CObj(Me._Control).Form.CurrentAction <> FormActionEnum.DesignerInEditor Then
+        Dim holder As ControlHolder = CType(Me._Control, ControlHolder)
+        If holder.Form.CurrentAction <> FormActionEnum.DesignerInEditor Then
+            holder.TableLayout.FireInProperty = True
             For Each pair As ControlLocationPair In Me.Holders
                 pair.Holder.Location = pair.Location
             Next
-            CObj(Me._Control).ResetLayout()
-            CObj(Me._Control).TableLayout.FireInProperty = False
-            CObj(Me._Control).TableLayout.FireHolderPropertyChanged()
+            holder.ResetLayout()
+            holder.TableLayout.FireInProperty = False
+            holder.TableLayout.FireHolderPropertyChanged()
         End If
     End Sub
 

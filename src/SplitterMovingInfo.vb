@@ -9,11 +9,12 @@ Public Class SplitterMovingInfo
 
     Public Sub UnDo() Implements IUndoBase.UnDo
         Me._ControlHolder.TableLayout.FireInProperty = True
-        ' The split position is written in DesignerInDesigner mode, and Normal is restored before
-        ' the layout reset.
-        Me._ControlHolder.TableLayout.Form.CurrentAction = FormActionEnum.DesignerInDesigner
+        ' The split position is written in DesignerInDesigner mode; the earlier action is restored
+        ' before the layout reset.
+        Dim action As FormActionEnum = Me._ControlHolder.Form.CurrentAction
+        Me._ControlHolder.Form.CurrentAction = FormActionEnum.DesignerInDesigner
         Me._ControlHolder.SplitPosition = Me._Pos
-        Me._ControlHolder.Form.CurrentAction = FormActionEnum.Normal
+        Me._ControlHolder.Form.CurrentAction = action
         Me._ControlHolder.ResetLayout()
         Me._ControlHolder.TableLayout.FireInProperty = False
         Me._ControlHolder.TableLayout.FireHolderPropertyChanged()

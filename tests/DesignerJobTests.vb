@@ -1,0 +1,239 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports C1.Win.C1Command
+Imports Evvivia
+
+''' <summary>
+''' Form designer and undo. Nothing in the program creates a design window or an undo record yet,
+''' so the records' fields are filled by reflection, as the designer would fill them.
+''' </summary>
+Public Class DesignerJobTests
+
+    Private Shared Function FieldOf(ByVal t As Type, ByVal name As String) As FieldInfo
+        Do
+            Dim f = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If f IsNot Nothing Then Return f
+            t = t.BaseType
+        Loop
+    End Function
+
+    Private Shared Function Make(Of T)(ParamArray ByVal fields() As Object) As T
+        Dim o As T = CType(Activator.CreateInstance(GetType(T), True), T)
+        For i = 0 To fields.Length - 1 Step 2
+            FieldOf(GetType(T), CStr(fields(i))).SetValue(o, fields(i + 1))
+        Next
+        Return o
+    End Function
+
+    Private Shared Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        FieldOf(target.GetType(), name).SetValue(target, value)
+    End Sub
+
+    ''' <summary>
+    ''' A design window with its form sheet and design model, and a holder in it.
+    ''' </summary>
+    Private Shared Function NewWindow(ByRef holder As ControlHolder) As frmChild
+        Dim w As New frmChild
+        w.MyFormProperty = New FormProperty
+        SetField(w.MyFormProperty, "_form", New FormModel)
+        w.ListContols = New List(Of ControlHolder)
+        holder = New ControlHolder
+        w.MyFormProperty.ControlHolder = holder
+        w.Controls.Add(holder)
+        w.ListContols.Add(holder)
+        w.Show()
+        Return w
+    End Function
+
+    ''' <summary>
+    ''' Throws on a failed Debug.Assert, so an assertion shows as a test failure.
+    ''' </summary>
+    Private Class AssertListener
+        Inherits TraceListener
+        Public Overrides Sub Fail(ByVal message As String, ByVal detail As String)
+            Throw New InvalidOperationException(message)
+        End Sub
+        Public Overrides Sub Write(ByVal message As String)
+        End Sub
+        Public Overrides Sub WriteLine(ByVal message As String)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub TabOrderShowsEachHoldersIndexUntilStopped()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim box As New TextBox With {.TabIndex = 9}
+            SetField(holder, "_ChildControl", box)
+            Dim plain As New ControlHolder With {.TabIndex = 4}
+            w.Controls.Add(plain)
+            Dim handler As InterfaceTabindexHandler = w
+            handler.StartSetTabOrder()
+            Assert.Equal("9", holder.TabIndexBox.Text)
+            Assert.Equal("4", plain.TabIndexBox.Text)
+            Assert.Same(plain, plain.TabIndexBox.Parent)
+            Assert.Equal(9, FieldOf(GetType(frmChild), "_maxTabOrder").GetValue(w))
+            handler.StopSetTabOrder()
+            Assert.Null(plain.TabIndexBox)
+            Assert.Equal(0, plain.Controls.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfAnAddedTabPageOrNavPaneRemovesItAndKeepsItsIndex()
+        Dim listener As New AssertListener
+        Trace.Listeners.Add(listener)
+        Try
+            Dim tab As New C1DockingTab
+            Dim p0 As New C1DockingTabPage, p1 As New C1DockingTabPage
+            tab.TabPages.Add(p0) : tab.TabPages.Add(p1)
+            p1.Tag = 5 ' left from an earlier move
+            CType(Make(Of AddTabPageInfo)("_C1DockingTab", tab, "_TabPage", p1), IUndoBase).Undo()
+            Assert.Equal(1, tab.TabPages.Count)
+            Assert.Equal(1, p1.Tag)
+            Assert.Null(p1.Parent)
+
+            Dim bar As New C1NavBar
+            Dim n0 As New C1NavBarPanel, n1 As New C1NavBarPanel
+            bar.Panels.Add(n0) : bar.Panels.Add(n1)
+            n0.Tag = 2
+            CType(Make(Of AddNavPaneInfo)("_NavBar", bar, "_NavPanel", n0), IUndoBase).Undo()
+            Assert.Same(n1, bar.Panels(0))
+            Assert.Equal(0, n0.Tag)
+        Finally
+            Trace.Listeners.Remove(listener)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfAMovedTabPageOrNavPanePutsItBackAtItsOldIndex()
+        Dim tab As New C1DockingTab
+        Dim pages = {New C1DockingTabPage, New C1DockingTabPage, New C1DockingTabPage}
+        tab.TabPages.AddRange(pages)
+        tab.TabPages.Remove(pages(0)) : tab.TabPages.Add(pages(0))
+        pages(0).Tag = 0
+        CType(Make(Of MoveTabPageInfo)("_C1DockingTab", tab, "_TabPage", pages(0), "_OldIndex", 0), IUndoBase).Undo()
+        Assert.Equal(0, tab.TabPages.IndexOf(pages(0)))
+        Assert.Null(pages(0).Tag)
+
+        Dim bar As New C1NavBar
+        Dim panes = {New C1NavBarPanel, New C1NavBarPanel}
+        bar.Panels.Add(panes(1)) : bar.Panels.Add(panes(0))
+        CType(Make(Of MoveNavPaneInfo)("_NavBar", bar, "_NavPane", panes(0), "_OldIndex", 0), IUndoBase).Undo()
+        Assert.Same(panes(0), bar.Panels(0))
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfADeletedTabPageRestoresThePageAndItsControls()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim tab As New C1DockingTab
+            Dim page As New C1DockingTabPage, other As New C1DockingTabPage
+            tab.TabPages.Add(other)
+            w.Controls.Add(tab)
+            w.Controls.Remove(holder) : w.ListContols.Remove(holder)
+            Dim tree As New List(Of ParentChildPair) From {New ParentChildPair With {.Holder = holder, .Parent = page}}
+            Dim dci = Make(Of DeleteControlInfo)("mForm", w, "mParentChildTree", tree,
+                "tmpVariable", New Dictionary(Of String, Object) From {{"x", 1}},
+                "tmpCommand", New Dictionary(Of String, Object),
+                "ListConrolProperty", New Dictionary(Of String, PropertyBase))
+            w.PropertyObjects = New Dictionary(Of String, Object)
+            w.EventsObjects = New Dictionary(Of String, Object)
+            w.ListConrolProperty = New Dictionary(Of String, PropertyBase)
+            Assert.Equal(1, dci.Count)
+            CType(Make(Of DeleteTabPageInfo)("_DockingTab", tab, "_TabPage", page, "_Index", 0, "dci", dci), IUndoBase).Undo()
+            Assert.Same(page, tab.TabPages(0))
+            Assert.Same(page, holder.Parent)
+            Assert.Contains(holder, w.ListContols)
+            Assert.Equal(1, w.PropertyObjects("x"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfAnAddedControlTakesItOutOfTheWindow()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim info As IUndoBase = New AddControlInfo(holder)
+            info.Undo()
+            Assert.Null(holder.Parent)
+            Assert.DoesNotContain(holder, w.ListContols)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfMovedControlsRestoresTheirPlaceAndClearsTheFlagInEveryMode()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim raised As Integer = 0
+            AddHandler w.HolderPropertyChanged, Sub(s, e) raised += 1
+            holder.Location = New Point(50, 60)
+            Dim pairs As New List(Of ControlLocationPair) From {New ControlLocationPair With {.Holder = holder, .Location = New Point(5, 6)}}
+            Dim info As IUndoBase = Make(Of MovedControlInfo)("_Control", holder, "Holders", pairs)
+            info.Undo()
+            Assert.Equal(New Point(5, 6), holder.Location)
+            Assert.False(w.FireInProperty)
+            Assert.Equal(1, raised)
+
+            holder.Location = New Point(50, 60)
+            w.Form.CurrentAction = FormActionEnum.DesignerInEditor
+            info.Undo()
+            Assert.Equal(New Point(50, 60), holder.Location)
+            Assert.False(w.FireInProperty)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfASplitterMoveRestoresThePositionAndTheAction()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim split As New SplitContainer With {.Width = 300, .SplitterDistance = 200}
+            SetField(holder, "_ChildControl", split)
+            holder.Controls.Add(split)
+            w.Form.CurrentAction = FormActionEnum.DesignerInToolStrip
+            CType(Make(Of SplitterMovingInfo)("_ControlHolder", holder, "_Pos", 80), IUndoBase).Undo()
+            Assert.Equal(80, split.SplitterDistance)
+            Assert.Equal(FormActionEnum.DesignerInToolStrip, w.Form.CurrentAction)
+            Assert.False(w.FireInProperty)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UndoOfAFormPropertyWritesTheOldValueAndRecordsIt()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim settings As New System.Data.DataTable
+            settings.Columns.Add("Text", GetType(String))
+            holder.DataRow = settings.Rows.Add("新")
+            w.MyFormProperty.Text = "新"
+            CType(Make(Of FormPropertyChangedInfo)("_PropName", "Text", "_Holder", w.MyFormProperty, "_OldValue", "旧"), IUndoBase).Undo()
+            Assert.Equal("旧", w.MyFormProperty.Text)
+            Assert.Equal("旧", settings.Rows(0)("Text"))
+            Assert.Equal(FormActionEnum.Normal, w.Form.CurrentAction)
+            Assert.False(w.FireInProperty)
+
+            CType(Make(Of FormPropertyChangedInfo)("_PropName", "Name", "_Holder", w.MyFormProperty, "_OldValue", "窗口1"), IUndoBase).Undo()
+            Assert.Equal("窗口1", w.Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SheetSetterChangesTheControlAndReachesTheHoldersSettingsRow()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim box As New C1.Win.C1Input.C1TextBox
+            SetField(holder, "_ChildControl", box)
+            Dim settings As New System.Data.DataTable
+            settings.Columns.Add("TextAlign", GetType(Integer))
+            holder.DataRow = settings.Rows.Add(0)
+            Dim sheet As New TextBoxProperty
+            SetField(sheet, "_Holder", holder)
+            SetField(sheet, "_TextBox", box)
+            sheet.TextAlign = HorizontalAlignment.Right
+            Assert.Equal(HorizontalAlignment.Right, box.TextAlign)
+            Assert.Equal(CInt(HorizontalAlignment.Right), settings.Rows(0)("TextAlign"))
+            sheet.Left = 17
+            Assert.Equal(17, box.Left)
+        End Using
+    End Sub
+
+End Class
