@@ -541,10 +541,10 @@ Partial Public Class CustomCheckBox
     ''' </summary>
     Public Shadows Property Checked() As Object
         Get
-
+            Return MyBase.Checked
         End Get
         Set(value As Object)
-
+            MyBase.Checked = CBool(value)
         End Set
     End Property
 
@@ -1392,10 +1392,10 @@ Public Class CustomListBox
     ''' </summary>
     Public Shadows Property Value() As Object
         Get
-
+            Return Me.SelectedValue
         End Get
         Set(ByVal value As Object)
-
+            Me.SelectedValue = value
         End Set
     End Property
     ''' <summary>
@@ -1441,10 +1441,10 @@ Partial Public Class CustomRadioButton
     ''' </summary>
     Public Shadows Property Checked() As Object
         Get
-
+            Return MyBase.Checked
         End Get
         Set(value As Object)
-
+            MyBase.Checked = CBool(value)
         End Set
     End Property
 
@@ -1512,10 +1512,10 @@ Public Class CustomProgressBar
     ''' </summary>
     Public Shadows Property Value() As Object
         Get
-
+            Return MyBase.Value
         End Get
         Set(ByVal value As Object)
-
+            MyBase.Value = CInt(value)
         End Set
     End Property
 End Class
@@ -1533,10 +1533,10 @@ Public Class CustomTrackBar
     ''' </summary>
     Public Shadows Property Value() As Object
         Get
-
+            Return MyBase.Value
         End Get
         Set(ByVal value As Object)
-
+            MyBase.Value = CInt(value)
         End Set
     End Property
 End Class

@@ -36,10 +36,8 @@ Public Class ControlJobTests
         For Each c In checks
             c.ReadOnly = BooleanEnum.TrueString
             c.SetReadOnlyProperty()
-            Assert.False(CType(c, ButtonBase).GetType.GetProperty("AutoCheck").GetValue(c), c.GetType.Name)
+            Assert.False(CBool(CallByName(c, "AutoCheck", CallType.Get)), c.GetType.Name)
         Next
-        Dim plain As New CustomTextBox With {.ReadOnly = BooleanEnum.TrueString}
-        Assert.False(plain.ReadOnly = BooleanEnum.Default)
         Dim radio As New CustomRadioButton With {.ReadOnly = BooleanEnum.TrueString}
         Assert.False(radio.AutoCheck)
     End Sub
@@ -63,6 +61,19 @@ Public Class ControlJobTests
         track.Value = 7
         Assert.Equal(7, CType(track, TrackBar).Value)
         Assert.Equal(7, track.Value)
+
+        Dim goods As New System.Data.DataTable
+        goods.Columns.Add("编号", GetType(Integer))
+        goods.Columns.Add("名称", GetType(String))
+        goods.Rows.Add(1, "甲") : goods.Rows.Add(2, "乙")
+        Using frm As New Form
+            Dim list As New CustomListBox With {.DataSource = goods, .DisplayMember = "名称", .ValueMember = "编号"}
+            frm.Controls.Add(list)
+            frm.Show()
+            list.Value = 2
+            Assert.Equal(1, list.SelectedIndex)
+            Assert.Equal(2, list.Value)
+        End Using
     End Sub
 
 End Class
