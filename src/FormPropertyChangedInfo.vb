@@ -148,7 +148,7 @@ Public Class AddTreeNodeInfo
     Private Sub UnDo() Implements IUndoBase.UnDo
         Select Case _OwnerHolder.Form.CurrentAction
             Case FormActionEnum.Normal
-                _OwnerHolder.OprateTreeNode.TreeView.Nodes.Remove(_Node)
+                _Node.Remove()
                 _OwnerHolder.Form.BuildTreeView(_OwnerHolder.OprateTreeNode.Nodes)
             Case Else
 
@@ -312,9 +312,9 @@ Public Class TreeNodePositionChangedInfo
 
                 Debug.Print("系统已经在此将ToolStrip的删除简化为属性更改。这样在Undo和Redo中就不需要再将此属性还原，如果有问题，可以注掉这行，恢复上面的代码")
 
-                ' A root node has no Parent, so this throws for it. _OldIndex counts positions
+                ' A root node sits in the tree view's own Nodes. _OldIndex counts positions
                 ' after removal: a node moved from 1 to 3 among five goes back to 1.
-                Dim parentNodes As TreeNodeCollection = _Node.Parent.Nodes
+                Dim parentNodes As TreeNodeCollection = If(_Node.Parent Is Nothing, _Node.TreeView.Nodes, _Node.Parent.Nodes)
                 parentNodes.Remove(_Node)
                 parentNodes.Insert(_OldIndex, _Node)
                 _OwnerHolder.Form.BuildTreeView(_OwnerHolder.OprateTreeNode.Nodes)

@@ -236,4 +236,24 @@ Public Class DesignerJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UndoOfTreeNodeEditsPutsNodesBackAtAnyLevel()
+        Dim holder As ControlHolder = Nothing
+        Using w = NewWindow(holder)
+            Dim tree As New TreeView
+            Dim a = tree.Nodes.Add("A"), b = tree.Nodes.Add("B"), c = tree.Nodes.Add("C")
+            Dim c1 = c.Nodes.Add("c1"), c2 = c.Nodes.Add("c2")
+            holder.OprateTreeNode = c
+            c1.Remove() : c.Nodes.Add(c1)
+            CType(Make(Of TreeNodePositionChangedInfo)("_Node", c1, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
+            Assert.Same(c1, c.Nodes(0))
+            a.Remove() : tree.Nodes.Add(a)
+            CType(Make(Of TreeNodePositionChangedInfo)("_Node", a, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
+            Assert.Same(a, tree.Nodes(0))
+            CType(Make(Of AddTreeNodeInfo)("_Node", c2, "_OwnerHolder", holder), IUndoBase).Undo()
+            Assert.Null(c2.TreeView)
+            Assert.Equal(1, c.Nodes.Count)
+        End Using
+    End Sub
+
 End Class

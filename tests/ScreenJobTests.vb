@@ -59,6 +59,8 @@ Public Class ScreenJobTests
         ds.Relations.Add("客户订单", customers.Columns("名称"), orders.Columns("客户"))
         Using frm As New frmExpressionEditor(orders)
             frm.Show()
+            frm.txtExpression.Focus()
+            Application.DoEvents() ' the box's first focus is taken before anything is inserted
             Assert.Equal({"订单", "客户订单"}, frm.TableList.Items.Cast(Of String).ToArray)
             frm.ColumnList.SelectedItem = "客户"
             Assert.Equal(1, frm.ListBox1.Items.Count)
