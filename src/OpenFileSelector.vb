@@ -16,7 +16,7 @@ Public Class OpenFileSelector
     ''' 取消时返回原值。
     ''' </summary>
     Public Overrides Function EditValue(ByVal context As ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
-        Using dlg As New OpenFileDialog
+        Using dlg As FileDialog = CreateDialog()
             Dim ff As FileFilterAttribute = context.PropertyDescriptor.Attributes(GetType(FileFilterAttribute))
             If ff IsNot Nothing Then dlg.Filter = ff.Filter
             dlg.FileName = CStr(value)
@@ -25,5 +25,9 @@ Public Class OpenFileSelector
             End If
         End Using
         Return value
+    End Function
+
+    Protected Overridable Function CreateDialog() As FileDialog
+        Return New OpenFileDialog
     End Function
 End Class
