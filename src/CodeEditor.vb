@@ -111,6 +111,13 @@ Public Class DataCol
     ''' </summary>
     Friend CodeDictonary As Dictionary(Of String, String)
 
+    ''' <summary>
+    ''' 包装数据表中的一列
+    ''' </summary>
+    Friend Sub New(ByVal column As System.Data.DataColumn)
+        _baseColumn = column
+    End Sub
+
     Public Sub Recalc()
 
     End Sub

@@ -512,6 +512,7 @@ Partial Public Class DataTable
     ''' </summary>
     Public ReadOnly Property DataCols() As DataColCollection
         Get
+            If _Cols Is Nothing Then _Cols = New DataColCollection(BaseTable)
             Return _Cols
         End Get
     End Property
@@ -542,6 +543,17 @@ Partial Public Class DataColCollection
     ' 所有的DataCol
     ' </summary>
     Private _items As Dictionary(Of String, DataCol)
+
+    ''' <summary>
+    ''' 为表中每一列建立一个DataCol
+    ''' </summary>
+    Friend Sub New(ByVal table As System.Data.DataTable)
+        _baseTable = table
+        _items = New Dictionary(Of String, DataCol)
+        For Each c As System.Data.DataColumn In table.Columns
+            _items.Add(c.ColumnName, New DataCol(c))
+        Next
+    End Sub
 
     Public Function GetEnumerator() As IEnumerator(Of DataCol) Implements IEnumerable(Of DataCol).GetEnumerator
         Return _items.Values.GetEnumerator
