@@ -14,16 +14,12 @@ Friend Class RibbonBaseItem
     <Category("属性"), DisplayName("提示"), PropertyOrder(2)> _
     Public Property ToolTip As String
 
-    ''' <summary>
-    ''' DefaultValue(True) marks the grid default and Reset value for Enabled and Visible. It
-    ''' does not initialise them.
-    ''' </summary>
     <Category("属性"), DisplayName("可用"), PropertyOrder(3), DefaultValue(True)> _
-    Public Property Enabled As Boolean
+    Public Property Enabled As Boolean = True
 
 
     <Category("属性"), DisplayName("可见"), PropertyOrder(4), DefaultValue(True)> _
-    Public Property Visible As Boolean
+    Public Property Visible As Boolean = True
 
 
     ''' <summary>

@@ -12,9 +12,9 @@ Class ToolbarButton
     Private m_LargeImage As String
     Private m_SmallImage As String
     Private m_ToolTip As String
-    Private m_Enabled As Boolean
-    Private m_Visible As Boolean
-    Private m_AutoHideText As Boolean
+    Private m_Enabled As Boolean = True
+    Private m_Visible As Boolean = True
+    Private m_AutoHideText As Boolean = True
     Private m_TextImageRelation As TextImageRelationEnum
     Private m_MouseEnter As EventString
     Private m_MouseLeave As EventString
@@ -71,10 +71,6 @@ Class ToolbarButton
         End Set
     End Property
 
-    ''' <summary>
-    ''' DefaultValue only tells the property grid which value counts as unchanged and what Reset
-    ''' restores. It does not set m_Enabled, which starts as False.
-    ''' </summary>
     <PropertyOrderAttribute(6), Category("属性"), _
      DefaultValue(True), DisplayName("可用")> _
     Public Property Enabled() As Boolean
@@ -86,9 +82,6 @@ Class ToolbarButton
         End Set
     End Property
 
-    ''' <summary>
-    ''' As with Enabled, m_Visible starts as False regardless of DefaultValue(True).
-    ''' </summary>
     <PropertyOrderAttribute(7), Category("属性"), _
      DefaultValue(True), DisplayName("可见")> _
     Public Property Visible() As Boolean

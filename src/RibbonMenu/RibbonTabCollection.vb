@@ -7,9 +7,9 @@ Namespace RibbonMenu
 
 #Region "成员变量"
     ''' <summary>
-    ''' The ComponentOne tab collection this class wraps.
+    ''' The ComponentOne tab collection this class wraps; empty while no ribbon is shown.
     ''' </summary>
-    Private ribbonTabs As C1.Win.C1Ribbon.RibbonTabCollection
+    Private ribbonTabs As New C1.Win.C1Ribbon.RibbonTabCollection
 #End Region
 
     ''' <summary>
