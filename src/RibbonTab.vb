@@ -46,24 +46,17 @@ Friend Class RibbonTab
 	<DisplayName("提示")> _
 	Public Property ToolTip() As String
 
-	''' <summary>
-	''' DefaultValue(True) affects only designer display and saving. A Boolean auto-property itself
-	''' starts as False.
-	''' </summary>
 	<PropertyOrder(5.0R)> _
 	<Category("属性")> _
 	<DisplayName("可用")> _
 	<DefaultValue(True)> _
-	Public Property Enabled() As Boolean
+	Public Property Enabled() As Boolean = True
 
-	''' <summary>
-	''' Same rule as Enabled: the attribute marks True as the default but does not set it.
-	''' </summary>
 	<PropertyOrder(6.0R)> _
 	<Category("属性")> _
 	<DisplayName("可见")> _
 	<DefaultValue(True)> _
-	Public Property Visible() As Boolean
+	Public Property Visible() As Boolean = True
 
 	''' <summary>
 	''' The tab's groups, edited through RibbonItemCollectionEditor.

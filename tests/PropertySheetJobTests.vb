@@ -4,6 +4,7 @@ Imports System.IO
 Imports System.Windows.Forms.Design
 Imports Evvivia
 
+<Collection("GlobalProperties")>
 Public Class PropertySheetJobTests
 
     Private Class Context

@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.Net
 Imports Evvivia
 
+<Collection("GlobalProperties")>
 Public Class StartTests
 
     Private Shared Function WriteProject() As String
