@@ -10,7 +10,7 @@ Public Class ContextCommandEventArgs
 	''' </summary>
 	Public ReadOnly Property Command() As RibbonMenu.ContextCommand
 		Get
-
+			Return _Command
 		End Get
 	End Property
 

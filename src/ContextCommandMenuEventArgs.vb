@@ -10,7 +10,7 @@ Public Class ContextCommandMenuEventArgs
 	''' </summary>
 	Public ReadOnly Property CommandMenu() As RibbonMenu.ContextCommandMenu
 		Get
-
+			Return _CommandMenu
 		End Get
 	End Property
 

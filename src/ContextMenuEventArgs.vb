@@ -11,7 +11,7 @@ Public Class ContextMenuEventArgs
 	''' </summary>
 	Public ReadOnly Property ContextMenu() As RibbonMenu.ContextMenu
 		Get
-
+			Return _ContextMenu
 		End Get
 	End Property
 End Class

@@ -175,6 +175,15 @@ Namespace C1.Win.C1Command
     ''' </summary>
     Public Class C1Command
         Inherits Component
+
+        Public Property Name As String
+        Public Property Text As String
+        Public Property ToolTipText As String
+        Public Property Enabled As Boolean = True
+        Public Property Visible As Boolean = True
+        Public Property Image As Image
+        Public Property Checked As Boolean
+        Public Property CheckAutoToggle As Boolean
     End Class
 
     ''' <summary>
@@ -182,6 +191,8 @@ Namespace C1.Win.C1Command
     ''' </summary>
     Public Class C1CommandMenu
         Inherits C1Command
+
+        Public ReadOnly Property CommandLinks As New C1CommandLinks
     End Class
 
     ''' <summary>
@@ -189,6 +200,12 @@ Namespace C1.Win.C1Command
     ''' </summary>
     Public Class C1CommandLink
         Inherits Component
+
+        Public Property Command As C1Command
+        ''' <summary>
+        ''' True draws a separator line before the link.
+        ''' </summary>
+        Public Property Delimiter As Boolean
     End Class
 
     ''' <summary>

@@ -13,12 +13,17 @@ Public Class ContextCommand
 	Friend Link As C1.Win.C1Command.C1CommandLink
 	Private Command As C1.Win.C1Command.C1Command
 
+	Friend Sub New(ByVal Link As C1.Win.C1Command.C1CommandLink)
+		Me.Link = Link
+		Command = Link.Command
+	End Sub
+
 	''' <summary>
 	''' Name is read-only. Of the naming properties, only the caption can be changed.
 	''' </summary>
 	Public ReadOnly Property Name() As String
 		Get
-
+			Return Command.Name
 		End Get
 	End Property
 
@@ -27,10 +32,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property Text() As String
 		Get
-
+			Return Command.Text
 		End Get
 		Set(ByVal value As String)
-
+			Command.Text = value
 		End Set
 	End Property
 
@@ -39,10 +44,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property ToolTip() As String
 		Get
-
+			Return Command.ToolTipText
 		End Get
 		Set(ByVal value As String)
-
+			Command.ToolTipText = value
 		End Set
 	End Property
 
@@ -51,10 +56,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property Enabled() As Boolean
 		Get
-
+			Return Command.Enabled
 		End Get
 		Set(ByVal value As Boolean)
-
+			Command.Enabled = value
 		End Set
 	End Property
 
@@ -63,10 +68,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property Image() As Image
 		Get
-
+			Return Command.Image
 		End Get
 		Set(ByVal value As Image)
-
+			Command.Image = value
 		End Set
 	End Property
 
@@ -75,10 +80,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property Visible() As Boolean
 		Get
-
+			Return Command.Visible
 		End Get
 		Set(ByVal value As Boolean)
-
+			Command.Visible = value
 		End Set
 	End Property
 
@@ -87,10 +92,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property Checked() As Boolean
 		Get
-
+			Return Command.Checked
 		End Get
 		Set(ByVal value As Boolean)
-
+			Command.Checked = value
 		End Set
 	End Property
 	''' <summary>
@@ -98,10 +103,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property CheckAutoToggle() As Boolean
 		Get
-
+			Return Command.CheckAutoToggle
 		End Get
 		Set(ByVal value As Boolean)
-
+			Command.CheckAutoToggle = value
 		End Set
 	End Property
 
@@ -110,10 +115,10 @@ Public Class ContextCommand
 	''' </summary>
 	Public Property Delimiter() As Boolean
 		Get
-
+			Return Link.Delimiter
 		End Get
 		Set(ByVal value As Boolean)
-
+			Link.Delimiter = value
 		End Set
 	End Property
 

@@ -12,12 +12,16 @@ Public Class ContextCommandCollection
 	''' </summary>
 	Private InsideCommand As C1.Win.C1Command.C1CommandLinks
 
+	Friend Sub New(ByVal Links As C1.Win.C1Command.C1CommandLinks)
+		InsideCommand = Links
+	End Sub
+
 	''' <summary>
 	''' 获取Ribbon的功能区数量
 	''' </summary>
 	Public ReadOnly Property Count() As Integer
 		Get
-
+			Return InsideCommand.Count
 		End Get
 	End Property
 
@@ -26,7 +30,9 @@ Public Class ContextCommandCollection
 	''' </summary>
 	Default Public ReadOnly Property Item(ByVal Index As Integer) As Object
 		Get
-
+			Dim Link As C1.Win.C1Command.C1CommandLink = InsideCommand(Index)
+			If TypeOf Link.Command Is C1.Win.C1Command.C1CommandMenu Then Return New ContextCommandMenu(Link)
+			Return New ContextCommand(Link)
 		End Get
 	End Property
 
@@ -35,7 +41,10 @@ Public Class ContextCommandCollection
 	''' </summary>
 	Default Public ReadOnly Property Item(ByVal Name As String) As Object
 		Get
-
+			For i As Integer = 0 To InsideCommand.Count - 1
+				If InsideCommand(i).Command.Name = Name Then Return Me(i)
+			Next
+			Return Nothing
 		End Get
 	End Property
 

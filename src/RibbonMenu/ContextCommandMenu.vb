@@ -16,6 +16,12 @@ Public Class ContextCommandMenu
 	''' </summary>
 	Private Menu As C1.Win.C1Command.C1CommandMenu
 
+	Friend Sub New(ByVal Link As C1.Win.C1Command.C1CommandLink)
+		MyBase.New(Link)
+		Menu = CType(Link.Command, C1.Win.C1Command.C1CommandMenu)
+		SubItems = New ContextCommandCollection(Menu.CommandLinks)
+	End Sub
+
 	''' <summary>
 	''' 获取或者设置下一级菜单
 	''' </summary>
@@ -23,7 +29,7 @@ Public Class ContextCommandMenu
 	''' <value></value>
 	Default Public ReadOnly Property Item(ByVal ItemName As String) As Object
 		Get
-
+			Return SubItems(ItemName)
 		End Get
 	End Property
 
@@ -32,7 +38,7 @@ Public Class ContextCommandMenu
 	''' </summary>
 	Public ReadOnly Property Items() As ContextCommandCollection
 		Get
-
+			Return SubItems
 		End Get
 	End Property
 

@@ -12,7 +12,7 @@ Public Class ContextMenuCollection
 	''' Option Compare Text does not change that. Dictionary promises no order, so index positions
 	''' are not a stable identity.
 	''' </summary>
-	Private Menus As Dictionary(Of String, C1ContextMenu)
+	Private Menus As New Dictionary(Of String, C1ContextMenu)(StringComparer.OrdinalIgnoreCase)
 
 #Region " Properties "
 
@@ -21,7 +21,7 @@ Public Class ContextMenuCollection
 	''' </summary>
 	Public ReadOnly Property Count() As Integer
 		Get
-
+			Return Menus.Count
 		End Get
 	End Property
 
@@ -30,7 +30,7 @@ Public Class ContextMenuCollection
 	''' </summary>
 	Default Public ReadOnly Property Items(ByVal Index As Integer) As ContextMenu
 		Get
-
+			Return New ContextMenu With {.Menu = Menus.Values.ElementAt(Index)}
 		End Get
 	End Property
 
@@ -39,7 +39,8 @@ Public Class ContextMenuCollection
 	''' </summary>
 	Default Public ReadOnly Property Items(ByVal Name As String) As ContextMenu
 		Get
-
+			If Not Menus.ContainsKey(Name) Then Return Nothing
+			Return New ContextMenu With {.Menu = Menus(Name)}
 		End Get
 	End Property
 

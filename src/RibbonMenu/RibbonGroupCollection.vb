@@ -13,7 +13,7 @@ Public Class RibbonGroupCollection
 	''' <summary>
 	''' The wrapped ComponentOne group collection.
 	''' </summary>
-	Private Groups As C1.Win.C1Ribbon.RibbonGroupCollection
+	Private Groups As New C1.Win.C1Ribbon.RibbonGroupCollection
 
 	''' <summary>
 	''' 获取指定名称的功能组
@@ -21,7 +21,10 @@ Public Class RibbonGroupCollection
 	''' <param name="Name">功能组名称</param>
 	Default Public ReadOnly Property Item(ByVal Name As String) As Group
 		Get
-
+			For i As Integer = 0 To Groups.Count - 1
+				If Groups(i).Name = Name Then Return Me(i)
+			Next
+			Return Nothing
 		End Get
 	End Property
 
@@ -31,7 +34,7 @@ Public Class RibbonGroupCollection
 	''' <param name="Index"></param>
 	Default Public ReadOnly Property Item(ByVal Index As Integer) As Group
 		Get
-
+			Return New Group With {.RibbonGroup = Groups(Index)}
 		End Get
 	End Property
 
@@ -40,7 +43,7 @@ Public Class RibbonGroupCollection
 	''' </summary>
 	Public ReadOnly Property Count() As Integer
 		Get
-
+			Return Groups.Count
 		End Get
 	End Property
 

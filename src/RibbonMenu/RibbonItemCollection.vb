@@ -11,7 +11,7 @@ Public Class RibbonItemCollection
 	''' <summary>
 	''' The wrapped ComponentOne collection. Lookups and Count refer to it.
 	''' </summary>
-	Private Ribbons As C1.Win.C1Ribbon.RibbonItemCollection
+	Private Ribbons As New C1.Win.C1Ribbon.RibbonItemCollection
 
 	''' <summary>
 	''' 获取指定名称的菜单
@@ -19,7 +19,10 @@ Public Class RibbonItemCollection
 	''' <param name="Name">菜单名称</param>
 	Default Public ReadOnly Property Item(ByVal Name As String) As Object
 		Get
-
+			For i As Integer = 0 To Ribbons.Count - 1
+				If Ribbons(i).Name = Name Then Return Me(i)
+			Next
+			Return Nothing
 		End Get
 	End Property
 
@@ -29,7 +32,10 @@ Public Class RibbonItemCollection
 	''' <param name="Index"></param>
 	Default Public ReadOnly Property Item(ByVal Index As Integer) As Object
 		Get
-
+			Dim Ribbon As ToolStripItem = Ribbons(Index)
+			If TypeOf Ribbon Is C1.Win.C1Ribbon.RibbonSeparator Then Return New Separator With {.RibbonSeparator = Ribbon}
+			If TypeOf Ribbon Is C1.Win.C1Ribbon.RibbonTextBox Then Return New EditBox(Ribbon)
+			Return Ribbon
 		End Get
 	End Property
 
@@ -38,7 +44,7 @@ Public Class RibbonItemCollection
 	''' </summary>
 	Public ReadOnly Property Count() As Integer
 		Get
-
+			Return Ribbons.Count
 		End Get
 	End Property
 

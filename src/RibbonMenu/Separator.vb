@@ -16,7 +16,7 @@ Public Class Separator
 
 	Public WriteOnly Property Text() As String
 		Set(ByVal value As String)
-
+			RibbonSeparator.Text = value
 		End Set
 	End Property
 
@@ -33,7 +33,7 @@ Public Class RibbonSeparatorEventArgs
 	''' </summary>
 	Public ReadOnly Property Separator() As RibbonMenu.Separator
 		Get
-
+			Return _Separator
 		End Get
 	End Property
 
