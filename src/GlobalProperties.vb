@@ -298,6 +298,7 @@ Public Module GlobalProperties
             Return MainForm.VisualStyle
         End Get
         Set(ByVal value As VisualStyleEnum)
+            MainForm.VisualStyle = value
         End Set
     End Property
 
