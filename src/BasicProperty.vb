@@ -83,6 +83,7 @@ Friend Class RadioButtonProperty
 
         End Get
         Set(ByVal value As Boolean)
+            CType(MyBase.Control, RadioButton).Checked = value
 
         End Set
     End Property
@@ -97,6 +98,7 @@ Friend Class RadioButtonProperty
             Return CType(MyBase.Control, RadioButton).Appearance
         End Get
         Set(ByVal value As System.Windows.Forms.Appearance)
+            CType(MyBase.Control, RadioButton).Appearance = value
 
         End Set
     End Property
@@ -135,6 +137,7 @@ Friend Class RadioButtonProperty
             Return CType(MyBase.Control, RadioButton).TextAlign
         End Get
         Set(ByVal value As ContentAlignment)
+            CType(MyBase.Control, RadioButton).TextAlign = value
 
         End Set
     End Property
@@ -149,6 +152,7 @@ Friend Class RadioButtonProperty
             Return CType(MyBase.Control, RadioButton).CheckAlign
         End Get
         Set(ByVal value As ContentAlignment)
+            CType(MyBase.Control, RadioButton).CheckAlign = value
 
         End Set
     End Property
@@ -160,6 +164,7 @@ Friend Class RadioButtonProperty
             Return CType(MyBase.Control, RadioButton).ImageAlign
         End Get
         Set(ByVal value As ContentAlignment)
+            CType(MyBase.Control, RadioButton).ImageAlign = value
 
         End Set
     End Property
@@ -172,6 +177,7 @@ Friend Class RadioButtonProperty
             Return CType(MyBase.Control, RadioButton).TextImageRelation
         End Get
         Set(ByVal value As System.Windows.Forms.TextImageRelation)
+            CType(MyBase.Control, RadioButton).TextImageRelation = value
 
         End Set
     End Property
@@ -228,6 +234,7 @@ Friend Class DropDownBoxProperty
             Return CType(Me.control, C1DropDownControl).DropDownButtonVisible
         End Get
         Set(ByVal value As Boolean)
+            CType(Me.Control, C1DropDownControl).ShowDropDownButton = value
 
         End Set
     End Property
@@ -241,6 +248,7 @@ Friend Class DropDownBoxProperty
             Return CType(Me.Control, C1DropDownControl).UpDownButtonsVisible
         End Get
         Set(ByVal value As Boolean)
+            CType(Me.Control, C1DropDownControl).ShowUpDownButtons = value
 
         End Set
     End Property
@@ -254,6 +262,7 @@ Friend Class DropDownBoxProperty
             Return CType(Me.Control, C1DropDownControl).ModalButtonVisible
         End Get
         Set(ByVal value As Boolean)
+            CType(Me.Control, C1DropDownControl).ModalButtonVisible = value
 
         End Set
     End Property
@@ -266,6 +275,7 @@ Friend Class DropDownBoxProperty
             Return CType(Me.Control, C1DropDownControl).AllowEditValue
         End Get
         Set(ByVal value As Boolean)
+            CType(Me.Control, C1DropDownControl).AllowEditValue = value
 
         End Set
     End Property
@@ -304,6 +314,7 @@ Friend Class PanelProperty
             Return ChildControl.AutoScroll
         End Get
         Set(ByVal value As Boolean)
+            ChildControl.AutoScroll = value
 
         End Set
     End Property
@@ -318,6 +329,7 @@ Friend Class PanelProperty
             Return ChildControl.AutoScrollMinSize
         End Get
         Set(ByVal value As System.Drawing.Size)
+            ChildControl.AutoScrollMinSize = value
 
         End Set
     End Property
@@ -329,6 +341,7 @@ Friend Class PanelProperty
             Return ChildControl.BorderStyle
         End Get
         Set(ByVal value As BorderStyle)
+            ChildControl.BorderStyle = value
 
         End Set
     End Property
@@ -442,6 +455,7 @@ Friend Class PictureBoxProperty
             Return pb.SizeMode
         End Get
         Set(ByVal value As ImageSizeMode)
+            pb.SizeMode = value
 
         End Set
     End Property
@@ -455,6 +469,7 @@ Friend Class PictureBoxProperty
             Return pb.BorderStyle
         End Get
         Set(ByVal value As BorderStyle)
+            pb.BorderStyle = value
 
         End Set
     End Property
@@ -467,6 +482,7 @@ Friend Class PictureBoxProperty
             Return pb.AutoScroll
         End Get
         Set(ByVal value As Boolean)
+            pb.AutoScroll = value
 
         End Set
     End Property
@@ -520,6 +536,7 @@ Friend Class TabControlProperty
             Return tb.ShowTabs
         End Get
         Set(ByVal value As Boolean)
+            tb.ShowTabs = value
 
         End Set
     End Property
@@ -531,6 +548,7 @@ Friend Class TabControlProperty
             Return tb.TabAlignment
         End Get
         Set(ByVal value As System.Windows.Forms.TabAlignment)
+            tb.TabAlignment = value
 
         End Set
     End Property
@@ -542,6 +560,7 @@ Friend Class TabControlProperty
             Return tb.TextAlignment
         End Get
         Set(ByVal value As StringAlignment)
+            tb.TextAlignment = value
 
         End Set
     End Property
@@ -555,6 +574,7 @@ Friend Class TabControlProperty
             Return tb.TabStyle = TabStyleEnum.Default
         End Get
         Set(ByVal value As Boolean)
+            tb.TabStyle = If(value, TabStyleEnum.Default, TabStyleEnum.SingleLine)
 
         End Set
     End Property
@@ -567,6 +587,7 @@ Friend Class TabControlProperty
             Return tb.TextDirection
         End Get
         Set(ByVal value As TabTextDirectionEnum)
+            tb.TextDirection = value
 
         End Set
     End Property
@@ -579,6 +600,7 @@ Friend Class TabControlProperty
             Return tb.TabLayout
         End Get
         Set(ByVal value As ButtonLayoutEnum)
+            tb.TabLayout = value
 
         End Set
     End Property
@@ -590,6 +612,7 @@ Friend Class TabControlProperty
             Return tb.SelectedTabBold
         End Get
         Set(ByVal value As Boolean)
+            tb.SelectedTabBold = value
 
         End Set
     End Property
@@ -601,6 +624,7 @@ Friend Class TabControlProperty
             Return tb.TabsSpacing
         End Get
         Set(ByVal value As Integer)
+            tb.TabsSpacing = value
 
         End Set
     End Property
@@ -612,6 +636,7 @@ Friend Class TabControlProperty
             Return tb.Indent
         End Get
         Set(ByVal value As Integer)
+            tb.Indent = value
 
         End Set
     End Property
@@ -620,8 +645,10 @@ Friend Class TabControlProperty
     <Category("选定页面"), DisplayName("页面标题"), PropertyOrderAttribute(1), OnlyForDesigner(True), MergableProperty(False)> _
     Public Property TextOfSelectedTab() As String
         Get
+            Return tb.SelectedTab.Text
         End Get
         Set(ByVal value As String)
+            tb.SelectedTab.Text = value
 
         End Set
     End Property
@@ -630,8 +657,10 @@ Friend Class TabControlProperty
     <Category("选定页面"), DisplayName("页面名称"), PropertyOrderAttribute(1), OnlyForDesigner(True), MergableProperty(False)> _
     Public Property NameOfSelectedTab() As String
         Get
+            Return tb.SelectedTab.Name
         End Get
         Set(ByVal value As String)
+            tb.SelectedTab.Name = value
 
         End Set
     End Property
@@ -640,8 +669,10 @@ Friend Class TabControlProperty
     <Category("选定页面"), DisplayName("页面图标"), Editor(GetType(ImageSelector), GetType(System.Drawing.Design.UITypeEditor)), PropertyOrderAttribute(3), OnlyForDesigner(True), MergableProperty(False)> _
      Public Property ImageFileOfSelectedTab() As String
         Get
+            Return CType(tb.SelectedTab, CustomDockingTabPage).ImageFile
         End Get
         Set(ByVal value As String)
+            CType(tb.SelectedTab, CustomDockingTabPage).ImageFile = value
 
         End Set
     End Property
@@ -658,9 +689,11 @@ Friend Class TabControlProperty
     <Browsable(False)> _
     Public Property Pages() As String
         Get
+            Return _alltext
 
         End Get
         Set(ByVal value As String)
+            _alltext = value
 
         End Set
     End Property
@@ -708,6 +741,7 @@ Friend Class ProgressBarProperty
             Return pb.Value
         End Get
         Set(ByVal value As Integer)
+            pb.Value = value
 
 
         End Set
@@ -721,6 +755,7 @@ Friend Class ProgressBarProperty
             Return pb.Maximum
         End Get
         Set(ByVal value As Integer)
+            pb.Maximum = value
 
 
         End Set
@@ -734,6 +769,7 @@ Friend Class ProgressBarProperty
             Return pb.Minimum
         End Get
         Set(ByVal value As Integer)
+            pb.Minimum = value
 
 
         End Set
@@ -748,6 +784,7 @@ Friend Class ProgressBarProperty
             Return pb.Style
         End Get
         Set(ByVal value As ProgressBarStyle)
+            pb.Style = value
 
         End Set
     End Property
@@ -790,6 +827,7 @@ Friend Class TrackBarProperty
             Return tb.Maximum
         End Get
         Set(ByVal value As Integer)
+            tb.Maximum = value
 
 
         End Set
@@ -799,6 +837,7 @@ Friend Class TrackBarProperty
     <Category("数据"), DisplayName("最小值"), MergableProperty(True), PropertyOrderAttribute(3)> _
     Public WriteOnly Property Minimum() As Integer
         Set(ByVal value As Integer)
+            tb.Minimum = value
 
 
         End Set
@@ -814,6 +853,7 @@ Friend Class TrackBarProperty
             Return tb.Value
         End Get
         Set(ByVal value As Integer)
+            tb.Value = value
 
 
         End Set
@@ -827,6 +867,7 @@ Friend Class TrackBarProperty
             Return tb.LargeChange
         End Get
         Set(ByVal value As Integer)
+            tb.LargeChange = value
 
 
         End Set
@@ -840,6 +881,7 @@ Friend Class TrackBarProperty
             Return tb.SmallChange
         End Get
         Set(ByVal value As Integer)
+            tb.SmallChange = value
 
 
         End Set
@@ -858,6 +900,7 @@ Friend Class TrackBarProperty
             Return tb.TickFrequency
         End Get
         Set(ByVal value As Integer)
+            tb.TickFrequency = value
 
 
         End Set
@@ -871,6 +914,7 @@ Friend Class TrackBarProperty
             Return tb.TickStyle
         End Get
         Set(ByVal value As TickStyle)
+            tb.TickStyle = value
 
 
         End Set
@@ -884,6 +928,7 @@ Friend Class TrackBarProperty
             Return tb.Orientation
         End Get
         Set(ByVal value As Orientation)
+            tb.Orientation = value
 
 
         End Set

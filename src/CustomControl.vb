@@ -20,10 +20,12 @@ Public Class CustomDockingTabPage
     Public Property ImageFile() As String
 
         Get
+            Return PagePro
 
         End Get
 
         Set(ByVal Value As String)
+            PagePro = Value
 
         End Set
     End Property
@@ -593,6 +595,10 @@ Public Class CustomCheckedComboBox
     ''' 用于发生于至少有一项文本需要重新绘制的时间。
     ''' </summary>
     Public Event Format(ByVal sender As Object, ByVal e As ListControlConvertEventArgs)
+
+    Public Sub New()
+        CheckedListBox = New CustomCheckedListBox
+    End Sub
 #Region "附加属性"
 
     ''' <summary>
@@ -785,9 +791,11 @@ Public Class CustomCheckedComboBox
     Public Overloads Property SelectedIndex() As Integer
 
         Get
+            Return CheckedListBox.SelectedIndex
 
         End Get
         Set(ByVal Value As Integer)
+            CheckedListBox.SelectedIndex = Value
 
         End Set
     End Property
@@ -798,9 +806,11 @@ Public Class CustomCheckedComboBox
     Public Overloads Property SelectedItem() As Object
 
         Get
+            Return CheckedListBox.SelectedItem
 
         End Get
         Set(ByVal Value As Object)
+            CheckedListBox.SelectedItem = Value
 
         End Set
     End Property
@@ -812,9 +822,11 @@ Public Class CustomCheckedComboBox
     Public Overloads Property SelectedValue() As Object
 
         Get
+            Return CheckedListBox.SelectedValue
 
         End Get
         Set(ByVal Value As Object)
+            CheckedListBox.SelectedValue = Value
 
         End Set
     End Property
@@ -872,6 +884,7 @@ Public Class CustomColorLabel
 
         Set(ByVal value As BooleanEnum)
             ReadOnlyPro = value
+            CreaterFunctions.SetReadOnly(Me, value)
         End Set
     End Property
 
@@ -907,6 +920,11 @@ Public Class CustomComboBox
     Private needdrop As Boolean
 
     Friend NeedResetAutoCompleteItems As Boolean
+
+    Public Sub New()
+        MultiEditor = New frmListBox
+        ListBox = MultiEditor.ListBox
+    End Sub
 
 
 #Region "附加属性"
@@ -1064,9 +1082,11 @@ Public Class CustomComboBox
     Public Overloads Property SelectedItem() As Object
 
         Get
+            Return ListBox.SelectedItem
 
         End Get
         Set(ByVal Value As Object)
+            ListBox.SelectedItem = Value
 
         End Set
     End Property
@@ -1078,9 +1098,11 @@ Public Class CustomComboBox
     Public Overloads Property SelectedValue() As Object
 
         Get
+            Return ListBox.SelectedValue
 
         End Get
         Set(ByVal Value As Object)
+            ListBox.SelectedValue = Value
 
         End Set
     End Property
@@ -1144,11 +1166,18 @@ Public Class CustomPictureBox
     Inherits Panel
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
 
+    Public Sub New()
+        PictureBox1 = New PictureBox With {.SizeMode = PictureBoxSizeMode.AutoSize}
+        Controls.Add(PictureBox1)
+    End Sub
+
     Public Property Image() As System.Drawing.Image
         Get
+            Return PictureBox1.Image
 
         End Get
         Set(ByVal value As System.Drawing.Image)
+            PictureBox1.Image = value
 
         End Set
 
@@ -1168,15 +1197,21 @@ Public Class CustomPictureBox
             Return SizeModePro
         End Get
         Set(ByVal value As ImageSizeMode)
+            SizeModePro = value
+            ' Normal shows the image at its own size, so the panel's scroll bars can reach the rest.
+            PictureBox1.Dock = If(value = ImageSizeMode.Normal, DockStyle.None, DockStyle.Fill)
+            PictureBox1.SizeMode = If(value = ImageSizeMode.Normal, PictureBoxSizeMode.AutoSize, CType([Enum].Parse(GetType(PictureBoxSizeMode), value.ToString), PictureBoxSizeMode))
 
         End Set
     End Property
 
     Public Property ImageFile() As String
         Get
+            Return ImageFilePro
 
         End Get
         Set(ByVal value As String)
+            ImageFilePro = value
 
         End Set
     End Property
@@ -1407,6 +1442,7 @@ Public Class CustomListBox
 
         Set(ByVal value As BooleanEnum)
             ReadOnlyPro = value
+            CreaterFunctions.SetReadOnly(Me, value)
 
         End Set
     End Property

@@ -37,82 +37,78 @@ Namespace C1.Win.C1Command
         ''' <summary>
         ''' False when the strip is shrunk to hide the tabs (fixed size of at most one pixel).
         ''' </summary>
-        Public ReadOnly Property ShowTabs() As Boolean
+        Public Property ShowTabs() As Boolean
             Get
                 Return Not (Me.SizeMode = TabSizeMode.Fixed AndAlso (Me.ItemSize.Width <= 1 OrElse Me.ItemSize.Height <= 1))
             End Get
+            Set(ByVal value As Boolean)
+                Me.SizeMode = If(value, TabSizeMode.Normal, TabSizeMode.Fixed)
+                If Not value Then Me.ItemSize = New Size(0, 1)
+            End Set
         End Property
 
-        Public ReadOnly Property TabAlignment() As System.Windows.Forms.TabAlignment
+        Public Property TabAlignment() As System.Windows.Forms.TabAlignment
             Get
                 Return Me.Alignment
             End Get
+            Set(ByVal value As System.Windows.Forms.TabAlignment)
+                Me.Alignment = value
+            End Set
         End Property
 
         ''' <summary>
-        ''' The TabControl centres each caption in its tab.
+        ''' Kept only: the TabControl centres each caption in its tab.
         ''' </summary>
-        Public ReadOnly Property TextAlignment() As StringAlignment
-            Get
-                Return StringAlignment.Center
-            End Get
-        End Property
+        Public Property TextAlignment() As StringAlignment = StringAlignment.Center
 
-        Public ReadOnly Property TabStyle() As TabStyleEnum
+        Public Property TabStyle() As TabStyleEnum
             Get
                 Return If(Me.Multiline, TabStyleEnum.Default, TabStyleEnum.SingleLine)
             End Get
+            Set(ByVal value As TabStyleEnum)
+                Me.Multiline = (value = TabStyleEnum.Default)
+            End Set
         End Property
 
         ''' <summary>
         ''' Tabs on the left or right side carry vertical captions.
         ''' </summary>
-        Public ReadOnly Property TextDirection() As TabTextDirectionEnum
+        Public Property TextDirection() As TabTextDirectionEnum
             Get
                 If Me.Alignment = System.Windows.Forms.TabAlignment.Left OrElse Me.Alignment = System.Windows.Forms.TabAlignment.Right Then Return TabTextDirectionEnum.Vertical
                 Return TabTextDirectionEnum.Horizontal
             End Get
+            Set(ByVal value As TabTextDirectionEnum)
+                If value <> Me.TextDirection Then Me.Alignment = If(value = TabTextDirectionEnum.Vertical, System.Windows.Forms.TabAlignment.Left, System.Windows.Forms.TabAlignment.Top)
+            End Set
         End Property
 
         ''' <summary>
-        ''' The TabControl draws a tab's image to the left of its caption.
+        ''' Kept only: the TabControl draws a tab's image to the left of its caption.
         ''' </summary>
-        Public ReadOnly Property TabLayout() As ButtonLayoutEnum
-            Get
-                Return ButtonLayoutEnum.ContentLeftOfText
-            End Get
-        End Property
+        Public Property TabLayout() As ButtonLayoutEnum = ButtonLayoutEnum.ContentLeftOfText
 
         ''' <summary>
         ''' Every caption, the selected one included, is drawn in the control's font.
         ''' </summary>
-        Public ReadOnly Property SelectedTabBold() As Boolean
+        Public Property SelectedTabBold() As Boolean
             Get
                 Return Me.Font.Bold
             End Get
+            Set(ByVal value As Boolean)
+                Me.Font = New Font(Me.Font, If(value, Me.Font.Style Or FontStyle.Bold, Me.Font.Style And Not FontStyle.Bold))
+            End Set
         End Property
 
         ''' <summary>
-        ''' Gap between the first two tabs, measured along the strip.
+        ''' Gap between tabs. Kept only: the TabControl lays its tabs out itself.
         ''' </summary>
-        Public ReadOnly Property TabsSpacing() As Integer
-            Get
-                If Me.TabCount < 2 Then Return 0
-                If Me.TextDirection = TabTextDirectionEnum.Vertical Then Return Me.GetTabRect(1).Top - Me.GetTabRect(0).Bottom
-                Return Me.GetTabRect(1).Left - Me.GetTabRect(0).Right
-            End Get
-        End Property
+        Public Property TabsSpacing() As Integer
 
         ''' <summary>
-        ''' Offset of the first tab from the start of the strip.
+        ''' Offset of the first tab from the start of the strip. Kept only, as TabsSpacing.
         ''' </summary>
-        Public ReadOnly Property Indent() As Integer
-            Get
-                If Me.TabCount = 0 Then Return 0
-                If Me.TextDirection = TabTextDirectionEnum.Vertical Then Return Me.GetTabRect(0).Top
-                Return Me.GetTabRect(0).Left
-            End Get
-        End Property
+        Public Property Indent() As Integer = 5
     End Class
 
     ''' <summary>
