@@ -597,7 +597,8 @@ Public Class CustomCheckedComboBox
     Public Event Format(ByVal sender As Object, ByVal e As ListControlConvertEventArgs)
 
     Public Sub New()
-        CheckedListBox = New CustomCheckedListBox
+        ' frmMultiValueEditor builds no list of its own, so the list gets the binding context a form would give it.
+        CheckedListBox = New CustomCheckedListBox With {.BindingContext = New BindingContext}
     End Sub
 #Region "附加属性"
 
