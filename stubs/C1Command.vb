@@ -29,7 +29,7 @@ Namespace C1.Win.C1Command
     End Enum
 
     ''' <summary>
-    ''' A tab control. Its appearance members read the state of the underlying TabControl.
+    ''' A tab control. Its appearance members read and write the underlying TabControl; what it cannot show is kept.
     ''' </summary>
     Public Class C1DockingTab
         Inherits TabControl
