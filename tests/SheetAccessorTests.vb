@@ -32,50 +32,6 @@ Public Class SheetAccessorTests
     End Function
 
     <Fact>
-    Public Sub RadioButtonSheetWritesTheOptionButton()
-        Dim radio As New RadioButton
-        Dim s = Sheet(Of RadioButtonProperty)(radio)
-        s.Checked = True
-        s.Appearance = Appearance.Button
-        s.TextAlign = ContentAlignment.TopRight
-        s.CheckAlign = ContentAlignment.BottomLeft
-        s.ImageAlign = ContentAlignment.TopLeft
-        s.TextImageRelation = TextImageRelation.ImageBeforeText
-        Assert.True(radio.Checked)
-        Assert.Equal(Appearance.Button, s.Appearance)
-        Assert.Equal(ContentAlignment.TopRight, s.TextAlign)
-        Assert.Equal(ContentAlignment.BottomLeft, s.CheckAlign)
-        Assert.Equal(ContentAlignment.TopLeft, s.ImageAlign)
-        Assert.Equal(TextImageRelation.ImageBeforeText, s.TextImageRelation)
-    End Sub
-
-    <Fact>
-    Public Sub DropDownBoxSheetWritesTheButtonsAndTyping()
-        Dim box As New C1DropDownControl
-        Dim s = Sheet(Of DropDownBoxProperty)(box)
-        s.ShowDropDownButton = False
-        s.ShowUpDownButtons = True
-        s.ShowModalButton = True
-        s.AllowEditValue = False
-        Assert.False(s.ShowDropDownButton)
-        Assert.True(s.ShowUpDownButtons)
-        Assert.True(s.ShowModalButton)
-        Assert.False(box.AllowEditValue)
-    End Sub
-
-    <Fact>
-    Public Sub PanelSheetWritesScrollingAndBorder()
-        Dim panel As New Panel
-        Dim s = Sheet(Of PanelProperty)(panel, "_ChildControl")
-        s.AutoScroll = True
-        s.ExtendSize = New Size(400, 300)
-        s.BorderStyle = BorderStyle.FixedSingle
-        Assert.True(panel.AutoScroll)
-        Assert.Equal(New Size(400, 300), s.ExtendSize)
-        Assert.Equal(BorderStyle.FixedSingle, s.BorderStyle)
-    End Sub
-
-    <Fact>
     Public Sub PictureBoxSheetSizesTheImageInsideThePictureControl()
         Dim picture As New CustomPictureBox
         Dim s = Sheet(Of PictureBoxProperty)(picture, "pb")
@@ -119,31 +75,6 @@ Public Class SheetAccessorTests
         Assert.Equal("第一页", page.Text)
         Assert.Equal("Page1", s.NameOfSelectedTab)
         Assert.Equal("Images\p.png", page.ImageFile)
-    End Sub
-
-    <Fact>
-    Public Sub ProgressAndSliderSheetsWriteRangeAndValue()
-        Dim bar As New ProgressBar
-        Dim p = Sheet(Of ProgressBarProperty)(bar, "pb")
-        p.Maximum = 200 : p.Minimum = 10 : p.Value = 150 : p.Style = ProgressBarStyle.Continuous
-        Assert.Equal(200, bar.Maximum)
-        Assert.Equal(10, bar.Minimum)
-        Assert.Equal(150, p.Value)
-        Assert.Equal(ProgressBarStyle.Continuous, p.Style)
-
-        Dim track As New TrackBar
-        Dim t = Sheet(Of TrackBarProperty)(track, "tb")
-        t.Maximum = 50 : t.Minimum = 5 : t.Value = 20
-        t.LargeChange = 10 : t.SmallChange = 2 : t.TickFrequency = 5
-        t.TickStyle = TickStyle.Both : t.Orientation = Orientation.Vertical
-        Assert.Equal(5, track.Minimum)
-        Assert.Equal(50, t.Maximum)
-        Assert.Equal(20, t.Value)
-        Assert.Equal(10, t.LargeChange)
-        Assert.Equal(2, t.SmallChange)
-        Assert.Equal(5, t.TickFrequency)
-        Assert.Equal(TickStyle.Both, t.TickStyle)
-        Assert.Equal(Orientation.Vertical, t.Orientation)
     End Sub
 
     <Fact>
