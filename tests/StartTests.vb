@@ -92,4 +92,19 @@ Public Class StartTests
             served.Wait(5000)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub KeyAndClickInputUpdatesTheLastInputTime()
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
+        Using form As New MainForm()
+            form.Show()
+            Dim m = Message.Create(form.Handle, &H201, IntPtr.Zero, IntPtr.Zero)
+            Application.FilterMessage(m)
+            Assert.InRange(Environment.TickCount - GlobalProperties.LastInputTickCount, 0L, 1000L)
+            form._LastKeyOrClickTickCount = 0
+            m = Message.Create(form.Handle, &H200, IntPtr.Zero, IntPtr.Zero)
+            Application.FilterMessage(m)
+            Assert.Equal(0L, GlobalProperties.LastInputTickCount)
+        End Using
+    End Sub
 End Class
