@@ -111,15 +111,11 @@ Class CalendarProperty
   Public Property XMonths() As Integer
         Get
 
-            ' This value lives in the calendar's ScrollChange, the number of months one scroll
-            ' step moves. YMonths reads and writes the same property, so setting either one
-            ' changes what both return.
-            Return CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar).ScrollChange
+            Return CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar).CalendarDimensions.Width
         End Get
         Set(ByVal value As Integer)
-            ' MonthCalendar.ScrollChange accepts 0 to 20000 and throws ArgumentException outside
-            ' that range.
-            CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar).ScrollChange = value
+            Dim calendar = CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar)
+            calendar.CalendarDimensions = New Size(value, calendar.CalendarDimensions.Height)
         End Set
     End Property
 
@@ -136,12 +132,11 @@ Class CalendarProperty
   <PropertyOrder(0.7)> _
     Public Property YMonths() As Integer
         Get
-            ' This is the same ScrollChange that XMonths uses, so the two values are never
-            ' independent.
-            Return CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar).ScrollChange
+            Return CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar).CalendarDimensions.Height
         End Get
         Set(ByVal value As Integer)
-            CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar).ScrollChange = value
+            Dim calendar = CType(Me.ParentControl.Control, System.Windows.Forms.MonthCalendar)
+            calendar.CalendarDimensions = New Size(calendar.CalendarDimensions.Width, value)
         End Set
     End Property
 

@@ -680,10 +680,6 @@ Public Class CustomCheckedComboBox
         End Get
     End Property
 
-    ''' <summary>
-    ''' Assigning a DataView to DataSource later overwrites this with "True". To keep a custom
-    ''' display column with a DataView, set DisplayMember after DataSource.
-    ''' </summary>
     Public WriteOnly Property DisplayMember() As String
         Set(ByVal value As String)
 
@@ -714,15 +710,7 @@ Public Class CustomCheckedComboBox
         End Get
         Set(ByVal Value As Object)
 
-            ' The source is bound first. Only then, for a DataView, is DisplayMember replaced. Any
-            ' other kind of source keeps whatever DisplayMember was set earlier.
             CheckedListBox.DataSource = Value
-            If TypeOf Value Is DataView Then
-                ' True.ToString is the culture-independent "True", so a bound DataView shows the
-                ' column named "True". That column must exist in the view for the items to display
-                ' as intended.
-                CheckedListBox.DisplayMember = True.ToString
-            End If
 
         End Set
     End Property
@@ -973,10 +961,6 @@ Public Class CustomComboBox
         End Get
     End Property
 
-    ''' <summary>
-    ''' Assigning a DataView to DataSource later overwrites this with "True". To keep a custom
-    ''' display column with a DataView, set DisplayMember after DataSource.
-    ''' </summary>
     Public WriteOnly Property DisplayMember() As String
         Set(ByVal value As String)
 
@@ -1007,12 +991,7 @@ Public Class CustomComboBox
         End Get
         Set(ByVal Value As Object)
 
-            ' Same rule as the checked combo box: bind first, then force the display column to
-            ' "True" only for a DataView.
             ListBox.DataSource = Value
-            If TypeOf Value Is DataView Then
-                ListBox.DisplayMember = True.ToString
-            End If
 
         End Set
     End Property

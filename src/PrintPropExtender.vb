@@ -59,7 +59,7 @@ Public Class PrintPropExtender
         Return CType(Me._MinRows(c), Integer)
     End Function
 
-    <System.ComponentModel.DisplayName("不自动换页")> _
+    <System.ComponentModel.DisplayName("另起一页")> _
     Public Function GetNewPage(ByVal c As Control) As Boolean
         ' The presence of the key is the flag; the stored "1" is never read.
         Return Me._NewPages.Contains(c)

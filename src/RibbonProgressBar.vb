@@ -28,7 +28,7 @@ Friend Class RibbonProgressBar
 	<DefaultValue(12)> _
 	<DisplayName("高度")> _
 	<PropertyOrder(1.301)> _
-	Public Property Height() As Integer
+	Public Property Height() As Integer = 12
 
 
 	''' <summary>
@@ -47,7 +47,7 @@ Friend Class RibbonProgressBar
 	<DefaultValue(100)> _
 	<Category("属性")> _
 	<DisplayName("最大值")> _
-	Public Property Maximum() As Integer
+	Public Property Maximum() As Integer = 100
 
 	''' <summary>
 	''' Starting value, default 0. With 0 to 100, a value of 25 fills a quarter of the bar.

@@ -94,7 +94,7 @@ Class ToolbarButton
     End Property
 
     <PropertyOrderAttribute(8), Category("属性"), _
-    DisplayName("字体颜色"), DefaultValue(&HFFFFFF)> _
+    DisplayName("字体颜色"), DefaultValue(GetType(Color), "")> _
      Public Property ForeColor() As Color
         Get
             Return m_ForeColor

@@ -46,7 +46,6 @@ Partial Class frmFTPDialog
         Me.btnUpload.Size = New System.Drawing.Size(75, 23)
         Me.btnUpload.TabIndex = 1
         Me.btnUpload.Text = "上传"
-        Me.btnUpload.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnUpload.Name = "btnUpload"
         Me.btnUpload.UseVisualStyleBackColor = True
         '
