@@ -449,7 +449,7 @@ Friend Class PictureBoxProperty
 
     '图片样式
     <Category("基本"), DisplayName("缩放"), PropertyOrderAttribute(4)> _
-    <MergableProperty(True), DefaultValue(ImageSizeMode.Normal)> _
+    <MergableProperty(True), DefaultValue(PictureBoxSizeMode.Normal)> _
     Public Property SizeMode() As ImageSizeMode
         Get
             Return pb.SizeMode
