@@ -66,23 +66,28 @@ Public Class PropertyFilter : Implements ICustomTypeDescriptor
     End Function
 
     ''' <summary>
-    ''' 筛选时只列出 _propertyNames 中的属性，排序时按其顺序排列；结果缓存在 _properties 中。
+    ''' 按 _flag1 筛选、按 _flag2 排序后的属性，结果缓存在 _properties 中。
     ''' </summary>
     Public Function GetProperties(ByVal attributes() As Attribute) As PropertyDescriptorCollection Implements ICustomTypeDescriptor.GetProperties
-        If _properties Is Nothing Then
-            Dim all As PropertyDescriptorCollection = TypeDescriptor.GetProperties(_innerObject, attributes, True)
-            If _flag1 Then
-                Dim list As New List(Of PropertyDescriptor)
-                For Each name As String In _propertyNames
-                    Dim pd As PropertyDescriptor = all.Find(name, True)
-                    If pd IsNot Nothing Then list.Add(pd)
-                Next
-                all = New PropertyDescriptorCollection(list.ToArray)
-            End If
-            If _flag2 Then all = all.Sort(_propertyNames)
-            _properties = all
-        End If
+        If _properties Is Nothing Then _properties = SelectProperties(_innerObject, attributes, _propertyNames, _flag1, _flag2)
         Return _properties
+    End Function
+
+    ''' <summary>
+    ''' 筛选时只列出 names 中的属性，排序时按其顺序排列。
+    ''' </summary>
+    Friend Shared Function SelectProperties(ByVal innerObject As Object, ByVal attributes() As Attribute, ByVal names As String(), ByVal filter As Boolean, ByVal sort As Boolean) As PropertyDescriptorCollection
+        Dim all As PropertyDescriptorCollection = TypeDescriptor.GetProperties(innerObject, attributes, True)
+        If filter Then
+            Dim list As New List(Of PropertyDescriptor)
+            For Each name As String In names
+                Dim pd As PropertyDescriptor = all.Find(name, True)
+                If pd IsNot Nothing Then list.Add(pd)
+            Next
+            all = New PropertyDescriptorCollection(list.ToArray)
+        End If
+        If sort Then all = all.Sort(names)
+        Return all
     End Function
 
 #End Region

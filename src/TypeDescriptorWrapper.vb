@@ -59,19 +59,7 @@ Partial Friend Class TypeDescriptorWrapper
     ''' 筛选时只列出 _propertyNames 中的属性，排序时按其顺序排列；结果缓存在 _properties 中。
     ''' </summary>
     Public Function GetProperties(ByVal attributes() As Attribute) As PropertyDescriptorCollection Implements ICustomTypeDescriptor.GetProperties
-        If _properties Is Nothing Then
-            Dim all As PropertyDescriptorCollection = TypeDescriptor.GetProperties(_innerObject, attributes, True)
-            If _filterProperties Then
-                Dim list As New List(Of PropertyDescriptor)
-                For Each name As String In _propertyNames
-                    Dim pd As PropertyDescriptor = all.Find(name, True)
-                    If pd IsNot Nothing Then list.Add(pd)
-                Next
-                all = New PropertyDescriptorCollection(list.ToArray)
-            End If
-            If _sortProperties Then all = all.Sort(_propertyNames)
-            _properties = all
-        End If
+        If _properties Is Nothing Then _properties = PropertyFilter.SelectProperties(_innerObject, attributes, _propertyNames, _filterProperties, _sortProperties)
         Return _properties
     End Function
 
