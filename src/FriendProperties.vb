@@ -13,7 +13,7 @@ Friend Module FriendProperties
     Private _AloneViews As List(Of MyDataView)
     Private _OuterDataConnections As Dictionary(Of String, OleDbConnection)
     Private _OuterConnectionSettings As Dictionary(Of String, OuterConnectionSetting)
-    Private _C1ContextMenus As Dictionary(Of String, C1ContextMenu)
+    Private _C1ContextMenus As New Dictionary(Of String, C1ContextMenu)(StringComparer.OrdinalIgnoreCase)
     Private _ImgList As ImageList
     Private _SharedDateEditor As BuildInDateEditor
     Private _SharedNumericEditor As BuiltInNumericEditor
@@ -71,7 +71,10 @@ Friend Module FriendProperties
         End Set
     End Property
 
-    Friend WriteOnly Property DbDataset() As DataSet
+    Friend Property DbDataset() As DataSet
+        Get
+            Return _DbDataSet
+        End Get
         Set(ByVal value As DataSet)
             _DbDataSet = value
         End Set

@@ -17,10 +17,13 @@ Public Class MainForm
     Friend _RemoteUpdate As Boolean
     '最后一次按键或单击鼠标的时间（Environment.TickCount）
     Friend _LastKeyOrClickTickCount As Long
+    '主窗口的功能区
+    Friend Ribbon As RibbonCreateor
 
     Public Sub New()
         InitializeComponent()
         Instance = Me
+        Ribbon = New RibbonCreateor(Me)
         Application.AddMessageFilter(Me)
     End Sub
 
@@ -35,10 +38,22 @@ Public Class MainForm
 
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         If GlobalProperties.OpenFileArgs.Count > 0 Then
-            ProjectFunction.OpenProject(CStr(GlobalProperties.OpenFileArgs(0)))
-            ShowTables()
+            Try
+                ProjectFunction.OpenProject(CStr(GlobalProperties.OpenFileArgs(0)))
+                ShowTables()
+            Catch ex As Exception
+                MessageBox.Show(Me, "无法打开项目文件 " & CStr(GlobalProperties.OpenFileArgs(0)) & "：" & ex.Message, Text)
+            End Try
         End If
         GlobalProperties.SystemReady = True
+    End Sub
+
+    ''' <summary>
+    ''' 关闭主窗口时保存项目
+    ''' </summary>
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        Grid.EndEdit()
+        ProjectFunction.SaveProject()
     End Sub
 
     Private Sub MainForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed

@@ -15,5 +15,17 @@ Module OtherFunction
 
     Public Declare Function GetLastInputInfo Lib "user32.dll" (ByRef plii As LASTINPUTINFO) As Integer
 
+    ''' <summary>
+    ''' 用系统的默认程序（Unix上为xdg-open）打开 My.Settings.HomePage 中的主页地址；未设置地址时什么也不做
+    ''' </summary>
+    Friend Sub OpenHomePage()
+        If String.IsNullOrEmpty(My.Settings.HomePage) Then Exit Sub
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start(New ProcessStartInfo("xdg-open", """" & My.Settings.HomePage & """") With {.UseShellExecute = False})
+        Else
+            Process.Start(My.Settings.HomePage)
+        End If
+    End Sub
+
 
 End Module

@@ -51,6 +51,7 @@ Public Module ProjectFunction
             Dim ds As New DataSet
             ds.ReadXml(path, XmlReadMode.ReadSchema)
             GlobalProperties.ProjectFile = path
+            FriendProperties.DbDataset = ds
             GlobalProperties.Relations = ds.Relations
             _projectSettings = New ProjectSettings
             If ds.ExtendedProperties.Contains("PublishDate") Then
@@ -65,6 +66,22 @@ Public Module ProjectFunction
         Finally
             OpeningProjectFile = Nothing
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' 保存项目：把打开的项目的数据表、关系和项目设置写回项目文件；没有打开项目时什么也不做
+    ''' </summary>
+    Friend Sub SaveProject()
+        If String.IsNullOrEmpty(GlobalProperties.ProjectFile) OrElse FriendProperties.DbDataset Is Nothing Then Exit Sub
+        For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
+            For Each row As DataRow In bt.Rows
+                If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()
+            Next
+        Next
+        If _projectSettings IsNot Nothing AndAlso _projectSettings.PublishDate <> Date.MinValue Then
+            FriendProperties.DbDataset.ExtendedProperties("PublishDate") = _projectSettings.PublishDate.ToString("s", Globalization.CultureInfo.InvariantCulture)
+        End If
+        FriendProperties.DbDataset.WriteXml(GlobalProperties.ProjectFile, XmlWriteMode.WriteSchema)
     End Sub
 
 End Module

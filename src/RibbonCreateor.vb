@@ -2,8 +2,81 @@ Option Explicit On
 Option Strict On
 Option Infer Off
 Imports C1.Win.C1Command
+Imports C1.Win.C1Ribbon
+''' <summary>
+''' 建立主窗口的功能区：应用程序按钮和菜单、快速访问工具栏、配置工具栏、各功能区及其按钮，以及放置右键菜单的HolderBar
+''' </summary>
 Public Class RibbonCreateor
     Private HolderBar As C1CommandHolder
+
+    ''' <summary>
+    ''' 主窗口的功能区
+    ''' </summary>
+    Friend Ribbon As C1Ribbon
+
+    Friend Sub New(ByVal form As MainForm)
+        HolderBar = New C1CommandHolder
+        FriendProperties.C1ContextMenus.Clear()
+        Ribbon = New C1Ribbon With {.Name = "Ribbon", .Dock = DockStyle.Top, .Height = 100}
+
+        Dim tabData As C1.Win.C1Ribbon.RibbonTab = AddTab("数据")
+        Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
+        Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
+        Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
+        Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
+        Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
+        AddButton(AddGroup(tabTable, "显示"), "显示主表", AddressOf btnShowMainTable_Click)
+        AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
+
+        '应用程序按钮打开应用程序菜单
+        FriendProperties.EvviviaButton = New C1.Win.C1Ribbon.RibbonButton With {.Name = "EvviviaButton", .Text = "Evvivia"}
+        AddHandler FriendProperties.EvviviaButton.Click, AddressOf EvviviaButton_Click
+        AddButton(Ribbon.ApplicationMenu.Items, "保存", AddressOf btnSave_Click)
+        Dim header As New ToolStrip With {.Name = "ApplicationBar", .GripStyle = ToolStripGripStyle.Hidden}
+        header.Items.Add(FriendProperties.EvviviaButton)
+        Ribbon.Qat.GripStyle = ToolStripGripStyle.Hidden
+        Ribbon.ConfigToolBar.GripStyle = ToolStripGripStyle.Hidden
+
+        '后加入的控件先停靠，依次为：应用程序按钮、快速访问工具栏、功能区、配置工具栏，其下是表页
+        form.Controls.Add(Ribbon.ConfigToolBar)
+        form.Controls.Add(Ribbon)
+        form.Controls.Add(Ribbon.Qat)
+        form.Controls.Add(header)
+
+        '脚本使用的菜单对象包装这个功能区
+        form.Grid.ApplicationMenu.Menu = Ribbon.ApplicationMenu
+        form.Grid.Qat.Bar = Ribbon.Qat
+        form.Grid.ConfigBar.Bar = Ribbon.ConfigToolBar
+        GlobalProperties.RibbonTabs.ribbonTabs = Ribbon.Tabs
+    End Sub
+
+    Private Function AddTab(ByVal text As String) As C1.Win.C1Ribbon.RibbonTab
+        Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = text, .Text = text}
+        Ribbon.Tabs.Add(tab)
+        Return tab
+    End Function
+
+    Private Shared Function AddGroup(ByVal tab As C1.Win.C1Ribbon.RibbonTab, ByVal text As String) As RibbonItemCollection
+        Dim group As New C1.Win.C1Ribbon.RibbonGroup With {.Name = text, .Text = text}
+        tab.Groups.Add(group)
+        Return group.Items
+    End Function
+
+    Private Shared Sub AddButton(ByVal items As RibbonItemCollection, ByVal text As String, ByVal handler As EventHandler)
+        Dim button As New C1.Win.C1Ribbon.RibbonButton With {.Name = text, .Text = text}
+        AddHandler button.Click, handler
+        items.Add(button)
+    End Sub
+
+    Private Sub EvviviaButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim button As ToolStripItem = FriendProperties.EvviviaButton
+        Ribbon.ApplicationMenu.DropDown.Show(button.Owner, button.Bounds.Left, button.Bounds.Bottom)
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs)
+        MainForm.Instance.Grid.EndEdit()
+        ProjectFunction.SaveProject()
+    End Sub
 
     Private Sub btnHomePage_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         OtherFunction.OpenHomePage()

@@ -16,6 +16,72 @@ Namespace C1.Win.C1Ribbon
     ''' </summary>
     Public Class C1Ribbon
         Inherits TabControl
+
+        Private ReadOnly _tabs As RibbonTabCollection
+
+        Public Sub New()
+            _tabs = New RibbonTabCollection(Me)
+        End Sub
+
+        ''' <summary>
+        ''' The tabs; adding one adds its page.
+        ''' </summary>
+        Public ReadOnly Property Tabs() As RibbonTabCollection
+            Get
+                Return _tabs
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The application menu, the quick access toolbar and the configuration toolbar; the form
+        ''' that carries the ribbon places them.
+        ''' </summary>
+        Public ReadOnly Property ApplicationMenu() As New RibbonApplicationMenu
+        Public ReadOnly Property Qat() As New RibbonQat
+        Public ReadOnly Property ConfigToolBar() As New RibbonConfigToolBar
+    End Class
+
+    ''' <summary>
+    ''' A ribbon tab, shown as a tab page whose groups stand side by side.
+    ''' </summary>
+    Public Class RibbonTab
+        Inherits TabPage
+
+        Private ReadOnly _groups As RibbonGroupCollection
+
+        Public Sub New()
+            Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill}
+            Controls.Add(flow)
+            _groups = New RibbonGroupCollection(flow)
+        End Sub
+
+        Public ReadOnly Property Groups() As RibbonGroupCollection
+            Get
+                Return _groups
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A ribbon group, shown as a group box holding a tool strip of its items.
+    ''' </summary>
+    Public Class RibbonGroup
+        Inherits GroupBox
+
+        Private ReadOnly _items As RibbonItemCollection
+
+        Public Sub New()
+            Dim strip As New ToolStrip With {.Dock = DockStyle.Fill, .GripStyle = ToolStripGripStyle.Hidden}
+            Controls.Add(strip)
+            Size = New Size(200, 64)
+            _items = New RibbonItemCollection(strip.Items)
+        End Sub
+
+        Public ReadOnly Property Items() As RibbonItemCollection
+            Get
+                Return _items
+            End Get
+        End Property
     End Class
 
     ''' <summary>
@@ -23,6 +89,18 @@ Namespace C1.Win.C1Ribbon
     ''' </summary>
     Public Class RibbonApplicationMenu
         Inherits ToolStripDropDownButton
+
+        Private ReadOnly _items As RibbonItemCollection
+
+        Public Sub New()
+            _items = New RibbonItemCollection(DropDownItems)
+        End Sub
+
+        Public ReadOnly Property Items() As RibbonItemCollection
+            Get
+                Return _items
+            End Get
+        End Property
     End Class
 
     ''' <summary>
@@ -31,9 +109,18 @@ Namespace C1.Win.C1Ribbon
     Public Class RibbonConfigToolBar
         Inherits ToolStrip
 
+        Private ReadOnly _items As RibbonItemCollection
+
         Public Sub New()
             MyBase.New()
+            _items = New RibbonItemCollection(MyBase.Items)
         End Sub
+
+        Public Shadows ReadOnly Property Items() As RibbonItemCollection
+            Get
+                Return _items
+            End Get
+        End Property
     End Class
 
     ''' <summary>
@@ -42,9 +129,18 @@ Namespace C1.Win.C1Ribbon
     Public Class RibbonQat
         Inherits ToolStrip
 
+        Private ReadOnly _items As RibbonItemCollection
+
         Public Sub New()
             MyBase.New()
+            _items = New RibbonItemCollection(MyBase.Items)
         End Sub
+
+        Public Shadows ReadOnly Property Items() As RibbonItemCollection
+            Get
+                Return _items
+            End Get
+        End Property
     End Class
 
     Public Class RibbonButton
@@ -60,24 +156,84 @@ Namespace C1.Win.C1Ribbon
     End Class
 
     ''' <summary>
-    ''' The tabs of a ribbon.
+    ''' The tabs of a ribbon. Made with a ribbon, adding or removing a tab adds or removes its page.
     ''' </summary>
     Public Class RibbonTabCollection
         Inherits System.Collections.ObjectModel.Collection(Of TabPage)
+
+        Private ReadOnly _owner As TabControl
+
+        Public Sub New()
+        End Sub
+
+        Friend Sub New(ByVal owner As TabControl)
+            _owner = owner
+        End Sub
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As TabPage)
+            MyBase.InsertItem(index, item)
+            If _owner IsNot Nothing Then _owner.TabPages.Insert(index, item)
+        End Sub
+
+        Protected Overrides Sub RemoveItem(ByVal index As Integer)
+            If _owner IsNot Nothing Then _owner.TabPages.Remove(Me(index))
+            MyBase.RemoveItem(index)
+        End Sub
     End Class
 
     ''' <summary>
-    ''' The groups of a ribbon tab, each shown as a group box.
+    ''' The groups of a ribbon tab, each shown as a group box. Made with a tab, adding a group shows it.
     ''' </summary>
     Public Class RibbonGroupCollection
         Inherits System.Collections.ObjectModel.Collection(Of GroupBox)
+
+        Private ReadOnly _owner As Control
+
+        Public Sub New()
+        End Sub
+
+        Friend Sub New(ByVal owner As Control)
+            _owner = owner
+        End Sub
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As GroupBox)
+            MyBase.InsertItem(index, item)
+            If _owner IsNot Nothing Then
+                _owner.Controls.Add(item)
+                _owner.Controls.SetChildIndex(item, index)
+            End If
+        End Sub
+
+        Protected Overrides Sub RemoveItem(ByVal index As Integer)
+            If _owner IsNot Nothing Then _owner.Controls.Remove(Me(index))
+            MyBase.RemoveItem(index)
+        End Sub
     End Class
 
     ''' <summary>
-    ''' The items of a group or bar.
+    ''' The items of a group or bar. Made with one, adding or removing an item adds or removes it there.
     ''' </summary>
     Public Class RibbonItemCollection
         Inherits System.Collections.ObjectModel.Collection(Of ToolStripItem)
+
+        Private ReadOnly _owner As ToolStripItemCollection
+
+        Public Sub New()
+        End Sub
+
+        Friend Sub New(ByVal owner As ToolStripItemCollection)
+            _owner = owner
+        End Sub
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As ToolStripItem)
+            MyBase.InsertItem(index, item)
+            If _owner IsNot Nothing Then _owner.Insert(index, item)
+        End Sub
+
+        Protected Overrides Sub RemoveItem(ByVal index As Integer)
+            If _owner IsNot Nothing Then _owner.Remove(Me(index))
+            MyBase.RemoveItem(index)
+        End Sub
     End Class
 
 End Namespace

@@ -10,9 +10,10 @@ Public Class ContextMenuCollection
 	''' <summary>
 	''' Keyed by menu name. Dictionary keys are unique and compared by the dictionary's comparer;
 	''' Option Compare Text does not change that. Dictionary promises no order, so index positions
-	''' are not a stable identity.
+	''' are not a stable identity. These are the main window's context menus, held by
+	''' RibbonCreateor's HolderBar.
 	''' </summary>
-	Private Menus As New Dictionary(Of String, C1ContextMenu)(StringComparer.OrdinalIgnoreCase)
+	Private Menus As Dictionary(Of String, C1ContextMenu) = FriendProperties.C1ContextMenus
 
 #Region " Properties "
 

@@ -7,9 +7,10 @@ Namespace RibbonMenu
 
 #Region "成员变量"
     ''' <summary>
-    ''' The ComponentOne tab collection this class wraps; empty while no ribbon is shown.
+    ''' The ComponentOne tab collection this class wraps: the main window's ribbon tabs once
+    ''' RibbonCreateor has built the ribbon, empty before.
     ''' </summary>
-    Private ribbonTabs As New C1.Win.C1Ribbon.RibbonTabCollection
+    Friend ribbonTabs As New C1.Win.C1Ribbon.RibbonTabCollection
 #End Region
 
     ''' <summary>
