@@ -19,14 +19,26 @@ Public Class RibbonCreateor
         FriendProperties.C1ContextMenus.Clear()
         Ribbon = New C1Ribbon With {.Name = "Ribbon", .Dock = DockStyle.Top, .Height = 100}
 
+        '数据：当前表的数据命令
         Dim tabData As C1.Win.C1Ribbon.RibbonTab = AddTab("数据")
+
+        '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
-        Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
-        Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
-        Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
-        Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
         AddButton(AddGroup(tabTable, "显示"), "显示主表", AddressOf btnShowMainTable_Click)
+
+        '导入导出
+        Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
+
+        '项目：项目、用户和代码
+        Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
+
+        '设计：窗口和功能区设计
+        Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
+
+        '报表：报表、打印和图表
+        Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
+
 
         '应用程序按钮打开应用程序菜单
         FriendProperties.EvviviaButton = New C1.Win.C1Ribbon.RibbonButton With {.Name = "EvviviaButton", .Text = "Evvivia"}
@@ -67,6 +79,24 @@ Public Class RibbonCreateor
         AddHandler button.Click, handler
         items.Add(button)
     End Sub
+
+#Region "数据"
+#End Region
+
+#Region "表"
+#End Region
+
+#Region "导入导出"
+#End Region
+
+#Region "项目"
+#End Region
+
+#Region "设计"
+#End Region
+
+#Region "报表"
+#End Region
 
     Private Sub EvviviaButton_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim button As ToolStripItem = FriendProperties.EvviviaButton
