@@ -20,6 +20,9 @@ Public Module ProjectFunction
     '定义当前版本,用于读写文件时进行兼容处理
     Friend Const FileVertion As Double = 1.7
 
+    '项目自用的表（用户、窗口、功能区、报表、视图等）名称的前缀，这些表保存在项目文件中，但不作为数据表显示
+    Friend Const SystemTablePrefix As String = "DYNA_"
+
     Friend LoadMessage As String = ""
     '用于标记是否正在打开表以及打开哪个表
     Friend OpeningProjectFile As String
@@ -58,6 +61,7 @@ Public Module ProjectFunction
                 _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
             End If
             For Each bt As System.Data.DataTable In ds.Tables
+                If bt.TableName.StartsWith(SystemTablePrefix, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim dt As New DataTable
                 dt.BaseTable = bt
                 GlobalProperties.DataTables.Add(bt.TableName, dt)
@@ -67,6 +71,16 @@ Public Module ProjectFunction
             OpeningProjectFile = Nothing
         End Try
     End Sub
+
+    ''' <summary>
+    ''' 项目文件中名为 SystemTablePrefix &amp; name 的项目自用表，没有时建立一个空表，随项目保存
+    ''' </summary>
+    Friend Function SystemTable(ByVal name As String) As System.Data.DataTable
+        If FriendProperties.DbDataset Is Nothing Then FriendProperties.DbDataset = New DataSet("Project")
+        Dim tables As System.Data.DataTableCollection = FriendProperties.DbDataset.Tables
+        If Not tables.Contains(SystemTablePrefix & name) Then tables.Add(SystemTablePrefix & name)
+        Return tables(SystemTablePrefix & name)
+    End Function
 
     ''' <summary>
     ''' 保存项目：把打开的项目的数据表、关系和项目设置写回项目文件；没有打开项目时什么也不做
