@@ -30,11 +30,12 @@ Public Module ProjectFunction
 
 
     ''' <summary>
-    ''' 创建一个工程
+    ''' 创建一个工程；给了 tables 时，工程含有其中的各个表
     ''' </summary>
-    Public Function CreateProject(ByVal path As String) As Boolean
+    Public Function CreateProject(ByVal path As String, Optional ByVal tables As DataSet = Nothing) As Boolean
         Try
             Using ds As New DataSet("Project")
+                If tables IsNot Nothing Then ds.Merge(tables)
                 ds.WriteXml(path, XmlWriteMode.WriteSchema)
             End Using
             Return True

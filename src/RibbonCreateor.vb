@@ -31,6 +31,8 @@ Public Class RibbonCreateor
 
         '项目：项目、用户和代码
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
+        Dim groupProject As RibbonItemCollection = AddGroup(tabProject, "项目")
+        AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
 
         '设计：窗口和功能区设计
@@ -90,6 +92,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnNewProject_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmNewFile
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
 #End Region
 
 #Region "设计"

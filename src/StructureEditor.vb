@@ -6,22 +6,55 @@ Public Class StructureEditor
     Private CurrencyManager1 As CurrencyManager '声明一个CurrencyManager对象
 
     ''' <summary>
-    ''' There is no Handles clause here or on the menu handlers below, so they run only once
-    ''' attached with AddHandler.
+    ''' 表格编辑 DataTable：每行一列，名称和类型；没有指定时建立一个空的
     ''' </summary>
-    Private Sub C1FlexGrid1_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub StructureEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If DataTable Is Nothing Then
+            DataTable = New System.Data.DataTable("Structure")
+            DataTable.Columns.Add("名称", GetType(String))
+            DataTable.Columns.Add("类型", GetType(String)).DefaultValue = "字符型"
+        End If
+        C1FlexGrid1.DataSource = DataTable
+        CurrencyManager1 = CType(Me.BindingContext(DataTable), CurrencyManager)
         RowColChange()
     End Sub
 
-    Private Sub MoveDownMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    ''' <summary>
+    ''' 按所列的名称和类型建立一个名为 name 的数据表；没有名称的行略过
+    ''' </summary>
+    Friend Function CreateTable(ByVal name As String) As System.Data.DataTable
+        Dim table As New System.Data.DataTable(name)
+        If DataTable Is Nothing Then Return table
+        C1FlexGrid1.EndEdit()
+        If CurrencyManager1 IsNot Nothing Then CurrencyManager1.EndCurrentEdit()
+        For Each row As System.Data.DataRow In DataTable.Select("", "", DataViewRowState.CurrentRows)
+            If IsDBNull(row("名称")) OrElse CStr(row("名称")).Trim = "" Then Continue For
+            Dim type As Type
+            Select Case If(IsDBNull(row("类型")), "", CStr(row("类型")))
+                Case "整数型" : type = GetType(Integer)
+                Case "小数型" : type = GetType(Double)
+                Case "日期型" : type = GetType(Date)
+                Case "逻辑型" : type = GetType(Boolean)
+                Case Else : type = GetType(String)
+            End Select
+            table.Columns.Add(CStr(row("名称")).Trim, type)
+        Next
+        Return table
+    End Function
+
+    Private Sub C1FlexGrid1_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles C1FlexGrid1.AfterRowColChange
+        RowColChange()
+    End Sub
+
+    Private Sub MoveDownMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MoveDownMenuItem.Click
         MoveDown()
     End Sub
 
-    Private Sub MoveUpMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MoveUpMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MoveUpMenuItem.Click
         MoveUp()
     End Sub
 
-    Private Sub DeleteMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteMenuItem.Click
         Delete()
     End Sub
 

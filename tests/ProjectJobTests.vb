@@ -1,0 +1,88 @@
+Imports System.IO
+Imports Evvivia
+
+<Collection("GlobalProperties")>
+Public Class ProjectJobTests
+
+    Private Shared Function WriteProject(ByVal folder As String) As String
+        Dim ds As New System.Data.DataSet("Project")
+        ds.Tables.Add("订单").Columns.Add("产品", GetType(String))
+        ds.Tables("订单").Rows.Add("PD01")
+        Dim path = IO.Path.Combine(folder, "orders.xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>Runs drive on the first open dialog of type T once it shows, while click blocks.</summary>
+    Private Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
+        Dim failure As Exception = Nothing
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                       If f Is Nothing OrElse Not f.Visible Then Return
+                                       timer.Stop()
+                                       Try
+                                           drive(f)
+                                       Catch ex As Exception
+                                           failure = ex
+                                       End Try
+                                       If f.Visible Then f.Close()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception("dialog", failure)
+    End Sub
+
+    Private Shared Function TempFolder() As String
+        Return Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+    End Function
+
+    <Fact>
+    Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
+        Dim folder = TempFolder()
+        Try
+            Using form = OpenMainForm(WriteProject(folder))
+                WithDialog(Of frmNewFile)(
+                    Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
+                    Sub(f)
+                        Assert.StartsWith("管理项目", f.txtName.Text)
+                        f.txtFolder.Text = folder
+                        f.txtName.Text = "库存"
+                        f.StructureEditor1.DataTable.Rows.Add("名称", "字符型")
+                        f.StructureEditor1.DataTable.Rows.Add("单价", "小数型")
+                        f.StructureEditor1.DataTable.Rows.Add("日期", "日期型")
+                        f.StructureEditor1.C1FlexGrid1.CurrentCell = f.StructureEditor1.C1FlexGrid1(0, 1)
+                        f.btnMoveUp.PerformClick()
+                        f.StructureEditor1.C1FlexGrid1.CurrentCell = f.StructureEditor1.C1FlexGrid1(0, 2)
+                        f.btnDelete.PerformClick()
+                        f.TablePages.SelectedIndex = 1
+                        f.StructureEditor2.DataTable.Rows.Add("数量", "整数型")
+                        f.btnAdd.PerformClick()
+                        Assert.Equal(4, f.TablePages.TabCount)
+                        f.TablePages.SelectedIndex = 2
+                        f.btnDel.PerformClick()
+                        f.btnOK.PerformClick()
+                    End Sub)
+                Dim path = IO.Path.Combine(folder, "库存", "库存.xml")
+                Assert.Equal(path, GlobalProperties.ProjectFile)
+                Assert.Equal({"表A", "表B"}, form.tabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+                Dim a = GlobalProperties.DataTables("表A").BaseTable
+                Assert.Equal({"单价", "名称"}, a.Columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName))
+                Assert.Equal(GetType(Double), a.Columns("单价").DataType)
+                Assert.Equal(GetType(Integer), GlobalProperties.DataTables("表B").BaseTable.Columns("数量").DataType)
+                Assert.True(File.Exists(path))
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+End Class
