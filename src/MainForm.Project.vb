@@ -16,4 +16,25 @@ Partial Public Class MainForm
         ShowTables()
     End Sub
 
+    ''' <summary>
+    ''' 把项目设置中主窗口所用的各项用到主窗口：界面风格、窗口大小及按钮、在线升级
+    ''' </summary>
+    Friend Sub ApplyProjectSettings()
+        Dim settings As ProjectSettings = SharedState._projectSettings
+        If settings Is Nothing Then Exit Sub
+        VisualStyle = settings.VisualStyle
+        MaximizeBox = settings.MaximizeBox
+        MinimizeBox = settings.MinimizeBox
+        Dim border As FormBorderStyle = If(settings.AllowResize, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle)
+        If FormBorderStyle <> border Then FormBorderStyle = border
+        If settings.MaxForm Then
+            WindowState = FormWindowState.Maximized
+        Else
+            WindowState = FormWindowState.Normal
+            If settings.FormWidth > 0 AndAlso settings.FormHeight > 0 Then Size = New Size(settings.FormWidth, settings.FormHeight)
+        End If
+        _UpdatePath = settings.UpdatePath
+        _RemoteUpdate = settings.RemoteUpdate
+    End Sub
+
 End Class

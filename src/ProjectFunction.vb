@@ -57,10 +57,11 @@ Public Module ProjectFunction
             GlobalProperties.ProjectFile = path
             FriendProperties.DbDataset = ds
             GlobalProperties.Relations = ds.Relations
-            _projectSettings = New ProjectSettings
+            _projectSettings = LoadProjectSettings()
             If ds.ExtendedProperties.Contains("PublishDate") Then
                 _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
             End If
+            If MainForm.Instance IsNot Nothing Then MainForm.Instance.ApplyProjectSettings()
             For Each bt As System.Data.DataTable In ds.Tables
                 If bt.TableName.StartsWith(SystemTablePrefix, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim dt As New DataTable

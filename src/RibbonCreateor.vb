@@ -33,6 +33,7 @@ Public Class RibbonCreateor
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
         Dim groupProject As RibbonItemCollection = AddGroup(tabProject, "项目")
         AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
+        AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
 
         '设计：窗口和功能区设计
@@ -92,6 +93,12 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnProjectProperty_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmProjectProperty
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnNewProject_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmNewFile
             f.ShowDialog(MainForm.Instance)

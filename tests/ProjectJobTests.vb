@@ -45,6 +45,67 @@ Public Class ProjectJobTests
         Return Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
     End Function
 
+    ''' <summary>Sets a property shown in grid as the user does, raising the grid's PropertyValueChanged.</summary>
+    Private Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+        Dim item = FindItem(grid, name)
+        Dim pd = item.PropertyDescriptor
+        Dim owner = grid.SelectedObject
+        Dim old = pd.GetValue(owner)
+        pd.SetValue(owner, value)
+        grid.SelectedGridItem = item
+        GetType(PropertyGrid).GetMethod("OnPropertyValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New PropertyValueChangedEventArgs(item, old)})
+    End Sub
+
+    Private Shared Function FindItem(ByVal grid As PropertyGrid, ByVal name As String) As GridItem
+        Dim root = grid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Dim found As GridItem = Nothing
+        Dim walk As Action(Of GridItem) = Sub(g)
+                                               If g.PropertyDescriptor IsNot Nothing AndAlso g.PropertyDescriptor.Name = name Then found = g
+                                               For Each c As GridItem In g.GridItems
+                                                   walk(c)
+                                               Next
+                                           End Sub
+        walk(root)
+        Return found
+    End Function
+
+    <Fact>
+    Public Sub AProjectSettingChangedInProjectPropertiesShowsAtOnceAndAfterReopening()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                Assert.True(SharedState._projectSettings.MaxForm)
+                WithDialog(Of frmProjectProperty)(
+                    Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
+                    Sub(f)
+                        Assert.NotNull(FindItem(f.PropertyGrid1, "FormWidth"))
+                        Assert.Null(FindItem(f.PropertyGrid1, "Initialize"))
+                        SetInGrid(f.PropertyGrid1, "MaxForm", False)
+                        SetInGrid(f.PropertyGrid1, "FormWidth", 640)
+                        SetInGrid(f.PropertyGrid1, "FormHeight", 480)
+                        SetInGrid(f.PropertyGrid2, "Initialize", New EventString("Vars(""a"") = 1"))
+                        Assert.Equal("Vars(""a"") = 1", f.txtCode2.Text)
+                        f.btnOK.PerformClick()
+                    End Sub)
+                Assert.Equal(FormWindowState.Normal, form.WindowState)
+                Assert.Equal(New Drawing.Size(640, 480), form.Size)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Assert.Equal(New Drawing.Size(640, 480), form.Size)
+                Assert.False(SharedState._projectSettings.MaxForm)
+                Assert.True(SharedState._projectSettings.MaximizeBox)
+                Assert.Equal("Vars(""a"") = 1", SharedState._projectSettings.Initialize.ToString)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
         Dim folder = TempFolder()
