@@ -63,6 +63,13 @@ Friend Class BarCodeProperty
     ''' </summary>
     <Browsable(False)> _
     Public Property Symbology As Neodynamic.WinControls.BarcodeProfessional.Symbology
+        Get
+            Return CType(MyBase.Control, CustomBarCode).Symbology
+        End Get
+        Set(ByVal value As Neodynamic.WinControls.BarcodeProfessional.Symbology)
+            CType(MyBase.Control, CustomBarCode).Symbology = value
+        End Set
+    End Property
 
 #Region "条码设置"
 
@@ -77,12 +84,26 @@ Friend Class BarCodeProperty
     <OnlyForDesigner(True)> _
     <PropertyOrder(1)> _
     Public Property CodeType As String
+        Get
+            Return Symbology.ToString()
+        End Get
+        Set(ByVal value As String)
+            Symbology = [Enum].Parse(GetType(Neodynamic.WinControls.BarcodeProfessional.Symbology), value, True)
+        End Set
+    End Property
 
     <Category("条码设置")> _
     <DisplayName("条码内容")> _
     <MergableProperty(True)> _
     <PropertyOrder(2)> _
     Public Overridable Property Code As String
+        Get
+            Return CType(MyBase.Control, CustomBarCode).Code
+        End Get
+        Set(ByVal value As String)
+            CType(MyBase.Control, CustomBarCode).Code = value
+        End Set
+    End Property
 
 
     <Category("条码设置")> _
@@ -161,6 +182,13 @@ Friend Class BarCodeProperty
     <DefaultValue(True)> _
      <PropertyOrder(1)> _
     Public Property DisplayCode As Boolean
+        Get
+            Return CType(MyBase.Control, CustomBarCode).DisplayCode
+        End Get
+        Set(ByVal value As Boolean)
+            CType(MyBase.Control, CustomBarCode).DisplayCode = value
+        End Set
+    End Property
 
     <Category("条码设置 - 文本")> _
     <DisplayName("显示校验符")> _
@@ -182,6 +210,13 @@ Friend Class BarCodeProperty
     <DefaultValue("")> _
      <PropertyOrder(4)> _
     Public Overridable Property HumanReadableText As String
+        Get
+            Return CType(MyBase.Control, CustomBarCode).HumanReadableText
+        End Get
+        Set(ByVal value As String)
+            CType(MyBase.Control, CustomBarCode).HumanReadableText = value
+        End Set
+    End Property
 
     <Category("条码设置 - 文本")> _
     <DisplayName("文本位置")> _
@@ -196,6 +231,13 @@ Friend Class BarCodeProperty
        <DefaultValue("")> _
      <PropertyOrder(6)> _
     Public Overridable Property Text As String
+        Get
+            Return CType(MyBase.Control, CustomBarCode).Text
+        End Get
+        Set(ByVal value As String)
+            CType(MyBase.Control, CustomBarCode).Text = value
+        End Set
+    End Property
 
     <Category("条码设置 - 文本")> _
        <DisplayName("说明位置")> _
