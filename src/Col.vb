@@ -3,7 +3,7 @@ Option Compare Text
 ''' <summary>
 ''' 数据表控件中的一列
 ''' </summary>
-Public Class Col
+Partial Public Class Col
     Private _table As Table
     Private _dataColumn As System.Data.DataColumn
 

@@ -854,6 +854,24 @@ Public Class CustomCheckedComboBox
     Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
         CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)
     End Sub
+
+    ''' <summary>
+    ''' 下拉时在下拉窗体中显示复选列表
+    ''' </summary>
+    Private Sub Me_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles Me.DropDownOpened
+        Dim form As New DropDownForm With {.ClientSize = New Size(Me.Width, Math.Max(Me.mdropDownHeight, 120)), .Location = PointToScreen(New Point(0, Height))}
+        Me.CheckedListBox.Dock = DockStyle.Fill
+        form.Controls.Add(Me.CheckedListBox)
+        form.Show(FindForm())
+    End Sub
+
+    ''' <summary>
+    ''' 勾选状态改变时引发 ItemCheck 和 SelectedIndexChanged
+    ''' </summary>
+    Private Sub CheckedListBox_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs) Handles CheckedListBox.ItemCheck
+        RaiseEvent ItemCheck(Me, e)
+        RaiseEvent SelectedIndexChanged(Me, New CheckedListBoxSelectEventArgs With {.NewState = e.NewValue, .Item = Me.CheckedListBox.Items(e.Index)})
+    End Sub
 End Class
 
 ''' <summary>

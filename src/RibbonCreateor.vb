@@ -38,6 +38,7 @@ Public Class RibbonCreateor
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
+        AddButton(AddGroup(tabReport, "图表"), "图表", AddressOf btnBuildChart_Click)
 
 
         '应用程序按钮打开应用程序菜单
@@ -96,6 +97,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "报表"
+    Private Sub btnBuildChart_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmBuildChart
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
 #End Region
 
     Private Sub EvviviaButton_Click(ByVal sender As Object, ByVal e As EventArgs)

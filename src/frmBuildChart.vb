@@ -60,7 +60,15 @@ Public Class frmBuildChart
             txt.ValueMember = "Value"
         Next
 
-        Me.CurrentTable = Nothing
+        ' 图表为当前表生成：X 轴列表列出各列的名称，Y、Y2 列表列出各列
+        Me.CurrentTable = GlobalProperties.CurrentTable
+        For Each column As System.Data.DataColumn In Me.CurrentTable.BaseTable.Columns
+            Me.lstX.Items.Add(column.ColumnName)
+            Me.lstY.Items.Add(Me.CurrentTable.Columns(column.ColumnName))
+            Me.lstY2.Items.Add(Me.CurrentTable.Columns(column.ColumnName))
+        Next
+        Me.lstY.DisplayMember = "ID"
+        Me.lstY2.DisplayMember = "ID"
 
         ' The loop keeps the first tag whose AssociateTableNames is non-empty. If none is
         ' non-empty, the field holds the last tag's dictionary, or stays Nothing when there are no
@@ -85,6 +93,7 @@ Public Class frmBuildChart
         ' the axis inputs as they are.
         Dim col As Col = Me.CurrentTable.Columns(CStr(Me.lstX.SelectedItem))
         If col Is Nothing Then Exit Sub
+        Me.BuildSeries()
 
         ' Only Integer, Currency and Numeric columns enable the X range and interval inputs. Date,
         ' time and all other types disable them.
@@ -130,7 +139,7 @@ Public Class frmBuildChart
             AxisY2Text.Controls.Add(txt)
             txt.Focus()
         Else
-            For Each ctrl As Control In AxisY2Text.Controls
+            For Each ctrl As Control In AxisY2Text.Controls.Cast(Of Control).ToArray()
                 If CStr(ctrl.Tag) = CType(e, CheckedListBoxSelectEventArgs).Item.ID Then
 
 
@@ -140,11 +149,12 @@ Public Class frmBuildChart
             Next
 
         End If
+        Me.BuildSeries()
 
 
     End Sub
     Private Sub Y2Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        Me.BuildSeries()
     End Sub
     Private Sub chkY_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
@@ -160,17 +170,41 @@ Public Class frmBuildChart
             AxisYText.Controls.Add(txt)
             txt.Focus()
         Else
-            For Each ctrl As Control In AxisYText.Controls
+            For Each ctrl As Control In AxisYText.Controls.Cast(Of Control).ToArray()
                 If CStr(ctrl.Tag) = CType(e, CheckedListBoxSelectEventArgs).Item.ID Then
                     Me.AxisYText.Controls.Remove(ctrl)
                 End If
             Next
 
         End If
+        Me.BuildSeries()
 
     End Sub
     Private Sub YText_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.BuildSeries()
+    End Sub
 
+    ''' <summary>
+    ''' 用当前表的行生成 MainForm.Chart 的数据系列：X 值取 X 轴列，Y 轴和 Y2 轴各勾选列一个系列，
+    ''' 系列标题取该列文本框中输入的内容，未输入时为列名。
+    ''' </summary>
+    Private Sub BuildSeries()
+        If Me.lstX.SelectedItem Is Nothing Then Exit Sub
+        Dim rows As System.Data.DataRow() = Me.CurrentTable.BaseTable.Select()
+        Dim xs As Object() = rows.Select(Function(r) r(CStr(Me.lstX.SelectedItem))).ToArray()
+        Me.BuildGroup(MainForm.Chart.ChartGroups.Group0, Me.AxisYText, rows, xs)
+        Me.BuildGroup(MainForm.Chart.ChartGroups.Group1, Me.AxisY2Text, rows, xs)
+    End Sub
+
+    Private Sub BuildGroup(ByVal group As ChartGroup, ByVal labels As TextBox, ByVal rows As System.Data.DataRow(), ByVal xs As Object())
+        group.ChartData.SeriesList.Clear()
+        For Each txt As Control In labels.Controls
+            If TypeOf txt IsNot TextBox OrElse txt.Tag Is Nothing Then Continue For
+            Dim series As ChartDataSeries = group.ChartData.SeriesList.AddNewSeries()
+            series.Label = If(txt.Text = "", CStr(txt.Tag), txt.Text)
+            series.X.CopyDataIn(xs)
+            series.Y.CopyDataIn(rows.Select(Function(r) r(CStr(txt.Tag))).ToArray())
+        Next
     End Sub
 
 

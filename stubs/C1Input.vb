@@ -64,8 +64,18 @@ Namespace C1.Win.C1Input
         Private _showDropDownButton As Boolean = True
         Private _showUpDownButtons As Boolean
 
+        ''' <summary>
+        ''' Raised by OpenDropDown, which the drop-down button calls.
+        ''' </summary>
+        Public Event DropDownOpened As EventHandler
+
         Public Sub New()
             Controls.AddRange(New Control() {UpButton, DownButton, DropDownButton})
+            AddHandler DropDownButton.Click, Sub() OpenDropDown()
+        End Sub
+
+        Public Sub OpenDropDown()
+            RaiseEvent DropDownOpened(Me, EventArgs.Empty)
         End Sub
 
         Public Property ShowDropDownButton() As Boolean

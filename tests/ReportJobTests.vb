@@ -8,6 +8,110 @@ Imports Evvivia
 <Collection("GlobalProperties")>
 Public Class ReportJobTests
 
+    ''' <summary>
+    ''' Writes a project whose table 销售 holds a dozen rows (月份 1-12, 地区 A/B, 数量, 金额).
+    ''' </summary>
+    Private Shared Function WriteProject() As String
+        Dim ds As New System.Data.DataSet("Project")
+        Dim t = ds.Tables.Add("销售")
+        t.Columns.Add("月份", GetType(Integer))
+        t.Columns.Add("地区", GetType(String))
+        t.Columns.Add("数量", GetType(Integer))
+        t.Columns.Add("金额", GetType(Double))
+        For m = 1 To 12
+            t.Rows.Add(m, If(m <= 6, "A", "B"), m * 10, m * 2.5)
+        Next
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Opens the project in the program's main window (its default instance, which the screens name)
+    ''' and runs the test on it; drive, when given, runs from a timer while a screen is modal.
+    ''' </summary>
+    Private Shared Sub WithProject(ByVal path As String, ByVal test As Action(Of MainForm))
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim main = Evvivia.My.MyProject.Forms.MainForm
+        Try
+            main.Show()
+            test(main)
+        Finally
+            main.Dispose()
+            Evvivia.My.MyProject.Forms.MainForm = Nothing
+            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a ribbon button whose screen is modal, and drives the screen from a timer.
+    ''' </summary>
+    Private Shared Sub ClickModal(ByVal main As MainForm, ByVal caption As String, ByVal drive As Action(Of Form))
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
+                                   If f Is Nothing Then Return
+                                   timer.Stop()
+                                   Try
+                                       drive(f)
+                                   Catch ex As Exception
+                                       failure = ex
+                                   End Try
+                                   If f.Visible Then f.Close()
+                               End Sub
+        timer.Start()
+        MainWindowTests.RibbonButton(main, caption).PerformClick()
+        timer.Dispose()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>
+    ''' Checks an item of a checked drop-down list as the user does: drops it down and checks the item.
+    ''' </summary>
+    Private Shared Sub CheckItem(ByVal list As CustomCheckedComboBox, ByVal index As Integer)
+        list.OpenDropDown()
+        Dim drop = Application.OpenForms.OfType(Of C1.Win.C1Input.DropDownForm)().Last()
+        CType(drop.Controls(0), CheckedListBox).SetItemChecked(index, True)
+        drop.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ChartBuilderBuildsXYAndY2SeriesFromTheCurrentTablesRows()
+        Dim path = WriteProject()
+        Try
+            WithProject(path,
+                Sub(main)
+                    ClickModal(main, "图表",
+                        Sub(form)
+                            Dim f = CType(form, frmBuildChart)
+                            Assert.Equal({"月份", "地区", "数量", "金额"}, f.lstX.Items.Cast(Of String).ToArray())
+                            f.lstX.SelectedItem = "月份"
+                            CheckItem(f.lstY, 2)
+                            CheckItem(f.lstY2, 3)
+                            Dim label = f.AxisYText.Controls.OfType(Of TextBox).Single()
+                            Assert.Equal("数量", label.Tag)
+                            f.Activate()
+                            label.Focus()
+                            label.Text = "销量"
+                            f.HeaderText.Focus()
+                        End Sub)
+                    Dim y = main.Chart.ChartGroups.Group0.ChartData.SeriesList
+                    Dim y2 = main.Chart.ChartGroups.Group1.ChartData.SeriesList
+                    Assert.Equal(1, y.Count)
+                    Assert.Equal("销量", y(0).Label)
+                    Assert.Equal(12, y(0).X.Length)
+                    Assert.Equal(12, y(0).X(11))
+                    Assert.Equal(120, y(0).Y(11))
+                    Assert.Equal(1, y2.Count)
+                    Assert.Equal("金额", y2(0).Label)
+                    Assert.Equal(30.0, y2(0).Y(11))
+                End Sub)
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub BarcodeDrawsTheBoundValueInTheSheetsKindAndZXingReadsItBack()
         Dim t As New System.Data.DataTable()
