@@ -5,7 +5,7 @@ Imports System.ComponentModel
 ''' Extender provider giving every Control print settings. Values are kept per control instance in
 ''' Hashtables, which hold each control until its entry is removed.
 ''' </summary>
-<ProvideProperty("Printable", GetType(System.Windows.Forms.Control)), ProvideProperty("MaxRows", GetType(System.Windows.Forms.Control)), ProvideProperty("MinRows", GetType(System.Windows.Forms.Control)), ProvideProperty("PrintRowNumber", GetType(System.Windows.Forms.Control)), ProvideProperty("NewPage", GetType(System.Windows.Forms.Control))> _
+<ProvideProperty("Printable", GetType(System.Windows.Forms.Control)), ProvideProperty("MaxRows", GetType(System.Windows.Forms.Control)), ProvideProperty("MinRows", GetType(System.Windows.Forms.Control)), ProvideProperty("PrintRowNumber", GetType(System.Windows.Forms.Control)), ProvideProperty("NewPage", GetType(System.Windows.Forms.Control)), ProvideProperty("AlignmentInExcel", GetType(System.Windows.Forms.Control))> _
 Public Class PrintPropExtender
     Inherits System.ComponentModel.Component
     Implements System.ComponentModel.IExtenderProvider
@@ -39,7 +39,6 @@ Public Class PrintPropExtender
     <System.ComponentModel.DisplayName("对齐方式")> _
     Public Function GetAlignmentInExcel(ByVal c As Control) As AlignmentEnum
         ' A control never set yields Nothing, which converts to the enum member with value 0.
-        ' AlignmentInExcel is not in the ProvideProperty list, so only direct calls reach it.
         Return CType(Me._AlignmentsInExcel(c), AlignmentEnum)
     End Function
     ''' <summary>

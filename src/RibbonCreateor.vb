@@ -38,6 +38,7 @@ Public Class RibbonCreateor
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
+        AddButton(AddGroup(tabReport, "打印"), "打印", AddressOf btnPrint_Click)
         AddButton(AddGroup(tabReport, "图表"), "图表", AddressOf btnBuildChart_Click)
 
 
@@ -97,6 +98,10 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "报表"
+    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Call New PrintGrid(GlobalProperties.CurrentTable).Print()
+    End Sub
+
     Private Sub btnBuildChart_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmBuildChart
             f.ShowDialog(MainForm.Instance)

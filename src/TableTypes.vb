@@ -13,6 +13,15 @@ End Class
 ''' 数据表的打印设置
 ''' </summary>
 Public Class PrintInfo
+    ''' <summary>
+    ''' 打印到文件时的文件名（PNG，每页一个文件）；为空时送往默认打印机，没有安装打印机时打印到项目文件夹中以表名命名的PNG文件
+    ''' </summary>
+    Public Property FileName As String = ""
+
+    ''' <summary>
+    ''' 横向打印
+    ''' </summary>
+    Public Property Landscape As Boolean
 End Class
 
 ''' <summary>

@@ -139,4 +139,37 @@ Public Class ReportJobTests
             Next
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PrintWithoutAPrinterWritesTheCurrentTablesPagesToFile()
+        Dim path = WriteProject()
+        Dim page = IO.Path.Combine(IO.Path.GetDirectoryName(path), "销售.png")
+        Try
+            WithProject(path,
+                Sub(main)
+                    MainWindowTests.RibbonButton(main, "打印").PerformClick()
+                    Using bmp As New Bitmap(page)
+                        Assert.Equal(New Size(827, 1169), bmp.Size)
+                        Dim inked = 0
+                        For y = 50 To 400 Step 2
+                            For x = 50 To 777 Step 2
+                                If bmp.GetPixel(x, y).R < 128 Then inked += 1
+                            Next
+                        Next
+                        Assert.True(inked > 200)
+                    End Using
+                    Dim info = GlobalProperties.CurrentTable.PrintInfo
+                    info.Landscape = True
+                    info.FileName = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+                    Assert.Equal(1, New PrintGrid(GlobalProperties.CurrentTable).Print())
+                    Using bmp As New Bitmap(info.FileName)
+                        Assert.Equal(New Size(1169, 827), bmp.Size)
+                    End Using
+                    File.Delete(info.FileName)
+                End Sub)
+        Finally
+            File.Delete(path)
+            File.Delete(page)
+        End Try
+    End Sub
 End Class
