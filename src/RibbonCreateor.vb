@@ -41,6 +41,7 @@ Public Class RibbonCreateor
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
+        AddButton(AddGroup(tabReport, "报表"), "Excel报表", AddressOf btnExcelReport_Click)
         AddButton(AddGroup(tabReport, "打印"), "打印", AddressOf btnPrint_Click)
         AddButton(AddGroup(tabReport, "图表"), "图表", AddressOf btnBuildChart_Click)
 
@@ -112,6 +113,12 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "报表"
+    Private Sub btnExcelReport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmExcelReport
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs)
         Call New PrintGrid(GlobalProperties.CurrentTable).Print()
     End Sub

@@ -172,4 +172,144 @@ Public Class ReportJobTests
             File.Delete(page)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Runs drive on the next modal window other than owner, from a timer, and closes that window.
+    ''' </summary>
+    Private Shared Sub OnNextModal(ByVal owner As Form, ByVal drive As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x IsNot owner)
+                                   If f Is Nothing Then Return
+                                   timer.Dispose()
+                                   drive(f)
+                                   If f.Visible Then f.Close()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    <Fact>
+    Public Sub ReportsAreAddedRenamedDeletedKeptWithTheProjectAndPreviewStopsAtTheRegistrationCheck()
+        Dim path = WriteProject()
+        Dim template = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim target = IO.Path.ChangeExtension(template, ".out.xlsx")
+        Dim stopMessage As String = Nothing
+        Try
+            WithProject(path,
+                Sub(main)
+                    ClickModal(main, "Excel报表",
+                        Sub(form)
+                            Dim f = CType(form, frmExcelReport)
+                            f.btnAdd.PerformClick()
+                            f.btnAdd.PerformClick()
+                            Assert.Equal({"报表1", "报表2"}, f.ListBox1.Items.Cast(Of System.Data.DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
+                            Assert.Equal(1, f.ListBox1.SelectedIndex)
+                            f.btnDelete.PerformClick()
+                            f.ListBox1.SelectedIndex = 0
+                            Dim sheet = CType(f.PropertyGrid1.SelectedObject, XLS.ReportProperty)
+                            sheet.Template = template
+                            sheet.FileName = target
+                            OnNextModal(f, Sub(box)
+                                               box.Controls.OfType(Of TextBox).Single().Text = "月报"
+                                               box.AcceptButton.PerformClick()
+                                           End Sub)
+                            f.btnRename.PerformClick()
+                            OnNextModal(f, Sub(box) stopMessage = box.Text)
+                            f.btnPreview.PerformClick()
+                            f.btnOk.PerformClick()
+                        End Sub)
+                    ProjectFunction.SaveProject()
+                End Sub)
+            Assert.Equal("报表", stopMessage)
+            Assert.False(File.Exists(target))
+            WithProject(path,
+                Sub(main)
+                    Dim report = XLS.XLSFunctions.Reports("月报")
+                    Assert.Equal(1, XLS.XLSFunctions.Reports.Count)
+                    Assert.Equal(template, report.TempLate)
+                    Assert.Equal(target, report.FileName)
+                    Assert.Equal("销售", report.TableName)
+                End Sub)
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A template book whose first sheet holds the given rows of cell texts.
+    ''' </summary>
+    Private Shared Function Template(ByVal ParamArray rows As String()()) As C1.C1Excel.C1XLBook
+        Dim book As New C1.C1Excel.C1XLBook()
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                If rows(r)(c) <> "" Then book.Sheets(0)(r, c).Value = rows(r)(c)
+            Next
+        Next
+        Return book
+    End Function
+
+    ''' <summary>
+    ''' Twelve months, odd months in region A and even ones in B, so grouping must gather them.
+    ''' </summary>
+    Private Shared Function Sales() As System.Data.DataTable
+        Dim t As New System.Data.DataTable("销售")
+        t.Columns.Add("月份", GetType(Integer))
+        t.Columns.Add("地区", GetType(String))
+        t.Columns.Add("数量", GetType(Integer))
+        t.Columns.Add("金额", GetType(Double))
+        For m = 1 To 12
+            t.Rows.Add(m, If(m Mod 2 = 1, "A", "B"), m * 10, m * 2.5)
+        Next
+        Return t
+    End Function
+
+    Private Shared Function RowTexts(ByVal sheet As C1.C1Excel.XLSheet, ByVal r As Integer, ByVal cols As Integer) As String()
+        Return Enumerable.Range(0, cols).Select(Function(c) sheet(r, c).Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub BuildFillsMarksDetailRowsGroupsAndTotalsAndTheSavedXlsxKeepsThem()
+        Dim book As New XLS.Book()
+        book.Marks("标题") = "月报"
+        book.Build(Template({"{标题}"}, {"月份", "地区", "数量"}, {"<GroupHeader:地区>", "地区：[地区]"},
+                            {"[月份]", "[地区]", "[数量]", "[金额:0.00]"},
+                            {"<GroupFooter:地区>", "小计", "[Sum(数量)]", "[Count(月份)]"}, {"合计", "平均[Avg(数量)]", "[Sum(数量)]"}), Sales())
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
+        Try
+            book.Save(file)
+            Dim saved As New C1.C1Excel.C1XLBook()
+            saved.Load(file)
+            Dim sheet = saved.Sheets(0)
+            Assert.Equal("月报", sheet(0, 0).Text)
+            Assert.Equal({"月份", "地区", "数量", ""}, RowTexts(sheet, 1, 4))
+            Assert.Equal({"", "地区：A", "", ""}, RowTexts(sheet, 2, 4))
+            Assert.Equal({"1", "3", "5", "7", "9", "11"}, Enumerable.Range(3, 6).Select(Function(r) sheet(r, 0).Text).ToArray())
+            Assert.Equal({"11", "A", "110", "27.50"}, RowTexts(sheet, 8, 4))
+            Assert.Equal(110.0, sheet(8, 2).Value)
+            Assert.Equal({"", "小计", "360", "6"}, RowTexts(sheet, 9, 4))
+            Assert.Equal({"", "地区：B", "", ""}, RowTexts(sheet, 10, 4))
+            Assert.Equal({"12", "B", "120", "30.00"}, RowTexts(sheet, 16, 4))
+            Assert.Equal({"", "小计", "420", "6"}, RowTexts(sheet, 17, 4))
+            Assert.Equal({"合计", "平均65", "780", ""}, RowTexts(sheet, 18, 4))
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GroupsOnANewPageBreakThePageAndTheBuildEventsCarryTheirRows()
+        Dim book As New XLS.Book()
+        Dim events As New List(Of String)
+        AddHandler book.BeforeBuild, Sub(s, e) events.Add("before")
+        AddHandler book.BuildPageHeader, Sub(s, e) events.Add("page")
+        AddHandler book.BuildPageFooter, Sub(s, e) events.Add("end page " & e.PageRows.Count & "/" & e.TotalRows.Count)
+        AddHandler book.BuildGroupHeader, Sub(s, e) events.Add("group " & CStr(e.DataRow(e.ColumnName)) & If(e.NewPage, " new page", ""))
+        AddHandler book.BuildGroupFooter, Sub(s, e) events.Add("end group " & e.GroupRows.Count)
+        AddHandler book.BuildDetail, Sub(s, e) If CInt(e.DataRow("月份")) > 10 Then events.Add("detail " & CStr(e.DataRow("月份")))
+        AddHandler book.AfterBuild, Sub(s, e) events.Add("after")
+        book.Build(Template({"<GroupHeader:地区:NewPage>", "[地区]"}, {"[月份]"}, {"<GroupFooter:地区>", "[Count(月份)]"}), Sales())
+        Assert.Equal({"before", "page", "group A", "detail 11", "end group 6", "end page 6/12", "page", "group B new page", "detail 12", "end group 6", "end page 6/12", "after"}, events.ToArray())
+        Assert.Equal("B", book.Sheets(0)(8, 1).Text)
+        Assert.True(book.Sheets(0).Rows(8).PageBreak)
+    End Sub
 End Class

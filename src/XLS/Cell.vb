@@ -2,8 +2,8 @@ Option Compare Text
 
 Namespace XLS
 ''' <summary>
-''' Refers to a cell by sheet and row and column index instead of holding an XLCell. Each property
-''' looks the cell up again on the sheet.
+''' Refers to a cell by sheet and row and column index, or wraps the XLCell it is made with. Each
+''' property uses that XLCell, or else looks the cell up again on the sheet.
 ''' </summary>
 Public Class Cell
 
@@ -28,8 +28,11 @@ Public Class Cell
 
     End Sub
 
+    ''' <summary>
+    ''' 包装指定的单元格。
+    ''' </summary>
     Friend Sub New(ByVal Cell As C1.C1Excel.XLCell)
-
+        Me._cell = Cell
     End Sub
 
 #End Region
@@ -41,12 +44,12 @@ Public Class Cell
     ''' </summary>
     Public Property Value() As Object
         Get
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             Return xlCell.Value
 
         End Get
         Set(ByVal Value As Object)
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             xlCell.Value = Value
 
         End Set
@@ -57,7 +60,7 @@ Public Class Cell
     ''' </summary>
     Public ReadOnly Property Text() As String
         Get
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             ' Text is the text C1 gives for the cell, while Value keeps the stored object.
             Return xlCell.Text
 
@@ -70,12 +73,12 @@ Public Class Cell
     ''' </summary>
     Public Property Hyperlink() As String
         Get
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             Return xlCell.Hyperlink
 
         End Get
         Set(ByVal Value As String)
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             xlCell.Hyperlink = Value
 
         End Set
@@ -86,13 +89,13 @@ Public Class Cell
     ''' </summary>
     Public Property Style() As Style
         Get
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             ' Returns a new wrapper on each read, so compare Style objects by their properties,
             ' not by reference.
             Return New Style(xlCell.Style)
         End Get
         Set(ByVal Value As Style)
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             ' Assigns the exact XLStyle held by Value, so cells given the same Style share it and
             ' later changes show on all of them.
             xlCell.Style = Value.XLStyle
@@ -104,12 +107,12 @@ Public Class Cell
     ''' </summary>
     Public Property Formula() As String
         Get
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             Return xlCell.Formula
 
         End Get
         Set(ByVal Value As String)
-            Dim xlCell As C1.C1Excel.XLCell = _sheet(_rowIndex, _columnIndex)
+            Dim xlCell As C1.C1Excel.XLCell = If(_cell, _sheet(_rowIndex, _columnIndex))
             xlCell.Formula = Value
 
         End Set

@@ -11,6 +11,20 @@ Public Class Report
     Private _reportProperty As ReportProperty
 #End Region
 
+#Region "构造函数"
+
+    ''' <summary>
+    ''' 报表集合中报表表的一行
+    ''' </summary>
+    Friend Sub New(ByVal owner As ReportCollection, ByVal row As System.Data.DataRow)
+        _owner = owner
+        _dataRow = row
+    End Sub
+
+    Private _owner As ReportCollection
+
+#End Region
+
 #Region "属性"
 
     ''' <summary>
@@ -19,8 +33,8 @@ Public Class Report
     Public ReadOnly Property Name() As String
         Get
             ' Each property reads a column of _dataRow by name, so the row's table needs Name,
-            ' Template, FileName and TableName columns. A missing column throws.
-            Return _dataRow("Name")
+            ' Template, FileName and TableName columns. A missing column throws; an empty one reads "".
+            Return Convert.ToString(_dataRow("Name"))
         End Get
     End Property
 
@@ -29,7 +43,7 @@ Public Class Report
     ''' </summary>
     Public ReadOnly Property TempLate() As String
         Get
-            Return _dataRow("Template")
+            Return Convert.ToString(_dataRow("Template"))
         End Get
     End Property
 
@@ -38,7 +52,7 @@ Public Class Report
     ''' </summary>
     Public ReadOnly Property FileName() As String
         Get
-            Return _dataRow("FileName")
+            Return Convert.ToString(_dataRow("FileName"))
         End Get
 
     End Property
@@ -48,10 +62,31 @@ Public Class Report
     ''' </summary>
     Public ReadOnly Property TableName() As String
         Get
-            Return _dataRow("TableName")
+            Return Convert.ToString(_dataRow("TableName"))
         End Get
 
     End Property
+
+#End Region
+
+#Region "生成"
+
+    ''' <summary>
+    ''' 生成报表：以模板文件的第一个工作表为模板，用报表数据表的行生成，保存到目标文件，返回是否生成。
+    ''' 报表集合未通过注册检查（Initialized 为 False）时提示并停止，不生成报表。
+    ''' </summary>
+    Public Function Build() As Boolean
+        If Not _owner.Initialized Then
+            MessageBox.Show("报表功能未通过注册检查，不能生成报表。", "报表", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return False
+        End If
+        Dim template As New C1XLBook
+        template.Load(Me.TempLate)
+        Dim book As New Book With {.MergeFree = _dataRow("MergeFree") IsNot DBNull.Value AndAlso CBool(_dataRow("MergeFree"))}
+        book.Build(template, GlobalProperties.DataTables(Me.TableName).BaseTable)
+        book.Save(Me.FileName)
+        Return True
+    End Function
 
 #End Region
 

@@ -17,7 +17,10 @@ Public Module XLSFunctions
     ''' </summary>
     Public ReadOnly Property Reports() As ReportCollection
         Get
-            ' Module-level, so every caller shares this one collection.
+            ' Module-level, so every caller shares this one collection. It is rebuilt from the
+            ' open project's report table when another project is opened.
+            Dim table As System.Data.DataTable = ReportCollection.ReportsTable()
+            If _Reports Is Nothing OrElse _Reports.Table IsNot table Then _Reports = New ReportCollection(table)
             Return _Reports
         End Get
 
