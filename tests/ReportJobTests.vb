@@ -312,4 +312,36 @@ Public Class ReportJobTests
         Assert.Equal("B", book.Sheets(0)(8, 1).Text)
         Assert.True(book.Sheets(0).Rows(8).PageBreak)
     End Sub
+
+    <Fact>
+    Public Sub RtfMergeFillsEachRowsFieldsKeepsTheFormattingAndPrintsAPagePerRow()
+        Dim t As New System.Data.DataTable("Orders")
+        t.Columns.Add("Region", GetType(String))
+        t.Columns.Add("Qty", GetType(Integer))
+        For i = 1 To 3
+            t.Rows.Add("R" & i, i * 10)
+        Next
+        ' Mono's RichTextBox writes only ASCII back to RTF correctly, so the merged text here is ASCII.
+        Dim printer As New RtfPrinter("{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0 {\b [Region]} ordered [Qty] [Qty], \{Clerk\}\par}", t)
+        printer.Values("Clerk") = "Zhang"
+        Dim merged As New RichTextBox With {.Rtf = printer.Merge(t.Rows(1))}
+        Assert.Equal("R2 ordered 20 20, Zhang", merged.Text.TrimEnd())
+        merged.Select(0, 2)
+        Assert.True(merged.SelectionFont.Bold)
+        merged.Select(3, 7)
+        Assert.False(merged.SelectionFont.Bold)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Dim last = IO.Path.ChangeExtension(file, Nothing) & "-3.png"
+        Try
+            Assert.Equal(3, printer.PrintMerged(file))
+            Assert.True(IO.File.Exists(last))
+            Using page As New Bitmap(file)
+                Assert.Contains(Enumerable.Range(50, 300).SelectMany(Function(x) Enumerable.Range(50, 30).Select(Function(y) page.GetPixel(x, y).R)), Function(r) r < 128)
+            End Using
+        Finally
+            For Each f In IO.Directory.GetFiles(IO.Path.GetDirectoryName(file), IO.Path.GetFileNameWithoutExtension(file) & "*.png")
+                IO.File.Delete(f)
+            Next
+        End Try
+    End Sub
 End Class
