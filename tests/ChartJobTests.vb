@@ -2,6 +2,7 @@ Imports System.IO
 Imports C1.Win.C1Chart
 Imports Evvivia
 
+<Collection("GlobalProperties")>
 Public Class ChartJobTests
 
     ''' <summary>
