@@ -28,6 +28,12 @@ Public Class RibbonCreateor
 
         '导入导出
         Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
+        Dim groupImport As RibbonItemCollection = AddGroup(tabImport, "导入")
+        AddButton(groupImport, "从文本文件导入", AddressOf btnImportFromText_Click)
+        Dim groupMerge As RibbonItemCollection = AddGroup(tabImport, "合并")
+        AddButton(groupMerge, "从文本文件合并", AddressOf btnMergeFromText_Click)
+        Dim groupExport As RibbonItemCollection = AddGroup(tabImport, "导出")
+        AddButton(groupExport, "导出到文本文件", AddressOf btnExportToText_Click)
 
         '项目：项目、用户和代码
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
@@ -87,6 +93,25 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "导入导出"
+    Private Sub btnImportFromText_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmImportFromText
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnMergeFromText_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmMergeFromText
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnExportToText_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmExportToText
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
 #End Region
 
 #Region "项目"

@@ -18,4 +18,153 @@ Partial Class frmExportToText
     Friend WithEvents IncludeFixed As System.Windows.Forms.CheckBox
     Friend WithEvents Custom As System.Windows.Forms.RadioButton
     Friend WithEvents txtSeparator As System.Windows.Forms.TextBox
+
+    '注意: 以下过程是 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.dlg = New System.Windows.Forms.SaveFileDialog()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.lstColumns = New System.Windows.Forms.CheckedListBox()
+        Me.Tab = New System.Windows.Forms.RadioButton()
+        Me.Comma = New System.Windows.Forms.RadioButton()
+        Me.Custom = New System.Windows.Forms.RadioButton()
+        Me.txtSeparator = New System.Windows.Forms.TextBox()
+        Me.OnlySelected = New System.Windows.Forms.CheckBox()
+        Me.IncludeFixed = New System.Windows.Forms.CheckBox()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'dlg
+        '
+        Me.dlg.Filter = "文本文件(*.txt;*.csv)|*.txt;*.csv|所有文件(*.*)|*.*"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 9)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(65, 12)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "导出的列："
+        '
+        'lstColumns
+        '
+        Me.lstColumns.CheckOnClick = True
+        Me.lstColumns.FormattingEnabled = True
+        Me.lstColumns.Location = New System.Drawing.Point(12, 28)
+        Me.lstColumns.Name = "lstColumns"
+        Me.lstColumns.Size = New System.Drawing.Size(200, 244)
+        Me.lstColumns.TabIndex = 1
+        '
+        'Tab
+        '
+        Me.Tab.AutoSize = True
+        Me.Tab.Checked = True
+        Me.Tab.Location = New System.Drawing.Point(228, 28)
+        Me.Tab.Name = "Tab"
+        Me.Tab.Size = New System.Drawing.Size(56, 16)
+        Me.Tab.TabIndex = 2
+        Me.Tab.TabStop = True
+        Me.Tab.Text = "制表符"
+        Me.Tab.UseVisualStyleBackColor = True
+        '
+        'Comma
+        '
+        Me.Comma.AutoSize = True
+        Me.Comma.Location = New System.Drawing.Point(228, 50)
+        Me.Comma.Name = "Comma"
+        Me.Comma.Size = New System.Drawing.Size(44, 16)
+        Me.Comma.TabIndex = 3
+        Me.Comma.Text = "逗号"
+        Me.Comma.UseVisualStyleBackColor = True
+        '
+        'Custom
+        '
+        Me.Custom.AutoSize = True
+        Me.Custom.Location = New System.Drawing.Point(228, 72)
+        Me.Custom.Name = "Custom"
+        Me.Custom.Size = New System.Drawing.Size(44, 16)
+        Me.Custom.TabIndex = 4
+        Me.Custom.Text = "其他"
+        Me.Custom.UseVisualStyleBackColor = True
+        '
+        'txtSeparator
+        '
+        Me.txtSeparator.Location = New System.Drawing.Point(280, 70)
+        Me.txtSeparator.Name = "txtSeparator"
+        Me.txtSeparator.Size = New System.Drawing.Size(40, 21)
+        Me.txtSeparator.TabIndex = 5
+        '
+        'OnlySelected
+        '
+        Me.OnlySelected.AutoSize = True
+        Me.OnlySelected.Location = New System.Drawing.Point(228, 108)
+        Me.OnlySelected.Name = "OnlySelected"
+        Me.OnlySelected.Size = New System.Drawing.Size(96, 16)
+        Me.OnlySelected.TabIndex = 6
+        Me.OnlySelected.Text = "只导出选定行"
+        Me.OnlySelected.UseVisualStyleBackColor = True
+        '
+        'IncludeFixed
+        '
+        Me.IncludeFixed.AutoSize = True
+        Me.IncludeFixed.Checked = True
+        Me.IncludeFixed.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.IncludeFixed.Location = New System.Drawing.Point(228, 130)
+        Me.IncludeFixed.Name = "IncludeFixed"
+        Me.IncludeFixed.Size = New System.Drawing.Size(84, 16)
+        Me.IncludeFixed.TabIndex = 7
+        Me.IncludeFixed.Text = "包括列标题"
+        Me.IncludeFixed.UseVisualStyleBackColor = True
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(228, 220)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(75, 23)
+        Me.Button3.TabIndex = 8
+        Me.Button3.Text = "确定"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'Button2
+        '
+        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Button2.Location = New System.Drawing.Point(228, 249)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(75, 23)
+        Me.Button2.TabIndex = 9
+        Me.Button2.Text = "取消"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'frmExportToText
+        '
+        Me.AcceptButton = Me.Button3
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Button2
+        Me.ClientSize = New System.Drawing.Size(336, 286)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.IncludeFixed)
+        Me.Controls.Add(Me.OnlySelected)
+        Me.Controls.Add(Me.txtSeparator)
+        Me.Controls.Add(Me.Custom)
+        Me.Controls.Add(Me.Comma)
+        Me.Controls.Add(Me.Tab)
+        Me.Controls.Add(Me.lstColumns)
+        Me.Controls.Add(Me.Label1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmExportToText"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "导出到文本文件"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
 End Class

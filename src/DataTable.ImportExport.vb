@@ -1,0 +1,55 @@
+Option Compare Text
+
+Partial Public Class DataTable
+
+    ''' <summary>
+    ''' 把另一个表的行合并到本表，按列名（或标题）对应列，值转换为本表列的类型。
+    ''' 本表有主键时，主键值相同的已有行按 updateExistRow 更新或跳过；ignorePrimaryKey 为 True 时不比较主键，
+    ''' 每行都作为新行加入，自动编号的主键取新值。返回加入和更新的行数。
+    ''' </summary>
+    Friend Function Merge(ByVal source As System.Data.DataTable, ByVal updateExistRow As Boolean, ByVal ignorePrimaryKey As Boolean) As Integer
+        Dim target As System.Data.DataTable = BaseTable
+        Dim map As New Dictionary(Of DataColumn, DataColumn)
+        For Each tc As DataColumn In target.Columns
+            For Each sc As DataColumn In source.Columns
+                If sc.ColumnName = tc.ColumnName OrElse sc.ColumnName = tc.Caption Then
+                    If Not (ignorePrimaryKey AndAlso tc.AutoIncrement) Then map.Add(tc, sc)
+                    Exit For
+                End If
+            Next
+        Next
+        Dim key As DataColumn() = target.PrimaryKey
+        Dim useKey As Boolean = Not ignorePrimaryKey AndAlso key.Length > 0 AndAlso key.All(Function(k) map.ContainsKey(k))
+        Dim count As Integer = 0
+        For Each sr As DataRow In source.Rows
+            If sr.RowState = DataRowState.Deleted Then Continue For
+            Dim tr As DataRow = Nothing
+            If useKey Then
+                tr = target.Rows.Find(key.Select(Function(k) ConvertValue(sr(map(k)), k)).ToArray())
+                If tr IsNot Nothing AndAlso Not updateExistRow Then Continue For
+            End If
+            Dim isNew As Boolean = tr Is Nothing
+            If isNew Then tr = target.NewRow()
+            For Each pair As KeyValuePair(Of DataColumn, DataColumn) In map
+                If isNew OrElse Not key.Contains(pair.Key) Then tr(pair.Key) = ConvertValue(sr(pair.Value), pair.Key)
+            Next
+            If isNew Then target.Rows.Add(tr)
+            count += 1
+        Next
+        Return count
+    End Function
+
+    ''' <summary>
+    ''' 把值转换为列的类型；空文本和空值为 DBNull。
+    ''' </summary>
+    Private Shared Function ConvertValue(ByVal value As Object, ByVal column As DataColumn) As Object
+        If value Is Nothing OrElse IsDBNull(value) Then Return DBNull.Value
+        If TypeOf value Is String AndAlso column.DataType IsNot GetType(String) Then
+            If CStr(value).Trim() = "" Then Return DBNull.Value
+            If column.DataType Is GetType(Boolean) Then Return CBool(value)
+            If column.DataType Is GetType(Date) Then Return CDate(value)
+        End If
+        Return Convert.ChangeType(value, column.DataType, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+End Class
