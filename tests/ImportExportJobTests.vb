@@ -123,6 +123,74 @@ Public Class ImportExportJobTests
         Assert.Equal(2, saved.Tables("进货").Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub AMissingFileOrSeparatorIsReportedAndNothingIsImported()
+        Dim tabFile = WriteFile("进货.txt", "产品" & vbTab & "数量", "PD03" & vbTab & "7")
+        Using form = OpenProject()
+            Dim messages = Drive(form, "从文本文件导入", tabFile, Sub(f)
+                                                             Dim d = CType(f, frmImportFromText)
+                                                             d.Button3.PerformClick()
+                                                             d.Button1.PerformClick()
+                                                             d.Custom.Checked = True
+                                                             d.Button3.PerformClick()
+                                                         End Sub)
+            Assert.Equal(2, messages.Count)
+            Assert.Contains("请先选择", messages(0))
+            Assert.Contains("分隔符", messages(1))
+            Assert.Equal(2, GlobalProperties.Tables.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuotedValuesLongSeparatorsAndTheCaptionRowAreRead()
+        Assert.Equal({"a", "b,c", "说 ""好"""}, frmImportFromText.SplitLine("a,""b,c"",""说 """"好""""""", ","))
+        Assert.Equal({"a", "b", ""}, frmImportFromText.SplitLine("a||b||", "||"))
+        Dim dt = frmImportFromText.ReadText(WriteFile("t.txt", "名称;;名称", "1;2;3;4", "", "5"), ";", True)
+        Assert.Equal({"名称", "第2列", "第3列", "第4列"}, dt.Columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
+        Assert.Equal(2, dt.Rows.Count)
+        Assert.True(IsDBNull(dt.Rows(1)(1)))
+        Assert.Equal(3, frmImportFromText.ReadText(WriteFile("u.txt", "1;2", "3;4", "5;6"), ";", False).Rows.Count)
+    End Sub
+
+    Private Shared Function Source(ByVal ParamArray rows As String()()) As System.Data.DataTable
+        Dim dt As New System.Data.DataTable
+        For Each name In rows(0)
+            dt.Columns.Add(name, GetType(String))
+        Next
+        For Each r In rows.Skip(1)
+            dt.Rows.Add(r)
+        Next
+        Return dt
+    End Function
+
+    <Fact>
+    Public Sub MergedRowsUpdateOrSkipExistingKeysOrAllComeInWhenTheKeyIsIgnored()
+        Dim bt As New System.Data.DataTable("订单")
+        bt.Columns.Add("产品", GetType(String)).Caption = "产品编号"
+        bt.Columns.Add("数量", GetType(Integer))
+        bt.PrimaryKey = {bt.Columns(0)}
+        bt.Rows.Add("PD01", 3)
+        Dim target As New Evvivia.DataTable With {.BaseTable = bt}
+        Dim incoming = Source({"产品编号", "数量"}, {"PD01", "4"}, {"PD02", ""})
+
+        Assert.Equal(0, target.Merge(Source({"产品编号", "数量"}, {"PD01", "9"}), False, False))
+        Assert.Equal(3, bt.Rows.Find("PD01")("数量"))
+        Assert.Equal(2, target.Merge(incoming, True, False))
+        Assert.Equal(4, bt.Rows.Find("PD01")("数量"))
+        Assert.True(IsDBNull(bt.Rows.Find("PD02")("数量")))
+        Assert.Throws(Of FormatException)(Function() target.Merge(Source({"产品", "数量"}, {"PD03", "三"}), True, False))
+
+        Dim numbered As New System.Data.DataTable("客户")
+        numbered.Columns.Add("编号", GetType(Integer)).AutoIncrement = True
+        numbered.Columns.Add("名称", GetType(String))
+        numbered.PrimaryKey = {numbered.Columns(0)}
+        numbered.Rows.Add(Nothing, "甲")
+        Dim customers As New Evvivia.DataTable With {.BaseTable = numbered}
+        customers.Merge(Source({"编号", "名称"}, {"0", "乙"}), True, True)
+        Assert.Equal({"甲", "乙"}, numbered.Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("名称"))).ToArray())
+        Assert.Equal(1, numbered.Rows(1)("编号"))
+    End Sub
+
     <Theory>
     <InlineData(".xlsx")>
     <InlineData(".xls")>
