@@ -30,10 +30,13 @@ Public Class RibbonCreateor
         Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
         Dim groupImport As RibbonItemCollection = AddGroup(tabImport, "导入")
         AddButton(groupImport, "从文本文件导入", AddressOf btnImportFromText_Click)
+        AddButton(groupImport, "从XML文件导入", AddressOf btnImportFromXML_Click)
         Dim groupMerge As RibbonItemCollection = AddGroup(tabImport, "合并")
         AddButton(groupMerge, "从文本文件合并", AddressOf btnMergeFromText_Click)
+        AddButton(groupMerge, "从XML文件合并", AddressOf btnMergeFromXML_Click)
         Dim groupExport As RibbonItemCollection = AddGroup(tabImport, "导出")
         AddButton(groupExport, "导出到文本文件", AddressOf btnExportToText_Click)
+        AddButton(groupExport, "导出到XML文件", AddressOf btnExportToXML_Click)
 
         '项目：项目、用户和代码
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
@@ -109,6 +112,26 @@ Public Class RibbonCreateor
     Private Sub btnExportToText_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmExportToText
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnImportFromXML_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmImportFromXML
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnMergeFromXML_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmMergeFromXML
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnExportToXML_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmExportToXML
             f.ShowDialog(MainForm.Instance)
         End Using
     End Sub

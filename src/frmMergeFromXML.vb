@@ -16,4 +16,34 @@ Friend Class frmMergeFromXML
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' 没有指定文件时先选择要合并的XML文件
+    ''' </summary>
+    Private Sub frmMergeFromXML_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        If FileName Is Nothing AndAlso dlg.ShowDialog(Me) = DialogResult.OK Then FileName = dlg.FileName
+        If FileName IsNot Nothing Then DataSet = frmImportFromXML.LoadDataSet(Me, FileName, lstTables)
+        If lstTables.Items.Count > 0 Then lstTables.SelectedIndex = 0
+    End Sub
+
+    Private Sub lstTables_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstTables.SelectedIndexChanged
+        Grid.DataSource = DataSet.Tables(lstTables.Text)
+    End Sub
+
+    ''' <summary>
+    ''' 把选定的表的行合并到当前表
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
+        If DataSet Is Nothing OrElse lstTables.SelectedIndex < 0 Then
+            MessageBox.Show(Me, "请先选择要合并的XML文件和表。", Text)
+        Else
+            Try
+                GlobalProperties.DataTables(GlobalProperties.CurrentTable.BaseTable.TableName).Merge(DataSet.Tables(lstTables.Text), UpdateExistRow.Checked, IgnorePrimaryKey.Checked)
+                Exit Sub
+            Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is DataException
+                MessageBox.Show(Me, "无法合并：" & ex.Message, Text)
+            End Try
+        End If
+        DialogResult = DialogResult.None
+    End Sub
+
 End Class

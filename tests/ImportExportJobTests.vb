@@ -124,6 +124,49 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
+    Public Sub XmlTablesAreImportedAndMergedAndTheTableExportedAsXml()
+        Dim ds As New System.Data.DataSet
+        ds.Tables.Add("客户").Columns.Add("名称", GetType(String))
+        ds.Tables("客户").Rows.Add("甲")
+        Dim restock = ds.Tables.Add("补货")
+        restock.Columns.Add("产品", GetType(String))
+        restock.Columns.Add("数量", GetType(Integer))
+        restock.Rows.Add("PD01", 8)
+        restock.Rows.Add("PD06", 2)
+        Dim xmlFile = IO.Path.Combine(_dir, "来源.xml")
+        ds.WriteXml(xmlFile, System.Data.XmlWriteMode.WriteSchema)
+        Dim exported = IO.Path.Combine(_dir, "订单导出.xml")
+        Using form = OpenProject()
+            Drive(form, "从XML文件导入", xmlFile, Sub(f)
+                                                 Dim d = CType(f, frmImportFromXML)
+                                                 d.Button1.PerformClick()
+                                                 Assert.Equal({"客户", "补货"}, d.lstTables.Items.Cast(Of String).ToArray())
+                                                 d.Button3.PerformClick()
+                                             End Sub)
+            Assert.Equal("甲", GlobalProperties.Tables("客户").BaseTable.Rows(0)("名称"))
+            form.tabControl1.SelectedIndex = 0
+            Drive(form, "从XML文件合并", xmlFile, Sub(f)
+                                                 Dim d = CType(f, frmMergeFromXML)
+                                                 d.lstTables.SelectedIndex = 1
+                                                 d.SkipExistRow.Checked = True
+                                                 d.Button3.PerformClick()
+                                             End Sub)
+            Dim orders = GlobalProperties.Tables("订单").BaseTable
+            Assert.Equal(3, orders.Rows.Find("PD01")("数量"))
+            Assert.Equal(2, orders.Rows.Find("PD06")("数量"))
+            Drive(form, "导出到XML文件", exported, Sub(f)
+                                                  Dim d = CType(f, frmExportToXML)
+                                                  d.lstColumns.SetItemChecked(1, False)
+                                                  d.Button3.PerformClick()
+                                              End Sub)
+        End Using
+        Dim back As New System.Data.DataSet
+        back.ReadXml(exported)
+        Assert.Equal({"PD01", "PD02", "PD06"}, back.Tables("订单").Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("产品"))).ToArray())
+        Assert.Equal(1, back.Tables("订单").Columns.Count)
+    End Sub
+
+    <Fact>
     Public Sub AMissingFileOrSeparatorIsReportedAndNothingIsImported()
         Dim tabFile = WriteFile("进货.txt", "产品" & vbTab & "数量", "PD03" & vbTab & "7")
         Using form = OpenProject()
