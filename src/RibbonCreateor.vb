@@ -31,12 +31,14 @@ Public Class RibbonCreateor
         Dim groupImport As RibbonItemCollection = AddGroup(tabImport, "导入")
         AddButton(groupImport, "从文本文件导入", AddressOf btnImportFromText_Click)
         AddButton(groupImport, "从XML文件导入", AddressOf btnImportFromXML_Click)
+        AddButton(groupImport, "快速导入", AddressOf btnQuickImport_Click)
         Dim groupMerge As RibbonItemCollection = AddGroup(tabImport, "合并")
         AddButton(groupMerge, "从文本文件合并", AddressOf btnMergeFromText_Click)
         AddButton(groupMerge, "从XML文件合并", AddressOf btnMergeFromXML_Click)
         Dim groupExport As RibbonItemCollection = AddGroup(tabImport, "导出")
         AddButton(groupExport, "导出到文本文件", AddressOf btnExportToText_Click)
         AddButton(groupExport, "导出到XML文件", AddressOf btnExportToXML_Click)
+        AddButton(groupExport, "快速导出", AddressOf btnQuickExport_Click)
 
         '项目：项目、用户和代码
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
@@ -132,6 +134,33 @@ Public Class RibbonCreateor
     Private Sub btnExportToXML_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmExportToXML
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 选择快速导出的文件，再选择其中的表和列导入
+    ''' </summary>
+    Private Sub btnQuickImport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim importer As Importer
+        Using dlg As New OpenFileDialog With {.Filter = "XML文件(*.xml)|*.xml|所有文件(*.*)|*.*"}
+            If dlg.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            Try
+                importer = New Importer(dlg.FileName)
+            Catch ex As Exception When TypeOf ex Is Xml.XmlException OrElse TypeOf ex Is IO.IOException OrElse TypeOf ex Is DataException
+                MessageBox.Show(MainForm.Instance, "无法读取文件 " & dlg.FileName & "：" & ex.Message, "快速导入")
+                Exit Sub
+            End Try
+        End Using
+        Using f As New frmQuickImport
+            f.Importer = importer
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnQuickExport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmQuickExport
             f.ShowDialog(MainForm.Instance)
         End Using
     End Sub

@@ -53,12 +53,6 @@ Public Class TableSettings
 End Class
 
 ''' <summary>
-''' 数据表的多栏打印信息
-''' </summary>
-Public Class TableExporter
-End Class
-
-''' <summary>
 ''' 窗体板，表单上承载控件的面板
 ''' </summary>
 Public Class FormPanel

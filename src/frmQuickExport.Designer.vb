@@ -11,4 +11,94 @@ Partial Class frmQuickExport
     Friend WithEvents lstCols As System.Windows.Forms.CheckedListBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents txtTableName As System.Windows.Forms.TextBox
+
+    '注意: 以下过程是 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtTableName = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.lstCols = New System.Windows.Forms.CheckedListBox()
+        Me.btnExport = New System.Windows.Forms.Button()
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(12, 15)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(41, 12)
+        Me.Label2.TabIndex = 0
+        Me.Label2.Text = "表名："
+        '
+        'txtTableName
+        '
+        Me.txtTableName.Location = New System.Drawing.Point(60, 12)
+        Me.txtTableName.Name = "txtTableName"
+        Me.txtTableName.Size = New System.Drawing.Size(200, 21)
+        Me.txtTableName.TabIndex = 1
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 42)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(41, 12)
+        Me.Label1.TabIndex = 2
+        Me.Label1.Text = "列："
+        '
+        'lstCols
+        '
+        Me.lstCols.CheckOnClick = True
+        Me.lstCols.FormattingEnabled = True
+        Me.lstCols.Location = New System.Drawing.Point(60, 42)
+        Me.lstCols.Name = "lstCols"
+        Me.lstCols.Size = New System.Drawing.Size(200, 196)
+        Me.lstCols.TabIndex = 3
+        '
+        'btnExport
+        '
+        Me.btnExport.Location = New System.Drawing.Point(104, 250)
+        Me.btnExport.Name = "btnExport"
+        Me.btnExport.Size = New System.Drawing.Size(75, 23)
+        Me.btnExport.TabIndex = 4
+        Me.btnExport.Text = "导出"
+        Me.btnExport.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(185, 250)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(75, 23)
+        Me.btnCancel.TabIndex = 5
+        Me.btnCancel.Text = "取消"
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'frmQuickExport
+        '
+        Me.AcceptButton = Me.btnExport
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btnCancel
+        Me.ClientSize = New System.Drawing.Size(274, 285)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnExport)
+        Me.Controls.Add(Me.lstCols)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.txtTableName)
+        Me.Controls.Add(Me.Label2)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmQuickExport"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "快速导出"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
 End Class

@@ -167,6 +167,36 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
+    Public Sub QuickExportWritesTheCheckedColumnsIntoAFileThatQuickImportBringsBackAsATable()
+        Dim quick = IO.Path.Combine(_dir, "快速.xml")
+        Using form = OpenProject()
+            Drive(form, "快速导出", quick, Sub(f)
+                                           Dim d = CType(f, frmQuickExport)
+                                           d.txtTableName.Text = "订单备份"
+                                           d.lstCols.SetItemChecked(1, False)
+                                           d.btnExport.PerformClick()
+                                       End Sub)
+            Drive(form, "快速导出", quick, Sub(f)
+                                           Dim d = CType(f, frmQuickExport)
+                                           Assert.Equal("订单备份", d.txtTableName.Text)
+                                           Assert.Equal({"产品"}, d.lstCols.CheckedItems.Cast(Of String).ToArray())
+                                           d.txtTableName.Text = "全部"
+                                           d.lstCols.SetItemChecked(1, True)
+                                           d.btnExport.PerformClick()
+                                       End Sub)
+            Drive(form, "快速导入", quick, Sub(f)
+                                           Dim d = CType(f, frmQuickImport)
+                                           Assert.Equal({"订单备份", "全部"}, d.lstTable.Items.Cast(Of String).ToArray())
+                                           d.btnImport.PerformClick()
+                                       End Sub)
+            Dim imported = GlobalProperties.Tables("订单备份").BaseTable
+            Assert.Same(GlobalProperties.Tables("订单备份"), GlobalProperties.CurrentTable)
+            Assert.Equal(1, imported.Columns.Count)
+            Assert.Equal({"PD01", "PD02"}, imported.Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("产品"))).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AMissingFileOrSeparatorIsReportedAndNothingIsImported()
         Dim tabFile = WriteFile("进货.txt", "产品" & vbTab & "数量", "PD03" & vbTab & "7")
         Using form = OpenProject()
