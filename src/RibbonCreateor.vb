@@ -38,6 +38,7 @@ Public Class RibbonCreateor
         Dim groupExport As RibbonItemCollection = AddGroup(tabImport, "导出")
         AddButton(groupExport, "导出到文本文件", AddressOf btnExportToText_Click)
         AddButton(groupExport, "导出到XML文件", AddressOf btnExportToXML_Click)
+        AddButton(groupExport, "另存为Excel文件", AddressOf btnSaveAsExcel_Click)
         AddButton(groupExport, "快速导出", AddressOf btnQuickExport_Click)
 
         '项目：项目、用户和代码
@@ -154,6 +155,13 @@ Public Class RibbonCreateor
         End Using
         Using f As New frmQuickImport
             f.Importer = importer
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnSaveAsExcel_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmSaveAsExcel
             f.ShowDialog(MainForm.Instance)
         End Using
     End Sub

@@ -201,7 +201,10 @@ Namespace C1.C1Excel
     ''' </summary>
     Public Class XLSheet
 
-        Friend ReadOnly Name As String
+        ''' <summary>
+        ''' 工作表的名称
+        ''' </summary>
+        Public Property Name As String
         Private ReadOnly _book As C1XLBook
 
         Friend Sub New(ByVal book As C1XLBook, ByVal name As String)

@@ -197,6 +197,30 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsExcelWritesTheCurrentTableToAnXlsxThatLoadsBackWithTheSameCells()
+        Dim xlsx = IO.Path.Combine(_dir, "订单.xlsx")
+        Using form = OpenProject()
+            Dim messages = Drive(form, "另存为Excel文件", xlsx, Sub(f)
+                                                               Dim d = CType(f, frmSaveAsExcel)
+                                                               Assert.Equal("订单", d.txtName.Text)
+                                                               d.txtName.Text = " "
+                                                               d.Button1.PerformClick()
+                                                               d.txtName.Text = "订单表"
+                                                               d.chkIncludeRowNumber.Checked = True
+                                                               d.Button1.PerformClick()
+                                                           End Sub)
+            Assert.Contains("工作表名称", Assert.Single(messages))
+        End Using
+        Dim book As New C1.C1Excel.C1XLBook()
+        book.Load(xlsx)
+        Dim sheet = book.Sheets("订单表")
+        Assert.Equal({"", "产品", "数量"}, {sheet(0, 0).Text, sheet(0, 1).Text, sheet(0, 2).Text})
+        Assert.Equal({"1", "PD01", "3"}, {sheet(1, 0).Text, sheet(1, 1).Text, sheet(1, 2).Text})
+        Assert.Equal({"2", "PD02", "5"}, {sheet(2, 0).Text, sheet(2, 1).Text, sheet(2, 2).Text})
+        Assert.Equal(3, sheet.Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub AMissingFileOrSeparatorIsReportedAndNothingIsImported()
         Dim tabFile = WriteFile("进货.txt", "产品" & vbTab & "数量", "PD03" & vbTab & "7")
         Using form = OpenProject()
