@@ -40,6 +40,13 @@ Public Class RibbonCreateor
         AddButton(groupExport, "导出到XML文件", AddressOf btnExportToXML_Click)
         AddButton(groupExport, "另存为Excel文件", AddressOf btnSaveAsExcel_Click)
         AddButton(groupExport, "快速导出", AddressOf btnQuickExport_Click)
+        Dim groupOuter As RibbonItemCollection = AddGroup(tabImport, "外部数据")
+        AddButton(groupOuter, "从外部数据源导入", AddressOf btnImport_Click)
+        AddButton(groupOuter, "从外部数据源合并", AddressOf btnMerge_Click)
+        AddButton(groupOuter, "外部数据源", AddressOf btnOuterDataSources_Click)
+        AddButton(groupOuter, "外部表", AddressOf btnOuterTables_Click)
+        AddButton(groupOuter, "查询", AddressOf btnQueries_Click)
+        AddButton(groupOuter, "执行SQL语句", AddressOf btnExcuteSQL_Click)
 
         '项目：项目、用户和代码
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
@@ -169,6 +176,51 @@ Public Class RibbonCreateor
     Private Sub btnQuickExport_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmQuickExport
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnImport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmImport
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 输入外部数据源的连接字符串，再选择其中的表合并到当前表
+    ''' </summary>
+    Private Sub btnMerge_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Dim row As DataRow = ProjectFunction.OuterDataSources().NewRow()
+        Using ed As New frmOutDataSourceEditor(row)
+            If ed.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+        End Using
+        Using f As New frmMerge
+            f.ConnectionString = CStr(row("ConnectionString"))
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnOuterDataSources_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmOuterDataSourceList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnOuterTables_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmOuterTableList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnQueries_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmQueryList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnExcuteSQL_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmExcuteSQL
             f.ShowDialog(MainForm.Instance)
         End Using
     End Sub

@@ -6,9 +6,19 @@ Friend Class frmOuterTablePreview
     Private cn As OleDbConnection
 
     ''' <summary>
+    ''' 在连接上预览 SQL 语句的结果；修改后的语句留在 TextBox1 中
+    ''' </summary>
+    Friend Sub New(ByVal connection As OleDbConnection, ByVal sql As String)
+        InitializeComponent()
+        cn = connection
+        TextBox1.Text = sql
+        ShowPreview()
+    End Sub
+
+    ''' <summary>
     ''' Event handler that reruns the whole preview through ShowPreview.
     ''' </summary>
-    Private Sub RefreshPreview(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RefreshPreview(ByVal sender As Object, ByVal e As EventArgs) Handles btnRefresh.Click
         ShowPreview()
     End Sub
 

@@ -43,12 +43,14 @@ Public Class ImportExportJobTests
     End Function
 
     ''' <summary>
-    ''' Clicks the ribbon button; while its screen is open, answers a file dialog with fileName, closes
-    ''' message boxes (their text is returned), runs act once on the screen and closes it if it stays open.
+    ''' Clicks the ribbon button; while its screens are open, answers a file dialog with fileName, closes
+    ''' message boxes (their text is returned), runs the next act on each new screen on top and closes a
+    ''' screen on top that was already acted on.
     ''' </summary>
-    Private Shared Function Drive(ByVal form As MainForm, ByVal caption As String, ByVal fileName As String, ByVal act As Action(Of Form)) As List(Of String)
+    Private Shared Function Drive(ByVal form As MainForm, ByVal caption As String, ByVal fileName As String, ByVal ParamArray acts As Action(Of Form)()) As List(Of String)
         Dim messages As New List(Of String)
-        Dim acted As Form = Nothing
+        Dim acted As New List(Of Form)
+        Dim failure As Exception = Nothing
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
                                        Dim forms = Application.OpenForms.Cast(Of Form).Where(Function(f) Not TypeOf f Is MainForm).ToArray()
@@ -62,9 +64,16 @@ Public Class ImportExportJobTests
                                        ElseIf typeName.Contains("MessageBox") Then
                                            messages.Add(String.Join(" ", top.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(top), String))))
                                            top.Close()
-                                       ElseIf acted Is Nothing Then
-                                           acted = top
-                                           top.BeginInvoke(act, top)
+                                       ElseIf Not acted.Contains(top) AndAlso acted.Count < acts.Length Then
+                                           acted.Add(top)
+                                           Dim act = acts(acted.Count - 1)
+                                           top.BeginInvoke(New Action(Sub()
+                                                                          Try
+                                                                              act(top)
+                                                                          Catch ex As Exception
+                                                                              If failure Is Nothing Then failure = ex
+                                                                          End Try
+                                                                      End Sub))
                                        Else
                                            top.Close()
                                        End If
@@ -72,6 +81,7 @@ Public Class ImportExportJobTests
             timer.Start()
             MainWindowTests.RibbonButton(form, caption).PerformClick()
         End Using
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
         Return messages
     End Function
 
@@ -218,6 +228,61 @@ Public Class ImportExportJobTests
         Assert.Equal({"1", "PD01", "3"}, {sheet(1, 0).Text, sheet(1, 1).Text, sheet(1, 2).Text})
         Assert.Equal({"2", "PD02", "5"}, {sheet(2, 0).Text, sheet(2, 1).Text, sheet(2, 2).Text})
         Assert.Equal(3, sheet.Rows.Count)
+    End Sub
+
+    Private Shared Sub Answer(ByVal box As Form, ByVal text As String)
+        box.Controls.OfType(Of TextBox).Single().Text = text
+        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub OuterDataSourcesAndQueriesAreNamedEditedAndKeptInTheProject()
+        Const connection = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=销售.accdb"
+        Using form = OpenProject()
+            Dim messages = Drive(form, "外部数据源", Nothing,
+                                 Sub(f)
+                                     Dim d = CType(f, frmOuterDataSourceList)
+                                     d.Add.PerformClick()
+                                     d.Add.PerformClick()
+                                     Assert.Equal(1, d.DataSourceList.Items.Count)
+                                     Assert.True(d.MustReload)
+                                 End Sub,
+                                 Sub(box) Answer(box, "销售"),
+                                 Sub(f)
+                                     Dim d = CType(f, frmOutDataSourceEditor)
+                                     d.btnOK.PerformClick()
+                                     d.TextBox1.Text = connection
+                                     d.btnOK.PerformClick()
+                                 End Sub,
+                                 Sub(box) Answer(box, "销售"))
+            Assert.Equal(2, messages.Count)
+            Assert.Contains("连接字符串", messages(0))
+            Assert.Contains("销售", messages(1))
+
+            messages = Drive(form, "查询", Nothing,
+                             Sub(f)
+                                 Dim d = CType(f, frmQueryList)
+                                 d.SelectString.PerformClick()
+                                 d.lstTables.SelectedIndex = 0
+                                 d.btnRename.PerformClick()
+                             End Sub,
+                             Sub(box) Answer(box, "月报"),
+                             Sub(f)
+                                 Dim d = CType(f, frmQueryEditor)
+                                 d.txtSql.Text = "SELECT * FROM [订单]"
+                                 d.btnOk.PerformClick()
+                                 d.cmbDataSource.SelectedIndex = 0
+                                 d.btnOk.PerformClick()
+                             End Sub,
+                             Sub(box) Answer(box, "月度报表"))
+            Assert.Contains("数据源", Assert.Single(messages))
+            ProjectFunction.SaveProject()
+        End Using
+        Dim saved As New System.Data.DataSet
+        saved.ReadXml(IO.Path.Combine(_dir, "project.xml"), System.Data.XmlReadMode.ReadSchema)
+        Assert.Equal({"销售", connection}, saved.Tables("DYNA_OuterDataSources").Rows(0).ItemArray.Cast(Of String).ToArray())
+        Assert.Equal({"月度报表", "销售", "SELECT * FROM [订单]"}, saved.Tables("DYNA_Queries").Rows(0).ItemArray.Cast(Of String).ToArray())
+        Assert.Equal("SELECT [单 价], [x]]y] FROM [订单]", ProjectFunction.SelectString("订单", {"单 价", "x]y"}))
     End Sub
 
     <Fact>
