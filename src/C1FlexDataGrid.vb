@@ -16,7 +16,7 @@ Partial Public Class C1FlexDataGrid
     Friend WriteOnly Property lf() As LookAndFeelProperty
         Set(ByVal value As LookAndFeelProperty)
             _LF = value
-
+            ApplyLookAndFeel()
         End Set
     End Property
 

@@ -10,7 +10,10 @@ Public Class LookAndFeelProperty
     ''' Browsable(False) keeps this out of the property grid, so it can only be set from code.
     ''' </summary>
     <Browsable(False)> _
-    Public WriteOnly Property UserStyle() As String
+    Public Property UserStyle() As String
+        Get
+            Return Me.strUserStyle
+        End Get
         Set(ByVal value As String)
             Me.strUserStyle = value
         End Set
@@ -20,7 +23,10 @@ Public Class LookAndFeelProperty
     ''' 是否显示行号
     ''' </summary>
     <DisplayName("显示行号"), Category("外观"), DefaultValue(True), PropertyOrder(2), Description("如果显示了行号，则不显示锁定行标记。")> _
-   Public WriteOnly Property ShowLineNumber() As Boolean
+   Public Property ShowLineNumber() As Boolean
+        Get
+            Return Me.bolShowLineNumber
+        End Get
         Set(ByVal value As Boolean)
             ' The note shown in the editor ties this to ShowLockRowIcon. While row numbers are
             ' shown, the locked-row marker is not.
@@ -36,7 +42,10 @@ Public Class LookAndFeelProperty
     ''' 行标题字体颜色
     ''' </summary>
     <DisplayName("普通行"), Category("行号颜色"), DefaultValue(-12156236), PropertyOrder(3)> _
-    Public WriteOnly Property UnchangedRowHeaderForeColor() As Color
+    Public Property UnchangedRowHeaderForeColor() As Color
+        Get
+            Return Me.clrUnchangedRowHeaderForeColor
+        End Get
         Set(ByVal value As Color)
             ' Header text colour for rows with no pending change. The next two cover added and
             ' modified rows, and the three after that are their locked counterparts.
@@ -50,7 +59,10 @@ Public Class LookAndFeelProperty
     ''' 行标题字体颜色(新增行)
     ''' </summary>
     <DisplayName("新增行"), Category("行号颜色"), DefaultValue(-65536), PropertyOrder(4)> _
-    Public WriteOnly Property AddedRowHeaderForeColor() As Color
+    Public Property AddedRowHeaderForeColor() As Color
+        Get
+            Return Me.clrAddedRowHeaderForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrAddedRowHeaderForeColor = value
         End Set
@@ -61,7 +73,10 @@ Public Class LookAndFeelProperty
     ''' 行标题字体颜色(已修改行)
     ''' </summary>
     <DisplayName("已修改行"), Category("行号颜色"), DefaultValue(-23296), PropertyOrder(5)> _
-    Public WriteOnly Property ModifiedRowHeaderForeColor() As Color
+    Public Property ModifiedRowHeaderForeColor() As Color
+        Get
+            Return Me.clrModifiedRowHeaderForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrModifiedRowHeaderForeColor = value
         End Set
@@ -72,7 +87,10 @@ Public Class LookAndFeelProperty
     ''' 锁定行标题字体颜色
     ''' </summary>
     <DisplayName("普通行(锁定)"), Category("行号颜色"), DefaultValue(-4144960), PropertyOrder(6)> _
-    Public WriteOnly Property LockedRowHeaderForeColor() As Color
+    Public Property LockedRowHeaderForeColor() As Color
+        Get
+            Return Me.clrLockedRowHeaderForeColor
+        End Get
         Set(ByVal value As Color)
             ' Locked counterpart of UnchangedRowHeaderForeColor. It sits in the same row-number
             ' colour category.
@@ -86,7 +104,10 @@ Public Class LookAndFeelProperty
     ''' </summary>
     <DisplayName("新增行(锁定)"), Category("行号颜色"), DefaultValue(-360334), PropertyOrder(7), _
     Description("被锁定的新增行")> _
-    Public WriteOnly Property LockedAddedRowHeaderForeColor() As Color
+    Public Property LockedAddedRowHeaderForeColor() As Color
+        Get
+            Return Me.clrLockedAddedRowHeaderForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrLockedAddedRowHeaderForeColor = value
         End Set
@@ -98,7 +119,10 @@ Public Class LookAndFeelProperty
     ''' </summary>
     <DisplayName("已修改行(锁定)"), Category("行号颜色"), DefaultValue(-2180985), PropertyOrder(8), _
     Description("被锁定的已修改行")> _
-    Public WriteOnly Property LockedModifiedRowHeaderForeColor() As Color
+    Public Property LockedModifiedRowHeaderForeColor() As Color
+        Get
+            Return Me.clrLockedModifiedRowHeaderForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrLockedModifiedRowHeaderForeColor = value
         End Set
@@ -109,7 +133,10 @@ Public Class LookAndFeelProperty
     ''' 网格线方向
     ''' </summary>
     <DisplayName("方向"), Category("网格线"), DefaultValue(GridLineDirectionEnum.All), PropertyOrder(7)> _
-    Public WriteOnly Property GridLineDirection() As GridLineDirectionEnum
+    Public Property GridLineDirection() As GridLineDirectionEnum
+        Get
+            Return Me.enmGridLineDirection
+        End Get
         Set(ByVal value As GridLineDirectionEnum)
             ' Uses PropertyOrder 7 like LockedAddedRowHeaderForeColor, but the two are in
             ' different categories.
@@ -126,7 +153,10 @@ Public Class LookAndFeelProperty
     ''' 网格线类型
     ''' </summary>
     <DisplayName("类型"), Category("网格线"), DefaultValue(GridStyleEnum.Flat), PropertyOrder(8)> _
-    Public WriteOnly Property GridStyle() As GridStyleEnum
+    Public Property GridStyle() As GridStyleEnum
+        Get
+            Return Me.enmGridStyle
+        End Get
         Set(ByVal value As GridStyleEnum)
             enmGridStyle = value
         End Set
@@ -141,7 +171,10 @@ Public Class LookAndFeelProperty
     ''' 网格线宽度
     ''' </summary>
     <DisplayName("宽度"), Category("网格线"), DefaultValue(GridWidthEnum.One), PropertyOrder(9)> _
-    Public WriteOnly Property GridWidth() As GridWidthEnum
+    Public Property GridWidth() As GridWidthEnum
+        Get
+            Return Me.enmGridWidth
+        End Get
         Set(ByVal value As GridWidthEnum)
             Me.enmGridWidth = value
         End Set
@@ -154,7 +187,10 @@ Public Class LookAndFeelProperty
     ''' </summary>
     <DisplayName("颜色"), Category("网格线"), DefaultValue(-1250856), PropertyOrder(10), _
     Description("只有在网格类型为Flat、Dotted、Double的时候，网格线的颜色设置才有效。")> _
-    Public WriteOnly Property GridColor() As Color
+    Public Property GridColor() As Color
+        Get
+            Return Me.clrGridColor
+        End Get
         Set(ByVal value As Color)
             ' According to the editor note, this colour only applies when GridStyle is Flat,
             ' Dotted or Double.
@@ -187,7 +223,10 @@ Public Class LookAndFeelProperty
     ''' 选中单元格颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("B.选定区"), DefaultValue(-13538619), PropertyOrder(11)> _
-    Public WriteOnly Property HighlightBackColor() As Color
+    Public Property HighlightBackColor() As Color
+        Get
+            Return Me.clrHighlightBackColor
+        End Get
         Set(ByVal value As Color)
             ' In each colour group the background uses order 11 and the text colour uses 12.
             Me.clrHighlightBackColor = value
@@ -199,7 +238,10 @@ Public Class LookAndFeelProperty
     ''' 选中单元格字体颜色
     ''' </summary>
     <DisplayName("字体颜色"), Category("B.选定区"), DefaultValue(-1), PropertyOrder(12)> _
-    Public WriteOnly Property HighlightForeColor() As Color
+    Public Property HighlightForeColor() As Color
+        Get
+            Return Me.clrHighlightForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrHighlightForeColor = value
         End Set
@@ -211,7 +253,10 @@ Public Class LookAndFeelProperty
     ''' 固定单元格背景颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("C.标题区"), DefaultValue(-1250856), PropertyOrder(12)> _
-    Public WriteOnly Property FixedBackColor() As Color
+    Public Property FixedBackColor() As Color
+        Get
+            Return Me.clrFixedBackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrFixedBackColor = value
         End Set
@@ -222,7 +267,10 @@ Public Class LookAndFeelProperty
     ''' 固定单元格字体颜色
     ''' </summary>
     <DisplayName("字体颜色"), Category("C.标题区"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property FixedForeColor() As Color
+    Public Property FixedForeColor() As Color
+        Get
+            Return Me.clrFixedForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrFixedForeColor = value
         End Set
@@ -234,7 +282,10 @@ Public Class LookAndFeelProperty
     ''' Declares the same defaults as FixedBackColor and FixedForeColor in the C.标题区 group.
     ''' </summary>
     <DisplayName("背景颜色"), Category("D.选定标题区"), DefaultValue(-1250856), PropertyOrder(12)> _
-    Public WriteOnly Property SelectedHeaderBackColor() As Color
+    Public Property SelectedHeaderBackColor() As Color
+        Get
+            Return Me.bSelectedHeaderBackColor
+        End Get
         Set(ByVal value As Color)
             Me.bSelectedHeaderBackColor = value
         End Set
@@ -245,7 +296,10 @@ Public Class LookAndFeelProperty
     ''' 选定标题字体颜色
     ''' </summary>
     <DisplayName("字体颜色"), Category("D.选定标题区"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property SelectedHeaderForeColor() As Color
+    Public Property SelectedHeaderForeColor() As Color
+        Get
+            Return Me.bSelectedHeaderForeColor
+        End Get
         Set(ByVal value As Color)
             Me.bSelectedHeaderForeColor = value
         End Set
@@ -256,7 +310,10 @@ Public Class LookAndFeelProperty
     ''' 交替行背景颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("E.交替行"), DefaultValue(-1), PropertyOrder(11)> _
-    Public WriteOnly Property AlterRowBackColor() As Color
+    Public Property AlterRowBackColor() As Color
+        Get
+            Return Me.clrAlterRowBackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrAlterRowBackColor = value
         End Set
@@ -267,7 +324,10 @@ Public Class LookAndFeelProperty
     ''' 交替行字体颜色
     ''' </summary>
     <DisplayName("字体颜色"), Category("E.交替行"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property AlterRowForeColor() As Color
+    Public Property AlterRowForeColor() As Color
+        Get
+            Return Me.clrAlterRowForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrAlterRowForeColor = value
         End Set
@@ -275,7 +335,10 @@ Public Class LookAndFeelProperty
     Private clrAlterRowForeColor As Color
 
     <DisplayName("背景颜色"), Category("F.冻结区"), DefaultValue(-657956), PropertyOrder(11)> _
-    Public WriteOnly Property FrozenBackColor() As Color
+    Public Property FrozenBackColor() As Color
+        Get
+            Return Me.clrFrozenBackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrFrozenBackColor = value
         End Set
@@ -284,7 +347,10 @@ Public Class LookAndFeelProperty
 
 
     <DisplayName("字体颜色"), Category("F.冻结区"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property frozenForeColor() As Color
+    Public Property frozenForeColor() As Color
+        Get
+            Return Me.clrFrozenForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrFrozenForeColor = value
         End Set
@@ -292,7 +358,10 @@ Public Class LookAndFeelProperty
     Private clrFrozenForeColor As Color
 
     <DisplayName("背景颜色"), Category("G.焦点单元格"), DefaultValue(-1), PropertyOrder(11)> _
-    Public WriteOnly Property FocusBackColor() As Color
+    Public Property FocusBackColor() As Color
+        Get
+            Return Me.clrFocusBackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrFocusBackColor = value
         End Set
@@ -300,7 +369,10 @@ Public Class LookAndFeelProperty
     Private clrFocusBackColor As Color
 
     <DisplayName("字体颜色"), Category("G.焦点单元格"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property FocusForeColor() As Color
+    Public Property FocusForeColor() As Color
+        Get
+            Return Me.clrFocusForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrFocusForeColor = value
         End Set
@@ -311,7 +383,10 @@ Public Class LookAndFeelProperty
     ''' The modified-cell background declares the same default as AddedRowHeaderForeColor.
     ''' </summary>
     <DisplayName("背景颜色"), Category("H.已修改单元格"), DefaultValue(-65536), PropertyOrder(11)> _
-    Public WriteOnly Property ModifiedCellBackColor() As Color
+    Public Property ModifiedCellBackColor() As Color
+        Get
+            Return Me.clrModifiedCellBackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrModifiedCellBackColor = value
         End Set
@@ -319,7 +394,10 @@ Public Class LookAndFeelProperty
     Private clrModifiedCellBackColor As Color
 
     <DisplayName("字体颜色"), Category("H.已修改单元格"), DefaultValue(-1), PropertyOrder(12)> _
-    Public WriteOnly Property ModifiedCellForeColor() As Color
+    Public Property ModifiedCellForeColor() As Color
+        Get
+            Return Me.clrModifiedCellForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrModifiedCellForeColor = value
         End Set
@@ -327,7 +405,10 @@ Public Class LookAndFeelProperty
     Private clrModifiedCellForeColor As Color
 
     <DisplayName("背景颜色"), Category("I.当前行"), DefaultValue(-1296), PropertyOrder(11)> _
-    Public WriteOnly Property CurrentRowBackColor() As Color
+    Public Property CurrentRowBackColor() As Color
+        Get
+            Return Me.clrCurrentRowBackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrCurrentRowBackColor = value
         End Set
@@ -335,7 +416,10 @@ Public Class LookAndFeelProperty
     Private clrCurrentRowBackColor As Color
 
     <DisplayName("字体颜色"), Category("I.当前行"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property CurrentRowForeColor() As Color
+    Public Property CurrentRowForeColor() As Color
+        Get
+            Return Me.clrCurrentRowForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrCurrentRowForeColor = value
         End Set
@@ -347,7 +431,10 @@ Public Class LookAndFeelProperty
     ''' 总计行颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("J.总计行"), DefaultValue(-6751336), PropertyOrder(11)> _
-    Public WriteOnly Property GrandTotalBackColor() As Color
+    Public Property GrandTotalBackColor() As Color
+        Get
+            Return Me.bGrandTotalBackColor
+        End Get
         Set(ByVal value As Color)
             ' Groups J to P each hold one background and one text colour. J is the grand total,
             ' and K to P are subtotal levels 0 to 5, which makes six levels in all.
@@ -357,7 +444,10 @@ Public Class LookAndFeelProperty
     Private bGrandTotalBackColor As Color
 
     <DisplayName("字体颜色"), Category("J.总计行"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property GrandTotalForeColor() As Color
+    Public Property GrandTotalForeColor() As Color
+        Get
+            Return Me.bGrandTotalForeColor
+        End Get
         Set(ByVal value As Color)
             Me.bGrandTotalForeColor = value
         End Set
@@ -369,7 +459,10 @@ Public Class LookAndFeelProperty
     '''  0层结算行颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("K.小计行0"), DefaultValue(-64), PropertyOrder(11)> _
-    Public WriteOnly Property Subtotal0BackColor() As Color
+    Public Property Subtotal0BackColor() As Color
+        Get
+            Return Me.bSubtotal0BackColor
+        End Get
         Set(ByVal value As Color)
             Me.bSubtotal0BackColor = value
         End Set
@@ -377,7 +470,10 @@ Public Class LookAndFeelProperty
     Private bSubtotal0BackColor As Color
 
     <DisplayName("字体颜色"), Category("K.小计行0"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property Subtotal0ForeColor() As Color
+    Public Property Subtotal0ForeColor() As Color
+        Get
+            Return Me.bSubtotal0ForeColor
+        End Get
         Set(ByVal value As Color)
             Me.bSubtotal0ForeColor = value
         End Set
@@ -389,7 +485,10 @@ Public Class LookAndFeelProperty
     '''  1层结算行颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("L.小计行1"), DefaultValue(-2031617), PropertyOrder(11)> _
-    Public WriteOnly Property Subtotal1BackColor() As Color
+    Public Property Subtotal1BackColor() As Color
+        Get
+            Return Me.clrSubtotal1BackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal1BackColor = value
         End Set
@@ -397,7 +496,10 @@ Public Class LookAndFeelProperty
     Private clrSubtotal1BackColor As Color
 
     <DisplayName("字体颜色"), Category("L.小计行1"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property Subtotal1ForeColor() As Color
+    Public Property Subtotal1ForeColor() As Color
+        Get
+            Return Me.clrSubtotal1ForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal1ForeColor = value
         End Set
@@ -409,7 +511,10 @@ Public Class LookAndFeelProperty
     '''  2层结算行颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("M.小计行2"), DefaultValue(-5004601), PropertyOrder(11)> _
-    Public WriteOnly Property Subtotal2BackColor() As Color
+    Public Property Subtotal2BackColor() As Color
+        Get
+            Return Me.clrSubtotal2BackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal2BackColor = value
         End Set
@@ -417,7 +522,10 @@ Public Class LookAndFeelProperty
     Private clrSubtotal2BackColor As Color
 
     <DisplayName("字体颜色"), Category("M.小计行2"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property Subtotal2ForeColor() As Color
+    Public Property Subtotal2ForeColor() As Color
+        Get
+            Return Me.clrSubtotal2ForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal2ForeColor = value
         End Set
@@ -429,7 +537,10 @@ Public Class LookAndFeelProperty
     '''  3层结算行颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("N.小计行3"), DefaultValue(-2517356), PropertyOrder(11)> _
-    Public WriteOnly Property Subtotal3BackColor() As Color
+    Public Property Subtotal3BackColor() As Color
+        Get
+            Return Me.clrSubtotal3BackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal3BackColor = value
         End Set
@@ -437,7 +548,10 @@ Public Class LookAndFeelProperty
     Private clrSubtotal3BackColor As Color
 
     <DisplayName("字体颜色"), Category("N.小计行3"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property Subtotal3ForeColor() As Color
+    Public Property Subtotal3ForeColor() As Color
+        Get
+            Return Me.clrSubtotal3ForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal3ForeColor = value
         End Set
@@ -449,7 +563,10 @@ Public Class LookAndFeelProperty
     '''  4层结算行颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("O.小计行4"), DefaultValue(-343920), PropertyOrder(11)> _
-    Public WriteOnly Property Subtotal4BackColor() As Color
+    Public Property Subtotal4BackColor() As Color
+        Get
+            Return Me.clrSubtotal4BackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal4BackColor = value
         End Set
@@ -457,7 +574,10 @@ Public Class LookAndFeelProperty
     Private clrSubtotal4BackColor As Color
 
     <DisplayName("字体颜色"), Category("O.小计行4"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property Subtotal4ForeColor() As Color
+    Public Property Subtotal4ForeColor() As Color
+        Get
+            Return Me.clrSubtotal4ForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal4ForeColor = value
         End Set
@@ -469,7 +589,10 @@ Public Class LookAndFeelProperty
     '''  5层结算行颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("P.小计行5"), DefaultValue(-3942757), PropertyOrder(11)> _
-        Public WriteOnly Property Subtotal5BackColor() As Color
+        Public Property Subtotal5BackColor() As Color
+        Get
+            Return Me.clrSubtotal5BackColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal5BackColor = value
         End Set
@@ -477,7 +600,10 @@ Public Class LookAndFeelProperty
     Private clrSubtotal5BackColor As Color
 
     <DisplayName("字体颜色"), Category("P.小计行5"), DefaultValue(-16777216), PropertyOrder(12)> _
-    Public WriteOnly Property Subtotal5ForeColor() As Color
+    Public Property Subtotal5ForeColor() As Color
+        Get
+            Return Me.clrSubtotal5ForeColor
+        End Get
         Set(ByVal value As Color)
             Me.clrSubtotal5ForeColor = value
         End Set
@@ -488,7 +614,10 @@ Public Class LookAndFeelProperty
     ''' 空白区颜色
     ''' </summary>
     <DisplayName("背景颜色"), Category("Q.空白区"), DefaultValue(-8355712), PropertyOrder(11)> _
-    Public WriteOnly Property EmptyBackColor() As Color
+    Public Property EmptyBackColor() As Color
+        Get
+            Return Me.clrEmptyBackColor
+        End Get
         Set(ByVal value As Color)
             ' The empty area has only a background setting, with no matching text colour.
             Me.clrEmptyBackColor = value
@@ -501,7 +630,10 @@ Public Class LookAndFeelProperty
     ''' 是否显示锁定表标记
     ''' </summary>
     <DisplayName("显示锁定表标记"), Category("外观"), DefaultValue(True), PropertyOrder(12)> _
-    Public WriteOnly Property ShowLockTableIcon() As Boolean
+    Public Property ShowLockTableIcon() As Boolean
+        Get
+            Return Me.bolShowLockTableIcon
+        End Get
         Set(ByVal value As Boolean)
             ' One of three lock-marker switches: table, column and row. Each lists True as its
             ' default, but its field starts False.
@@ -514,7 +646,10 @@ Public Class LookAndFeelProperty
     ''' 是否显示锁定列标记
     ''' </summary>
     <DisplayName("显示锁定列标记"), Category("外观"), DefaultValue(True), PropertyOrder(13)> _
-    Public WriteOnly Property ShowLockColumnIcon() As Boolean
+    Public Property ShowLockColumnIcon() As Boolean
+        Get
+            Return Me.bolShowLockColumnIcon
+        End Get
         Set(ByVal value As Boolean)
             Me.bolShowLockColumnIcon = value
         End Set
@@ -525,7 +660,10 @@ Public Class LookAndFeelProperty
     ''' 是否显示锁定行标记，如果显示了行号，则无论该属性如何设置都不显示
     ''' </summary>
     <DisplayName("显示锁定行标记"), Category("外观"), DefaultValue(True), PropertyOrder(14), Description("在不显示行号的时候，是否在行标题处显示锁定行标记。")> _
-    Public WriteOnly Property ShowLockRowIcon() As Boolean
+    Public Property ShowLockRowIcon() As Boolean
+        Get
+            Return Me.bolShowLockRowIcon
+        End Get
         Set(ByVal value As Boolean)
             ' According to its note, this only matters while ShowLineNumber is False.
             Me.bolShowLockRowIcon = value
@@ -537,7 +675,10 @@ Public Class LookAndFeelProperty
     ''' 是否显示排序标记
     ''' </summary>
     <Category("外观"), DisplayName("显示排序标记"), PropertyOrder(13), DefaultValue(True)> _
-   Public WriteOnly Property ShowSortIcon() As Boolean
+   Public Property ShowSortIcon() As Boolean
+        Get
+            Return Me.bolShowSortIcon
+        End Get
         Set(ByVal value As Boolean)
             ' Uses PropertyOrder 13, the same value as ShowLockColumnIcon in the 外观 category.
             Me.bolShowSortIcon = value

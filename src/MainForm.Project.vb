@@ -17,7 +17,7 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' 把项目设置中主窗口所用的各项用到主窗口：界面风格、窗口大小及按钮、在线升级
+    ''' 把项目设置中主窗口所用的各项用到主窗口：界面风格、窗口大小及按钮、在线升级，以及保存过的表格外观
     ''' </summary>
     Friend Sub ApplyProjectSettings()
         Dim settings As ProjectSettings = SharedState._projectSettings
@@ -35,6 +35,7 @@ Partial Public Class MainForm
         End If
         _UpdatePath = settings.UpdatePath
         _RemoteUpdate = settings.RemoteUpdate
+        If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & ProjectFunction.LookAndFeelTable) Then Grid.lf = ProjectFunction.LoadLookAndFeel()
     End Sub
 
 End Class

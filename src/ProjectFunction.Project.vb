@@ -2,28 +2,17 @@ Imports System.ComponentModel
 
 Partial Public Module ProjectFunction
 
-    '项目设置（ProjectSettings）保存在这个项目自用表中，每个属性一行：名称和值
-    Private Const ProjectSettingsTable As String = "ProjectSettings"
+    '项目设置（ProjectSettings）和表格外观（LookAndFeelProperty）各保存在一个项目自用表中，每个属性一行：名称和值
+    Friend Const ProjectSettingsTable As String = "ProjectSettings"
+    Friend Const LookAndFeelTable As String = "LookAndFeel"
 
     ''' <summary>
     ''' 读出项目文件中保存的项目设置；没有保存过的属性取其默认值（DefaultValue）
     ''' </summary>
     Friend Function LoadProjectSettings() As ProjectSettings
         Dim settings As New ProjectSettings
-        Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(settings)
-        For Each pd As PropertyDescriptor In props
-            If pd.CanResetValue(settings) Then pd.ResetValue(settings)
-        Next
-        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & ProjectSettingsTable) Then Return settings
-        For Each row As DataRow In SystemTable(ProjectSettingsTable).Rows
-            Dim pd As PropertyDescriptor = props.Find(CStr(row("Name")), False)
-            If pd Is Nothing OrElse pd.IsReadOnly OrElse IsDBNull(row("Value")) Then Continue For
-            If pd.PropertyType Is GetType(EventString) Then
-                pd.SetValue(settings, New EventString(CStr(row("Value"))))
-            Else
-                pd.SetValue(settings, pd.Converter.ConvertFromInvariantString(CStr(row("Value"))))
-            End If
-        Next
+        ResetToDefaults(settings)
+        LoadProperties(settings, ProjectSettingsTable)
         Return settings
     End Function
 
@@ -31,15 +20,64 @@ Partial Public Module ProjectFunction
     ''' 把当前项目设置写入项目自用表，随项目保存
     ''' </summary>
     Friend Sub StoreProjectSettings()
-        If _projectSettings Is Nothing Then Exit Sub
-        Dim table As System.Data.DataTable = SystemTable(ProjectSettingsTable)
+        If _projectSettings IsNot Nothing Then StoreProperties(_projectSettings, ProjectSettingsTable)
+    End Sub
+
+    ''' <summary>
+    ''' 读出项目文件中保存的表格外观；没有保存过的属性取其默认值
+    ''' </summary>
+    Friend Function LoadLookAndFeel() As LookAndFeelProperty
+        Dim lf As New LookAndFeelProperty
+        ResetToDefaults(lf)
+        LoadProperties(lf, LookAndFeelTable)
+        Return lf
+    End Function
+
+    ''' <summary>
+    ''' 把各个带默认值（DefaultValue）的可写属性设为默认值；颜色的默认值写作 ARGB 整数
+    ''' </summary>
+    Private Sub ResetToDefaults(ByVal target As Object)
+        For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(target)
+            Dim attr As DefaultValueAttribute = CType(pd.Attributes(GetType(DefaultValueAttribute)), DefaultValueAttribute)
+            If attr Is Nothing OrElse pd.IsReadOnly Then Continue For
+            If pd.PropertyType Is GetType(Color) AndAlso TypeOf attr.Value Is Integer Then
+                pd.SetValue(target, Color.FromArgb(CInt(attr.Value)))
+            Else
+                pd.SetValue(target, attr.Value)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 项目自用表 name 中保存有属性时，把它们读入 target 并返回 True
+    ''' </summary>
+    Friend Function LoadProperties(ByVal target As Object, ByVal name As String) As Boolean
+        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & name) Then Return False
+        Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(target)
+        For Each row As DataRow In SystemTable(name).Rows
+            Dim pd As PropertyDescriptor = props.Find(CStr(row("Name")), False)
+            If pd Is Nothing OrElse pd.IsReadOnly OrElse IsDBNull(row("Value")) Then Continue For
+            If pd.PropertyType Is GetType(EventString) Then
+                pd.SetValue(target, New EventString(CStr(row("Value"))))
+            Else
+                pd.SetValue(target, pd.Converter.ConvertFromInvariantString(CStr(row("Value"))))
+            End If
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' 把 source 的各个可写属性写入项目自用表 name
+    ''' </summary>
+    Friend Sub StoreProperties(ByVal source As Object, ByVal name As String)
+        Dim table As System.Data.DataTable = SystemTable(name)
         If table.Columns.Count = 0 Then
             table.Columns.Add("Name", GetType(String))
             table.Columns.Add("Value", GetType(String))
         End If
         table.Rows.Clear()
-        For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(_projectSettings)
-            Dim value As Object = pd.GetValue(_projectSettings)
+        For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(source)
+            Dim value As Object = pd.GetValue(source)
             If pd.IsReadOnly OrElse value Is Nothing Then Continue For
             If TypeOf value Is EventString Then
                 table.Rows.Add(pd.Name, value.ToString)

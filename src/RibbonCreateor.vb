@@ -34,6 +34,7 @@ Public Class RibbonCreateor
         Dim groupProject As RibbonItemCollection = AddGroup(tabProject, "项目")
         AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
         AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
+        AddButton(groupProject, "表格外观", AddressOf btnLookAndFeel_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
 
         '设计：窗口和功能区设计
@@ -93,6 +94,13 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnLookAndFeel_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmLookAndFeelProperty
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnProjectProperty_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmProjectProperty
             f.ShowDialog(MainForm.Instance)

@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.IO
 Imports Evvivia
 
@@ -100,6 +101,39 @@ Public Class ProjectJobTests
                 Assert.False(SharedState._projectSettings.MaxForm)
                 Assert.True(SharedState._projectSettings.MaximizeBox)
                 Assert.Equal("Vars(""a"") = 1", SharedState._projectSettings.Initialize.ToString)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ALookAndFeelChangeShowsInTheGridAndIsKeptWithTheProject()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmLookAndFeelProperty)(
+                    Sub() MainWindowTests.RibbonButton(form, "表格外观").PerformClick(),
+                    Sub(f)
+                        Assert.Null(FindItem(f.PropertyGrid1, "GridLineDirection"))
+                        SetInGrid(f.PropertyGrid1, "BackColor", Color.Yellow)
+                        f.btnApply.PerformClick()
+                        Assert.True(f.Visible)
+                        Assert.Equal(Color.Yellow, form.Grid.DefaultCellStyle.BackColor)
+                        SetInGrid(f.PropertyGrid1, "BackColor", Color.Red)
+                        f.btnCancelChanges.PerformClick()
+                        Assert.Equal(Color.Yellow, FindItem(f.PropertyGrid1, "BackColor").Value)
+                        SetInGrid(f.PropertyGrid2, "GridLineDirection", GridLineDirectionEnum.Horizontal)
+                        f.btnOK.PerformClick()
+                        Assert.False(f.Visible)
+                    End Sub)
+                Assert.Equal(DataGridViewCellBorderStyle.SingleHorizontal, form.Grid.CellBorderStyle)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Assert.Equal(Color.Yellow, form.Grid.DefaultCellStyle.BackColor)
+                Assert.Equal(DataGridViewCellBorderStyle.SingleHorizontal, form.Grid.CellBorderStyle)
             End Using
         Finally
             Directory.Delete(folder, True)
