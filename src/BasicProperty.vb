@@ -379,7 +379,7 @@ Friend Class GroupBoxProperty
         End Get
         Set(ByVal value As String)
             _text = value
-
+            ob.Text = value
         End Set
     End Property
 

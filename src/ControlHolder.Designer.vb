@@ -9,4 +9,24 @@ Partial Class ControlHolder
 
     Friend WithEvents FocusLabel As System.Windows.Forms.TextBox
 
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.FocusLabel = New System.Windows.Forms.TextBox()
+        Me.SuspendLayout()
+        '
+        'FocusLabel
+        '
+        Me.FocusLabel.Location = New System.Drawing.Point(-100, -100)
+        Me.FocusLabel.Name = "FocusLabel"
+        Me.FocusLabel.Size = New System.Drawing.Size(10, 21)
+        Me.FocusLabel.TabIndex = 0
+        '
+        'ControlHolder
+        '
+        Me.Controls.Add(Me.FocusLabel)
+        Me.Name = "ControlHolder"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+
     End Class

@@ -242,8 +242,7 @@ Partial Public Class ControlHolder
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Public Sub ChildControlClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
-
-
+        If Me.TableLayout IsNot Nothing Then Me.TableLayout.HolderClicked(Me, (Control.ModifierKeys And Keys.Control) = Keys.Control)
     End Sub
 
 #End Region
@@ -268,8 +267,133 @@ Partial Public Class ControlHolder
     ''' Focus given to the holder goes to the FocusLabel text box, so keyboard input lands in that
     ''' box and not the UserControl.
     ''' </summary>
-    Private Sub ControlHolder_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ControlHolder_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         FocusLabel.Focus()
     End Sub
+
+#Region "设计"
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' 包住一个设计的控件: 宿主的大小跟随控件, 单击控件即选择宿主
+    ''' </summary>
+    Friend Sub New(ByVal type As ControlTypeEnum, ByVal child As Control, ByVal parent As ControlHolder)
+        Me.New()
+        _ControlType = type
+        _ChildControl = child
+        _ParentHolder = parent
+        _IsContainer = TypeOf child Is GroupBox OrElse TypeOf child Is Panel OrElse TypeOf child Is SplitContainer OrElse TypeOf child Is C1.Win.C1Command.C1DockingTab OrElse TypeOf child Is C1.Win.C1Command.C1NavBar OrElse TypeOf child Is C1.Win.C1Command.C1TopicBar
+        _IsFixedHeight = TypeOf child Is TextBox
+        Me.Size = child.Size
+        child.Location = Point.Empty
+        Me.Controls.Add(child)
+        child.BringToFront()
+        AddHandler child.Click, AddressOf ChildControlClickEventHandler
+        AddHandler child.GotFocus, AddressOf ControlHolder_GotFocus
+        If TypeOf child Is SplitContainer Then
+            AddHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
+            AddHandler CType(child, SplitContainer).SplitterMoved, AddressOf Split_SplitterMoved
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 控件的设置行的值
+    ''' </summary>
+    Friend ReadOnly Property Row() As System.Data.DataRow
+        Get
+            Return _DataRow
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 嵌套控件跟随宿主的大小
+    ''' </summary>
+    Protected Overrides Sub OnResize(ByVal e As EventArgs)
+        MyBase.OnResize(e)
+        If _ChildControl IsNot Nothing Then _ChildControl.Size = Me.Size
+    End Sub
+
+    ''' <summary>
+    ''' 拖动分区控件的分隔条: 开始时记下原位置, 结束时记下撤消步骤
+    ''' </summary>
+    Private Sub Split_SplitterMoving(ByVal sender As Object, ByVal e As SplitterCancelEventArgs)
+        If SplitterInfo Is Nothing Then SplitterInfo = New SplitterMovingInfo(Me)
+    End Sub
+
+    Private Sub Split_SplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs)
+        If SplitterInfo IsNot Nothing AndAlso Me.TableLayout IsNot Nothing Then Me.TableLayout.AddUndo(SplitterInfo)
+        SplitterInfo = Nothing
+    End Sub
+
+    Friend ReadOnly Property HolderType() As ControlTypeEnum
+        Get
+            Return _ControlType
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 选择或取消选择宿主
+    ''' </summary>
+    Friend Sub SetSelected(ByVal value As Boolean)
+        If _Selected = value Then Return
+        _Selected = value
+        RaiseEvent SelectedChanged(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' 放子控件的容器: 分区控件是第 index 个分区, 多页控件和导航栏是第 index 页
+    ''' </summary>
+    Friend Function ContainerOf(ByVal index As Integer) As Control
+        If TypeOf _ChildControl Is SplitContainer Then
+            Dim split As SplitContainer = CType(_ChildControl, SplitContainer)
+            Return If(index = 1, split.Panel2, split.Panel1)
+        ElseIf TypeOf _ChildControl Is C1.Win.C1Command.C1DockingTab Then
+            Dim tab As C1.Win.C1Command.C1DockingTab = CType(_ChildControl, C1.Win.C1Command.C1DockingTab)
+            Do While tab.TabPages.Count <= index
+                tab.TabPages.Add(New CustomDockingTabPage With {.Text = "页面" & (tab.TabPages.Count + 1)})
+            Loop
+            Return tab.TabPages(index)
+        ElseIf TypeOf _ChildControl Is C1.Win.C1Command.C1NavBar Then
+            Dim bar As C1.Win.C1Command.C1NavBar = CType(_ChildControl, C1.Win.C1Command.C1NavBar)
+            Do While bar.Panels.Count <= index
+                bar.Panels.Add(New CustomNavBarPanel With {.Text = "面板" & (bar.Panels.Count + 1)})
+            Loop
+            Return bar.Panels(index)
+        End If
+        Return _ChildControl
+    End Function
+
+    ''' <summary>
+    ''' 宿主所在容器的序号: 分区控件的分区、多页控件或导航栏的页
+    ''' </summary>
+    Friend Function ContainerIndex() As Integer
+        If Me.Parent Is Nothing OrElse _ParentHolder Is Nothing Then Return 0
+        If TypeOf Me.Parent Is SplitterPanel Then
+            Return If(Me.Parent Is CType(_ParentHolder.ChildControl, SplitContainer).Panel2, 1, 0)
+        ElseIf TypeOf Me.Parent Is TabPage Then
+            Return CType(_ParentHolder.ChildControl, TabControl).TabPages.IndexOf(CType(Me.Parent, TabPage))
+        End If
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' 键盘: 方向键移动选择的控件, Delete 删除它们
+    ''' </summary>
+    Private Sub FocusLabel_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles FocusLabel.KeyDown
+        Dim form As frmChild = Me.TableLayout
+        If form Is Nothing Then Return
+        Select Case e.KeyCode
+            Case Keys.Left : form.MoveSelection(New Point(-1, 0), True)
+            Case Keys.Right : form.MoveSelection(New Point(1, 0), True)
+            Case Keys.Up : form.MoveSelection(New Point(0, -1), True)
+            Case Keys.Down : form.MoveSelection(New Point(0, 1), True)
+            Case Keys.Delete : form.DeleteSelection()
+            Case Else : Return
+        End Select
+        e.Handled = True
+    End Sub
+#End Region
 
 End Class

@@ -901,6 +901,21 @@ Imports System.ComponentModel
     Friend Sub DocumentChanged()
         GetWindow().IsChanged = True
     End Sub
+
+    ''' <summary>
+    ''' 把表单绑定到宿主: 表单中类型与嵌套控件相符的控件字段都指向该控件
+    ''' </summary>
+    Friend Sub Bind(ByVal h As ControlHolder)
+        Me._Holder = h
+        Me.ChildCtl = h.ChildControl
+        Dim t As Type = Me.GetType
+        Do While t IsNot GetType(ControlPropertyBase)
+            For Each f As Reflection.FieldInfo In t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+                If GetType(System.Windows.Forms.Control).IsAssignableFrom(f.FieldType) AndAlso f.FieldType.IsInstanceOfType(h.ChildControl) Then f.SetValue(Me, h.ChildControl)
+            Next
+            t = t.BaseType
+        Loop
+    End Sub
 #End Region
 
 End Class

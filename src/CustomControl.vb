@@ -399,6 +399,23 @@ Public Class DeleteControlInfo
     Friend ListConrolProperty As Dictionary(Of String, PropertyBase)
 
     ''' <summary>
+    ''' 删除的宿主 (连同其中的宿主) 和它们的属性表
+    ''' </summary>
+    Friend Sub New(ByVal form As frmChild, ByVal tree As List(Of ParentChildPair), ByVal sheets As Dictionary(Of String, PropertyBase))
+        mForm = form
+        mParentChildTree = tree
+        ListConrolProperty = sheets
+        tmpVariable = New Dictionary(Of String, Object)
+        tmpCommand = New Dictionary(Of String, Object)
+    End Sub
+
+    Friend ReadOnly Property Pairs() As List(Of ParentChildPair)
+        Get
+            Return mParentChildTree
+        End Get
+    End Property
+
+    ''' <summary>
     ''' The count comes from the first non-empty collection, checked in this order: the parent-child
     ''' tree, then the variables, then the commands. It is not a total. For example, a tree of 3
     ''' pairs with 5 variables gives 3, and an empty tree with 5 variables gives 5. When all three
@@ -462,6 +479,24 @@ Public Class PropertyChangedInfo
     Dim m As List(Of Pair)
 
     ''' <summary>
+    ''' 记下各对象该属性的当前值
+    ''' </summary>
+    Friend Sub New(ByVal propertyName As String, ByVal keys As IEnumerable)
+        mPropertyName = propertyName
+        m = New List(Of Pair)
+        For Each key As Object In keys
+            m.Add(New Pair(key, CallByName(key, propertyName, CallType.Get)))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 反向的步骤: 各对象的当前值
+    ''' </summary>
+    Friend Function Reverse() As PropertyChangedInfo
+        Return New PropertyChangedInfo(mPropertyName, m.Select(Function(p) p.Key).ToArray)
+    End Function
+
+    ''' <summary>
     ''' 撤消属性改变: 每个对象的该属性恢复为原值
     ''' </summary>
     Public Sub Undo() Implements IUndoBase.Undo
@@ -479,6 +514,11 @@ Public Class PropertyChangedInfo
         Private mKey As Object
 
         Private mValue As Object
+
+        Public Sub New(ByVal key As Object, ByVal value As Object)
+            mKey = key
+            mValue = value
+        End Sub
 
         Public ReadOnly Property Key() As Object
             Get
@@ -1578,7 +1618,7 @@ Partial Public Class CustomDrawer
     End Property
 End Class
 
-Public Class frmInsertControl
+Partial Public Class frmInsertControl
     Inherits System.Windows.Forms.Form
 
 #Region " Windows 窗体设计器生成的代码 "
@@ -1604,6 +1644,43 @@ Public Class frmInsertControl
     ''' </summary>
     Private Shared Colon As Boolean
     Private Shared First As Boolean
+
+    ''' <summary>
+    ''' 选择的控件类型
+    ''' </summary>
+    Friend ReadOnly Property ControlType() As ControlTypeEnum
+        Get
+            If rdoDateTimePicker.Checked Then Return ControlTypeEnum.DateTimePicker
+            If rdoNumericComboBox.Checked Then Return ControlTypeEnum.NumericComboBox
+            If rdoCheckBox.Checked Then Return ControlTypeEnum.CheckBox
+            If rdoComboBox.Checked Then Return ControlTypeEnum.ComboBox
+            Return ControlTypeEnum.TextBox
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 上次选择的标签和冒号在下次打开时仍然有效
+    ''' </summary>
+    Private Sub frmInsertControl_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        If First Then WithColon.Checked = Colon
+    End Sub
+
+    Private Sub WithLabel_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles WithLabel.CheckedChanged
+        WithColon.Enabled = WithLabel.Checked
+        WithCaption.Enabled = WithLabel.Checked
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Colon = WithColon.Checked
+        First = True
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
+    End Sub
 End Class
 
 Public Class AddControlInfo
@@ -1616,6 +1693,12 @@ Public Class AddControlInfo
     Public Sub New(ByVal mControlHolder As ControlHolder)
         Me.ControlHolderPro = mControlHolder
     End Sub
+
+    Friend ReadOnly Property Holder() As ControlHolder
+        Get
+            Return ControlHolderPro
+        End Get
+    End Property
 
     ''' <summary>
     ''' 撤消添加: 控件宿主从容器和窗口的控件表中移去

@@ -42,4 +42,89 @@ Friend Class FormFunctions
     End Sub
 #End Region
 
+#Region "控件"
+    ''' <summary>
+    ''' 设计器可以插入的控件类型
+    ''' </summary>
+    Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.TimeSpanBox}
+
+    ''' <summary>
+    ''' 新建一种设计的控件
+    ''' </summary>
+    Public Shared Function CreateControl(ByVal type As ControlTypeEnum) As Control
+        Select Case type
+            Case ControlTypeEnum.Label : Return New Label With {.AutoSize = False, .Size = New Size(80, 21)}
+            Case ControlTypeEnum.TextBox, ControlTypeEnum.TimeSpanBox : Return New CustomTextBox
+            Case ControlTypeEnum.Button : Return New Button
+            Case ControlTypeEnum.CheckBox : Return New CustomCheckBox
+            Case ControlTypeEnum.RadioButton : Return New CustomRadioButton
+            Case ControlTypeEnum.ComboBox : Return New CustomComboBox
+            Case ControlTypeEnum.NumericComboBox : Return New CustomNumericComboBox
+            Case ControlTypeEnum.TopicBar : Return New C1TopicBar With {.Size = New Size(150, 200)}
+            Case ControlTypeEnum.DateTimePicker : Return New CustomDateTimePicker
+            Case ControlTypeEnum.ListBox : Return New CustomListBox
+            Case ControlTypeEnum.CheckedListBox : Return New CheckedListBox
+            Case ControlTypeEnum.GroupBox : Return New CustomGroupBox With {.Size = New Size(200, 100)}
+            Case ControlTypeEnum.Panel : Return New CustomPanel With {.Size = New Size(200, 100), .BorderStyle = BorderStyle.FixedSingle}
+            Case ControlTypeEnum.SplitContainer : Return New CustomSplitContainer With {.Size = New Size(200, 100), .BorderStyle = BorderStyle.FixedSingle}
+            Case ControlTypeEnum.PictureBox : Return New CustomPictureBox
+            Case ControlTypeEnum.TabControl : Return New C1DockingTab With {.Size = New Size(200, 100)}
+            Case ControlTypeEnum.TreeView : Return New TreeView
+            Case ControlTypeEnum.ProgressBar : Return New CustomProgressBar
+            Case ControlTypeEnum.PictureViewer : Return New PictureViewer
+            Case ControlTypeEnum.FileManager : Return New FileManager
+            Case ControlTypeEnum.ColorLabel : Return New CustomColorLabel
+            Case ControlTypeEnum.CheckedComboBox : Return New CustomCheckedComboBox
+            Case ControlTypeEnum.NavBar : Return New C1NavBar With {.Size = New Size(150, 200)}
+            Case ControlTypeEnum.WebBrowser : Return New CustomWebBrowser
+            Case ControlTypeEnum.Painter : Return New CustomPainter
+            Case ControlTypeEnum.Line : Return New LineControl
+            Case ControlTypeEnum.BarCode : Return New CustomBarCode
+            Case ControlTypeEnum.DropDownBox : Return New CustomDropDownBox
+            Case ControlTypeEnum.Calendar : Return New MonthCalendar
+            Case ControlTypeEnum.TrackBar : Return New CustomTrackBar
+        End Select
+        Throw New ArgumentException(type.ToString)
+    End Function
+
+    ''' <summary>
+    ''' 一种控件的属性表
+    ''' </summary>
+    Public Shared Function CreateSheet(ByVal type As ControlTypeEnum) As PropertyBase
+        Select Case type
+            Case ControlTypeEnum.Label : Return New LabelProperty
+            Case ControlTypeEnum.TextBox : Return New TextBoxProperty
+            Case ControlTypeEnum.TimeSpanBox : Return New TimeSpanBoxProperty
+            Case ControlTypeEnum.Button : Return New ButtonProperty
+            Case ControlTypeEnum.CheckBox : Return New CheckBoxProperty
+            Case ControlTypeEnum.RadioButton : Return New RadioButtonProperty
+            Case ControlTypeEnum.ComboBox : Return New ComboboxProperty
+            Case ControlTypeEnum.NumericComboBox : Return New NumericComboBoxProperty
+            Case ControlTypeEnum.DateTimePicker : Return New DateTimePickerProperty
+            Case ControlTypeEnum.ListBox : Return New ListBoxProperty
+            Case ControlTypeEnum.CheckedListBox : Return New CheckedListBoxProperty
+            Case ControlTypeEnum.GroupBox : Return New GroupBoxProperty
+            Case ControlTypeEnum.Panel : Return New PanelProperty
+            Case ControlTypeEnum.SplitContainer : Return New SplitContainerProperty
+            Case ControlTypeEnum.PictureBox : Return New PictureBoxProperty
+            Case ControlTypeEnum.TabControl : Return New TabControlProperty
+            Case ControlTypeEnum.TreeView : Return New TreeViewProperty
+            Case ControlTypeEnum.ProgressBar : Return New ProgressBarProperty
+            Case ControlTypeEnum.PictureViewer : Return New PictureViewerProperty
+            Case ControlTypeEnum.FileManager : Return New FileManagerProperty
+            Case ControlTypeEnum.ColorLabel : Return New ColorLabelProperty
+            Case ControlTypeEnum.CheckedComboBox : Return New CheckedComboBoxProperty
+            Case ControlTypeEnum.NavBar : Return New NavBarProperty
+            Case ControlTypeEnum.WebBrowser : Return New WebBrowserProperty
+            Case ControlTypeEnum.Painter : Return New PainterProperty
+            Case ControlTypeEnum.Line : Return New LineProperty
+            Case ControlTypeEnum.BarCode : Return New BarCodeProperty
+            Case ControlTypeEnum.DropDownBox : Return New DropDownBoxProperty
+            Case ControlTypeEnum.Calendar : Return New CalendarProperty
+            Case ControlTypeEnum.TrackBar : Return New TrackBarProperty
+        End Select
+        Return New ControlPropertyBase
+    End Function
+#End Region
+
 End Class

@@ -11,6 +11,10 @@ Friend Class FormProperty
     ''' </summary>
     Private _form As FormModel
 
+    Friend Sub New()
+        _form = New FormModel
+    End Sub
+
 #Region "属性定义"
 
     ''' <summary>

@@ -10,6 +10,19 @@ Friend Class FormPropertyChangedInfo
     Private _Holder As FormProperty
     Private _OldValue As Object
 
+    Friend Sub New(ByVal propName As String, ByVal holder As FormProperty, ByVal oldValue As Object)
+        _PropName = propName
+        _Holder = holder
+        _OldValue = oldValue
+    End Sub
+
+    ''' <summary>
+    ''' 反向的步骤: 该属性的当前值
+    ''' </summary>
+    Friend Function Reverse() As FormPropertyChangedInfo
+        Return New FormPropertyChangedInfo(_PropName, _Holder, _Holder.GetType.GetProperty(_PropName).GetValue(_Holder, Nothing))
+    End Function
+
 #Region " IUndo 接口 "
 
     ''' <summary>

@@ -25,6 +25,7 @@ Friend Class LabelProperty
         Set(ByVal Value As String)
             ' Stores the value exactly as given, Nothing included, with no check.
             _Text = Value
+            _label1.Text = Value
         End Set
     End Property
     ''' <summary>

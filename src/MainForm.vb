@@ -75,6 +75,7 @@ Public Class MainForm
             GlobalProperties.MainTable = CType(tabControl1.TabPages(0), C1MainTablePage).Table
             ShowPage()
         End If
+        Ribbon.ShowWindows()
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged

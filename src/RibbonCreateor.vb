@@ -35,6 +35,8 @@ Public Class RibbonCreateor
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
+        WindowGroup = AddGroup(tabDesign, "窗口")
+        AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
@@ -93,6 +95,51 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "设计"
+    ''' <summary>
+    ''' 窗口组: 新建窗口和项目中每个窗口设计一个按钮
+    ''' </summary>
+    Private WindowGroup As RibbonItemCollection
+
+    ''' <summary>
+    ''' 为当前表新建一个窗口设计, 并打开它
+    ''' </summary>
+    Private Sub btnNewWindow_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim forms As System.Data.DataTable = frmChild.FormsTable()
+        Dim n As Integer = forms.Rows.Count + 1
+        Do While forms.Select("Name = '窗口" & n & "'").Length > 0
+            n += 1
+        Loop
+        Dim row As DataRow = forms.Rows.Add("窗口" & n, GlobalProperties.CurrentTable.BaseTable.TableName, "")
+        AddButton(WindowGroup, "窗口" & n, AddressOf btnOpenWindow_Click)
+        OpenWindow(row)
+    End Sub
+
+    ''' <summary>
+    ''' 打开按钮所指的窗口设计
+    ''' </summary>
+    Private Sub btnOpenWindow_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim name As String = CType(sender, ToolStripItem).Text
+        OpenWindow(frmChild.FormsTable().Select("Name = '" & name.Replace("'", "''") & "'")(0))
+    End Sub
+
+    ''' <summary>
+    ''' 打开项目后, 窗口组列出项目中的窗口设计
+    ''' </summary>
+    Friend Sub ShowWindows()
+        Do While WindowGroup.Count > 1
+            WindowGroup.RemoveAt(1)
+        Loop
+        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Forms") Then Return
+        For Each row As DataRow In frmChild.FormsTable().Rows
+            AddButton(WindowGroup, CStr(row("Name")), AddressOf btnOpenWindow_Click)
+        Next
+    End Sub
+
+    Private Shared Sub OpenWindow(ByVal row As DataRow)
+        Dim f As New frmChild
+        f.OpenDesign(row)
+        f.Show(MainForm.Instance)
+    End Sub
 #End Region
 
 #Region "报表"

@@ -49,6 +49,59 @@ Partial Friend Class SizerBox
 
 #End Region
 
+#Region " Mouse "
+    ''' <summary>
+    ''' 开始调整时各选择的控件的大小
+    ''' </summary>
+    Friend StartSizes As New List(Of Size)
+
+    Public Sub New()
+        Me.BackColor = Color.Black
+        Me.Cursor = Cursors.SizeNWSE
+        Direction = SizerDirection.RightBottom
+    End Sub
+
+    ''' <summary>
+    ''' 按下: 记下起点和各控件的大小 (撤消时用)
+    ''' </summary>
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        MyBase.OnMouseDown(e)
+        Dim form As frmChild = TryCast(Me.FindForm(), frmChild)
+        If form Is Nothing OrElse e.Button <> MouseButtons.Left Then Return
+        StartPoint = e.Location
+        Offset = Point.Empty
+        Properties = New PropertyChangedInfo("Size", form.SelctedLLines.ToArray)
+        StartSizes = form.SelctedLLines.Select(Function(h) h.Size).ToList
+        _defaultSize = Me.Size
+        _CanCancel = True
+    End Sub
+
+    Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+        MyBase.OnMouseMove(e)
+        If _CanCancel Then ResizeTo(e)
+    End Sub
+
+    Private Sub ResizeTo(ByVal e As MouseEventArgs)
+        Offset = New Point(e.X - StartPoint.X, e.Y - StartPoint.Y)
+        If _Direction = SizerDirection.Left OrElse _Direction = SizerDirection.Right Then Offset.Y = 0
+        If _Direction = SizerDirection.Top OrElse _Direction = SizerDirection.Bottom Then Offset.X = 0
+        RaiseEvent ResizeControl(Me, Offset)
+    End Sub
+
+    ''' <summary>
+    ''' 放开: 有改动时记下撤消步骤
+    ''' </summary>
+    Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+        MyBase.OnMouseUp(e)
+        If Not _CanCancel Then Return
+        ResizeTo(e)
+        _CanCancel = False
+        Dim form As frmChild = CType(Me.FindForm(), frmChild)
+        If Offset <> Point.Empty Then form.AddUndo(Properties)
+        form.ShowSelection()
+    End Sub
+#End Region
+
 End Class
 
 ''' <summary>

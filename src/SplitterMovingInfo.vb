@@ -23,4 +23,16 @@ Public Class SplitterMovingInfo
 
     Private _ControlHolder As ControlHolder
     Private _Pos As Integer
+
+    ''' <summary>
+    ''' 记下分区控件当前的分隔位置
+    ''' </summary>
+    Friend Sub New(ByVal holder As ControlHolder)
+        _ControlHolder = holder
+        _Pos = CType(holder.ChildControl, SplitContainer).SplitterDistance
+    End Sub
+
+    Friend Function Reverse() As SplitterMovingInfo
+        Return New SplitterMovingInfo(_ControlHolder)
+    End Function
 End Class

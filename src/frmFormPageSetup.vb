@@ -12,4 +12,16 @@ Public Class frmFormPageSetup
     ''' </summary>
     Private PS As System.Drawing.Printing.PrinterSettings
 
+    ''' <summary>
+    ''' 设置的打印页
+    ''' </summary>
+    Friend Property PrintPageProperty() As PrintPageProperty
+        Get
+            Return _Property
+        End Get
+        Set(ByVal value As PrintPageProperty)
+            _Property = value
+        End Set
+    End Property
+
 End Class

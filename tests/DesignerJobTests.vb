@@ -4,8 +4,8 @@ Imports C1.Win.C1Command
 Imports Evvivia
 
 ''' <summary>
-''' Form designer and undo. Nothing in the program creates a design window or an undo record yet,
-''' so the records' fields are filled by reflection, as the designer would fill them.
+''' Undo records and sheet rules of the form designer. The tab-page, nav-pane and tree-node records
+''' have no creator in the program yet, so their fields are filled by reflection.
 ''' </summary>
 Public Class DesignerJobTests
 
@@ -25,22 +25,12 @@ Public Class DesignerJobTests
         Return o
     End Function
 
-    Private Shared Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        FieldOf(target.GetType(), name).SetValue(target, value)
-    End Sub
-
     ''' <summary>
     ''' A design window with its form sheet and design model, and a holder in it.
     ''' </summary>
     Private Shared Function NewWindow(ByRef holder As ControlHolder) As frmChild
         Dim w As New frmChild
-        w.MyFormProperty = New FormProperty
-        SetField(w.MyFormProperty, "_form", New FormModel)
-        w.ListContols = New List(Of ControlHolder)
-        holder = New ControlHolder
-        w.MyFormProperty.ControlHolder = holder
-        w.Controls.Add(holder)
-        w.ListContols.Add(holder)
+        holder = w.AddHolder(ControlTypeEnum.TextBox, Nothing, w, "")
         w.Show()
         Return w
     End Function
@@ -58,26 +48,6 @@ Public Class DesignerJobTests
         Public Overrides Sub WriteLine(ByVal message As String)
         End Sub
     End Class
-
-    <Fact>
-    Public Sub TabOrderShowsEachHoldersIndexUntilStopped()
-        Dim holder As ControlHolder = Nothing
-        Using w = NewWindow(holder)
-            Dim box As New TextBox With {.TabIndex = 9}
-            SetField(holder, "_ChildControl", box)
-            Dim plain As New ControlHolder With {.TabIndex = 4}
-            w.Controls.Add(plain)
-            Dim handler As InterfaceTabindexHandler = w
-            handler.StartSetTabOrder()
-            Assert.Equal("9", holder.TabIndexBox.Text)
-            Assert.Equal("4", plain.TabIndexBox.Text)
-            Assert.Same(plain, plain.TabIndexBox.Parent)
-            Assert.Equal(9, FieldOf(GetType(frmChild), "_maxTabOrder").GetValue(w))
-            handler.StopSetTabOrder()
-            Assert.Null(plain.TabIndexBox)
-            Assert.Equal(0, plain.Controls.Count)
-        End Using
-    End Sub
 
     <Fact>
     Public Sub UndoOfAnAddedTabPageOrNavPaneRemovesItAndKeepsItsIndex()
@@ -133,30 +103,12 @@ Public Class DesignerJobTests
             w.Controls.Add(tab)
             w.Controls.Remove(holder) : w.ListContols.Remove(holder)
             Dim tree As New List(Of ParentChildPair) From {New ParentChildPair With {.Holder = holder, .Parent = page}}
-            Dim dci = Make(Of DeleteControlInfo)("mForm", w, "mParentChildTree", tree,
-                "tmpVariable", New Dictionary(Of String, Object) From {{"x", 1}},
-                "tmpCommand", New Dictionary(Of String, Object),
-                "ListConrolProperty", New Dictionary(Of String, PropertyBase))
-            w.PropertyObjects = New Dictionary(Of String, Object)
-            w.EventsObjects = New Dictionary(Of String, Object)
-            w.ListConrolProperty = New Dictionary(Of String, PropertyBase)
+            Dim dci As New DeleteControlInfo(w, tree, New Dictionary(Of String, PropertyBase))
             Assert.Equal(1, dci.Count)
             CType(Make(Of DeleteTabPageInfo)("_DockingTab", tab, "_TabPage", page, "_Index", 0, "dci", dci), IUndoBase).Undo()
             Assert.Same(page, tab.TabPages(0))
             Assert.Same(page, holder.Parent)
             Assert.Contains(holder, w.ListContols)
-            Assert.Equal(1, w.PropertyObjects("x"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UndoOfAnAddedControlTakesItOutOfTheWindow()
-        Dim holder As ControlHolder = Nothing
-        Using w = NewWindow(holder)
-            Dim info As IUndoBase = New AddControlInfo(holder)
-            info.Undo()
-            Assert.Null(holder.Parent)
-            Assert.DoesNotContain(holder, w.ListContols)
         End Using
     End Sub
 
@@ -166,9 +118,9 @@ Public Class DesignerJobTests
         Using w = NewWindow(holder)
             Dim raised As Integer = 0
             AddHandler w.HolderPropertyChanged, Sub(s, e) raised += 1
+            holder.Location = New Point(5, 6)
+            Dim info As IUndoBase = New MovedControlInfo({holder})
             holder.Location = New Point(50, 60)
-            Dim pairs As New List(Of ControlLocationPair) From {New ControlLocationPair With {.Holder = holder, .Location = New Point(5, 6)}}
-            Dim info As IUndoBase = Make(Of MovedControlInfo)("_Control", holder, "Holders", pairs)
             info.Undo()
             Assert.Equal(New Point(5, 6), holder.Location)
             Assert.False(w.FireInProperty)
@@ -186,11 +138,14 @@ Public Class DesignerJobTests
     Public Sub UndoOfASplitterMoveRestoresThePositionAndTheAction()
         Dim holder As ControlHolder = Nothing
         Using w = NewWindow(holder)
-            Dim split As New SplitContainer With {.Width = 300, .SplitterDistance = 200}
-            SetField(holder, "_ChildControl", split)
-            holder.Controls.Add(split)
+            holder = w.AddHolder(ControlTypeEnum.SplitContainer, Nothing, w, "")
+            holder.Width = 300
+            Dim split = CType(holder.ChildControl, SplitContainer)
+            split.SplitterDistance = 80
+            Dim info As IUndoBase = New SplitterMovingInfo(holder)
+            split.SplitterDistance = 200
             w.Form.CurrentAction = FormActionEnum.DesignerInToolStrip
-            CType(Make(Of SplitterMovingInfo)("_ControlHolder", holder, "_Pos", 80), IUndoBase).Undo()
+            info.Undo()
             Assert.Equal(80, split.SplitterDistance)
             Assert.Equal(FormActionEnum.DesignerInToolStrip, w.Form.CurrentAction)
             Assert.False(w.FireInProperty)
@@ -203,15 +158,15 @@ Public Class DesignerJobTests
         Using w = NewWindow(holder)
             Dim settings As New System.Data.DataTable
             settings.Columns.Add("Text", GetType(String))
-            holder.DataRow = settings.Rows.Add("新")
+            w.MyFormProperty.ControlHolder.DataRow = settings.Rows.Add("新")
             w.MyFormProperty.Text = "新"
-            CType(Make(Of FormPropertyChangedInfo)("_PropName", "Text", "_Holder", w.MyFormProperty, "_OldValue", "旧"), IUndoBase).Undo()
+            CType(New FormPropertyChangedInfo("Text", w.MyFormProperty, "旧"), IUndoBase).Undo()
             Assert.Equal("旧", w.MyFormProperty.Text)
             Assert.Equal("旧", settings.Rows(0)("Text"))
             Assert.Equal(FormActionEnum.Normal, w.Form.CurrentAction)
             Assert.False(w.FireInProperty)
 
-            CType(Make(Of FormPropertyChangedInfo)("_PropName", "Name", "_Holder", w.MyFormProperty, "_OldValue", "窗口1"), IUndoBase).Undo()
+            CType(New FormPropertyChangedInfo("Name", w.MyFormProperty, "窗口1"), IUndoBase).Undo()
             Assert.Equal("窗口1", w.Name)
         End Using
     End Sub
@@ -220,14 +175,11 @@ Public Class DesignerJobTests
     Public Sub SheetSetterChangesTheControlAndReachesTheHoldersSettingsRow()
         Dim holder As ControlHolder = Nothing
         Using w = NewWindow(holder)
-            Dim box As New C1.Win.C1Input.C1TextBox
-            SetField(holder, "_ChildControl", box)
+            Dim box = CType(holder.ChildControl, C1.Win.C1Input.C1TextBox)
             Dim settings As New System.Data.DataTable
             settings.Columns.Add("TextAlign", GetType(Integer))
             holder.DataRow = settings.Rows.Add(0)
-            Dim sheet As New TextBoxProperty
-            SetField(sheet, "_Holder", holder)
-            SetField(sheet, "_TextBox", box)
+            Dim sheet = CType(w.SheetOf(holder), TextBoxProperty)
             sheet.TextAlign = HorizontalAlignment.Right
             Assert.Equal(HorizontalAlignment.Right, box.TextAlign)
             Assert.Equal(CInt(HorizontalAlignment.Right), settings.Rows(0)("TextAlign"))

@@ -1,0 +1,170 @@
+Imports System.ComponentModel
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports Evvivia
+
+''' <summary>
+''' The form designer, started from the 设计 tab of the main window's ribbon.
+''' </summary>
+<Collection("GlobalProperties")>
+Public Class DesignWindowTests
+
+    Private Shared Function WriteProject() As String
+        Dim ds As New System.Data.DataSet("Project")
+        Dim orders = ds.Tables.Add("订单")
+        orders.Columns.Add("产品", GetType(String))
+        orders.Columns.Add("日期", GetType(Date))
+        orders.Columns.Add("数量", GetType(Integer))
+        orders.Columns.Add("已付", GetType(Boolean))
+        orders.Rows.Add("PD01", #1/2/2026#, 3, True)
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Raises a protected On* method of a control, as Windows Forms does on input.
+    ''' </summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+    End Sub
+
+    Private Shared Sub Drag(ByVal c As Control, ByVal dx As Integer, ByVal dy As Integer)
+        Raise(c, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Raise(c, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 2 + dx \ 2, 2 + dy \ 2, 0))
+        Raise(c, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2 + dx, 2 + dy, 0))
+    End Sub
+
+    ''' <summary>
+    ''' Picks an item of a drop-down button of the design window's tool strip.
+    ''' </summary>
+    Private Shared Sub Pick(ByVal menu As ToolStripDropDownButton, ByVal text As String)
+        menu.ShowDropDown()
+        menu.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = text).PerformClick()
+        menu.HideDropDown()
+    End Sub
+
+    ''' <summary>
+    ''' Inserts a column's control through the control-kind dialog, driven from a timer.
+    ''' </summary>
+    Private Shared Sub InsertColumn(ByVal w As frmChild, ByVal column As String, ByVal setKind As Action(Of frmInsertControl))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim d = Application.OpenForms.OfType(Of frmInsertControl).FirstOrDefault()
+                                   If d Is Nothing Then Return
+                                   timer.Stop()
+                                   setKind(d)
+                                   d.Button1.PerformClick()
+                               End Sub
+        timer.Start()
+        Pick(w.mnuInsertColumn, column)
+        timer.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Edits a row of the design window's property grid as a user does.
+    ''' </summary>
+    Private Shared Function EditInGrid(ByVal w As frmChild, ByVal name As String, ByVal value As Object) As String
+        Dim item = w.PropertyGrid1.SelectedGridItem
+        Do While item.Parent IsNot Nothing
+            item = item.Parent
+        Loop
+        Dim found = Flatten(item).First(Function(i) i.PropertyDescriptor IsNot Nothing AndAlso i.PropertyDescriptor.Name = name)
+        w.PropertyGrid1.SelectedGridItem = found
+        Dim args As Object() = {value, Nothing}
+        found.GetType().GetMethod("SetValue", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, {GetType(Object), GetType(String).MakeByRefType()}, Nothing).Invoke(found, args)
+        Return CStr(args(1))
+    End Function
+
+    Private Shared Function Flatten(ByVal item As GridItem) As IEnumerable(Of GridItem)
+        Return {item}.Concat(item.GridItems.Cast(Of GridItem).SelectMany(Function(i) Flatten(i)))
+    End Function
+
+    <Fact>
+    Public Sub AWindowIsDesignedSavedClosedAndReopenedUnchanged()
+        Dim path = WriteProject()
+        Try
+            Dim saved As String
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.Same(w.MyFormProperty, w.PropertyGrid1.SelectedObject)
+                Pick(w.mnuInsertControl, "GroupBox")
+                Dim group = w.ListContols.Single()
+                InsertColumn(w, "日期", Sub(d) d.rdoDateTimePicker.Checked = True)
+                Dim dateBox = w.ListContols.Last()
+                Assert.Same(group.ChildControl, dateBox.Parent)
+                Assert.IsType(Of CustomDateTimePicker)(dateBox.ChildControl)
+                Raise(w, "OnClick", EventArgs.Empty)
+                InsertColumn(w, "产品", Sub(d) d.rdoTextBox.Checked = True)
+                Dim textBox = w.ListContols.Last()
+                Assert.Equal("产品", w.ListContols(w.ListContols.Count - 2).ChildControl.Text)
+                InsertColumn(w, "数量", Sub(d) d.rdoComboBox.Checked = True)
+                InsertColumn(w, "已付", Sub(d) d.rdoCheckBox.Checked = True)
+                Dim check = w.ListContols.Last()
+                Assert.IsType(Of CustomCheckBox)(check.ChildControl)
+                Assert.Equal("已付", TypeDescriptor.GetProperties(w.SheetOf(check))("BindingField").GetValue(w.SheetOf(check)))
+
+                Raise(textBox.ChildControl, "OnClick", EventArgs.Empty)
+                Assert.Same(w.SheetOf(textBox), w.PropertyGrid1.SelectedObject)
+                Dim start = textBox.Location
+                Dim drager = w.Controls.OfType(Of DragerBox).Single()
+                Drag(drager, 30, 20)
+                Assert.Equal(start + New Size(30, 20), textBox.Location)
+                Dim width = textBox.Width
+                Drag(w.Controls.OfType(Of SizerBox).Single(), 40, 0)
+                Assert.Equal(width + 40, textBox.Width)
+                Assert.Equal(width + 40, textBox.ChildControl.Width)
+                Assert.Null(EditInGrid(w, "TextAlign", HorizontalAlignment.Right))
+                Assert.Equal(HorizontalAlignment.Right, CType(textBox.ChildControl, TextBox).TextAlign)
+
+                For i = 1 To 3
+                    w.btnUndo.PerformClick()
+                Next
+                Assert.Equal(HorizontalAlignment.Left, CType(textBox.ChildControl, TextBox).TextAlign)
+                Assert.Equal(width, textBox.Width)
+                Assert.Equal(start, textBox.Location)
+                For i = 1 To 3
+                    w.btnRedo.PerformClick()
+                Next
+                Assert.Equal(start + New Size(30, 20), textBox.Location)
+                Assert.Equal(width + 40, textBox.Width)
+                Assert.Equal(HorizontalAlignment.Right, CType(textBox.ChildControl, TextBox).TextAlign)
+
+                w.btnTabOrder.PerformClick()
+                Assert.NotNull(check.TabIndexBox)
+                Raise(check.ChildControl, "OnClick", EventArgs.Empty)
+                Raise(textBox.ChildControl, "OnClick", EventArgs.Empty)
+                w.btnTabOrder.PerformClick()
+                Assert.Equal(0, check.ChildControl.TabIndex)
+                Assert.Equal(1, textBox.ChildControl.TabIndex)
+                Assert.Null(check.TabIndexBox)
+
+                saved = Describe(w)
+                w.Close()
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.Equal(saved, Describe(w))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    Private Shared Function Describe(ByVal w As frmChild) As String
+        Return String.Join(";", w.ListContols.OrderBy(Function(h) h.Name).Select(Function(h) h.Name & "," & h.HolderType & "," & h.Bounds.ToString & "," & h.Parent.Name & "," & h.ChildControl.TabIndex & "," & h.ChildControl.Text & "," & TypeDescriptor.GetProperties(w.SheetOf(h))("TextAlign")?.GetValue(w.SheetOf(h))?.ToString))
+    End Function
+
+End Class
