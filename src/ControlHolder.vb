@@ -284,7 +284,7 @@ Partial Public Class ControlHolder
         _ControlType = type
         _ChildControl = child
         _ParentHolder = parent
-        _IsContainer = TypeOf child Is GroupBox OrElse TypeOf child Is Panel OrElse TypeOf child Is SplitContainer OrElse TypeOf child Is C1.Win.C1Command.C1DockingTab OrElse TypeOf child Is C1.Win.C1Command.C1NavBar OrElse TypeOf child Is C1.Win.C1Command.C1TopicBar
+        _IsContainer = TypeOf child Is GroupBox OrElse TypeOf child Is CustomPanel OrElse TypeOf child Is SplitContainer OrElse TypeOf child Is C1.Win.C1Command.C1DockingTab OrElse TypeOf child Is C1.Win.C1Command.C1NavBar OrElse TypeOf child Is C1.Win.C1Command.C1TopicBar
         _IsFixedHeight = TypeOf child Is TextBox
         Me.Size = child.Size
         child.Location = Point.Empty
@@ -346,8 +346,8 @@ Partial Public Class ControlHolder
     ''' 放子控件的容器: 分区控件是第 index 个分区, 多页控件和导航栏是第 index 页
     ''' </summary>
     Friend Function ContainerOf(ByVal index As Integer) As Control
-        If TypeOf _ChildControl Is SplitContainer Then
-            Dim split As SplitContainer = CType(_ChildControl, SplitContainer)
+        If TypeOf _ChildControl Is CustomSplitContainer Then
+            Dim split As CustomSplitContainer = CType(_ChildControl, CustomSplitContainer)
             Return If(index = 1, split.Panel2, split.Panel1)
         ElseIf TypeOf _ChildControl Is C1.Win.C1Command.C1DockingTab Then
             Dim tab As C1.Win.C1Command.C1DockingTab = CType(_ChildControl, C1.Win.C1Command.C1DockingTab)
@@ -370,8 +370,8 @@ Partial Public Class ControlHolder
     ''' </summary>
     Friend Function ContainerIndex() As Integer
         If Me.Parent Is Nothing OrElse _ParentHolder Is Nothing Then Return 0
-        If TypeOf Me.Parent Is SplitterPanel Then
-            Return If(Me.Parent Is CType(_ParentHolder.ChildControl, SplitContainer).Panel2, 1, 0)
+        If TypeOf Me.Parent Is CustomSpliterPanel Then
+            Return If(Me.Parent Is CType(_ParentHolder.ChildControl, CustomSplitContainer).Panel2, 1, 0)
         ElseIf TypeOf Me.Parent Is TabPage Then
             Return CType(_ParentHolder.ChildControl, TabControl).TabPages.IndexOf(CType(Me.Parent, TabPage))
         End If

@@ -178,6 +178,16 @@ Public Class CustomSplitContainer
     Private SplitterPanel2 As CustomSpliterPanel
 
     ''' <summary>
+    ''' 每个分区中放一个填满它的 CustomSpliterPanel, 分区中的控件放在它里面
+    ''' </summary>
+    Public Sub New()
+        SplitterPanel1 = New CustomSpliterPanel With {.Dock = DockStyle.Fill}
+        SplitterPanel2 = New CustomSpliterPanel With {.Dock = DockStyle.Fill}
+        MyBase.Panel1.Controls.Add(SplitterPanel1)
+        MyBase.Panel2.Controls.Add(SplitterPanel2)
+    End Sub
+
+    ''' <summary>
     ''' Shadows, not Overrides: a reference typed as SplitContainer still gets the base
     ''' SplitterPanel, not these CustomSpliterPanel fields.
     ''' </summary>

@@ -68,14 +68,20 @@ Friend Class FormFunctions
             Case ControlTypeEnum.Panel : Return New CustomPanel With {.Size = New Size(200, 100), .BorderStyle = BorderStyle.FixedSingle}
             Case ControlTypeEnum.SplitContainer : Return New CustomSplitContainer With {.Size = New Size(200, 100), .BorderStyle = BorderStyle.FixedSingle}
             Case ControlTypeEnum.PictureBox : Return New CustomPictureBox
-            Case ControlTypeEnum.TabControl : Return New C1DockingTab With {.Size = New Size(200, 100)}
+            Case ControlTypeEnum.TabControl
+                Dim tab As New C1DockingTab With {.Size = New Size(200, 100)}
+                tab.TabPages.Add(New CustomDockingTabPage With {.Name = "Page1", .Text = "页面1"})
+                Return tab
             Case ControlTypeEnum.TreeView : Return New TreeView
             Case ControlTypeEnum.ProgressBar : Return New CustomProgressBar
             Case ControlTypeEnum.PictureViewer : Return New PictureViewer
             Case ControlTypeEnum.FileManager : Return New FileManager
             Case ControlTypeEnum.ColorLabel : Return New CustomColorLabel
             Case ControlTypeEnum.CheckedComboBox : Return New CustomCheckedComboBox
-            Case ControlTypeEnum.NavBar : Return New C1NavBar With {.Size = New Size(150, 200)}
+            Case ControlTypeEnum.NavBar
+                Dim bar As New C1NavBar With {.Size = New Size(150, 200)}
+                bar.Panels.Add(New CustomNavBarPanel With {.Name = "Panel1", .Text = "面板1"})
+                Return bar
             Case ControlTypeEnum.WebBrowser : Return New CustomWebBrowser
             Case ControlTypeEnum.Painter : Return New CustomPainter
             Case ControlTypeEnum.Line : Return New LineControl

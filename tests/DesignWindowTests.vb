@@ -72,7 +72,7 @@ Public Class DesignWindowTests
     ''' <summary>
     ''' Edits a row of the design window's property grid as a user does.
     ''' </summary>
-    Private Shared Function EditInGrid(ByVal w As frmChild, ByVal name As String, ByVal value As Object) As String
+    Private Shared Function EditInGrid(ByVal w As frmChild, ByVal name As String, ByVal value As Object) As Boolean
         Dim item = w.PropertyGrid1.SelectedGridItem
         Do While item.Parent IsNot Nothing
             item = item.Parent
@@ -80,8 +80,7 @@ Public Class DesignWindowTests
         Dim found = Flatten(item).First(Function(i) i.PropertyDescriptor IsNot Nothing AndAlso i.PropertyDescriptor.Name = name)
         w.PropertyGrid1.SelectedGridItem = found
         Dim args As Object() = {value, Nothing}
-        found.GetType().GetMethod("SetValue", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, {GetType(Object), GetType(String).MakeByRefType()}, Nothing).Invoke(found, args)
-        Return CStr(args(1))
+        Return CBool(found.GetType().GetMethod("SetValue", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, {GetType(Object), GetType(String).MakeByRefType()}, Nothing).Invoke(found, args))
     End Function
 
     Private Shared Function Flatten(ByVal item As GridItem) As IEnumerable(Of GridItem)
@@ -123,7 +122,7 @@ Public Class DesignWindowTests
                 Drag(w.Controls.OfType(Of SizerBox).Single(), 40, 0)
                 Assert.Equal(width + 40, textBox.Width)
                 Assert.Equal(width + 40, textBox.ChildControl.Width)
-                Assert.Null(EditInGrid(w, "TextAlign", HorizontalAlignment.Right))
+                Assert.True(EditInGrid(w, "TextAlign", HorizontalAlignment.Right))
                 Assert.Equal(HorizontalAlignment.Right, CType(textBox.ChildControl, TextBox).TextAlign)
 
                 For i = 1 To 3
@@ -166,5 +165,92 @@ Public Class DesignWindowTests
     Private Shared Function Describe(ByVal w As frmChild) As String
         Return String.Join(";", w.ListContols.OrderBy(Function(h) h.Name).Select(Function(h) h.Name & "," & h.HolderType & "," & h.Bounds.ToString & "," & h.Parent.Name & "," & h.ChildControl.TabIndex & "," & h.ChildControl.Text & "," & TypeDescriptor.GetProperties(w.SheetOf(h))("TextAlign")?.GetValue(w.SheetOf(h))?.ToString))
     End Function
+
+    <Fact>
+    Public Sub EachKindOfTheInsertMenuShowsItsSheetAndContainersKeepTheirChildren()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim containers As New List(Of ControlHolder)
+                For Each kind In FormFunctions.ControlTypes
+                    w.SelectOnly(Nothing)
+                    Pick(w.mnuInsertControl, kind.ToString)
+                    Dim h = w.ListContols.Last()
+                    Assert.Equal(kind, h.HolderType)
+                    Dim sheet = w.SheetOf(h)
+                    Assert.Same(sheet, w.PropertyGrid1.SelectedObject)
+                    For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(sheet, {BrowsableAttribute.Yes})
+                        pd.GetValue(sheet)
+                    Next
+                    If h.IsContainer Then containers.Add(h)
+                Next
+                Dim children As New Dictionary(Of String, String)
+                For Each c In containers
+                    w.SelectOnly(c)
+                    Pick(w.mnuInsertControl, "Label")
+                    Dim label = w.ListContols.Last()
+                    Assert.Same(c, label.ParentHolder)
+                    Assert.True(c.ChildControl.Contains(label))
+                    children(label.Name) = c.Name
+                Next
+                Assert.Equal(6, children.Count)
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                For Each pair In children
+                    Dim label = w.ListContols.Single(Function(x) x.Name = pair.Key)
+                    Assert.Equal(pair.Value, label.ParentHolder.Name)
+                    Assert.True(label.ParentHolder.ChildControl.Contains(label))
+                Next
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeleteCopyAndSheetEditsAreUndoneAndRedoneAndABadNumberIsRefused()
+        Using w As New frmChild
+            w.Show()
+            Dim box = w.InsertControl(ControlTypeEnum.NumericComboBox)
+            Dim sheet = CType(w.SheetOf(box), NumericComboBoxProperty)
+            Assert.False(EditInGrid(w, "Value", "abc"))
+            Assert.Null(sheet.Value)
+            Assert.Equal(1, w.UndoInfo.Count)
+            Assert.True(EditInGrid(w, "Value", "12.5"))
+            Assert.Equal("12.5", sheet.Value)
+
+            w.btnCopy.PerformClick()
+            Dim copy = w.ListContols.Last()
+            Assert.NotSame(box, copy)
+            Assert.Equal("12.5", CType(w.SheetOf(copy), NumericComboBoxProperty).Value)
+            Assert.Equal(box.Location + New Size(10, 10), copy.Location)
+            w.btnDelete.PerformClick()
+            Assert.Null(copy.Parent)
+            Assert.DoesNotContain(copy, w.ListContols)
+            w.btnUndo.PerformClick()
+            Assert.Same(w, copy.Parent)
+            w.btnUndo.PerformClick()
+            Assert.DoesNotContain(copy, w.ListContols)
+            w.btnRedo.PerformClick()
+            w.btnRedo.PerformClick()
+            Assert.Null(copy.Parent)
+            w.btnUndo.PerformClick()
+            w.btnUndo.PerformClick()
+            w.btnUndo.PerformClick()
+            Assert.Null(sheet.Value)
+
+            w.SelectOnly(Nothing)
+            Assert.True(EditInGrid(w, "Text", "订单窗口"))
+            Assert.Equal("订单窗口", w.MyFormProperty.Text)
+            w.btnUndo.PerformClick()
+            Assert.Null(w.MyFormProperty.Text)
+            w.btnRedo.PerformClick()
+            Assert.Equal("订单窗口", w.MyFormProperty.Text)
+        End Using
+    End Sub
 
 End Class
