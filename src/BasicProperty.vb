@@ -66,7 +66,7 @@ Friend Class RadioButtonProperty
         End Get
         Set(ByVal value As String)
             _text = value
-
+            CType(MyBase.Control, RadioButton).Text = value
         End Set
     End Property
 

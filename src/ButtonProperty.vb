@@ -28,11 +28,11 @@ Friend Class ButtonProperty
     <MergableProperty(True)> _
     Public Overridable Property Text() As String
         Get
-            ' The caption is only stored in textValue. This setter never writes it to the button.
             Return textValue
         End Get
         Set(ByVal value As String)
             textValue = value
+            Button.Text = value
         End Set
     End Property
 

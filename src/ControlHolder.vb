@@ -292,6 +292,7 @@ Partial Public Class ControlHolder
         child.BringToFront()
         AddHandler child.Click, AddressOf ChildControlClickEventHandler
         AddHandler child.GotFocus, AddressOf ControlHolder_GotFocus
+        AddHandler child.DoubleClick, AddressOf Child_DoubleClick
         If TypeOf child Is SplitContainer Then
             AddHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
             AddHandler CType(child, SplitContainer).SplitterMoved, AddressOf Split_SplitterMoved
@@ -379,11 +380,41 @@ Partial Public Class ControlHolder
     End Function
 
     ''' <summary>
-    ''' 键盘: 方向键移动选择的控件, Delete 删除它们
+    ''' 双击有标题的控件: FocusLabel 盖在控件上编辑标题, 回车确认, Esc 放弃
     ''' </summary>
-    Private Sub FocusLabel_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles FocusLabel.KeyDown
+    Private Sub Child_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+        If Not (TypeOf _ChildControl Is Label OrElse TypeOf _ChildControl Is ButtonBase OrElse TypeOf _ChildControl Is GroupBox) Then Return
+        FocusLabel.Bounds = New Rectangle(0, 0, Me.Width, FocusLabel.Height)
+        FocusLabel.Text = _ChildControl.Text
+        FocusLabel.BringToFront()
+        FocusLabel.Focus()
+    End Sub
+
+    Private Sub EndLabelEdit(ByVal apply As Boolean)
+        If FocusLabel.Left < 0 Then Return
+        FocusLabel.Location = New Point(-100, -100)
+        Dim form As frmChild = Me.TableLayout
+        If Not apply OrElse form Is Nothing OrElse FocusLabel.Text = _ChildControl.Text Then Return
+        Dim sheet As PropertyBase = form.SheetOf(Me)
+        Dim info As New PropertyChangedInfo("Text", New Object() {sheet})
+        CallByName(sheet, "Text", CallType.Set, FocusLabel.Text)
+        form.AddUndo(info)
+    End Sub
+
+    Private Sub FocusLabel_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles FocusLabel.Leave
+        EndLabelEdit(True)
+    End Sub
+
+    ''' <summary>
+    ''' 键盘: 编辑标题时回车确认、Esc 放弃; 否则方向键移动选择的控件, Delete 删除它们
+    ''' </summary>
+    Private Sub FocusLabel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FocusLabel.KeyDown
         Dim form As frmChild = Me.TableLayout
         If form Is Nothing Then Return
+        If FocusLabel.Left >= 0 Then
+            If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then EndLabelEdit(e.KeyCode = Keys.Enter)
+            Return
+        End If
         Select Case e.KeyCode
             Case Keys.Left : form.MoveSelection(New Point(-1, 0), True)
             Case Keys.Right : form.MoveSelection(New Point(1, 0), True)

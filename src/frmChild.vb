@@ -248,9 +248,10 @@ Public Class frmChild
         End If
         Dim h As New ControlHolder(type, child, parent) With {.Name = name, .Key = name}
         child.Name = name
-        If TypeOf child Is ButtonBase OrElse TypeOf child Is Label OrElse TypeOf child Is GroupBox Then child.Text = name
         Dim sheet As PropertyBase = FormFunctions.CreateSheet(type)
         If TypeOf sheet Is ControlPropertyBase Then CType(sheet, ControlPropertyBase).Bind(h) Else sheet._Holder = h
+        Dim caption As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("Text")
+        If caption IsNot Nothing AndAlso (TypeOf child Is ButtonBase OrElse TypeOf child Is Label OrElse TypeOf child Is GroupBox) Then caption.SetValue(sheet, name)
         ListConrolProperty(name) = sheet
         container.Controls.Add(h)
         h.BringToFront()

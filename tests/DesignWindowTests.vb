@@ -243,6 +243,14 @@ Public Class DesignWindowTests
             w.btnUndo.PerformClick()
             Assert.Null(sheet.Value)
 
+            Dim label = w.InsertControl(ControlTypeEnum.Label)
+            Raise(label.ChildControl, "OnDoubleClick", EventArgs.Empty)
+            label.FocusLabel.Text = "数量"
+            Raise(label.FocusLabel, "OnKeyDown", New System.Windows.Forms.KeyEventArgs(Keys.Enter))
+            Assert.Equal("数量", label.ChildControl.Text)
+            w.btnUndo.PerformClick()
+            Assert.Equal("Label1", label.ChildControl.Text)
+
             w.SelectOnly(Nothing)
             Assert.True(EditInGrid(w, "Text", "订单窗口"))
             Assert.Equal("订单窗口", w.MyFormProperty.Text)
