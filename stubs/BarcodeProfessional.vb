@@ -28,6 +28,12 @@ Namespace Neodynamic.WinControls.BarcodeProfessional
             BackColor = Color.White
         End Sub
 
+        Protected Overrides ReadOnly Property DefaultSize() As Size
+            Get
+                Return New Size(200, 100)
+            End Get
+        End Property
+
         Public Property Symbology() As Symbology
             Get
                 Return _symbology

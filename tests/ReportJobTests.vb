@@ -118,11 +118,14 @@ Public Class ReportJobTests
         t.Columns.Add("编号", GetType(String))
         t.Rows.Add("PD-0042")
         Using host As New Form With {.ClientSize = New Size(300, 300)}
-            Dim bar As New CustomBarCode With {.Dock = DockStyle.Fill}
-            host.Controls.Add(bar)
+            Dim bar = CType(FormFunctions.CreateControl(ControlTypeEnum.BarCode), CustomBarCode)
+            Dim sheet = CType(FormFunctions.CreateSheet(ControlTypeEnum.BarCode), BarCodeProperty)
+            Dim holder As New ControlHolder(ControlTypeEnum.BarCode, bar, Nothing)
+            sheet.Bind(holder)
+            host.Controls.Add(holder)
+            sheet.Width = 280
+            sheet.Height = 260
             bar.DataBindings.Add("Code", t, "编号")
-            Dim sheet As New BarCodeProperty
-            sheet._Holder = New ControlHolder With {.Component = bar}
             host.Show()
             For Each kind In {"QRCode", "Code128", "Code39", "DataMatrix"}
                 sheet.CodeType = kind
