@@ -48,6 +48,13 @@ Public NotInheritable Class IsEventPropertyAttribute
     Public Sub New(Optional ByVal isEvent As Boolean = True)
         _IsEvent = isEvent
     End Sub
+
+    ''' <summary>
+    ''' 没有此特性的属性不是事件属性，所以 False 是默认值；属性表按此特性筛选属性时用到。
+    ''' </summary>
+    Public Overrides Function IsDefaultAttribute() As Boolean
+        Return Not _IsEvent
+    End Function
 End Class
 
 ''' <summary>

@@ -22,15 +22,11 @@ Friend Class ContextCommandItem
     <Category("属性"), DisplayName("提示"), PropertyOrder(4)> _
     Public Property ToolTip As String
 
-    ''' <summary>
-    ''' DefaultValue only tells the grid which value counts as unchanged and what Reset
-    ''' restores. It does not set Enabled or Visible to True.
-    ''' </summary>
     <Category("属性"), DisplayName("可用"), PropertyOrder(7), DefaultValue(True)> _
-    Public Property Enabled As Boolean
+    Public Property Enabled As Boolean = True
 
     <Category("属性"), DisplayName("可见"), PropertyOrder(8), DefaultValue(True)> _
-    Public Property Visible As Boolean
+    Public Property Visible As Boolean = True
 
     <Category("属性"), DisplayName("选中"), DefaultValue(False), Description("是否在菜单项目左侧显示选中标记。"), PropertyOrder(9)> _
     Public Property Checked As Boolean
@@ -59,11 +55,13 @@ Friend Class ContextCommandItem
     Public Property Click As EventString
 
     ''' <summary>
-    ''' Write-only: the script is kept in _CheckedChanged, and this property has no getter to
-    ''' read it back.
+    ''' The script is kept in _CheckedChanged.
     ''' </summary>
     <Category("事件"), HelpID("1332"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), PropertyOrder(0.2), Description("选中状态改变后执行。"), IsEventProperty(True)> _
-    Public WriteOnly Property CheckedChanged As EventString
+    Public Property CheckedChanged As EventString
+        Get
+            Return _CheckedChanged
+        End Get
         Set(ByVal value As EventString)
             _CheckedChanged = value
         End Set

@@ -17,7 +17,10 @@ Friend Class ContextCommandMenuItem
     ''' setter ignores its value.
     ''' </summary>
     <Category("属性"), DisplayName("子菜单项目"), PropertyOrder(100), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property Items As Hashtable
+    Public Property Items As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Left)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property

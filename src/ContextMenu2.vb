@@ -16,8 +16,10 @@ Friend Class ContextMenu2
     ''' The setter discards the value. Only the collection editor is attached to this entry.
     ''' </summary>
     <Category("属性"), DisplayName("菜单项目"), PropertyOrder(100), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property Items As Hashtable
-
+    Public Property Items As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Left)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property
@@ -29,11 +31,13 @@ Friend Class ContextMenu2
 
 
     ''' <summary>
-    ''' Write-only: the script lands in _Closed, and there is no getter to read it through this
-    ''' property.
+    ''' The script is kept in _Closed.
     ''' </summary>
     <Category("事件"), IsEventProperty(True), Description("关闭快捷菜单的时候执行。"), HelpID("1330"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), PropertyOrder(3)> _
-    Public WriteOnly Property Closed As EventString
+    Public Property Closed As EventString
+        Get
+            Return _Closed
+        End Get
         Set(ByVal value As EventString)
             _Closed = value
         End Set

@@ -41,6 +41,7 @@ Public Class MainForm
             Try
                 ProjectFunction.OpenProject(CStr(GlobalProperties.OpenFileArgs(0)))
                 ShowTables()
+                Ribbon.ShowProjectRibbon()
             Catch ex As Exception
                 MessageBox.Show(Me, "无法打开项目文件 " & CStr(GlobalProperties.OpenFileArgs(0)) & "：" & ex.Message, Text)
             End Try

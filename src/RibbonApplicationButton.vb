@@ -58,15 +58,19 @@ Friend Class RibbonApplicationButton
     ''' RibbonDropDownItem. Both setters ignore the value.
     ''' </summary>
     <Category("属性"), DisplayName("右侧项目"), PropertyOrder(102), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property RightPaneItems As Hashtable
-
+    Public Property RightPaneItems As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Right)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property
 
     <Category("属性"), DisplayName("底部项目"), PropertyOrder(103), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property BottomPaneItems As Hashtable
-
+    Public Property BottomPaneItems As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Bottom)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
 
@@ -80,7 +84,10 @@ Friend Class RibbonApplicationButton
     ''' no visible effect while it stays hidden.
     ''' </summary>
     <Browsable(False), Category("事件"), IsEventProperty(True), Description("双击鼠标后执行。"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), PropertyOrder(6)> _
-    Public WriteOnly Property DoubleClick As EventString
+    Public Property DoubleClick As EventString
+        Get
+            Return _DoubleClick
+        End Get
         Set(ByVal value As EventString)
             _DoubleClick = value
         End Set

@@ -26,8 +26,10 @@ Friend Class RibbonBaseItem
     ''' The setter discards the value, and only the collection editor is attached.
     ''' </summary>
     <Category("属性"), DisplayName("项目"), PropertyOrder(5), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property Items As Hashtable
-
+    Public Property Items As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Left)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property
@@ -38,10 +40,13 @@ Friend Class RibbonBaseItem
     Public Property MouseEnter As EventString
 
     ''' <summary>
-    ''' Write-only: the script is stored in _MouseLeave.
+    ''' The script is stored in _MouseLeave.
     ''' </summary>
     <Category("事件"), IsEventProperty(True), Description("鼠标离开的时候执行。"), PropertyOrder(2), Editor(GetType(CodeEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property MouseLeave As EventString
+    Public Property MouseLeave As EventString
+        Get
+            Return _MouseLeave
+        End Get
         Set(ByVal value As EventString)
             _MouseLeave = value
         End Set

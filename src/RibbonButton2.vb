@@ -33,7 +33,10 @@ Friend Class RibbonButton2
 
 
     <Browsable(False), Category("事件"), IsEventProperty(True), Description("双击按钮后执行。"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), PropertyOrder(0.2)> _
-    Public WriteOnly Property DoubleClick As EventString
+    Public Property DoubleClick As EventString
+        Get
+            Return _DoubleClick
+        End Get
         Set(ByVal value As EventString)
             _DoubleClick = value
         End Set

@@ -28,8 +28,10 @@ Friend Class RibbonColorPicker
     ''' Browsable(False) keeps it out of the grid. Assignments are dropped.
     ''' </summary>
     <Browsable(False)> _
-    Public WriteOnly Property Items As Hashtable
-
+    Public Property Items As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Left)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property

@@ -17,8 +17,10 @@ Friend Class RibbonComboBox
     Public Property MaxDropDownItems As Integer
 
     <Category("属性"), DisplayName("列表项目"), PropertyOrder(100), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property Items As Hashtable
-
+    Public Property Items As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Left)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property
@@ -40,7 +42,10 @@ Friend Class RibbonComboBox
     ''' the two shows first. The script is stored in _SelectedIndexChanged.
     ''' </summary>
     <Category("事件"), IsEventProperty(True), PropertyOrder(11), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Description("选择不同项目后执行。")> _
-    Public WriteOnly Property SelectedIndexChanged As EventString
+    Public Property SelectedIndexChanged As EventString
+        Get
+            Return _SelectedIndexChanged
+        End Get
         Set(ByVal value As EventString)
             _SelectedIndexChanged = value
         End Set

@@ -35,6 +35,7 @@ Public Class RibbonCreateor
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
+        AddButton(AddGroup(tabDesign, "功能区"), "功能区设计", AddressOf btnRibbonDesigner_Click)
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
@@ -93,6 +94,23 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "设计"
+    ''' <summary>
+    ''' 设计项目的功能区，确定后随项目保存
+    ''' </summary>
+    Private Sub btnRibbonDesigner_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmRibbonDesigner
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 打开项目后，在内置的功能区之后显示项目设计的功能区，以及它的应用程序菜单、快速访问工具栏、配置工具栏的项目和快捷菜单
+    ''' </summary>
+    Friend Sub ShowProjectRibbon()
+        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "Ribbon") Then Exit Sub
+        Dim design As New Evvivia.Ribbon(ProjectFunction.SystemTable("Ribbon"))
+        design.Build(Ribbon, FriendProperties.C1ContextMenus)
+    End Sub
 #End Region
 
 #Region "报表"

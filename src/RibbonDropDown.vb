@@ -41,7 +41,10 @@ Friend Class RibbonDropDown
 	<Category("属性")> _
 	<DisplayName("菜单项目")> _
 	<Editor(GetType(RibbonItemCollectionEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-	Public WriteOnly Property MenuItems() As Hashtable
+	Public Property MenuItems() As Hashtable
+		Get
+			Return Children(RibbonPaneEnum.Left)
+		End Get
 		Set(ByVal value As Hashtable)
 
 		End Set

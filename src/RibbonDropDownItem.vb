@@ -10,8 +10,10 @@ Friend Class RibbonDropDownItem
 #Region "属性"
 
     <Category("属性"), DisplayName("项目"), PropertyOrder(100), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property Items As Hashtable
-
+    Public Property Items As Hashtable
+        Get
+            Return Children(RibbonPaneEnum.Left)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property
@@ -19,14 +21,17 @@ Friend Class RibbonDropDownItem
 
 #Region "事件"
     ''' <summary>
-    ''' Orders 3 and 4 keep DropDown ahead of DropDownClosed. DropDownClosed is write-only and
+    ''' Orders 3 and 4 keep DropDown ahead of DropDownClosed. DropDownClosed
     ''' keeps its script in _DropDownClosed.
     ''' </summary>
     <Category("事件"), IsEventProperty(True), Description("打开下拉列表或菜单的时候执行。"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), PropertyOrder(3)> _
     Public Property DropDown As EventString
 
     <Category("事件"), IsEventProperty(True), Description("关闭下拉列表或菜单的时候执行。"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), PropertyOrder(4)> _
-    Public WriteOnly Property DropDownClosed As EventString
+    Public Property DropDownClosed As EventString
+        Get
+            Return _DropDownClosed
+        End Get
         Set(ByVal value As EventString)
             _DropDownClosed = value
         End Set

@@ -9,10 +9,13 @@ Friend Class RibbonExcelReportList
 
 #Region "属性"
     ''' <summary>
-    ''' Write-only: the caption is kept in _Text.
+    ''' The caption is kept in _Text.
     ''' </summary>
     <Category("属性"), DisplayName("标题"), PropertyOrder(1.1)> _
-    Public WriteOnly Property Text As String
+    Public Property Text As String
+        Get
+            Return _Text
+        End Get
         Set(ByVal value As String)
             _Text = value
         End Set

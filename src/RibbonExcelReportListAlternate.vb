@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 ''' <summary>
 ''' Uses the same "RibbonExcelReportList" code category as RibbonExcelReportList, with the same
-''' write-only Text.
+''' Text.
 ''' </summary>
 <CodeCategory("RibbonExcelReportList")> _
 Friend Class RibbonExcelReportListAlternate
@@ -10,7 +10,10 @@ Friend Class RibbonExcelReportListAlternate
 
 #Region "属性"
     <Category("属性"), DisplayName("标题"), PropertyOrder(1.1)> _
-    Public WriteOnly Property Text As String
+    Public Property Text As String
+        Get
+            Return _Text
+        End Get
         Set(ByVal value As String)
             _Text = value
         End Set

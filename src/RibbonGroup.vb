@@ -59,7 +59,10 @@ Friend Class RibbonGroup
 	<Category("属性")> _
 	<DisplayName("项目")> _
 	<Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-	Public WriteOnly Property Items() As Hashtable
+	Public Property Items() As Hashtable
+		Get
+			Return Children(RibbonPaneEnum.Left)
+		End Get
 		Set(ByVal value As Hashtable)
 
 		End Set
@@ -108,10 +111,12 @@ Friend Class RibbonGroup
 	<Category("事件")> _
 	<Description("鼠标离开的时候执行。")> _
 	<Editor(GetType(CodeEditor), GetType(UITypeEditor))> _
-	Public WriteOnly Property MouseLeave() As EventString
+	Public Property MouseLeave() As EventString
+		Get
+			Return _MouseLeave
+		End Get
 		Set(ByVal value As EventString)
-			' Keeps the script text. The property is write-only, so it is read back only inside
-			' this class.
+			' Keeps the script text.
 			_MouseLeave = value
 		End Set
 	End Property

@@ -9,10 +9,17 @@ Public Class RibbonHost
 
 #Region "属性"
 
+    ''' <summary>
+    ''' 功能区设计中的功能区，各功能区是它的下级项目
+    ''' </summary>
+    Friend Owner As Ribbon
+
 
     <Category("属性"), DisplayName("功能区"), PropertyOrder(5), Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-    Public WriteOnly Property Tabs As Hashtable
-
+    Public Property Tabs As Hashtable
+        Get
+            Return Owner.Items(Owner.RibbonRow, RibbonPaneEnum.Left)
+        End Get
         Set(ByVal value As Hashtable)
         End Set
     End Property

@@ -19,9 +19,12 @@ Friend Class RibbonMenuButton
 	<PropertyOrder(1.1)> _
 	<DisplayName("标题")> _
 	<Category("属性")> _
-	Public WriteOnly Property Text() As String
+	Public Property Text() As String
+		Get
+			Return _Text
+		End Get
 		Set(ByVal value As String)
-			' The caption is write-only and is kept for use inside this class.
+			' Keeps the caption.
 			_Text = value
 		End Set
 	End Property
@@ -34,7 +37,7 @@ Friend Class RibbonMenuButton
 	<DisplayName("显示箭头")> _
 	<DefaultValue(True)> _
 	<Category("属性")> _
-	Public Property ArrowVisible() As Boolean
+	Public Property ArrowVisible() As Boolean = True
 
 
 #End Region

@@ -16,11 +16,13 @@ Friend Class RibbonSplitButton
 
 #Region "事件"
     ''' <summary>
-    ''' Write-only: the script is stored in _Click and cannot be read back through this
-    ''' property.
+    ''' The script is stored in _Click.
     ''' </summary>
     <Category("事件"), IsEventProperty(True), Description("单击按钮后执行。"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), PropertyOrder(0.1)> _
-    Public WriteOnly Property Click As EventString
+    Public Property Click As EventString
+        Get
+            Return _Click
+        End Get
         Set(ByVal value As EventString)
             _Click = value
         End Set

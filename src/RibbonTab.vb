@@ -65,7 +65,10 @@ Friend Class RibbonTab
 	<Category("属性")> _
 	<DisplayName("功能组")> _
 	<Editor(GetType(RibbonItemCollectionEditor), GetType(UITypeEditor))> _
-	Public WriteOnly Property Items() As Hashtable
+	Public Property Items() As Hashtable
+		Get
+			Return Children(RibbonPaneEnum.Left)
+		End Get
 		Set(ByVal value As Hashtable)
 
 		End Set
@@ -126,9 +129,12 @@ Friend Class RibbonTab
 	<Category("事件")> _
 	<Description("鼠标离开的时候执行。")> _
 	<Editor(GetType(CodeEditor), GetType(UITypeEditor))> _
-	Public WriteOnly Property MouseLeave() As EventString
+	Public Property MouseLeave() As EventString
+		Get
+			Return _MouseLeave
+		End Get
 		Set(ByVal value As EventString)
-			' Keeps the script text for use inside this class.
+			' Keeps the script text.
 			_MouseLeave = value
 		End Set
 	End Property

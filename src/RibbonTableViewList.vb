@@ -13,9 +13,12 @@ Friend Class RibbonTableViewList
 	<PropertyOrder(1.1)> _
 	<Category("属性")> _
 	<DisplayName("标题")> _
-	Public WriteOnly Property Text() As String
+	Public Property Text() As String
+		Get
+			Return _Text
+		End Get
 		Set(ByVal value As String)
-			' The caption is write-only and is kept for use inside this class.
+			' Keeps the caption.
 			_Text = value
 		End Set
 	End Property

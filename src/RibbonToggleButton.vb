@@ -50,9 +50,12 @@ Friend Class RibbonToggleButton
 	<Category("事件")> _
 	<Description("按钮状态(按下或按起)改变后执行。")> _
 	<Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-	Public WriteOnly Property PressedChanged() As EventString
+	Public Property PressedChanged() As EventString
+		Get
+			Return _PressedChanged
+		End Get
 		Set(ByVal value As EventString)
-			' Keeps the script text. The property is write-only.
+			' Keeps the script text.
 			_PressedChanged = value
 		End Set
 	End Property

@@ -39,9 +39,12 @@ Friend Class RibbonToggleGroup
 	<Category("事件")> _
 	<Description("某一个状态按钮的状态改变后执行。")> _
 	<Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-	Public WriteOnly Property PressedButtonChanged() As EventString
+	Public Property PressedButtonChanged() As EventString
+		Get
+			Return _PressedButtonChanged
+		End Get
 		Set(ByVal value As EventString)
-			' Keeps the script text. The property is write-only.
+			' Keeps the script text.
 			_PressedButtonChanged = value
 		End Set
 	End Property

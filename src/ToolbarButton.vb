@@ -142,8 +142,11 @@ Class ToolbarButton
     Description("鼠标离开的时候执行。"), _
     Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), _
     IsEventProperty(True)> _
-    Public WriteOnly Property MouseLeave() As EventString
+    Public Property MouseLeave() As EventString
 
+        Get
+            Return m_MouseLeave
+        End Get
         Set(ByVal value As EventString)
             m_MouseLeave = value
         End Set

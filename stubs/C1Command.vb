@@ -153,10 +153,34 @@ Namespace C1.Win.C1Command
     End Class
 
     ''' <summary>
-    ''' A context menu component.
+    ''' A context menu: a context menu strip whose entries are made from its command links each time it opens.
     ''' </summary>
     Public Class C1ContextMenu
-        Inherits ContextMenu
+        Inherits ContextMenuStrip
+
+        Public ReadOnly Property CommandLinks As New C1CommandLinks
+
+        Protected Overrides Sub OnOpening(ByVal e As CancelEventArgs)
+            Items.Clear()
+            AddLinks(Items, CommandLinks)
+            MyBase.OnOpening(e)
+        End Sub
+
+        ''' <summary>
+        ''' One menu entry a link, a separator before a link with Delimiter; a command menu's links become a submenu.
+        ''' Clicking an entry invokes its command.
+        ''' </summary>
+        Private Shared Sub AddLinks(ByVal items As ToolStripItemCollection, ByVal links As C1CommandLinks)
+            For Each link As C1CommandLink In links
+                Dim command As C1Command = link.Command
+                If link.Delimiter Then items.Add(New ToolStripSeparator)
+                Dim entry As New ToolStripMenuItem(command.Text, command.Image) With {.Name = command.Name, .ToolTipText = command.ToolTipText,
+                    .Enabled = command.Enabled, .Visible = command.Visible, .Checked = command.Checked}
+                AddHandler entry.Click, Sub(sender, e) command.Invoke()
+                If TypeOf command Is C1CommandMenu Then AddLinks(entry.DropDownItems, CType(command, C1CommandMenu).CommandLinks)
+                items.Add(entry)
+            Next
+        End Sub
     End Class
 
     ''' <summary>
@@ -180,6 +204,19 @@ Namespace C1.Win.C1Command
         Public Property Image As Image
         Public Property Checked As Boolean
         Public Property CheckAutoToggle As Boolean
+
+        ''' <summary>
+        ''' Raised when the command is invoked, as by a click on its menu entry.
+        ''' </summary>
+        Public Event Click As EventHandler
+
+        ''' <summary>
+        ''' Invokes the command: toggles Checked when CheckAutoToggle is set, then raises Click.
+        ''' </summary>
+        Public Sub Invoke()
+            If CheckAutoToggle Then Checked = Not Checked
+            RaiseEvent Click(Me, EventArgs.Empty)
+        End Sub
     End Class
 
     ''' <summary>

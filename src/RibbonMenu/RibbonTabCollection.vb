@@ -31,6 +31,18 @@ Namespace RibbonMenu
       End Get
     End Property
 
+    ''' <summary>
+    ''' 获取指定名称的功能区，没有时返回 Nothing
+    ''' </summary>
+    Public ReadOnly Property Item(ByVal Name As String) As TabPage
+      Get
+        For Each tab As TabPage In ribbonTabs
+          If String.Equals(tab.Name, Name, StringComparison.OrdinalIgnoreCase) Then Return tab
+        Next
+        Return Nothing
+      End Get
+    End Property
+
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
       Return New RibbonTabEnumerator(Me)
     End Function

@@ -1,0 +1,189 @@
+Imports System.ComponentModel
+Imports System.Drawing.Design
+Imports System.IO
+Imports Evvivia
+
+<Collection("GlobalProperties")>
+Public Class RibbonDesignerTests
+
+    Private Shared Function WriteProject() As String
+        Dim ds As New System.Data.DataSet("Project")
+        ds.Tables.Add("订单").Columns.Add("产品", GetType(String))
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>The property grid's context for one property of a sheet.</summary>
+    Private Class Context
+        Implements ITypeDescriptorContext
+        Private ReadOnly _sheet As Object, _pd As PropertyDescriptor
+        Public Sub New(ByVal sheet As Object, ByVal name As String)
+            _sheet = sheet
+            _pd = TypeDescriptor.GetProperties(sheet)(name)
+        End Sub
+        Public ReadOnly Property Container As IContainer Implements ITypeDescriptorContext.Container
+        Public ReadOnly Property Instance As Object Implements ITypeDescriptorContext.Instance
+            Get
+                Return _sheet
+            End Get
+        End Property
+        Public ReadOnly Property PropertyDescriptor As PropertyDescriptor Implements ITypeDescriptorContext.PropertyDescriptor
+            Get
+                Return _pd
+            End Get
+        End Property
+        Public Sub OnComponentChanged() Implements ITypeDescriptorContext.OnComponentChanged
+        End Sub
+        Public Function OnComponentChanging() As Boolean Implements ITypeDescriptorContext.OnComponentChanging
+            Return True
+        End Function
+        Public Function GetService(ByVal serviceType As Type) As Object Implements IServiceProvider.GetService
+            Return Nothing
+        End Function
+    End Class
+
+    ''' <summary>Opens the collection of a sheet's property the way the property grid does: through its editor's EditValue.</summary>
+    Private Shared Sub EditItems(ByVal sheet As Object, ByVal name As String)
+        Dim context As New Context(sheet, name)
+        Dim editor = CType(context.PropertyDescriptor.GetEditor(GetType(UITypeEditor)), UITypeEditor)
+        editor.EditValue(context, context, context.PropertyDescriptor.GetValue(sheet))
+    End Sub
+
+    Private Shared Function Top(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).LastOrDefault()
+    End Function
+
+    ''' <summary>Adds an item of the kind through the collection editor's add menu.</summary>
+    Private Shared Sub Add(ByVal editor As frmRibbonCollectionEditor, ByVal kind As RibbonItemTypeEnum)
+        editor.btnAddItem.PerformClick()
+        editor.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Single(Function(i) kind.Equals(i.Tag)).PerformClick()
+        editor.ContextMenuStrip1.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the steps in order, each from its own timer (a timer does not tick again while its handler runs). A step that
+    ''' finds its dialog not open yet returns False at once and runs again; a step may open a modal dialog, which the next
+    ''' steps drive.
+    ''' </summary>
+    Private Shared Sub Steps(ByVal ParamArray actions As Func(Of Boolean)())
+        RunFrom(actions, 0)
+    End Sub
+
+    Private Shared Function RunFrom(ByVal actions As Func(Of Boolean)(), ByVal k As Integer) As Timer
+        If k >= actions.Length Then Return Nothing
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   Dim following = RunFrom(actions, k + 1)
+                                   If Not actions(k)() Then
+                                       If following IsNot Nothing Then following.Stop()
+                                       RunFrom(actions, k)
+                                   End If
+                               End Sub
+        timer.Start()
+        Return timer
+    End Function
+
+    Private Shared Function Designer() As frmRibbonDesigner
+        Return frmRibbonDesigner.Designer
+    End Function
+
+    Private Shared Function SelectNode(ByVal name As String) As Object
+        Designer.TreeView1.SelectedNode = Designer.TreeView1.Nodes.Find(name, True)(0)
+        Return Designer.PropertyGrid1.SelectedObject
+    End Function
+
+    <Fact>
+    Public Sub ATabWithAGroupOfAButtonAMenuButtonAndACheckBoxIsDesignedAndShowsWhenTheProjectOpensAgain()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                Dim menuItems As Integer
+                Steps(Function()
+                                If Designer() Is Nothing Then Return False
+                                EditItems(SelectNode("Tabs"), "Tabs")
+                                Return True
+                            End Function,
+                            Function()
+                                Dim tabs = Top(Of frmRibbonCollectionEditor)()
+                                If tabs Is Nothing Then Return False
+                                Add(tabs, RibbonItemTypeEnum.Tab)
+                                EditItems(tabs.PropertyGrid1.SelectedObject, "Items")
+                                Return True
+                            End Function,
+                            Function()
+                                Dim groups = Top(Of frmRibbonCollectionEditor)()
+                                If groups.Text.StartsWith("Ribbon") Then Return False
+                                Add(groups, RibbonItemTypeEnum.Group)
+                                EditItems(groups.PropertyGrid1.SelectedObject, "Items")
+                                Return True
+                            End Function,
+                            Function()
+                                Dim items = Top(Of frmRibbonCollectionEditor)()
+                                If Not items.Text.StartsWith("Group1") Then Return False
+                                Add(items, RibbonItemTypeEnum.Button)
+                                Add(items, RibbonItemTypeEnum.CheckBox)
+                                Add(items, RibbonItemTypeEnum.MenuButton)
+                                items.btnMoveUp.PerformClick()
+                                EditItems(items.PropertyGrid1.SelectedObject, "Items")
+                                Return True
+                            End Function,
+                            Function()
+                                Dim menu = Top(Of frmRibbonCollectionEditor)()
+                                If Not menu.Text.StartsWith("MenuButton1") Then Return False
+                                Add(menu, RibbonItemTypeEnum.Button)
+                                Add(menu, RibbonItemTypeEnum.Button)
+                                menuItems = menu.ItemList.Items.Count
+                                menu.btnOK.PerformClick()
+                                Return True
+                            End Function,
+                            Function()
+                                Dim items = Top(Of frmRibbonCollectionEditor)()
+                                If Not items.Text.StartsWith("Group1") Then Return False
+                                items.btnOK.PerformClick()
+                                Return True
+                            End Function,
+                            Function()
+                                Dim groups = Top(Of frmRibbonCollectionEditor)()
+                                If Not groups.Text.StartsWith("Tab1") Then Return False
+                                groups.btnOK.PerformClick()
+                                Return True
+                            End Function,
+                            Function()
+                                Dim tabs = Top(Of frmRibbonCollectionEditor)()
+                                If Not tabs.Text.StartsWith("Ribbon") Then Return False
+                                tabs.btnOK.PerformClick()
+                                Return True
+                            End Function,
+                            Function()
+                                If Top(Of frmRibbonCollectionEditor)() IsNot Nothing Then Return False
+                                Assert.NotEmpty(Designer.TreeView1.Nodes.Find("Button3", True))
+                                Designer.btnOK.PerformClick()
+                                Return True
+                            End Function)
+                MainWindowTests.RibbonButton(form, "功能区设计").PerformClick()
+                Assert.Equal(2, menuItems)
+                ProjectFunction.SaveProject()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim tab = CType(GlobalProperties.RibbonTabs("Tab1"), C1.Win.C1Ribbon.RibbonTab)
+                Assert.Equal("Tab1", tab.Text)
+                Dim group = CType(tab.Groups.Single(), C1.Win.C1Ribbon.RibbonGroup)
+                Assert.Equal({"Button1", "MenuButton1", "CheckBox1"}, group.Items.Select(Function(i) i.Name))
+                Assert.True(CType(group.Items(2), ToolStripButton).CheckOnClick)
+                Assert.Equal({"Button2", "Button3"}, CType(group.Items(1), ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+                Assert.Contains(tab, form.Ribbon.Ribbon.TabPages.Cast(Of TabPage))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+End Class
