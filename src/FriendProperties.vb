@@ -29,7 +29,7 @@ Friend Module FriendProperties
     ''' ReadOnly fields can be assigned only at declaration or in the module's Sub New.
     ''' </summary>
     Friend ReadOnly DefaultPassword As String
-    Friend ReadOnly DefaultRibbonFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location), "DefaultRibbon.xml")
+    Friend ReadOnly DefaultRibbonFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DefaultRibbon.xml")
     Friend ImagePath As String
     Friend RibbonCommandAssembly As Assembly
     Friend ExecuteRibbonSystemIdle As Boolean

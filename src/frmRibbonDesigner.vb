@@ -20,7 +20,12 @@ Friend Class frmRibbonDesigner
         Designer = Me
         PropertyGrid1.BrowsableAttributes = New AttributeCollection(BrowsableAttribute.Yes, New IsEventPropertyAttribute(False))
         PropertyGrid2.BrowsableAttributes = New AttributeCollection(BrowsableAttribute.Yes, New IsEventPropertyAttribute(True))
-        If Ribbon Is Nothing Then Ribbon = New Ribbon(ProjectFunction.SystemTable("Ribbon").Copy())
+        If Ribbon Is Nothing Then
+            '项目的功能区的副本；项目还没有功能区时从空表开始，确定之前不改动项目
+            Dim ds As DataSet = FriendProperties.DbDataset
+            Dim name As String = ProjectFunction.SystemTablePrefix & "Ribbon"
+            Ribbon = New Ribbon(If(ds IsNot Nothing AndAlso ds.Tables.Contains(name), ds.Tables(name).Copy(), New System.Data.DataTable(name)))
+        End If
         LoadTree(Nothing)
     End Sub
 

@@ -186,4 +186,111 @@ Public Class RibbonDesignerTests
             File.Delete(path)
         End Try
     End Sub
+    <Fact>
+    Public Sub AContextMenuIsDesignedWithItsCommandsAndScriptsFindItByName()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                Steps(Function()
+                          If Designer() Is Nothing Then Return False
+                          EditItems(SelectNode("ContextMenus"), "ContextMenus")
+                          Return True
+                      End Function,
+                      Function()
+                          Dim menus = Top(Of frmRibbonCollectionEditor)()
+                          If menus Is Nothing Then Return False
+                          Add(menus, RibbonItemTypeEnum.ContextMenu)
+                          EditItems(menus.PropertyGrid1.SelectedObject, "Items")
+                          Return True
+                      End Function,
+                      Function()
+                          Dim commands = Top(Of frmRibbonCollectionEditor)()
+                          If Not commands.Text.StartsWith("ContextMenu1") Then Return False
+                          Add(commands, RibbonItemTypeEnum.ContextCommand)
+                          Add(commands, RibbonItemTypeEnum.ContextCommandMenu)
+                          EditItems(commands.PropertyGrid1.SelectedObject, "Items")
+                          Return True
+                      End Function,
+                      Function()
+                          Dim submenu = Top(Of frmRibbonCollectionEditor)()
+                          If Not submenu.Text.StartsWith("ContextCommandMenu1") Then Return False
+                          Add(submenu, RibbonItemTypeEnum.ContextCommand)
+                          submenu.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      Function()
+                          Dim commands = Top(Of frmRibbonCollectionEditor)()
+                          If Not commands.Text.StartsWith("ContextMenu1") Then Return False
+                          commands.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      Function()
+                          Dim menus = Top(Of frmRibbonCollectionEditor)()
+                          If Not menus.Text.StartsWith("Ribbon") Then Return False
+                          menus.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      Function()
+                          If Top(Of frmRibbonCollectionEditor)() IsNot Nothing Then Return False
+                          Designer.btnOK.PerformClick()
+                          Return True
+                      End Function)
+                MainWindowTests.RibbonButton(form, "功能区设计").PerformClick()
+                ProjectFunction.SaveProject()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim menu As RibbonMenu.ContextMenu = GlobalProperties.ContextMenus("contextmenu1")
+                Assert.Equal({"ContextCommand1", "ContextCommandMenu1"}, menu.Menu.CommandLinks.Select(Function(l) l.Command.Name))
+                Dim submenu = CType(menu.Menu.CommandLinks(1).Command, C1.Win.C1Command.C1CommandMenu)
+                Assert.Equal("ContextCommand2", submenu.CommandLinks.Single().Command.Text)
+                menu.Menu.Show(form, Drawing.Point.Empty)
+                Assert.Equal({"ContextCommand1", "ContextCommandMenu1"}, menu.Menu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+                menu.Menu.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThePreviewShowsTheDesignAndTheChosenContextMenuAndCancelKeepsTheSavedRibbon()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                Dim tabs As String() = Nothing, qat As String() = Nothing, shown As String() = Nothing
+                Steps(Function()
+                          If Designer() Is Nothing Then Return False
+                          Designer.btnTemplate.PerformClick()
+                          Ribbon.AddItem(Designer.Ribbon.QAT.DataRow, RibbonPaneEnum.Left, RibbonItemTypeEnum.Button)
+                          Dim menu = Ribbon.AddItem(Designer.Ribbon.RibbonRow, RibbonPaneEnum.Right, RibbonItemTypeEnum.ContextMenu)
+                          Ribbon.AddItem(menu, RibbonPaneEnum.Left, RibbonItemTypeEnum.ContextCommand)
+                          Designer.btnPreview.PerformClick()
+                          Return True
+                      End Function,
+                      Function()
+                          Dim preview = Top(Of frmRebbionPreview)()
+                          If preview Is Nothing Then Return False
+                          tabs = preview.C1Ribbon1.Tabs.Select(Function(t) t.Text).ToArray()
+                          qat = preview.C1Ribbon1.Qat.Items.Select(Function(i) i.Text).ToArray()
+                          preview.ContextMenuList.SelectedIndex = 0
+                          shown = preview.ContextMenus("ContextMenu1").Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray()
+                          preview.ContextMenus("ContextMenu1").Close()
+                          preview.Close()
+                          Return True
+                      End Function,
+                      Function()
+                          If Top(Of frmRebbionPreview)() IsNot Nothing Then Return False
+                          Designer.cmdCancel.PerformClick()
+                          Return True
+                      End Function)
+                MainWindowTests.RibbonButton(form, "功能区设计").PerformClick()
+                Assert.Equal({"开始"}, tabs)
+                Assert.Equal({"Button1"}, qat)
+                Assert.Equal({"ContextCommand1"}, shown)
+                Assert.False(FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "Ribbon"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class
