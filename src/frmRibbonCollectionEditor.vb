@@ -14,10 +14,10 @@ Public Class frmRibbonCollectionEditor
     ''' </summary>
     Private WithEvents cm As CurrencyManager
     ''' <summary>
-    ''' 所选项目的属性表，以及 txtCode 正在编辑的事件属性
+    ''' 所选项目的属性表；txtCode 正在显示选中事件的代码
     ''' </summary>
     Private _sheet As RibbonItem2
-    Private _codeItem As PropertyDescriptor
+    Private _showingCode As Boolean
 
     ''' <summary>
     ''' 编辑 parent 项目位于 pane 面板的下级项目；关闭而不确定时，功能区表恢复打开时的内容
@@ -86,7 +86,6 @@ Public Class frmRibbonCollectionEditor
     ''' 两个属性表显示所选项目的属性和事件
     ''' </summary>
     Private Sub ShowItem()
-        _codeItem = Nothing
         txtCode.Clear()
         txtCode.Enabled = False
         _sheet = If(CurrentRow Is Nothing, Nothing, Ribbon.Sheet(CurrentRow))
@@ -110,16 +109,25 @@ Public Class frmRibbonCollectionEditor
     ''' 选中事件属性时，txtCode 显示并编辑它的代码
     ''' </summary>
     Private Sub PropertyGrid2_SelectedGridItemChanged(ByVal sender As Object, ByVal e As SelectedGridItemChangedEventArgs) Handles PropertyGrid2.SelectedGridItemChanged
-        _codeItem = Nothing
-        Dim pd As PropertyDescriptor = If(e.NewSelection Is Nothing, Nothing, e.NewSelection.PropertyDescriptor)
-        txtCode.Enabled = pd IsNot Nothing AndAlso pd.PropertyType Is GetType(EventString)
+        _showingCode = True
+        txtCode.Enabled = CodeItem() IsNot Nothing
         txtCode.Text = If(txtCode.Enabled AndAlso e.NewSelection.Value IsNot Nothing, e.NewSelection.Value.ToString, "")
-        If txtCode.Enabled Then _codeItem = pd
+        _showingCode = False
     End Sub
 
+    ''' <summary>
+    ''' 事件属性表中选中的事件属性，选中的不是事件时为 Nothing
+    ''' </summary>
+    Private Function CodeItem() As PropertyDescriptor
+        Dim item As GridItem = PropertyGrid2.SelectedGridItem
+        If item Is Nothing OrElse item.PropertyDescriptor Is Nothing OrElse item.PropertyDescriptor.PropertyType IsNot GetType(EventString) Then Return Nothing
+        Return item.PropertyDescriptor
+    End Function
+
     Private Sub txtCode_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtCode.TextChanged
-        If _codeItem Is Nothing Then Exit Sub
-        _codeItem.SetValue(_sheet, New EventString(txtCode.Text))
+        Dim pd As PropertyDescriptor = CodeItem()
+        If _showingCode OrElse pd Is Nothing Then Exit Sub
+        pd.SetValue(_sheet, New EventString(txtCode.Text))
         Ribbon.WriteSheet(_sheet, _sheet.DataRow)
     End Sub
 

@@ -12,9 +12,9 @@ Friend Class frmRibbonDesigner
     ''' </summary>
     Friend Shared Designer As frmRibbonDesigner
     ''' <summary>
-    ''' txtCode 正在编辑的事件属性
+    ''' txtCode 正在显示选中事件的代码
     ''' </summary>
-    Private _codeItem As PropertyDescriptor
+    Private _showingCode As Boolean
 
     Private Sub frmRibbonDesigner_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Designer = Me
@@ -67,7 +67,6 @@ Friend Class frmRibbonDesigner
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeView1.AfterSelect
-        _codeItem = Nothing
         txtCode.Clear()
         txtCode.Enabled = False
         PropertyGrid1.SelectedObject = e.Node.Tag
@@ -98,17 +97,26 @@ Friend Class frmRibbonDesigner
     ''' 选中事件属性时，txtCode 显示并编辑它的代码
     ''' </summary>
     Private Sub PropertyGrid2_SelectedGridItemChanged(ByVal sender As Object, ByVal e As SelectedGridItemChangedEventArgs) Handles PropertyGrid2.SelectedGridItemChanged
-        _codeItem = Nothing
-        Dim pd As PropertyDescriptor = If(e.NewSelection Is Nothing, Nothing, e.NewSelection.PropertyDescriptor)
-        txtCode.Enabled = pd IsNot Nothing AndAlso pd.PropertyType Is GetType(EventString)
+        _showingCode = True
+        txtCode.Enabled = CodeItem() IsNot Nothing
         txtCode.Text = If(txtCode.Enabled AndAlso e.NewSelection.Value IsNot Nothing, e.NewSelection.Value.ToString, "")
-        If txtCode.Enabled Then _codeItem = pd
+        _showingCode = False
     End Sub
 
+    ''' <summary>
+    ''' 事件属性表中选中的事件属性，选中的不是事件时为 Nothing
+    ''' </summary>
+    Private Function CodeItem() As PropertyDescriptor
+        Dim item As GridItem = PropertyGrid2.SelectedGridItem
+        If item Is Nothing OrElse item.PropertyDescriptor Is Nothing OrElse item.PropertyDescriptor.PropertyType IsNot GetType(EventString) Then Return Nothing
+        Return item.PropertyDescriptor
+    End Function
+
     Private Sub txtCode_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtCode.TextChanged
-        If _codeItem Is Nothing Then Exit Sub
+        Dim pd As PropertyDescriptor = CodeItem()
+        If _showingCode OrElse pd Is Nothing Then Exit Sub
         Dim sheet As Object = TreeView1.SelectedNode.Tag
-        _codeItem.SetValue(sheet, New EventString(txtCode.Text))
+        pd.SetValue(sheet, New EventString(txtCode.Text))
         If TypeOf sheet Is RibbonItem2 Then Ribbon.WriteSheet(sheet, CType(sheet, RibbonItem2).DataRow) Else Ribbon.Save()
     End Sub
 

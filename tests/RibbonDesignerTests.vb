@@ -92,6 +92,18 @@ Public Class RibbonDesignerTests
         Return timer
     End Function
 
+    ''' <summary>Selects the event in the events grid and types its code in txtCode.</summary>
+    Private Shared Sub TypeCode(ByVal grid As PropertyGrid, ByVal code As TextBoxBase, ByVal name As String, ByVal text As String)
+        Dim root = grid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Dim find As Func(Of GridItem, GridItem) = Function(item) If(item.PropertyDescriptor IsNot Nothing AndAlso item.PropertyDescriptor.Name = name, item,
+                                                                   item.GridItems.Cast(Of GridItem).Select(Function(c) find(c)).FirstOrDefault(Function(c) c IsNot Nothing))
+        grid.SelectedGridItem = find(root)
+        code.Text = text
+    End Sub
+
     Private Shared Function Designer() As frmRibbonDesigner
         Return frmRibbonDesigner.Designer
     End Function
@@ -165,7 +177,8 @@ Public Class RibbonDesignerTests
                             End Function,
                             Function()
                                 If Top(Of frmRibbonCollectionEditor)() IsNot Nothing Then Return False
-                                Assert.NotEmpty(Designer.TreeView1.Nodes.Find("Button3", True))
+                                SelectNode("Button1")
+                                TypeCode(Designer.PropertyGrid2, Designer.txtCode, "Click", "MessageBox.Show(""你好"")")
                                 Designer.btnOK.PerformClick()
                                 Return True
                             End Function)
@@ -181,6 +194,7 @@ Public Class RibbonDesignerTests
                 Assert.True(CType(group.Items(2), ToolStripButton).CheckOnClick)
                 Assert.Equal({"Button2", "Button3"}, CType(group.Items(1), ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
                 Assert.Contains(tab, form.Ribbon.Ribbon.TabPages.Cast(Of TabPage))
+                Assert.Equal("MessageBox.Show(""你好"")", CType(group.Items(0).Tag, System.Data.DataRow)("Click"))
             End Using
         Finally
             File.Delete(path)
@@ -240,6 +254,9 @@ Public Class RibbonDesignerTests
             End Using
             Using form = OpenMainForm(path)
                 Dim menu As RibbonMenu.ContextMenu = GlobalProperties.ContextMenus("contextmenu1")
+                Assert.Equal(1, GlobalProperties.ContextMenus.Count)
+                Assert.Same(menu.Menu, GlobalProperties.ContextMenus.Cast(Of RibbonMenu.ContextMenu).Single().Menu)
+                Assert.Null(GlobalProperties.ContextMenus("Nope"))
                 Assert.Equal({"ContextCommand1", "ContextCommandMenu1"}, menu.Menu.CommandLinks.Select(Function(l) l.Command.Name))
                 Dim submenu = CType(menu.Menu.CommandLinks(1).Command, C1.Win.C1Command.C1CommandMenu)
                 Assert.Equal("ContextCommand2", submenu.CommandLinks.Single().Command.Text)
@@ -291,6 +308,100 @@ Public Class RibbonDesignerTests
             End Using
         Finally
             File.Delete(path)
+        End Try
+    End Sub
+    Private Shared Function Names(ByVal rows As System.Data.DataRow()) As String()
+        Return rows.Select(Function(r) CStr(r("Name"))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ItemsKeepTheirOrderInTheirPaneAndCopiesRenamesAndDeletesCarryTheirSubitems()
+        Dim design As New Ribbon(New System.Data.DataTable("DYNA_Ribbon"))
+        Dim tab = Ribbon.AddItem(design.RibbonRow, RibbonPaneEnum.Left, RibbonItemTypeEnum.Tab)
+        Ribbon.AddItem(design.RibbonRow, RibbonPaneEnum.Right, RibbonItemTypeEnum.ContextMenu)
+        Dim group = Ribbon.AddItem(tab, RibbonPaneEnum.Left, RibbonItemTypeEnum.Group)
+        Dim button = Ribbon.AddItem(group, RibbonPaneEnum.Left, RibbonItemTypeEnum.Button)
+        Dim check = Ribbon.AddItem(group, RibbonPaneEnum.Left, RibbonItemTypeEnum.CheckBox)
+        Dim menu = Ribbon.AddItem(group, RibbonPaneEnum.Left, RibbonItemTypeEnum.MenuButton)
+        Ribbon.AddItem(menu, RibbonPaneEnum.Left, RibbonItemTypeEnum.Button)
+        Assert.Equal({"Tab1"}, Names(Ribbon.Children(design.RibbonRow, RibbonPaneEnum.Left)))
+
+        Ribbon.MoveBy(menu, -1)
+        Ribbon.MoveBy(button, -1)
+        Ribbon.MoveBy(check, 1)
+        Assert.Equal({"Button1", "MenuButton1", "CheckBox1"}, Names(Ribbon.Children(group, RibbonPaneEnum.Left)))
+
+        Dim copy = Ribbon.CopyItem(menu, group, RibbonPaneEnum.Left)
+        Assert.Equal("MenuButton2", copy("Name"))
+        Assert.Equal({"Button3"}, Names(Ribbon.Children(copy, RibbonPaneEnum.Left)))
+        Assert.Equal("MenuButton1", CType(Ribbon.Sheet(copy), RibbonMenuButton).Text)
+
+        Assert.False(Ribbon.Rename(copy, "Button1"))
+        Assert.False(Ribbon.Rename(copy, ""))
+        Assert.True(Ribbon.Rename(copy, "更多"))
+        Assert.Equal({"Button3"}, Names(Ribbon.Children(copy, RibbonPaneEnum.Left)))
+
+        Ribbon.DeleteItem(tab)
+        Assert.Equal({"Ribbon", "ApplicationMenu", "QAT", "ConfigBar", "ContextMenu1"}, Names(design.DataTable.Select()))
+    End Sub
+
+    <Fact>
+    Public Sub EveryKindHasItsSheetAndTheCollectionEditorOffersTheKindsItsHolderTakes()
+        Dim design As New Ribbon(New System.Data.DataTable("DYNA_Ribbon"))
+        For Each kind As RibbonItemTypeEnum In [Enum].GetValues(GetType(RibbonItemTypeEnum))
+            If kind > RibbonItemTypeEnum.ConfigBar Then Assert.Equal(kind.ToString & "1", Ribbon.Sheet(Ribbon.AddItem(design.RibbonRow, RibbonPaneEnum.Bottom, kind)).Name)
+        Next
+        Dim offered = Function(holder As RibbonItemTypeEnum, pane As RibbonPaneEnum)
+                          Using editor As New frmRibbonCollectionEditor(design.DataTable.Select("Type = " & CInt(holder))(0), pane)
+                              Return editor.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Select(Function(i) CType(i.Tag, RibbonItemTypeEnum)).ToArray()
+                          End Using
+                      End Function
+        Assert.Equal({RibbonItemTypeEnum.Tab}, offered(RibbonItemTypeEnum.Ribbon, RibbonPaneEnum.Left))
+        Assert.Equal({RibbonItemTypeEnum.ContextMenu}, offered(RibbonItemTypeEnum.Ribbon, RibbonPaneEnum.Right))
+        Assert.Equal({RibbonItemTypeEnum.Group}, offered(RibbonItemTypeEnum.Tab, RibbonPaneEnum.Left))
+        Assert.Equal({RibbonItemTypeEnum.ToggleButton}, offered(RibbonItemTypeEnum.ToggleGroup, RibbonPaneEnum.Left))
+        Assert.Equal({RibbonItemTypeEnum.ContextCommand, RibbonItemTypeEnum.ContextCommandMenu}, offered(RibbonItemTypeEnum.ContextCommandMenu, RibbonPaneEnum.Left))
+        Dim inGroup = offered(RibbonItemTypeEnum.Group, RibbonPaneEnum.Left)
+        Dim inMenu = offered(RibbonItemTypeEnum.MenuButton, RibbonPaneEnum.Left)
+        Assert.Contains(RibbonItemTypeEnum.ToolBar, inGroup)
+        Assert.DoesNotContain(RibbonItemTypeEnum.ToolBar, inMenu)
+        Assert.Contains(RibbonItemTypeEnum.CheckBox, inMenu)
+        Assert.DoesNotContain(RibbonItemTypeEnum.Group, inGroup.Concat(inMenu))
+        Assert.DoesNotContain(RibbonItemTypeEnum.ContextCommand, inGroup.Concat(inMenu))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAndEventCodeSurviveARibbonFileAndTheTemplateReplacesTheDesign()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        Try
+            Using designer As New frmRibbonDesigner
+                designer.Ribbon = New Ribbon(New System.Data.DataTable("DYNA_Ribbon"))
+                designer.Ribbon.Text = "我的程序"
+                designer.Ribbon.Load = New EventString("Dim a = 1")
+                designer.Ribbon.Save()
+                Dim row = Ribbon.AddItem(designer.Ribbon.QAT.DataRow, RibbonPaneEnum.Left, RibbonItemTypeEnum.Button)
+                Dim button = CType(Ribbon.Sheet(row), RibbonButton2)
+                button.Enabled = False
+                button.ForeColor = Drawing.Color.Red
+                button.ShortcutKeys = Keys.Control Or Keys.S
+                button.TextImageRelation = TextImageRelationEnum.ImageAboveText
+                button.Click = New EventString("MessageBox.Show(""保存"")" & vbCrLf & "Return")
+                Ribbon.WriteSheet(button, row)
+                designer.SaveRibbon(file)
+                designer.Show()
+
+                designer.OpenRibbon(file)
+                Dim again = CType(Ribbon.Sheet(Ribbon.Children(designer.Ribbon.QAT.DataRow, RibbonPaneEnum.Left).Single()), RibbonButton2)
+                Assert.Equal({"Button1", "False", "Red", (Keys.Control Or Keys.S).ToString, "ImageAboveText", button.Click.ToString},
+                             {again.Name, again.Enabled.ToString, again.ForeColor.Name, again.ShortcutKeys.ToString, again.TextImageRelation.ToString, again.Click.ToString})
+                Assert.Equal({"我的程序", "Dim a = 1"}, {designer.Ribbon.Text, designer.Ribbon.Load.ToString})
+
+                designer.btnTemplate.PerformClick()
+                Assert.Empty(Ribbon.Children(designer.Ribbon.QAT.DataRow, RibbonPaneEnum.Left))
+                Assert.Equal({"开始"}, designer.TreeView1.Nodes.Find("Tabs", True)(0).Nodes.Cast(Of TreeNode).Select(Function(n) CType(n.Tag, RibbonTab).Text))
+            End Using
+        Finally
+            IO.File.Delete(file)
         End Try
     End Sub
 End Class

@@ -34,19 +34,6 @@ Public Class ScriptMenuTests
     End Sub
 
     <Fact>
-    Public Sub ContextMenusCountFindByNameIgnoringCaseAndEnumerate()
-        Dim menus As New RibbonMenu.ContextMenuCollection
-        Dim held = Store(Of Dictionary(Of String, C1ContextMenu))(menus, "Menus")
-        held.Add("订单菜单", New C1ContextMenu)
-        held.Add("Grid", New C1ContextMenu)
-
-        Assert.Equal(2, menus.Count)
-        Assert.Same(held("Grid"), menus("GRID").Menu)
-        Assert.Null(menus("Nope"))
-        Assert.Equal(held.Values, menus.Cast(Of RibbonMenu.ContextMenu).Select(Function(m) m.Menu))
-    End Sub
-
-    <Fact>
     Public Sub RibbonGroupsAndItemsFindByNameAndItemWrappersWriteTheirC1Item()
         Dim groups As New RibbonMenu.RibbonGroupCollection
         Dim boxes = Store(Of C1.Win.C1Ribbon.RibbonGroupCollection)(groups, "Groups")
