@@ -170,6 +170,15 @@ Namespace C1.Win.C1Ribbon
             _owner = owner
         End Sub
 
+        ''' <summary>
+        ''' The tab of this name (case ignored), or Nothing.
+        ''' </summary>
+        Default Public Overloads ReadOnly Property Item(ByVal name As String) As TabPage
+            Get
+                Return Me.FirstOrDefault(Function(t) String.Equals(t.Name, name, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As TabPage)
             MyBase.InsertItem(index, item)
             If _owner IsNot Nothing Then _owner.TabPages.Insert(index, item)
@@ -195,6 +204,15 @@ Namespace C1.Win.C1Ribbon
         Friend Sub New(ByVal owner As Control)
             _owner = owner
         End Sub
+
+        ''' <summary>
+        ''' The group of this name (case ignored), or Nothing.
+        ''' </summary>
+        Default Public Overloads ReadOnly Property Item(ByVal name As String) As GroupBox
+            Get
+                Return Me.FirstOrDefault(Function(g) String.Equals(g.Name, name, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
 
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As GroupBox)
             MyBase.InsertItem(index, item)
@@ -224,6 +242,15 @@ Namespace C1.Win.C1Ribbon
         Friend Sub New(ByVal owner As ToolStripItemCollection)
             _owner = owner
         End Sub
+
+        ''' <summary>
+        ''' The item of this name (case ignored), or Nothing.
+        ''' </summary>
+        Default Public Overloads ReadOnly Property Item(ByVal name As String) As ToolStripItem
+            Get
+                Return Me.FirstOrDefault(Function(i) String.Equals(i.Name, name, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
 
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As ToolStripItem)
             MyBase.InsertItem(index, item)
