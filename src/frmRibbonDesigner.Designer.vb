@@ -98,6 +98,7 @@ Partial Class frmRibbonDesigner
         Me.TreeView1.ContextMenuStrip = Me.ContextMenuStrip1
         Me.TreeView1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TreeView1.HideSelection = False
+        Me.TreeView1.LabelEdit = True
         Me.TreeView1.Name = "TreeView1"
         Me.TreeView1.TabIndex = 0
         '

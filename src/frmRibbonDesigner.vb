@@ -74,6 +74,25 @@ Friend Class frmRibbonDesigner
     End Sub
 
     ''' <summary>
+    ''' 在树中改名：只有设计的项目可以改名，名称须唯一
+    ''' </summary>
+    Private Sub TreeView1_BeforeLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs) Handles TreeView1.BeforeLabelEdit
+        e.CancelEdit = Not TypeOf e.Node.Tag Is RibbonItem2 OrElse e.Node.Parent.Tag Is Ribbon
+    End Sub
+
+    Private Sub TreeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs) Handles TreeView1.AfterLabelEdit
+        If e.Label Is Nothing Then Exit Sub
+        Dim item As RibbonItem2 = CType(e.Node.Tag, RibbonItem2)
+        If Not Ribbon.Rename(item.DataRow, e.Label) Then
+            e.CancelEdit = True
+            Exit Sub
+        End If
+        item.Name = e.Label
+        e.Node.Name = e.Label
+        PropertyGrid1.Refresh()
+    End Sub
+
+    ''' <summary>
     ''' 属性改变后写回所选项目的行；名称须唯一，否则恢复原名
     ''' </summary>
     Private Sub PropertyGrid_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged, PropertyGrid2.PropertyValueChanged
