@@ -41,7 +41,6 @@ Public Class MainForm
             Try
                 ProjectFunction.OpenProject(CStr(GlobalProperties.OpenFileArgs(0)))
                 ShowTables()
-                Ribbon.ShowProjectRibbon()
             Catch ex As Exception
                 MessageBox.Show(Me, "无法打开项目文件 " & CStr(GlobalProperties.OpenFileArgs(0)) & "：" & ex.Message, Text)
             End Try
@@ -76,6 +75,8 @@ Public Class MainForm
             GlobalProperties.MainTable = CType(tabControl1.TabPages(0), C1MainTablePage).Table
             ShowPage()
         End If
+        Ribbon.ShowWindows()
+        Ribbon.ShowProjectRibbon()
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged

@@ -184,6 +184,7 @@ Public Class RibbonDesignerTests
                             End Function)
                 MainWindowTests.RibbonButton(form, "功能区设计").PerformClick()
                 Assert.Equal(2, menuItems)
+                Assert.NotNull(GlobalProperties.RibbonTabs("Tab1"))
                 ProjectFunction.SaveProject()
             End Using
             Using form = OpenMainForm(path)
@@ -195,6 +196,8 @@ Public Class RibbonDesignerTests
                 Assert.True(CType(group.Items(2), ToolStripButton).CheckOnClick)
                 Assert.Equal({"Button2", "Button3"}, CType(group.Items(1), ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
                 Assert.Contains(tab, form.Ribbon.Ribbon.TabPages.Cast(Of TabPage))
+                form.Ribbon.ShowProjectRibbon()
+                Assert.Single(form.Ribbon.Ribbon.TabPages.Cast(Of TabPage), Function(t) t.Text = "Tab1")
                 Assert.Equal("MessageBox.Show(""你好"")", CType(group.Items(0).Tag, System.Data.DataRow)("Click"))
             End Using
         Finally
