@@ -726,6 +726,7 @@ Friend Class Ribbon
             If text IsNot Nothing Then item.Text = CStr(text.GetValue(setting))
             item.Name = setting.Name
             item.ToolTipText = setting.ToolTip
+            If Not String.IsNullOrEmpty(setting.SmallImage) Then item.Image = Globals.Images(setting.SmallImage)
             item.Enabled = setting.Enabled
             item.Visible = setting.Visible
             item.Tag = row
@@ -751,6 +752,7 @@ Friend Class Ribbon
             command.Name = setting.Name
             command.Text = setting.Text
             command.ToolTipText = setting.ToolTip
+            If Not String.IsNullOrEmpty(setting.Image) Then command.Image = Globals.Images(setting.Image)
             command.Enabled = setting.Enabled
             command.Visible = setting.Visible
             command.Checked = setting.Checked
