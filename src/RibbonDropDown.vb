@@ -34,8 +34,7 @@ Friend Class RibbonDropDown
 	Public Property MaxDropDownItems() As Integer
 
 	''' <summary>
-	''' Items are edited through RibbonItemCollectionEditor. The property is write-only, so only the
-	''' designer supplies it.
+	''' Items are edited through RibbonItemCollectionEditor; the getter lists them by name.
 	''' </summary>
 	<PropertyOrder(100.0R)> _
 	<Category("属性")> _
