@@ -376,7 +376,7 @@ Public Class RibbonDesignerTests
     End Sub
 
     <Fact>
-    Public Sub SettingsAndEventCodeSurviveARibbonFileAndTheTemplateReplacesTheDesign()
+    Public Sub SettingsAndEventCodeSurviveARibbonFileTheTemplateReplacesTheDesignAndATabRenamedInTheTreeKeepsItsGroups()
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         Try
             Using designer As New frmRibbonDesigner
@@ -404,6 +404,13 @@ Public Class RibbonDesignerTests
                 designer.btnTemplate.PerformClick()
                 Assert.Empty(Ribbon.Children(designer.Ribbon.QAT.DataRow, RibbonPaneEnum.Left))
                 Assert.Equal({"开始"}, designer.TreeView1.Nodes.Find("Tabs", True)(0).Nodes.Cast(Of TreeNode).Select(Function(n) CType(n.Tag, RibbonTab).Text))
+
+                Dim node = designer.TreeView1.Nodes.Find("Tab1", True)(0)
+                node.BeginEdit()
+                designer.TreeView1.Controls.OfType(Of TextBox).Single().Text = "Home"
+                node.EndEdit(False)
+                Assert.Equal({"Home"}, Names(Ribbon.Children(designer.Ribbon.RibbonRow, RibbonPaneEnum.Left)))
+                Assert.Equal({"Group1"}, Names(Ribbon.Children(CType(node.Tag, RibbonTab).DataRow, RibbonPaneEnum.Left)))
             End Using
         Finally
             IO.File.Delete(file)
