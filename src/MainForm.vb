@@ -76,6 +76,7 @@ Public Class MainForm
             ShowPage()
         End If
         Ribbon.ShowWindows()
+        Ribbon.ShowProjectRibbon()
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged

@@ -60,6 +60,7 @@ Public Class RibbonCreateor
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
         WindowGroup = AddGroup(tabDesign, "窗口")
         AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
+        AddButton(AddGroup(tabDesign, "功能区"), "功能区设计", AddressOf btnRibbonDesigner_Click)
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
@@ -301,6 +302,36 @@ Public Class RibbonCreateor
         Dim f As New frmChild
         f.OpenDesign(row)
         f.Show(MainForm.Instance)
+    End Sub
+
+    ''' <summary>
+    ''' 设计项目的功能区，确定后随项目保存
+    ''' </summary>
+    Private Sub btnRibbonDesigner_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmRibbonDesigner
+            If f.ShowDialog(MainForm.Instance) = DialogResult.OK Then ShowProjectRibbon()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 打开项目后，在内置的功能区之后显示项目设计的功能区，以及它的应用程序菜单、快速访问工具栏、配置工具栏的项目和快捷菜单；
+    ''' 先移去之前显示的（由设计生成的，其 Tag 为设计它的行）
+    ''' </summary>
+    Friend Sub ShowProjectRibbon()
+        For Each tab As TabPage In Ribbon.Tabs.Where(Function(t) TypeOf t.Tag Is DataRow).ToList()
+            Ribbon.Tabs.Remove(tab)
+        Next
+        For Each items As RibbonItemCollection In {Ribbon.ApplicationMenu.Items, Ribbon.Qat.Items, Ribbon.ConfigToolBar.Items}
+            For Each item As ToolStripItem In items.Where(Function(i) TypeOf i.Tag Is DataRow).ToList()
+                items.Remove(item)
+            Next
+        Next
+        For Each name As String In FriendProperties.C1ContextMenus.Where(Function(m) TypeOf m.Value.Tag Is DataRow).Select(Function(m) m.Key).ToList()
+            FriendProperties.C1ContextMenus.Remove(name)
+        Next
+        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "Ribbon") Then Exit Sub
+        Dim design As New Evvivia.Ribbon(ProjectFunction.SystemTable("Ribbon"))
+        design.Build(Ribbon, FriendProperties.C1ContextMenus)
     End Sub
 #End Region
 

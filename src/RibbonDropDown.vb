@@ -34,14 +34,16 @@ Friend Class RibbonDropDown
 	Public Property MaxDropDownItems() As Integer
 
 	''' <summary>
-	''' Items are edited through RibbonItemCollectionEditor. The property is write-only, so only the
-	''' designer supplies it.
+	''' Items are edited through RibbonItemCollectionEditor; the getter lists them by name.
 	''' </summary>
 	<PropertyOrder(100.0R)> _
 	<Category("属性")> _
 	<DisplayName("菜单项目")> _
 	<Editor(GetType(RibbonItemCollectionEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-	Public WriteOnly Property MenuItems() As Hashtable
+	Public Property MenuItems() As Hashtable
+		Get
+			Return Children(RibbonPaneEnum.Left)
+		End Get
 		Set(ByVal value As Hashtable)
 
 		End Set
