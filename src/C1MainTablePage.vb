@@ -1,12 +1,8 @@
 Option Compare Text
 ''' <summary>
-''' Docking tab page carrying a Table reference in a Friend field.
+''' A main-window page: a C1MainPage, whose Table field holds the page's table.
 ''' </summary>
 Public Class C1MainTablePage
-    Inherits C1.Win.C1Command.C1DockingTabPage
-
-#Region "内部定义变量"
-    Friend Table As Table
-#End Region
+    Inherits C1MainPage
 
 End Class

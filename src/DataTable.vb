@@ -607,6 +607,6 @@ Partial Friend Class DropFormSelector
     ''' 列出程序的窗口名称（GlobalProperties.Forms）。
     ''' </summary>
     Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
-        Return New StandardValuesCollection(GlobalProperties.Forms.Cast(Of Form).Select(Function(f) f.Name).ToArray)
+        Return New StandardValuesCollection(GlobalProperties.Forms.Select(Function(f) f.Name).ToArray)
     End Function
 End Class

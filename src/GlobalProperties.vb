@@ -456,7 +456,7 @@ Public Module GlobalProperties
         _OpenFileArgs = New List(Of Object)(args)
         _DataTables = New DataTableCollection
         _Tables = New TableCollection
-        _Forms = Application.OpenForms
+        _Forms = New FormCollection
         _Reports = New ReportCollection
         _Functions = New UserFunctions
         _HardWareInfo = New HardWare

@@ -60,6 +60,7 @@ Public Class RibbonCreateor
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
         WindowGroup = AddGroup(tabDesign, "窗口")
         AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
+        RunGroup = AddGroup(tabDesign, "运行")
         AddButton(AddGroup(tabDesign, "功能区"), "功能区设计", AddressOf btnRibbonDesigner_Click)
 
         '报表：报表、打印和图表
@@ -274,6 +275,7 @@ Public Class RibbonCreateor
         Loop
         Dim row As DataRow = forms.Rows.Add("窗口" & n, GlobalProperties.CurrentTable.BaseTable.TableName, "")
         AddButton(WindowGroup, "窗口" & n, AddressOf btnOpenWindow_Click)
+        AddButton(RunGroup, "窗口" & n, AddressOf btnRunWindow_Click)
         OpenWindow(row)
     End Sub
 
@@ -292,10 +294,26 @@ Public Class RibbonCreateor
         Do While WindowGroup.Count > 1
             WindowGroup.RemoveAt(1)
         Loop
+        Do While RunGroup.Count > 0
+            RunGroup.RemoveAt(0)
+        Loop
         If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Forms") Then Return
         For Each row As DataRow In frmChild.FormsTable().Rows
             AddButton(WindowGroup, CStr(row("Name")), AddressOf btnOpenWindow_Click)
+            AddButton(RunGroup, CStr(row("Name")), AddressOf btnRunWindow_Click)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' 运行组: 项目中每个窗口设计一个按钮
+    ''' </summary>
+    Private RunGroup As RibbonItemCollection
+
+    ''' <summary>
+    ''' 运行按钮所指的窗口（GlobalProperties.Forms 中的窗口）
+    ''' </summary>
+    Private Sub btnRunWindow_Click(ByVal sender As Object, ByVal e As EventArgs)
+        GlobalProperties.Forms(CType(sender, ToolStripItem).Text).Show()
     End Sub
 
     Private Shared Sub OpenWindow(ByVal row As DataRow)

@@ -1,0 +1,218 @@
+Option Compare Text
+Imports System.ComponentModel
+
+Namespace WinForm
+    Partial Public Class Form
+
+        '窗口所属的表
+        Private _tableName As String
+        '所属表的视图: 当前行改变时控件显示新的当前行
+        Private WithEvents _view As RelatedDataView
+        '作为独立窗口或对话框时承载窗口板的窗体
+        Private _host As System.Windows.Forms.Form
+        '停靠时所在的停靠区域
+        Private _dock As C1DockArea
+
+        ''' <summary>
+        ''' 按窗口设计建立窗口: 设计的控件放在窗口板中, 绑定了列的控件记在 _bindingMap 中
+        ''' </summary>
+        Friend Sub New(ByVal row As System.Data.DataRow)
+            _mmName = CStr(row("Name"))
+            _tableName = CStr(row("TableName"))
+            _bindingMap = New Dictionary(Of Control, String)
+            Pane = New FormPanel With {.Name = _mmName, .AutoScroll = True}
+            Using design As New frmChild
+                design.OpenDesign(row)
+                Dim sheet As FormProperty = design.MyFormProperty
+                _caption = If(String.IsNullOrEmpty(sheet.Text), _mmName, sheet.Text)
+                _formStyle = sheet.FormStyle
+                _isModal = (_formStyle = FormStyleEnum.模式)
+                _dockArea = sheet.DockArea
+                _startPosition = sheet.StartPosition
+                _formLeft = sheet.Left
+                _formTop = sheet.Top
+                _maximizeBox = sheet.MaximizeBox
+                _minimizeBox = sheet.MinimizeBox
+                _timerInterval = If(sheet.TimerEnabled, sheet.TimerInterval, 0)
+                If sheet.TimerTick IsNot Nothing Then _timerCode = sheet.TimerTick.ToString
+                _page = sheet.Page
+                For Each h As ControlHolder In design.ListContols.ToArray
+                    Dim container As Control = If(h.Parent Is design, Pane, h.Parent)
+                    Dim index As Integer = container.Controls.GetChildIndex(h)
+                    container.Controls.Remove(h)
+                    Dim c As Control = h.ReleaseChild()
+                    container.Controls.Add(c)
+                    '设计中后放的控件在前面
+                    If container Is Pane Then c.BringToFront() Else container.Controls.SetChildIndex(c, index)
+                    Bind(c, design.SheetOf(h))
+                Next
+                Dim size As New Size(sheet.Width, sheet.Height)
+                For Each c As Control In Pane.Controls
+                    If sheet.Width <= 0 Then size.Width = Math.Max(size.Width, c.Right + 10)
+                    If sheet.Height <= 0 Then size.Height = Math.Max(size.Height, c.Bottom + 10)
+                Next
+                Pane.Size = size
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' 控件绑定到表单中设置的列: 控件的值改变或验证后写入当前行
+        ''' </summary>
+        Private Sub Bind(ByVal c As Control, ByVal sheet As PropertyBase)
+            Dim pd As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("BindingField")
+            Dim field As String = If(pd Is Nothing, Nothing, TryCast(pd.GetValue(sheet), String))
+            If String.IsNullOrEmpty(field) Then Exit Sub
+            _bindingMap(c) = field
+            If TypeOf c Is CheckBox Then
+                AddHandler CType(c, CheckBox).CheckedChanged, AddressOf Control_ValueChanged
+            Else
+                AddHandler c.TextChanged, AddressOf Control_ValueChanged
+            End If
+            AddHandler c.Validated, AddressOf Control_ValueChanged
+        End Sub
+
+        ''' <summary>
+        ''' 窗口名称
+        ''' </summary>
+        Public ReadOnly Property Name() As String
+            Get
+                Return _mmName
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 窗口是否已打开
+        ''' </summary>
+        Public ReadOnly Property Opened() As Boolean
+            Get
+                Return _host IsNot Nothing OrElse _dock IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 窗口中的控件（按名称）
+        ''' </summary>
+        Public ReadOnly Property Controls(ByVal name As String) As Control
+            Get
+                Dim found As Control() = Pane.Controls.Find(name, True)
+                Return If(found.Length = 0, Nothing, found(0))
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 打开窗口: 按窗口类型作为对话框（模式）、停靠在主窗口中本表页面的停靠区域（停靠），或作为独立窗口打开；
+        ''' 控件显示表的当前行; 启用计时器时计时器开始计时
+        ''' </summary>
+        Public Sub Show()
+            If Opened Then
+                If _host IsNot Nothing Then _host.Activate()
+                Exit Sub
+            End If
+            Dim table As Table = GlobalProperties.Tables(_tableName)
+            _view = table.View
+            LoadDataRow()
+            If _timerInterval > 0 Then
+                Timer = New System.Windows.Forms.Timer With {.Interval = _timerInterval}
+                Timer.Start()
+            End If
+            Dim page As C1MainPage = MainForm.Instance.tabControl1.TabPages.OfType(Of C1MainPage).FirstOrDefault(Function(p) p.Table Is table)
+            If _formStyle = FormStyleEnum.停靠 AndAlso page IsNot Nothing AndAlso (_dockArea = DockAreaEnum.Left OrElse _dockArea = DockAreaEnum.Right OrElse _dockArea = DockAreaEnum.Bottom) Then
+                _dock = page.GetDockArea(_dockArea)
+                _dock.AddPane(Pane)
+                page.ShowDockAreas(GlobalProperties.CurrentTable)
+                Exit Sub
+            End If
+            _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ShowInTaskbar = False}
+            Pane.Dock = DockStyle.Fill
+            _host.Controls.Add(Pane)
+            AddHandler _host.FormClosed, AddressOf Host_FormClosed
+            If _isModal Then
+                Dim host As System.Windows.Forms.Form = _host
+                host.ShowDialog(MainForm.Instance)
+                host.Dispose()
+            Else
+                _host.Show(MainForm.Instance)
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' 关闭窗口
+        ''' </summary>
+        Public Sub Close()
+            If _host IsNot Nothing Then
+                _host.Close()
+            ElseIf _dock IsNot Nothing Then
+                _dock.RemovePane(Pane)
+                _dock = Nothing
+                Closed()
+            End If
+        End Sub
+
+        Private Sub Host_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+            _host.Controls.Remove(Pane)
+            _host = Nothing
+            Closed()
+        End Sub
+
+        ''' <summary>
+        ''' 关闭后: 停止计时, 不再跟随表的当前行
+        ''' </summary>
+        Private Sub Closed()
+            If Timer IsNot Nothing Then
+                Timer.Dispose()
+                Timer = Nothing
+            End If
+            _view = Nothing
+            _dataRow = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' 控件显示表的当前行
+        ''' </summary>
+        Private Sub LoadDataRow()
+            Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
+            _dataRow = If(current Is Nothing, Nothing, current.Row)
+            _isDataRowLoaded = False
+            For Each item As KeyValuePair(Of Control, String) In _bindingMap
+                Dim value As Object = DBNull.Value
+                If _dataRow IsNot Nothing AndAlso _dataRow.Table.Columns.Contains(item.Value) Then value = _dataRow(item.Value)
+                If TypeOf item.Key Is CheckBox Then
+                    CType(item.Key, CheckBox).Checked = (TypeOf value Is Boolean AndAlso CBool(value))
+                ElseIf TypeOf item.Key Is C1.Win.C1Input.C1TextBox Then
+                    CType(item.Key, C1.Win.C1Input.C1TextBox).Value = value
+                Else
+                    item.Key.Text = Convert.ToString(value)
+                End If
+            Next
+            _isDataRowLoaded = True
+        End Sub
+
+        Private Sub _view_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _view.CurrentChanged
+            LoadDataRow()
+        End Sub
+
+        ''' <summary>
+        ''' 控件的值写入当前行; 还不能转换为列的类型的文字（如输入到一半的日期）先不写入
+        ''' </summary>
+        Private Sub Control_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If Not _isDataRowLoaded OrElse _dataRow Is Nothing Then Exit Sub
+            Dim c As Control = CType(sender, Control)
+            Dim column As System.Data.DataColumn = _dataRow.Table.Columns(_bindingMap(c))
+            If column Is Nothing Then Exit Sub
+            Dim value As Object
+            If TypeOf c Is CheckBox Then
+                value = CType(c, CheckBox).Checked
+            ElseIf TypeOf c Is C1.Win.C1Input.C1TextBox Then
+                value = CType(c, C1.Win.C1Input.C1TextBox).Value
+            Else
+                value = c.Text
+            End If
+            If value Is Nothing OrElse (TypeOf value Is String AndAlso CStr(value) = "" AndAlso column.DataType IsNot GetType(String)) Then value = DBNull.Value
+            If Object.Equals(_dataRow(column), value) Then Exit Sub
+            Try
+                _dataRow(column) = value
+            Catch ex As ArgumentException
+            End Try
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,50 @@
+Option Compare Text
+
+''' <summary>
+''' 项目的窗口（GlobalProperties.Forms）: 每个窗口设计一个 WinForm.Form, 按名称取得
+''' </summary>
+Public Class FormCollection
+    Implements IEnumerable(Of WinForm.Form)
+
+    Private _forms As New Dictionary(Of String, WinForm.Form)(StringComparer.OrdinalIgnoreCase)
+
+    ''' <summary>
+    ''' 按名称取得窗口: 打开着的窗口就是它, 否则按当前的设计重新建立; 没有这个设计时为 Nothing
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal name As String) As WinForm.Form
+        Get
+            Dim f As WinForm.Form = Nothing
+            If _forms.TryGetValue(name, f) AndAlso f.Opened Then Return f
+            If FriendProperties.DbDataset Is Nothing Then Return Nothing
+            Dim rows As DataRow() = frmChild.FormsTable().Select("Name = '" & name.Replace("'", "''") & "'")
+            If rows.Length = 0 Then Return Nothing
+            f = New WinForm.Form(rows(0))
+            _forms(name) = f
+            Return f
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 窗口的个数
+    ''' </summary>
+    Public ReadOnly Property Count() As Integer
+        Get
+            If FriendProperties.DbDataset Is Nothing Then Return 0
+            Return frmChild.FormsTable().Rows.Count
+        End Get
+    End Property
+
+    Public Function GetEnumerator() As IEnumerator(Of WinForm.Form) Implements IEnumerable(Of WinForm.Form).GetEnumerator
+        Dim list As New List(Of WinForm.Form)
+        If FriendProperties.DbDataset IsNot Nothing Then
+            For Each row As DataRow In frmChild.FormsTable().Rows
+                list.Add(Item(CStr(row("Name"))))
+            Next
+        End If
+        Return list.GetEnumerator()
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+End Class
