@@ -13,6 +13,12 @@ Public Class BuildInCheckedComboBox
 
     Private OldText As String
 
+    Public Sub New()
+        Separator = ","
+        EditorForm = New frmMultiValueEditor
+        CheckedListBox = EditorForm.CheckedListBox
+    End Sub
+
     Dim _AllowEditValue As Boolean
     Public WriteOnly Property AllowEditValue() As Boolean
         Set(ByVal value As Boolean)
@@ -25,6 +31,10 @@ Public Class BuildInCheckedComboBox
     ''' 获取CheckedListBox的项集合
     ''' </summary>
     Public ReadOnly Property Items() As System.Windows.Forms.CheckedListBox.ObjectCollection
+        Get
+            Return CheckedListBox.Items
+        End Get
+    End Property
 
     ''' <summary>
     ''' 显示成员
@@ -53,6 +63,13 @@ Public Class BuildInCheckedComboBox
     ''' 数据源
     ''' </summary>
     Public Property DataSource() As Object
+        Get
+            Return CheckedListBox.DataSource
+        End Get
+        Set(ByVal value As Object)
+            CheckedListBox.DataSource = value
+        End Set
+    End Property
 
 
     ''' <summary>
@@ -124,5 +141,21 @@ Public Class BuildInCheckedComboBox
             MyBase.Value = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' 下拉时在 frmMultiValueEditor 中勾选文本中已有的项目; 确定后文本是勾选的项目, 以 Separator 连接
+    ''' </summary>
+    Private Sub Me_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles Me.DropDownOpened
+        If MyBase.ReadOnly Then Exit Sub
+        Dim values As String() = Me.Text.Split(New String() {Separator}, StringSplitOptions.None)
+        For i As Integer = 0 To CheckedListBox.Items.Count - 1
+            CheckedListBox.SetItemChecked(i, values.Contains(CheckedListBox.GetItemText(CheckedListBox.Items(i))))
+        Next
+        EditorForm.Location = PointToScreen(New Point(0, Height))
+        EditorForm.Size = New Size(Math.Max(Me.Width, _DropDownWidth), Math.Max(_DropDownHeight, EditorForm.Height))
+        If EditorForm.ShowDialog(FindForm()) = DialogResult.OK Then
+            Me.Text = String.Join(Separator, CheckedListBox.CheckedItems.Cast(Of Object).Select(Function(item) CheckedListBox.GetItemText(item)))
+        End If
+    End Sub
 
 End Class

@@ -10,6 +10,11 @@ Imports System.ComponentModel
 Public Class BuildInComboBox
     Inherits C1DropDownControl
 
+    Public Sub New()
+        EditorForm = New frmListBox
+        ListBox = EditorForm.ListBox
+    End Sub
+
     Dim _AllowEditValue As Boolean
     Public WriteOnly Property AllowEditValue() As Boolean
         Set(ByVal value As Boolean)
@@ -22,6 +27,10 @@ Public Class BuildInComboBox
     ''' 获取ListBox的项集合
     ''' </summary>
     Public ReadOnly Property Items() As System.Windows.Forms.ListBox.ObjectCollection
+        Get
+            Return ListBox.Items
+        End Get
+    End Property
 
     ''' <summary>
     ''' 显示成员
@@ -46,6 +55,13 @@ Public Class BuildInComboBox
     ''' 数据源
     ''' </summary>
     Public Property DataSource() As Object
+        Get
+            Return ListBox.DataSource
+        End Get
+        Set(ByVal value As Object)
+            ListBox.DataSource = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' 是否多列
@@ -149,4 +165,18 @@ Public Class BuildInComboBox
             MyBase.Value = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' 下拉时在 frmListBox 中选定文本中的那一项; 选定一项后文本是它
+    ''' </summary>
+    Private Sub Me_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles Me.DropDownOpened
+        If MyBase.ReadOnly Then Exit Sub
+        ListBox.SelectedIndex = ListBox.FindStringExact(Me.Text)
+        EditorForm.Location = PointToScreen(New System.Drawing.Point(0, Height))
+        EditorForm.Size = New System.Drawing.Size(Math.Max(Me.Width, _DropDownWidth), If(_DropDownHeight > 0, _DropDownHeight, EditorForm.Height))
+        If EditorForm.ShowDialog(FindForm()) = DialogResult.OK AndAlso ListBox.SelectedIndex >= 0 Then
+            LastSelectedIndex = ListBox.SelectedIndex
+            Me.Text = ListBox.GetItemText(ListBox.SelectedItem)
+        End If
+    End Sub
 End Class

@@ -647,8 +647,9 @@ Public Class CustomCheckedComboBox
     Public Event Format(ByVal sender As Object, ByVal e As ListControlConvertEventArgs)
 
     Public Sub New()
-        ' frmMultiValueEditor builds no list of its own, so the list gets the binding context a form would give it.
-        CheckedListBox = New CustomCheckedListBox With {.BindingContext = New BindingContext}
+        SeparatorValue = ","c
+        ' The list lives with the box and is lent to each drop-down form, so it gets the binding context a form would give it.
+        CheckedListBox = New CustomCheckedListBox With {.BindingContext = New BindingContext, .CheckOnClick = True}
     End Sub
 #Region "附加属性"
 
@@ -906,13 +907,39 @@ Public Class CustomCheckedComboBox
     End Sub
 
     ''' <summary>
-    ''' 下拉时在下拉窗体中显示复选列表
+    ''' 下拉时在 frmMultiValueEditor 中勾选文本中已有的项目; 关闭后文本是勾选的项目, 以 Separator 连接
     ''' </summary>
     Private Sub Me_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles Me.DropDownOpened
-        Dim form As New DropDownForm With {.ClientSize = New Size(Me.Width, Math.Max(Me.mdropDownHeight, 120)), .Location = PointToScreen(New Point(0, Height))}
-        Me.CheckedListBox.Dock = DockStyle.Fill
-        form.Controls.Add(Me.CheckedListBox)
-        form.Show(FindForm())
+        If MyBase.ReadOnly Then Exit Sub
+        Dim values As String() = Me.Text.Split(SeparatorValue)
+        For i As Integer = 0 To CheckedListBox.Items.Count - 1
+            CheckedListBox.SetItemChecked(i, values.Contains(CheckedListBox.GetItemText(CheckedListBox.Items(i))))
+        Next
+        MultiEditor = New frmMultiValueEditor
+        MultiEditor.Location = PointToScreen(New Point(0, Height))
+        MultiEditor.Size = New Size(Math.Max(Me.Width, Me.mdropDownWidth), Math.Max(Me.mdropDownHeight, MultiEditor.Height))
+        '本控件的列表放在下拉窗体自己的列表的位置
+        Dim own As CustomCheckedListBox = MultiEditor.CheckedListBox
+        CheckedListBox.Bounds = own.Bounds
+        CheckedListBox.Anchor = own.Anchor
+        MultiEditor.Controls.Remove(own)
+        own.Dispose()
+        MultiEditor.Controls.Add(CheckedListBox)
+        MultiEditor.Controls.SetChildIndex(CheckedListBox, 0)
+        MultiEditor.CheckedListBox = CheckedListBox
+        AddHandler MultiEditor.FormClosed, AddressOf MultiEditor_FormClosed
+        MultiEditor.Show(FindForm())
+    End Sub
+
+    ''' <summary>
+    ''' 下拉窗体关闭时（取消除外）文本是勾选的项目; 列表回到本控件
+    ''' </summary>
+    Private Sub MultiEditor_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+        Dim editor As frmMultiValueEditor = CType(sender, frmMultiValueEditor)
+        editor.Controls.Remove(CheckedListBox)
+        If editor.DialogResult <> DialogResult.Cancel Then
+            Me.Text = String.Join(SeparatorValue, CheckedListBox.CheckedItems.Cast(Of Object).Select(Function(item) CheckedListBox.GetItemText(item)))
+        End If
     End Sub
 
     ''' <summary>

@@ -12,4 +12,16 @@ Public Class frmListBox
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' 单击一项或按回车选定它并关闭, Esc 放弃
+    ''' </summary>
+    Private Sub ListBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox.Click
+        If ListBox.SelectedIndex >= 0 Then Me.DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub ListBox_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles ListBox.KeyDown
+        If e.KeyCode = Keys.Enter Then Me.DialogResult = DialogResult.OK
+        If e.KeyCode = Keys.Escape Then Me.DialogResult = DialogResult.Cancel
+    End Sub
+
 End Class

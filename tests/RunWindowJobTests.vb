@@ -31,8 +31,8 @@ Public Class RunWindowJobTests
         Next
         controls.Rows.Add(name, "TextBox1", "", CInt(ControlTypeEnum.TextBox).ToString, "10,40,120,21", "BindingField=" & Uri.EscapeDataString("产品") & vbLf)
         controls.Rows.Add(name, "DateTimePicker1", "", CInt(ControlTypeEnum.DateTimePicker).ToString, "10,70,120,21", "BindingField=" & Uri.EscapeDataString("日期") & vbLf)
-        controls.Rows.Add(name, "ComboBox1", "", CInt(ControlTypeEnum.ComboBox).ToString, "10,100,120,21", "BindingField=" & Uri.EscapeDataString("类别") & vbLf)
-        controls.Rows.Add(name, "CheckedComboBox1", "", CInt(ControlTypeEnum.CheckedComboBox).ToString, "10,130,120,21", "BindingField=" & Uri.EscapeDataString("标签") & vbLf)
+        controls.Rows.Add(name, "ComboBox1", "", CInt(ControlTypeEnum.ComboBox).ToString, "10,100,120,21", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "ComboList=" & Uri.EscapeDataString("食品|饮料|日用") & vbLf)
+        controls.Rows.Add(name, "CheckedComboBox1", "", CInt(ControlTypeEnum.CheckedComboBox).ToString, "10,130,120,21", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Return path
@@ -121,6 +121,77 @@ Public Class RunWindowJobTests
                 End Using
                 Assert.Equal("订单:PD01", shown)
                 Assert.False(GlobalProperties.Forms("对话框").Opened)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens a drop-down list by its button and, from a timer, lets the drop-down form choose.
+    ''' </summary>
+    Private Shared Sub DropDown(ByVal box As C1.Win.C1Input.C1DropDownControl, ByVal choose As Action(Of Form))
+        Dim done = False
+        Using chooser As New Timer With {.Interval = 50}
+            AddHandler chooser.Tick, Sub()
+                                         Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso (TypeOf x Is frmListBox OrElse TypeOf x Is frmMultiValueEditor))
+                                         If f Is Nothing Then Return
+                                         chooser.Stop()
+                                         choose(f)
+                                         done = True
+                                     End Sub
+            chooser.Start()
+            box.OpenDropDown()
+            Dim limit = Date.Now.AddSeconds(5)
+            Do While Not done AndAlso Date.Now < limit
+                Application.DoEvents()
+            Loop
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheComboBoxesDropDownTheirListsAndTheChoiceReachesTheRow()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                RunButton(form, "订单窗口").PerformClick()
+                Dim w = GlobalProperties.Forms("订单窗口")
+                Dim combo = CType(w.Controls("ComboBox1"), CustomComboBox)
+                Dim changed = 0
+                AddHandler combo.SelectedIndexChanged, Sub() changed += 1
+                Dim selected As String = Nothing
+                DropDown(combo, Sub(f)
+                                    Dim list = CType(f, frmListBox).ListBox
+                                    selected = CStr(list.SelectedItem)
+                                    list.SelectedIndex = 1
+                                    list.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
+                                End Sub)
+                Assert.Equal("食品", selected)
+                Assert.Equal("饮料", combo.Text)
+                Assert.Equal(1, combo.SelectedIndex)
+                Assert.Equal(1, changed)
+
+                Dim checkedBox = CType(w.Controls("CheckedComboBox1"), CustomCheckedComboBox)
+                Dim checks As String = Nothing
+                DropDown(checkedBox, Sub(f)
+                                         Dim editor = CType(f, frmMultiValueEditor)
+                                         checks = String.Join(",", editor.CheckedListBox.CheckedItems.Cast(Of String))
+                                         editor.CheckedListBox.SetItemChecked(2, True)
+                                         editor.btnOK.PerformClick()
+                                     End Sub)
+                Assert.Equal("甲", checks)
+                Assert.Equal("甲,丙", checkedBox.Text)
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(0)
+                Assert.Equal("饮料", row("类别"))
+                Assert.Equal("甲,丙", row("标签"))
+
+                DropDown(checkedBox, Sub(f)
+                                         Dim editor = CType(f, frmMultiValueEditor)
+                                         editor.CheckedListBox.SetItemChecked(0, False)
+                                         editor.btnCancel.PerformClick()
+                                     End Sub)
+                Assert.Equal("甲,丙", checkedBox.Text)
+                w.Close()
             End Using
         Finally
             File.Delete(path)

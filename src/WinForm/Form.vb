@@ -59,6 +59,13 @@ Namespace WinForm
         ''' 控件绑定到表单中设置的列: 控件的值改变或验证后写入当前行
         ''' </summary>
         Private Sub Bind(ByVal c As Control, ByVal sheet As PropertyBase)
+            '自定义项目, 以 | 分隔
+            Dim list As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("ComboList")
+            Dim items As String = If(list Is Nothing, Nothing, TryCast(list.GetValue(sheet), String))
+            If Not String.IsNullOrEmpty(items) Then
+                If TypeOf c Is CustomComboBox Then CType(c, CustomComboBox).Items.AddRange(items.Split("|"c))
+                If TypeOf c Is CustomCheckedComboBox Then CType(c, CustomCheckedComboBox).Items.AddRange(items.Split("|"c))
+            End If
             Dim pd As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("BindingField")
             Dim field As String = If(pd Is Nothing, Nothing, TryCast(pd.GetValue(sheet), String))
             If String.IsNullOrEmpty(field) Then Exit Sub
