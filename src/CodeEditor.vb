@@ -5,7 +5,7 @@ Imports System.Windows.Forms.Design
 ''' Settings for one data column, kept alongside the System.Data.DataColumn it wraps in
 ''' _baseColumn.
 ''' </summary>
-Public Class DataCol
+Partial Public Class DataCol
     Private _baseColumn As System.Data.DataColumn
     Private _isTemporary As Boolean
     Private _setting As ColumnProperties

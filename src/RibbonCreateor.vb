@@ -25,6 +25,11 @@ Public Class RibbonCreateor
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
         AddButton(AddGroup(tabTable, "显示"), "显示主表", AddressOf btnShowMainTable_Click)
+        Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
+        AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
+        AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
+        AddButton(colGroup, "修改列", AddressOf btnModifyColumn_Click)
+        AddButton(colGroup, "删除列", AddressOf btnDeleteColumn_Click)
 
         '导入导出
         Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
@@ -84,6 +89,35 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnAddColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmAddDataColumn : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnAddExpressionColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmAddExpressionColumn : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnModifyColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing OrElse GlobalProperties.CurrentTable.CurrentColName Is Nothing Then Exit Sub
+        Using f As New frmModiDataColumn : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    ''' <summary>
+    ''' 删除当前表的当前列；用于关系、约束或表达式的列不能删除
+    ''' </summary>
+    Private Sub btnDeleteColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.CurrentColName Is Nothing Then Exit Sub
+        Try
+            t.BaseTable.Columns.Remove(t.CurrentColName)
+        Catch ex As ArgumentException
+            MessageBox.Show(MainForm.Instance, ex.Message, "删除列")
+            Exit Sub
+        End Try
+        t.ColumnsChanged()
+    End Sub
 #End Region
 
 #Region "导入导出"

@@ -20,6 +20,63 @@ Friend Class frmModiDataColumn
     Friend OldColName As String
     Friend OldColCaption As String
 
+    ''' <summary>
+    ''' 修改当前表的当前列
+    ''' </summary>
+    Private Sub frmModiDataColumn_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        dt = GlobalProperties.CurrentTable.DataTable
+        col = dt.DataCols(GlobalProperties.CurrentTable.CurrentColName)
+        OldColName = col.Name
+        OldColCaption = If(col.BaseColumn.Caption = col.Name, "", col.BaseColumn.Caption)
+        OldAdoxType = frmAddDataColumn.GetDataType(col.BaseColumn)
+        OldMaxLength = Math.Max(col.BaseColumn.MaxLength, 0)
+        txtName.Text = OldColName
+        txtCaption.Text = OldColCaption
+        TypeList.SelectedIndex = Array.IndexOf(frmAddDataColumn.DataTypes, OldAdoxType)
+        If OldMaxLength > 0 Then Length.Value = Math.Min(OldMaxLength, Length.Maximum)
+    End Sub
+
+    Private Sub TypeList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TypeList.SelectedIndexChanged
+        Length.Enabled = frmAddDataColumn.DataTypes(TypeList.SelectedIndex) = ColumnDataTypeEnum.String
+    End Sub
+
+    ''' <summary>
+    ''' 改名、改标题、改长度；改类型时以新类型的列取代原列，值能转换的照搬，不能转换的为空
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ColName = txtName.Text.Trim
+        ColCaption = txtCaption.Text
+        AdoxType = frmAddDataColumn.DataTypes(TypeList.SelectedIndex)
+        MaxLength = If(Length.Enabled, CInt(Length.Value), -1)
+        Dim column As DataColumn = col.BaseColumn
+        Dim table As System.Data.DataTable = column.Table
+        Try
+            If ColName = "" Then Throw New ArgumentException("请输入列名称！")
+            If AdoxType <> OldAdoxType Then
+                If Not table.Columns.CanRemove(column) Then Throw New ArgumentException("列 " & OldColName & " 用于关系、约束或表达式，不能改变类型。")
+                Dim nc As New DataColumn(Guid.NewGuid.ToString("N"), frmAddDataColumn.GetSystemType(AdoxType))
+                table.Columns.Add(nc)
+                nc.SetOrdinal(column.Ordinal)
+                For Each r As DataRow In table.Rows
+                    If r.RowState = DataRowState.Deleted OrElse r.IsNull(column) Then Continue For
+                    Try
+                        r(nc) = Convert.ChangeType(r(column), nc.DataType)
+                    Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+                    End Try
+                Next
+                table.Columns.Remove(column)
+                column = nc
+            End If
+            column.ColumnName = ColName
+            column.Caption = If(ColCaption = "", ColName, ColCaption)
+            If column.DataType Is GetType(String) Then column.MaxLength = MaxLength
+        Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Text)
+            Return
+        End Try
+        GlobalProperties.CurrentTable.ColumnsChanged()
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
 
     ''' <summary>
     ''' On a form shown with ShowDialog, setting DialogResult closes it without calling Close.

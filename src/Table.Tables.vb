@@ -1,0 +1,27 @@
+Option Compare Text
+
+''' <summary>
+''' 数据表控件：结构改变（增删改列）之后的刷新
+''' </summary>
+Partial Public Class Table
+
+    ''' <summary>
+    ''' 本表所基于的项目数据表
+    ''' </summary>
+    Friend ReadOnly Property DataTable() As DataTable
+        Get
+            Return GlobalProperties.DataTables(BaseTable.TableName)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 列增加、删除或修改之后：字段组与数据表的列对齐，表格重新生成各列
+    ''' </summary>
+    Friend Sub ColumnsChanged()
+        DataTable.DataCols.Refresh()
+        If _grid IsNot Nothing AndAlso _grid.DataSource Is _View Then
+            _grid.DataSource = Nothing
+            _grid.DataSource = _View
+        End If
+    End Sub
+End Class

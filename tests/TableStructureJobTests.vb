@@ -1,0 +1,171 @@
+Imports System.IO
+Imports Evvivia
+
+''' <summary>
+''' Issue 11: tables and columns, through the 表 tab of the main window and the screens' own buttons.
+''' </summary>
+<Collection("GlobalProperties")>
+Public Class TableStructureJobTests
+
+    Private Shared Function WriteProject() As String
+        Dim ds As New System.Data.DataSet("Project")
+        Dim products = ds.Tables.Add("产品")
+        products.Columns.Add("名称", GetType(String))
+        products.Rows.Add("PD01")
+        products.Rows.Add("PD02")
+        Dim orders = ds.Tables.Add("订单")
+        orders.Columns.Add("产品", GetType(String))
+        orders.Columns.Add("数量", GetType(Integer))
+        orders.Rows.Add("PD01", 3)
+        orders.Rows.Add("PD02", 5)
+        orders.Rows.Add("PD01", 7)
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    Private Shared Function Open(ByVal path As String) As MainForm
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Runs act on the first open form of type T once it shows (a modal screen blocks the click that opens it).
+    ''' Other forms (message boxes) are closed and their text collected into messages.
+    ''' </summary>
+    Private Shared Sub OnDialog(Of T As Form)(ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing)
+        Dim timer As New Timer With {.Interval = 100}
+        Dim done = False
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf f Is T AndAlso Not done AndAlso f.Visible Then
+                                           done = True
+                                           Dim dialog = CType(f, T)
+                                           dialog.BeginInvoke(New MethodInvoker(Sub()
+                                                                                    act(dialog)
+                                                                                    timer.Dispose()
+                                                                                End Sub))
+                                       ElseIf Not TypeOf f Is MainForm AndAlso Not TypeOf f Is T AndAlso f.Visible Then
+                                           If messages IsNot Nothing Then messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Sub Click(ByVal form As MainForm, ByVal caption As String)
+        Dim item = If(MainWindowTests.RibbonButton(form, caption), form.Ribbon.Ribbon.ApplicationMenu.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = caption))
+        item.PerformClick()
+    End Sub
+
+    Private Shared Sub SelectColumn(ByVal form As MainForm, ByVal name As String)
+        form.Grid.CurrentCell = form.Grid(form.Grid.Columns(name).Index, 0)
+    End Sub
+
+    <Fact>
+    Public Sub ColumnsAreAddedPlainAndAsExpressionsChangedAndDeletedAndKeptBySave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmAddDataColumn)(Sub(f)
+                                                  f.txtName.Text = "单价"
+                                                  f.txtCaption.Text = "价格"
+                                                  f.cmbDataType.SelectedIndex = 8
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "增加列")
+                Dim orders = GlobalProperties.DataTables("订单")
+                Assert.Equal(GetType(Decimal), orders.BaseTable.Columns("单价").DataType)
+                Assert.True(form.Grid.Columns.Contains("单价"))
+                Assert.NotNull(orders.DataCols("单价"))
+
+                SelectColumn(form, "数量")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.txtName.Text = "件数"
+                                                   f.TypeList.SelectedIndex = 7
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+                Click(form, "修改列")
+                Assert.Equal(GetType(Double), orders.BaseTable.Columns("件数").DataType)
+                Assert.Equal(1, orders.BaseTable.Columns("件数").Ordinal)
+                Assert.Equal(5.0, orders.BaseTable.Rows(1)("件数"))
+
+                OnDialog(Of frmAddExpressionColumn)(Sub(f)
+                                                        f.txtName.Text = "双倍"
+                                                        f.txtExpression.Text = "[件数] * 2"
+                                                        f.cmbDataType.SelectedIndex = 7
+                                                        f.btnOK.PerformClick()
+                                                    End Sub)
+                Click(form, "增加表达式列")
+                Assert.Equal(10.0, orders.BaseTable.Rows(1)("双倍"))
+
+                SelectColumn(form, "单价")
+                Click(form, "删除列")
+                Assert.False(orders.BaseTable.Columns.Contains("单价"))
+                Assert.False(form.Grid.Columns.Contains("单价"))
+                Assert.Null(orders.DataCols("单价"))
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Dim cols = GlobalProperties.DataTables("订单").BaseTable.Columns
+                Assert.Equal({"产品", "件数", "双倍"}, cols.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
+                Assert.Equal("[件数] * 2", cols("双倍").Expression)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.DataTables("订单").BaseTable
+                Dim messages As New List(Of String)
+                Dim stayed = False
+                OnDialog(Of frmAddDataColumn)(Sub(f)
+                                                  f.txtName.Text = "数量"
+                                                  f.btnOK.PerformClick()
+                                                  stayed = f.Visible
+                                                  f.Close()
+                                              End Sub, messages)
+                Click(form, "增加列")
+                Assert.True(stayed)
+                Assert.Equal(2, orders.Columns.Count)
+
+                orders.Columns.Add("双倍", GetType(Integer), "[数量] * 2")
+                GlobalProperties.CurrentTable.ColumnsChanged()
+                SelectColumn(form, "数量")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.TypeList.SelectedIndex = 0
+                                                   f.Button1.PerformClick()
+                                                   f.Close()
+                                               End Sub, messages)
+                Click(form, "删除列")
+                Assert.True(orders.Columns.Contains("数量"))
+                Click(form, "修改列")
+                Assert.Equal(GetType(Integer), orders.Columns("数量").DataType)
+                Assert.Equal(3, messages.Count)
+
+                orders.Rows(1)("产品") = "12"
+                SelectColumn(form, "产品")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.TypeList.SelectedIndex = 2
+                                                   f.Button1.PerformClick()
+                                               End Sub, messages)
+                Click(form, "修改列")
+                Assert.Equal(GetType(Integer), orders.Columns("产品").DataType)
+                Assert.True(orders.Rows(0).IsNull("产品"))
+                Assert.Equal(12, orders.Rows(1)("产品"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+End Class
