@@ -38,3 +38,33 @@ Partial Public Class DataCol
         End Get
     End Property
 End Class
+
+''' <summary>
+''' 数据表集合：删除和重命名表
+''' </summary>
+Partial Public Class DataTableCollection
+    Friend Sub Remove(ByVal name As String)
+        _tables.Remove(name)
+    End Sub
+
+    Friend Sub Rename(ByVal oldName As String, ByVal newName As String)
+        Dim t As DataTable = _tables(oldName)
+        _tables.Remove(oldName)
+        _tables.Add(newName, t)
+    End Sub
+End Class
+
+''' <summary>
+''' 表集合：删除和重命名表
+''' </summary>
+Partial Public Class TableCollection
+    Friend Sub Remove(ByVal name As String)
+        _tables.Remove(name)
+    End Sub
+
+    Friend Sub Rename(ByVal oldName As String, ByVal newName As String)
+        Dim t As Table = _tables(oldName)
+        _tables.Remove(oldName)
+        _tables.Add(newName, t)
+    End Sub
+End Class

@@ -2,7 +2,7 @@ Option Compare Text
 ''' <summary>
 ''' Looks up tables by name or by position over a name-keyed dictionary.
 ''' </summary>
-Public Class DataTableCollection
+Partial Public Class DataTableCollection
     Implements IEnumerable(Of DataTable)
 
     Private _tables As Dictionary(Of String, DataTable)

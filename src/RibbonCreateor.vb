@@ -25,6 +25,11 @@ Public Class RibbonCreateor
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
         AddButton(AddGroup(tabTable, "显示"), "显示主表", AddressOf btnShowMainTable_Click)
+        Dim tableGroup As RibbonItemCollection = AddGroup(tabTable, "表")
+        AddButton(tableGroup, "新建表", AddressOf btnNewTable_Click)
+        AddButton(tableGroup, "重命名表", AddressOf btnRenameTable_Click)
+        AddButton(tableGroup, "复制表", AddressOf btnCopyTable_Click)
+        AddButton(tableGroup, "删除表", AddressOf btnDeleteTable_Click)
         Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
         AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
         AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
@@ -89,6 +94,40 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnNewTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        RenameTable(True)
+    End Sub
+
+    Private Sub btnRenameTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable IsNot Nothing Then RenameTable(False)
+    End Sub
+
+    ''' <summary>
+    ''' 新建表或重命名当前表；项目中已有的表名不能再用
+    ''' </summary>
+    Private Shared Sub RenameTable(ByVal isNew As Boolean)
+        If FriendProperties.DbDataset Is Nothing Then Exit Sub
+        Using f As New frmRenameTable
+            f._IsNew = isNew
+            f.ExistTableNames = FriendProperties.DbDataset.Tables.Cast(Of System.Data.DataTable).Select(Function(t) t.TableName).ToList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnCopyTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmCopyTable : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    ''' <summary>
+    ''' 删除当前表及其页面；有关系的表要先删除关系
+    ''' </summary>
+    Private Sub btnDeleteTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Exit Sub
+        If Not MainForm.Instance.RemoveTable(t) Then MessageBox.Show(MainForm.Instance, "表 " & t._displayName & " 用于关系，请先删除它的关系。", "删除表")
+    End Sub
+
     Private Sub btnAddColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmAddDataColumn : f.ShowDialog(MainForm.Instance) : End Using

@@ -120,6 +120,102 @@ Public Class TableStructureJobTests
         End Try
     End Sub
 
+    Private Shared Function PageTexts(ByVal form As MainForm) As String()
+        Return form.tabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub TablesAreCreatedRenamedCopiedAndDeletedEachWithItsPageAndKeptBySave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "客户"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "新建表")
+                Assert.Equal({"产品", "订单", "客户"}, PageTexts(form))
+                Assert.Same(GlobalProperties.Tables("客户"), GlobalProperties.CurrentTable)
+                OnDialog(Of frmAddDataColumn)(Sub(f)
+                                                  f.txtName.Text = "姓名"
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "增加列")
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "顾客"
+                                                f.txtCaption.Text = "顾客名单"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "重命名表")
+                Assert.Equal({"产品", "订单", "顾客"}, PageTexts(form))
+                Assert.NotNull(GlobalProperties.DataTables("顾客"))
+                Assert.Null(GlobalProperties.Tables("客户"))
+
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmCopyTable)(Sub(f)
+                                              f.txtName.Text = "大单"
+                                              f.txtExpression.Text = "数量 > 4"
+                                              f.btnOK.PerformClick()
+                                          End Sub)
+                Click(form, "复制表")
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmCopyTable)(Sub(f)
+                                              f.txtName.Text = "空单"
+                                              f.rdoOnlyStructure.Checked = True
+                                              f.btnOK.PerformClick()
+                                          End Sub)
+                Click(form, "复制表")
+                Assert.Equal(2, GlobalProperties.DataTables("大单").BaseTable.Rows.Count)
+                Assert.Equal(0, GlobalProperties.DataTables("空单").BaseTable.Rows.Count)
+                Assert.Equal(2, GlobalProperties.DataTables("空单").BaseTable.Columns.Count)
+                Assert.Same(GlobalProperties.Tables("空单"), GlobalProperties.CurrentTable)
+
+                Click(form, "删除表")
+                Assert.Equal({"产品", "订单", "顾客", "大单"}, PageTexts(form))
+                Assert.Null(GlobalProperties.DataTables("空单"))
+                Assert.NotNull(GlobalProperties.CurrentTable)
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal({"产品", "订单", "顾客", "大单"}, PageTexts(form))
+                Assert.Equal("顾客名单", GlobalProperties.DataTables("顾客").BaseTable.ExtendedProperties("Caption"))
+                Assert.Equal(2, GlobalProperties.DataTables("大单").BaseTable.Rows.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATakenOrReservedTableNameIsRefusedAndTheDialogStays()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                For Each name In {"订单", "DYNA_Views", ""}
+                    Dim stayed = False
+                    OnDialog(Of frmRenameTable)(Sub(f)
+                                                    f.txtName.Text = name
+                                                    f.btnAccept.PerformClick()
+                                                    stayed = f.Visible
+                                                    f.Close()
+                                                End Sub, messages)
+                    Click(form, "重命名表")
+                    Assert.True(stayed)
+                Next
+                Assert.Equal(3, messages.Count)
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "产品"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "重命名表")
+                Assert.Equal({"产品", "订单"}, PageTexts(form))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
         Dim path = WriteProject()
