@@ -274,9 +274,26 @@ Friend Class fxDataRelation
     End Sub
 
 
+    ''' <summary>
+    ''' 多列关系：父表列与子表列一一对应
+    ''' </summary>
+    Friend Sub New(ByVal r As DataRow, ByVal relationname As String, ByVal parentColumns() As DataColumn, ByVal childColumns() As DataColumn, ByVal createConstraints As Boolean)
+        MyBase.New(relationname, parentColumns, childColumns, createConstraints)
+        dr = r
+    End Sub
+
     Friend ReadOnly Property DataRow() As DataRow
         Get
             Return dr
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 关联方向
+    ''' </summary>
+    Friend ReadOnly Property Path() As RelationPathEnum
+        Get
+            Return _RelationPath
         End Get
     End Property
     ''' <summary>

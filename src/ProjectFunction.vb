@@ -67,6 +67,7 @@ Public Module ProjectFunction
                 GlobalProperties.DataTables.Add(bt.TableName, dt)
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
+            LoadRelations()
         Finally
             OpeningProjectFile = Nothing
         End Try

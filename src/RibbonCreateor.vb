@@ -30,6 +30,7 @@ Public Class RibbonCreateor
         AddButton(tableGroup, "重命名表", AddressOf btnRenameTable_Click)
         AddButton(tableGroup, "复制表", AddressOf btnCopyTable_Click)
         AddButton(tableGroup, "删除表", AddressOf btnDeleteTable_Click)
+        AddButton(AddGroup(tabTable, "关系"), "表间关系", AddressOf btnRelations_Click)
         Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
         AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
         AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
@@ -94,6 +95,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnRelations_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.Relations Is Nothing Then Exit Sub
+        Using f As New frmDataRelationList : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
     Private Sub btnNewTable_Click(ByVal sender As Object, ByVal e As EventArgs)
         RenameTable(True)
     End Sub

@@ -25,3 +25,24 @@ Partial Public Class Table
         End If
     End Sub
 End Class
+
+Partial Public Class Table
+    ''' <summary>
+    ''' 作为关系的子表：视图随上级表视图的当前行，只显示其子行
+    ''' </summary>
+    Friend Sub LinkParent(ByVal parent As Table, ByVal relationName As String)
+        _parentTable = parent
+        _View.DataSource = parent.View
+        _View.DataMember = relationName
+    End Sub
+
+    ''' <summary>
+    ''' 不再作为子表：视图恢复显示本表全部行
+    ''' </summary>
+    Friend Sub UnlinkParent()
+        Dim bt As System.Data.DataTable = BaseTable
+        _parentTable = Nothing
+        _View.DataMember = ""
+        _View.DataSource = bt
+    End Sub
+End Class

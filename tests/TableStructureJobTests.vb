@@ -31,23 +31,31 @@ Public Class TableStructureJobTests
         Return form
     End Function
 
+    ' The forms that running OnDialog calls wait for: the message-box closer leaves them alone.
+    Private Shared ReadOnly Awaited As New List(Of Func(Of Form, Boolean))
+
     ''' <summary>
-    ''' Runs act on the first open form of type T once it shows (a modal screen blocks the click that opens it).
-    ''' Other forms (message boxes) are closed and their text collected into messages.
+    ''' Runs act on the first open form of type T (or that match picks) once it shows (a modal screen blocks the click
+    ''' that opens it). Other forms (message boxes) are closed and their text collected into messages.
     ''' </summary>
-    Private Shared Sub OnDialog(Of T As Form)(ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing)
+    Private Shared Sub OnDialog(Of T As Form)(ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing, Optional ByVal match As Func(Of Form, Boolean) = Nothing)
+        If match Is Nothing Then match = Function(f) TypeOf f Is T
         Dim timer As New Timer With {.Interval = 100}
         Dim done = False
+        Awaited.Add(match)
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If TypeOf f Is T AndAlso Not done AndAlso f.Visible Then
+                                       If Not f.Visible Then Continue For
+                                       If match(f) Then
+                                           If done Then Continue For
                                            done = True
                                            Dim dialog = CType(f, T)
                                            dialog.BeginInvoke(New MethodInvoker(Sub()
                                                                                     act(dialog)
                                                                                     timer.Dispose()
+                                                                                    Awaited.Remove(match)
                                                                                 End Sub))
-                                       ElseIf Not TypeOf f Is MainForm AndAlso Not TypeOf f Is T AndAlso f.Visible Then
+                                       ElseIf Not TypeOf f Is MainForm AndAlso Not Awaited.Any(Function(m) m(f)) Then
                                            If messages IsNot Nothing Then messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
                                            f.Close()
                                        End If
@@ -210,6 +218,91 @@ Public Class TableStructureJobTests
                                             End Sub)
                 Click(form, "重命名表")
                 Assert.Equal({"产品", "订单"}, PageTexts(form))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds a relation through the list's 增加 button and the editor (parent 产品.名称, child 订单.产品).
+    ''' </summary>
+    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String))
+        OnDialog(Of frmDataRelationList)(Sub(l)
+                                             OnDialog(Of frmDataRelationEditor)(Sub(f)
+                                                                                    f.cmbParentTable.SelectedItem = "产品"
+                                                                                    f.cmbChildTable.SelectedItem = "订单"
+                                                                                    f.grdCols.Rows.Add(parentCol, childCol)
+                                                                                    f.CascateDelete.Checked = True
+                                                                                    f.btnAccept.PerformClick()
+                                                                                    If f.Visible Then f.Close()
+                                                                                End Sub, messages)
+                                             l.btnAdd.PerformClick()
+                                             l.btnClose.PerformClick()
+                                         End Sub, messages)
+        Click(form, "表间关系")
+    End Sub
+
+    <Fact>
+    Public Sub ARelationMakesTheChildPageShowTheCurrentParentRowsChildrenAndIsKeptBySave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                AddRelation(form, "名称", "产品", Nothing)
+                Dim orders = GlobalProperties.Tables("订单")
+                Assert.True(orders.IsChildOf(GlobalProperties.Tables("产品")))
+                Assert.IsType(Of fxDataRelation)(GlobalProperties.Relations("产品_订单"))
+                form.Grid.CurrentCell = form.Grid(0, 1)
+                form.tabControl1.SelectedIndex = 1
+                Assert.Equal(1, form.Grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                Assert.Equal("PD02", form.Grid(0, 0).Value)
+
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedIndex = 0
+                                                     OnDialog(Of Form)(Sub(box)
+                                                                           box.Controls.OfType(Of TextBox).Single().Text = "产品订单"
+                                                                           box.AcceptButton.PerformClick()
+                                                                       End Sub, Nothing, Function(f) f.Text = "重命名关系")
+                                                     l.btnRename.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.True(GlobalProperties.Relations.Contains("产品订单"))
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Dim rel = Assert.IsType(Of fxDataRelation)(GlobalProperties.Relations("产品订单"))
+                Assert.True(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
+                GlobalProperties.DataTables("产品").BaseTable.Rows(0).Delete()
+                Assert.Equal(1, GlobalProperties.DataTables("订单").BaseTable.Select().Length)
+
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedIndex = 0
+                                                     l.btnDelete.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal(0, GlobalProperties.Relations.Count)
+                Assert.False(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
+                Assert.Equal(1, GlobalProperties.Tables("订单").View.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RelationColumnsMustExistPairUpAndMatchInType()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                AddRelation(form, "名称", "数量", messages)
+                AddRelation(form, "名称", "单价", messages)
+                AddRelation(form, "", "产品", messages)
+                Assert.Equal(3, messages.Count)
+                Assert.Equal(0, GlobalProperties.Relations.Count)
+                Assert.Equal(0, ProjectFunction.RelationsTable().Rows.Count)
             End Using
         Finally
             File.Delete(path)

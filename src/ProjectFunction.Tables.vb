@@ -1,0 +1,91 @@
+Option Compare Text
+
+''' <summary>
+''' 表间关系：定义保存在项目自用表 Relations 中，每行一个关系，打开项目时据此建立 fxDataRelation
+''' </summary>
+Partial Module ProjectFunction
+
+    ''' <summary>
+    ''' 关系定义表：名称、父表、子表、父表列和子表列（逗号分隔，一一对应）、级联更新、级联删除、关联方向
+    ''' </summary>
+    Friend Function RelationsTable() As System.Data.DataTable
+        Dim t As System.Data.DataTable = SystemTable("Relations")
+        If t.Columns.Count = 0 Then
+            For Each name As String In {"Name", "ParentTable", "ChildTable", "ParentColumns", "ChildColumns"}
+                t.Columns.Add(name, GetType(String))
+            Next
+            t.Columns.Add("CascadeUpdate", GetType(Boolean))
+            t.Columns.Add("CascadeDelete", GetType(Boolean))
+            t.Columns.Add("RelationPath", GetType(Integer))
+        End If
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' 按定义行建立关系并加入项目数据；选了级联时建立约束，父表的值须唯一。关联方向为父表到子表时，子表只显示父表当前行的子行
+    ''' </summary>
+    Friend Function CreateRelation(ByVal row As DataRow) As fxDataRelation
+        Dim ds As DataSet = FriendProperties.DbDataset
+        Dim parent As System.Data.DataTable = ds.Tables(CStr(row("ParentTable")))
+        Dim child As System.Data.DataTable = ds.Tables(CStr(row("ChildTable")))
+        If parent Is Nothing OrElse child Is Nothing Then Throw New ArgumentException("请选择父表和子表！")
+        If parent Is child Then Throw New ArgumentException("父表和子表不能相同！")
+        Dim parentColumns() As DataColumn = RelationColumns(parent, CStr(row("ParentColumns")))
+        Dim childColumns() As DataColumn = RelationColumns(child, CStr(row("ChildColumns")))
+        If parentColumns.Length = 0 OrElse parentColumns.Length <> childColumns.Length Then Throw New ArgumentException("父表列和子表列须一一对应！")
+        Dim cascadeUpdate As Boolean = Not row.IsNull("CascadeUpdate") AndAlso CBool(row("CascadeUpdate"))
+        Dim cascadeDelete As Boolean = Not row.IsNull("CascadeDelete") AndAlso CBool(row("CascadeDelete"))
+        Dim rel As New fxDataRelation(row, CStr(row("Name")), parentColumns, childColumns, cascadeUpdate OrElse cascadeDelete)
+        rel.CascadeUpdate = cascadeUpdate
+        rel.CascadeDelete = cascadeDelete
+        rel.RelationPath = CType(If(row("RelationPath") Is DBNull.Value, 0, row("RelationPath")), RelationPathEnum)
+        ds.Relations.Add(rel)
+        If rel.ChildKeyConstraint IsNot Nothing Then
+            rel.ChildKeyConstraint.UpdateRule = If(cascadeUpdate, Rule.Cascade, Rule.None)
+            rel.ChildKeyConstraint.DeleteRule = If(cascadeDelete, Rule.Cascade, Rule.None)
+        End If
+        If rel.Path = RelationPathEnum.ParentToChild Then GlobalProperties.Tables(child.TableName).LinkParent(GlobalProperties.Tables(parent.TableName), rel.RelationName)
+        Return rel
+    End Function
+
+    Private Function RelationColumns(ByVal table As System.Data.DataTable, ByVal names As String) As DataColumn()
+        If names = "" Then Return New DataColumn() {}
+        Return names.Split(","c).Select(Function(n)
+                                            If Not table.Columns.Contains(n) Then Throw New ArgumentException("表 " & table.TableName & " 中没有列 " & n & "！")
+                                            Return table.Columns(n)
+                                        End Function).ToArray
+    End Function
+
+    ''' <summary>
+    ''' 去掉关系及其约束，子表恢复显示全部行
+    ''' </summary>
+    Friend Sub RemoveRelation(ByVal rel As DataRelation)
+        Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
+        If child IsNot Nothing AndAlso child.IsChildOf(GlobalProperties.Tables(rel.ParentTable.TableName)) Then child.UnlinkParent()
+        FriendProperties.DbDataset.Relations.Remove(rel)
+        If rel.ChildKeyConstraint IsNot Nothing Then rel.ChildTable.Constraints.Remove(rel.ChildKeyConstraint)
+        If rel.ParentKeyConstraint IsNot Nothing AndAlso rel.ParentTable.Constraints.CanRemove(rel.ParentKeyConstraint) Then rel.ParentTable.Constraints.Remove(rel.ParentKeyConstraint)
+    End Sub
+
+    ''' <summary>
+    ''' 关系改名，定义行和子表的显示随之改名
+    ''' </summary>
+    Friend Sub RenameRelation(ByVal rel As DataRelation, ByVal name As String)
+        rel.RelationName = name
+        Dim fx As fxDataRelation = TryCast(rel, fxDataRelation)
+        If fx IsNot Nothing Then fx.DataRow("Name") = name
+        Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
+        If child IsNot Nothing AndAlso child.IsChildOf(GlobalProperties.Tables(rel.ParentTable.TableName)) Then child.LinkParent(child._parentTable, name)
+    End Sub
+
+    ''' <summary>
+    ''' 打开项目时按定义表建立各关系，取代项目文件架构中的同名关系
+    ''' </summary>
+    Friend Sub LoadRelations()
+        If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Relations") Then Exit Sub
+        For Each row As DataRow In RelationsTable().Rows
+            If FriendProperties.DbDataset.Relations.Contains(CStr(row("Name"))) Then RemoveRelation(FriendProperties.DbDataset.Relations(CStr(row("Name"))))
+            CreateRelation(row)
+        Next
+    End Sub
+End Module
