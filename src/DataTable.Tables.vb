@@ -68,3 +68,76 @@ Partial Public Class TableCollection
         _tables.Add(newName, t)
     End Sub
 End Class
+
+''' <summary>
+''' 数据表的设置表（GridSettings）
+''' </summary>
+Partial Public Class DataTable
+    ''' <summary>
+    ''' 本表的设置，首次读取时按默认值和保存过的设置建立
+    ''' </summary>
+    Friend ReadOnly Property Settings() As GridSettings
+        Get
+            If _setting Is Nothing Then
+                _setting = ProjectFunction.LoadSheet(Of GridSettings)(Name)
+                _setting.DataTable = Me
+                ApplySettings()
+            End If
+            Return _setting
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 丢弃未保存的设置更改，重新读取保存过的设置
+    ''' </summary>
+    Friend Sub ReloadSettings()
+        _setting = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' 把设置表中的各项写入本表的同名选项
+    ''' </summary>
+    Friend Sub ApplySettings()
+        For Each p As Reflection.PropertyInfo In GetType(GridSettings).GetProperties
+            Dim target As Reflection.PropertyInfo = GetType(DataTable).GetProperty(p.Name)
+            If target IsNot Nothing AndAlso target.CanWrite AndAlso target.PropertyType Is p.PropertyType AndAlso p.CanRead Then target.SetValue(Me, p.GetValue(_setting, Nothing), Nothing)
+        Next
+    End Sub
+End Class
+
+Partial Public Class DataCol
+    ''' <summary>
+    ''' 本列的设置，首次读取时按默认值和保存过的设置建立
+    ''' </summary>
+    Friend ReadOnly Property Settings() As ColumnProperties
+        Get
+            If _setting Is Nothing Then _setting = ProjectFunction.LoadSheet(Of ColumnProperties)(SettingsOwner)
+            Return _setting
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 本列设置的保存名：表名.列名
+    ''' </summary>
+    Friend ReadOnly Property SettingsOwner() As String
+        Get
+            Return _baseColumn.Table.TableName & "." & _baseColumn.ColumnName
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 本列是否有设置：已经建立，或者保存过
+    ''' </summary>
+    Friend ReadOnly Property HasSettings() As Boolean
+        Get
+            Return _setting IsNot Nothing OrElse ProjectFunction.HasSheet(SettingsOwner)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 丢弃未保存的设置更改
+    ''' </summary>
+    Friend Sub ReloadSettings()
+        _setting = Nothing
+    End Sub
+End Class

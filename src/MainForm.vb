@@ -89,6 +89,7 @@ Public Class MainForm
         If page Is Nothing Then Exit Sub
         Grid.Table = page.Table
         Grid.DataSource = page.Table.View
+        page.Table.ApplySettingsToGrid()
         GlobalProperties.CurrentTable = page.Table
     End Sub
 

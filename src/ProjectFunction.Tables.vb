@@ -89,3 +89,77 @@ Partial Module ProjectFunction
         Next
     End Sub
 End Module
+
+''' <summary>
+''' 表和列的设置表（GridSettings、ColumnProperties）：按默认值建立，与项目自用表 TableSettings 中的行（所属、名称、值）互相读写
+''' </summary>
+Partial Module ProjectFunction
+
+    Private Function SettingsTable() As System.Data.DataTable
+        Dim t As System.Data.DataTable = SystemTable("TableSettings")
+        If t.Columns.Count = 0 Then
+            t.Columns.Add("Owner", GetType(String))
+            t.Columns.Add("Name", GetType(String))
+            t.Columns.Add("Value", GetType(String))
+        End If
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' 设置表中可读写的设置
+    ''' </summary>
+    Private Function SheetProperties(ByVal sheet As Object) As IEnumerable(Of Reflection.PropertyInfo)
+        Return sheet.GetType.GetProperties.Where(Function(p) p.CanRead AndAlso p.CanWrite AndAlso p.GetIndexParameters.Length = 0 AndAlso (p.PropertyType Is GetType(EventString) OrElse ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).CanConvertFrom(GetType(String))))
+    End Function
+
+    ''' <summary>
+    ''' 各设置取DefaultValue所标的值，再取 owner 保存过的值
+    ''' </summary>
+    Friend Function LoadSheet(Of T As New)(ByVal owner As String) As T
+        Dim sheet As New T
+        For Each p As Reflection.PropertyInfo In SheetProperties(sheet)
+            Dim d As ComponentModel.DefaultValueAttribute = CType(Attribute.GetCustomAttribute(p, GetType(ComponentModel.DefaultValueAttribute)), ComponentModel.DefaultValueAttribute)
+            If d IsNot Nothing AndAlso d.Value IsNot Nothing AndAlso p.PropertyType.IsInstanceOfType(d.Value) Then p.SetValue(sheet, d.Value, Nothing)
+        Next
+        If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "TableSettings") Then Return sheet
+        For Each r As DataRow In OwnerRows(owner)
+            Dim p As Reflection.PropertyInfo = sheet.GetType.GetProperty(CStr(r("Name")))
+            If p Is Nothing Then Continue For
+            If p.PropertyType Is GetType(EventString) Then
+                p.SetValue(sheet, New EventString(CStr(r("Value"))), Nothing)
+            Else
+                p.SetValue(sheet, ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(r("Value"))), Nothing)
+            End If
+        Next
+        Return sheet
+    End Function
+
+    ''' <summary>
+    ''' 保存 owner 的设置中与默认值不同的各项
+    ''' </summary>
+    Friend Sub SaveSheet(ByVal sheet As Object, ByVal owner As String)
+        Dim t As System.Data.DataTable = SettingsTable()
+        For Each r As DataRow In OwnerRows(owner).ToList
+            t.Rows.Remove(r)
+        Next
+        For Each p As Reflection.PropertyInfo In SheetProperties(sheet)
+            Dim v As Object = p.GetValue(sheet, Nothing)
+            Dim d As ComponentModel.DefaultValueAttribute = CType(Attribute.GetCustomAttribute(p, GetType(ComponentModel.DefaultValueAttribute)), ComponentModel.DefaultValueAttribute)
+            If v Is Nothing OrElse (d IsNot Nothing AndAlso Object.Equals(d.Value, v)) Then Continue For
+            Dim text As String = If(TypeOf v Is EventString, v.ToString, ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertToInvariantString(v))
+            If d Is Nothing AndAlso (text = "" OrElse Object.Equals(v, If(p.PropertyType.IsValueType, Activator.CreateInstance(p.PropertyType), Nothing))) Then Continue For
+            t.Rows.Add(owner, p.Name, text)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 是否保存过 owner 的设置
+    ''' </summary>
+    Friend Function HasSheet(ByVal owner As String) As Boolean
+        Return FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "TableSettings") AndAlso OwnerRows(owner).Any
+    End Function
+
+    Private Function OwnerRows(ByVal owner As String) As IEnumerable(Of DataRow)
+        Return SettingsTable.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("Owner")) = owner)
+    End Function
+End Module

@@ -31,6 +31,7 @@ Public Class RibbonCreateor
         AddButton(tableGroup, "复制表", AddressOf btnCopyTable_Click)
         AddButton(tableGroup, "删除表", AddressOf btnDeleteTable_Click)
         AddButton(AddGroup(tabTable, "关系"), "表间关系", AddressOf btnRelations_Click)
+        AddButton(tableGroup, "表属性", AddressOf btnTableProperty_Click)
         Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
         AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
         AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
@@ -95,6 +96,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnTableProperty_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmDataTableProperty : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
     Private Sub btnRelations_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.Relations Is Nothing Then Exit Sub
         Using f As New frmDataRelationList : f.ShowDialog(MainForm.Instance) : End Using

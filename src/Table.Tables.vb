@@ -22,6 +22,7 @@ Partial Public Class Table
         If _grid IsNot Nothing AndAlso _grid.DataSource Is _View Then
             _grid.DataSource = Nothing
             _grid.DataSource = _View
+            ApplySettingsToGrid()
         End If
     End Sub
 End Class
@@ -44,5 +45,40 @@ Partial Public Class Table
         _parentTable = Nothing
         _View.DataMember = ""
         _View.DataSource = bt
+    End Sub
+End Class
+
+Partial Public Class Table
+    ''' <summary>
+    ''' 表格显示本表时，按表的设置决定能否编辑、增删行、调整和拖动列，按列的标题和设置显示各列
+    ''' </summary>
+    Friend Sub ApplySettingsToGrid()
+        If _grid Is Nothing OrElse _grid.DataSource IsNot _View Then Exit Sub
+        Dim s As GridSettings = DataTable.Settings
+        _grid.ReadOnly = Not s.AllowEdit
+        _grid.AllowUserToAddRows = s.AllowAddNew
+        _grid.AllowUserToDeleteRows = s.AllowDelete
+        _grid.AllowUserToResizeColumns = s.AllowResizeColumn
+        _grid.AllowUserToResizeRows = s.AllowResizeRow
+        _grid.AllowUserToOrderColumns = s.AllowDragColumn
+        For Each c As DataGridViewColumn In _grid.Columns
+            Dim dc As DataCol = DataTable.DataCols(c.DataPropertyName)
+            If dc Is Nothing Then Continue For
+            c.HeaderText = dc.BaseColumn.Caption
+            If Not dc.HasSettings Then Continue For
+            Dim cs As ColumnProperties = dc.Settings
+            c.ReadOnly = Not cs.AllowEdit OrElse dc.BaseColumn.ReadOnly
+            Select Case cs.TextAlign
+                Case TextAlignEnum.Left : c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                Case TextAlignEnum.Center : c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                Case TextAlignEnum.Right : c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            End Select
+            Select Case Type.GetTypeCode(dc.BaseColumn.DataType)
+                Case TypeCode.Single, TypeCode.Double, TypeCode.Decimal
+                    c.DefaultCellStyle.Format = If(cs.PercentStyle, "P", If(cs.ThousandSeparator, "N", "F")) & cs.Decimals
+                Case TypeCode.DateTime
+                    If cs.DateTimeFormat <> DateTimeFormatEnum.Default Then c.DefaultCellStyle.Format = {"", "d", "g", "G", "t", "T"}(cs.DateTimeFormat)
+            End Select
+        Next
     End Sub
 End Class

@@ -11,13 +11,34 @@ Friend Class frmDataTableProperty
     ''' 正在设置的数据表
     ''' </summary>
     Private m_DataTable As DataTable
-    Private m_TableProperty As DataTableProperty
+    Private m_TableProperty As GridSettings
     Private m_TableName As String
     Private m_DisplayName As String
     Private m_IsLoading As Boolean
     Private m_PropertyChanged As Boolean
     Private m_Applied As Boolean
 
+    ''' <summary>
+    ''' 左边是当前表的设置，右边是当前列的设置
+    ''' </summary>
+    Private Sub frmDataTableProperty_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        m_IsLoading = True
+        m_DataTable = GlobalProperties.CurrentTable.DataTable
+        m_TableName = m_DataTable.Name
+        m_DisplayName = GlobalProperties.CurrentTable._displayName
+        m_TableProperty = m_DataTable.Settings
+        PropertyGrid1.SelectedObject = m_TableProperty
+        If GlobalProperties.CurrentTable.CurrentColName IsNot Nothing Then PropertyGrid2.SelectedObject = CurrentCol.Settings
+        SetCodeModel()
+        Text = "表属性 - " & m_DisplayName
+        m_IsLoading = False
+    End Sub
+
+    Private ReadOnly Property CurrentCol() As DataCol
+        Get
+            Return m_DataTable.DataCols(GlobalProperties.CurrentTable.CurrentColName)
+        End Get
+    End Property
 
     ''' <summary>
     ''' Any change to the auto-set name option rebuilds through SetCodeModel.
@@ -41,11 +62,35 @@ Friend Class frmDataTableProperty
     End Sub
 
     ''' <summary>
-    ''' Raised after a PropertyGrid has already written the value, so this only records that
-    ''' something changed.
+    ''' Raised after a PropertyGrid has already written the value: the change is applied to the
+    ''' table and the grid at once.
     ''' </summary>
-    Private Sub ValueChanged(ByVal o As Object, ByVal a As System.Windows.Forms.PropertyValueChangedEventArgs)
+    Private Sub ValueChanged(ByVal o As Object, ByVal a As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged, PropertyGrid2.PropertyValueChanged
         m_PropertyChanged = True
+        m_DataTable.ApplySettings()
+        GlobalProperties.CurrentTable.ApplySettingsToGrid()
     End Sub
 
+    ''' <summary>
+    ''' 保存更改过的设置
+    ''' </summary>
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+        If m_PropertyChanged Then
+            ProjectFunction.SaveSheet(m_TableProperty, m_TableName)
+            If PropertyGrid2.SelectedObject IsNot Nothing Then ProjectFunction.SaveSheet(PropertyGrid2.SelectedObject, CurrentCol.SettingsOwner)
+            m_Applied = True
+        End If
+        Me.DialogResult = DialogResult.OK
+    End Sub
+
+    ''' <summary>
+    ''' 放弃更改：恢复保存过的设置
+    ''' </summary>
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
+        If m_PropertyChanged AndAlso Not m_Applied Then
+            m_DataTable.ReloadSettings()
+            If PropertyGrid2.SelectedObject IsNot Nothing Then CurrentCol.ReloadSettings()
+            GlobalProperties.CurrentTable.ApplySettingsToGrid()
+        End If
+    End Sub
 End Class

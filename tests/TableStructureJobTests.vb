@@ -309,6 +309,58 @@ Public Class TableStructureJobTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Changes a setting as the property grid's editor does: the value is written, then the grid reports the change.
+    ''' </summary>
+    Private Shared Sub EditSetting(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+        Dim d = ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)(name)
+        Dim old = d.GetValue(grid.SelectedObject)
+        d.SetValue(grid.SelectedObject, value)
+        Dim raise = GetType(PropertyGrid).GetMethod("OnPropertyValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        raise.Invoke(grid, {New PropertyValueChangedEventArgs(grid.SelectedGridItem, old)})
+    End Sub
+
+    <Fact>
+    Public Sub ATableSettingChangesTheGridAtOnceAndIsKeptWhileCancelUndoesIt()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                SelectColumn(form, "数量")
+                Dim whileOpen As Boolean() = Nothing
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid1, "AllowAddNew", False)
+                                                      EditSetting(f.PropertyGrid2, "AllowEdit", False)
+                                                      EditSetting(f.PropertyGrid2, "TextAlign", TextAlignEnum.Right)
+                                                      whileOpen = {form.Grid.AllowUserToAddRows, form.Grid.Columns("数量").ReadOnly}
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                Assert.Equal({False, True}, whileOpen)
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid1, "AllowEdit", False)
+                                                      Assert.True(form.Grid.ReadOnly)
+                                                      f.btnCancel.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                Assert.False(form.Grid.ReadOnly)
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 0
+                Assert.True(form.Grid.AllowUserToAddRows)
+                form.tabControl1.SelectedIndex = 1
+                Assert.False(form.Grid.AllowUserToAddRows)
+                Assert.False(form.Grid.ReadOnly)
+                Assert.True(form.Grid.Columns("数量").ReadOnly)
+                Assert.False(form.Grid.Columns("产品").ReadOnly)
+                Assert.Equal(DataGridViewContentAlignment.MiddleRight, form.Grid.Columns("数量").DefaultCellStyle.Alignment)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
         Dim path = WriteProject()
