@@ -111,7 +111,11 @@ Partial Public Class DataCol
     ''' </summary>
     Friend ReadOnly Property Settings() As ColumnProperties
         Get
-            If _setting Is Nothing Then _setting = ProjectFunction.LoadSheet(Of ColumnProperties)(SettingsOwner)
+            If _setting Is Nothing Then
+                _setting = ProjectFunction.LoadSheet(Of ColumnProperties)(SettingsOwner)
+                _setting.Column = Me
+                ApplySettings()
+            End If
             Return _setting
         End Get
     End Property
@@ -139,5 +143,15 @@ Partial Public Class DataCol
     ''' </summary>
     Friend Sub ReloadSettings()
         _setting = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' 把设置表中的各项写入本列的同名设置（目录树表即TreeSourceTable）
+    ''' </summary>
+    Friend Sub ApplySettings()
+        For Each p As Reflection.PropertyInfo In GetType(ColumnProperties).GetProperties
+            Dim target As Reflection.PropertyInfo = GetType(DataCol).GetProperty(If(p.Name = "TreeDataTable", "TreeSourceTable", p.Name))
+            If target IsNot Nothing AndAlso target.CanWrite AndAlso target.PropertyType Is p.PropertyType AndAlso p.CanRead Then target.SetValue(Me, p.GetValue(_setting, Nothing), Nothing)
+        Next
     End Sub
 End Class

@@ -68,6 +68,7 @@ Friend Class frmDataTableProperty
     Private Sub ValueChanged(ByVal o As Object, ByVal a As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged, PropertyGrid2.PropertyValueChanged
         m_PropertyChanged = True
         m_DataTable.ApplySettings()
+        If PropertyGrid2.SelectedObject IsNot Nothing Then CurrentCol.ApplySettings()
         GlobalProperties.CurrentTable.ApplySettingsToGrid()
     End Sub
 
