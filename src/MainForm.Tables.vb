@@ -34,6 +34,7 @@ Partial Class MainForm
         GlobalProperties.DataTables.Rename(oldName, name)
         GlobalProperties.Tables.Rename(oldName, name)
         t._displayName = name
+        ProjectFunction.RenameSheets(oldName, name)
         Dim page As C1MainTablePage = TablePage(t)
         If page IsNot Nothing Then page.Text = name
     End Sub

@@ -79,9 +79,12 @@ Partial Module ProjectFunction
     End Sub
 
     ''' <summary>
-    ''' 打开项目时按定义表建立各关系，取代项目文件架构中的同名关系
+    ''' 打开项目时读取各表的停靠设置，按定义表建立各关系（取代项目文件架构中的同名关系）
     ''' </summary>
-    Friend Sub LoadRelations()
+    Friend Sub LoadTables()
+        For Each t As Table In GlobalProperties.Tables
+            LoadSheet(t, t._displayName & DockSettingsSuffix)
+        Next
         If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Relations") Then Exit Sub
         For Each row As DataRow In RelationsTable().Rows
             If FriendProperties.DbDataset.Relations.Contains(CStr(row("Name"))) Then RemoveRelation(FriendProperties.DbDataset.Relations(CStr(row("Name"))))
@@ -94,6 +97,9 @@ End Module
 ''' 表和列的设置表（GridSettings、ColumnProperties）：按默认值建立，与项目自用表 TableSettings 中的行（所属、名称、值）互相读写
 ''' </summary>
 Partial Module ProjectFunction
+
+    '表的停靠设置的保存名：表名加此后缀
+    Friend Const DockSettingsSuffix As String = ":Dock"
 
     Private Function SettingsTable() As System.Data.DataTable
         Dim t As System.Data.DataTable = SystemTable("TableSettings")
@@ -117,11 +123,16 @@ Partial Module ProjectFunction
     ''' </summary>
     Friend Function LoadSheet(Of T As New)(ByVal owner As String) As T
         Dim sheet As New T
+        LoadSheet(sheet, owner)
+        Return sheet
+    End Function
+
+    Friend Sub LoadSheet(ByVal sheet As Object, ByVal owner As String)
         For Each p As Reflection.PropertyInfo In SheetProperties(sheet)
             Dim d As ComponentModel.DefaultValueAttribute = CType(Attribute.GetCustomAttribute(p, GetType(ComponentModel.DefaultValueAttribute)), ComponentModel.DefaultValueAttribute)
             If d IsNot Nothing AndAlso d.Value IsNot Nothing AndAlso p.PropertyType.IsInstanceOfType(d.Value) Then p.SetValue(sheet, d.Value, Nothing)
         Next
-        If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "TableSettings") Then Return sheet
+        If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "TableSettings") Then Exit Sub
         For Each r As DataRow In OwnerRows(owner)
             Dim p As Reflection.PropertyInfo = sheet.GetType.GetProperty(CStr(r("Name")))
             If p Is Nothing Then Continue For
@@ -131,8 +142,7 @@ Partial Module ProjectFunction
                 p.SetValue(sheet, ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(r("Value"))), Nothing)
             End If
         Next
-        Return sheet
-    End Function
+    End Sub
 
     ''' <summary>
     ''' 保存 owner 的设置中与默认值不同的各项
@@ -162,4 +172,17 @@ Partial Module ProjectFunction
     Private Function OwnerRows(ByVal owner As String) As IEnumerable(Of DataRow)
         Return SettingsTable.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("Owner")) = owner)
     End Function
+End Module
+
+Partial Module ProjectFunction
+    ''' <summary>
+    ''' 表改名时，表、表的各列和停靠设置的保存名随之改名
+    ''' </summary>
+    Friend Sub RenameSheets(ByVal oldName As String, ByVal newName As String)
+        If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "TableSettings") Then Exit Sub
+        For Each r As DataRow In SettingsTable.Rows
+            Dim owner As String = CStr(r("Owner"))
+            If owner = oldName OrElse owner.StartsWith(oldName & ".") OrElse owner = oldName & DockSettingsSuffix Then r("Owner") = newName & owner.Substring(oldName.Length)
+        Next
+    End Sub
 End Module

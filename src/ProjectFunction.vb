@@ -67,7 +67,7 @@ Public Module ProjectFunction
                 GlobalProperties.DataTables.Add(bt.TableName, dt)
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
-            LoadRelations()
+            LoadTables()
         Finally
             OpeningProjectFile = Nothing
         End Try

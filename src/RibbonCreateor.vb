@@ -32,6 +32,7 @@ Public Class RibbonCreateor
         AddButton(tableGroup, "删除表", AddressOf btnDeleteTable_Click)
         AddButton(AddGroup(tabTable, "关系"), "表间关系", AddressOf btnRelations_Click)
         AddButton(tableGroup, "表属性", AddressOf btnTableProperty_Click)
+        AddButton(tableGroup, "停靠设置", AddressOf btnDockSetting_Click)
         Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
         AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
         AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
@@ -96,6 +97,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnDockSetting_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmDockSeting(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
     Private Sub btnTableProperty_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmDataTableProperty : f.ShowDialog(MainForm.Instance) : End Using

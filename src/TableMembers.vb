@@ -184,37 +184,55 @@ Partial Public Class Table
         End Set
     End Property
 
-    Public WriteOnly Property DockArea() As DockAreaEnum
+    Public Property DockArea() As DockAreaEnum
+        Get
+            Return _dockArea
+        End Get
         Set(ByVal value As DockAreaEnum)
             _dockArea = value
         End Set
     End Property
 
-    Public WriteOnly Property DockTitle() As Boolean
+    Public Property DockTitle() As Boolean
+        Get
+            Return _dockTitle
+        End Get
         Set(ByVal value As Boolean)
             _dockTitle = value
         End Set
     End Property
 
-    Public WriteOnly Property AutoOpen() As Boolean
+    Public Property AutoOpen() As Boolean
+        Get
+            Return _autoOpen
+        End Get
         Set(ByVal value As Boolean)
             _autoOpen = value
         End Set
     End Property
 
-    Public WriteOnly Property AutoHide() As Boolean
+    Public Property AutoHide() As Boolean
+        Get
+            Return _autoHide
+        End Get
         Set(ByVal value As Boolean)
             _autoHide = value
         End Set
     End Property
 
-    Public WriteOnly Property AllowClose() As Boolean
+    Public Property AllowClose() As Boolean
+        Get
+            Return _allowClose
+        End Get
         Set(ByVal value As Boolean)
             _allowClose = value
         End Set
     End Property
 
-    Public WriteOnly Property ShowCaption() As Boolean
+    Public Property ShowCaption() As Boolean
+        Get
+            Return _showCaption
+        End Get
         Set(ByVal value As Boolean)
             _showCaption = value
         End Set

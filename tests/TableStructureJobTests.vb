@@ -339,10 +339,11 @@ Public Class TableStructureJobTests
                 Assert.Equal({False, True}, whileOpen)
                 OnDialog(Of frmDataTableProperty)(Sub(f)
                                                       EditSetting(f.PropertyGrid1, "AllowEdit", False)
-                                                      Assert.True(form.Grid.ReadOnly)
+                                                      whileOpen = {form.Grid.ReadOnly}
                                                       f.btnCancel.PerformClick()
                                                   End Sub)
                 Click(form, "表属性")
+                Assert.Equal({True}, whileOpen)
                 Assert.False(form.Grid.ReadOnly)
                 Click(form, "保存")
             End Using
@@ -355,6 +356,47 @@ Public Class TableStructureJobTests
                 Assert.True(form.Grid.Columns("数量").ReadOnly)
                 Assert.False(form.Grid.Columns("产品").ReadOnly)
                 Assert.Equal(DataGridViewContentAlignment.MiddleRight, form.Grid.Columns("数量").DefaultCellStyle.Alignment)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DockSettingsAreAppliedToTheTableAndFollowItThroughARenameAndASave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmDockSeting)(Sub(f)
+                                               f.cmbDockArea.SelectedIndex = 2
+                                               f.chkAutoHide.Checked = True
+                                               f.chkShowCaption.Checked = True
+                                               f.Button1.PerformClick()
+                                           End Sub)
+                Click(form, "停靠设置")
+                Dim orders = GlobalProperties.Tables("订单")
+                Assert.Equal(DockAreaEnum.Left, orders.DockArea)
+                Assert.True(orders.AutoHide)
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "订单表"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "重命名表")
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Dim orders = GlobalProperties.Tables("订单表")
+                Assert.Equal(DockAreaEnum.Left, orders.DockArea)
+                Assert.Equal({True, True, False}, {orders.AutoHide, orders.ShowCaption, orders.AllowClose})
+                form.tabControl1.SelectedIndex = 1
+                Dim shown As Object() = Nothing
+                OnDialog(Of frmDockSeting)(Sub(f)
+                                               shown = {f.cmbDockArea.SelectedIndex, f.chkAutoHide.Checked}
+                                               f.Button2.PerformClick()
+                                           End Sub)
+                Click(form, "停靠设置")
+                Assert.Equal(New Object() {2, True}, shown)
             End Using
         Finally
             File.Delete(path)
