@@ -35,6 +35,11 @@ Partial Class MainForm
         GlobalProperties.Tables.Rename(oldName, name)
         t._displayName = name
         ProjectFunction.RenameSheets(oldName, name)
+        If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "TableViews") Then
+            For Each r As DataRow In Table.ViewsTable.Rows
+                If CStr(r("Table")) = oldName Then r("Table") = name
+            Next
+        End If
         Dim page As C1MainTablePage = TablePage(t)
         If page IsNot Nothing Then page.Text = name
     End Sub

@@ -33,6 +33,9 @@ Public Class RibbonCreateor
         AddButton(AddGroup(tabTable, "关系"), "表间关系", AddressOf btnRelations_Click)
         AddButton(tableGroup, "表属性", AddressOf btnTableProperty_Click)
         AddButton(tableGroup, "停靠设置", AddressOf btnDockSetting_Click)
+        Dim viewGroup As RibbonItemCollection = AddGroup(tabTable, "视图")
+        AddButton(viewGroup, "保存视图", AddressOf btnSaveView_Click)
+        AddButton(viewGroup, "视图列表", AddressOf btnViewList_Click)
         Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
         AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
         AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
@@ -97,6 +100,16 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnSaveView_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmSaveTableView(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnViewList_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmTableViewList(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
     Private Sub btnDockSetting_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmDockSeting(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using

@@ -61,6 +61,7 @@ Partial Public Class Table
         _grid.AllowUserToResizeColumns = s.AllowResizeColumn
         _grid.AllowUserToResizeRows = s.AllowResizeRow
         _grid.AllowUserToOrderColumns = s.AllowDragColumn
+        ApplyViewToGrid()
         For Each c As DataGridViewColumn In _grid.Columns
             Dim dc As DataCol = DataTable.DataCols(c.DataPropertyName)
             If dc Is Nothing Then Continue For
@@ -80,5 +81,107 @@ Partial Public Class Table
                     If cs.DateTimeFormat <> DateTimeFormatEnum.Default Then c.DefaultCellStyle.Format = {"", "d", "g", "G", "t", "T"}(cs.DateTimeFormat)
             End Select
         Next
+    End Sub
+End Class
+
+''' <summary>
+''' 表的视图：布局存为项目自用表 TableViews 的一行（表名、视图名及所保存的各项），没保存的项为空
+''' </summary>
+Partial Public Class Table
+    '最近应用的视图，表格重新显示本表时再按它排列各列
+    Private _appliedView As DataRow
+
+    ''' <summary>
+    ''' 视图表
+    ''' </summary>
+    Friend Shared Function ViewsTable() As System.Data.DataTable
+        Dim t As System.Data.DataTable = ProjectFunction.SystemTable("TableViews")
+        If t.Columns.Count = 0 Then
+            For Each name As String In {"Table", "Name", "Sort", "Filter", "ColumnString", "ColumnVisible", "ColumnWidth", "RowHeight", "PrintInfo", "MergeCols", "MergeSort", "MergeMode", "Subtotal"}
+                t.Columns.Add(name, GetType(String))
+            Next
+        End If
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' 把本表当前的布局中 options 所选的各项（依次为排序、筛选、列位置、列显示、列宽、打印、合并、小计、行高）存为视图 name，同名视图被替换
+    ''' </summary>
+    Friend Sub SaveView(ByVal name As String, ByVal options() As Boolean)
+        Dim views As System.Data.DataTable = ViewsTable()
+        For Each old As DataRow In views.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("Table")) = _displayName AndAlso CStr(r("Name")) = name).ToList
+            views.Rows.Remove(old)
+        Next
+        Dim row As DataRow = views.NewRow
+        row("Table") = _displayName
+        row("Name") = name
+        Dim cols As List(Of DataGridViewColumn) = Nothing
+        If _grid IsNot Nothing AndAlso _grid.DataSource Is _View Then cols = _grid.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(c) c.DisplayIndex).ToList
+        If options(0) Then row("Sort") = _View.Sort & ""
+        If options(1) Then row("Filter") = _View.Filter & ""
+        If cols IsNot Nothing Then
+            If options(2) Then row("ColumnString") = String.Join("|", cols.Select(Function(c) c.DataPropertyName))
+            If options(3) Then row("ColumnVisible") = String.Join("|", cols.Where(Function(c) Not c.Visible).Select(Function(c) c.DataPropertyName))
+            If options(4) Then row("ColumnWidth") = String.Join("|", cols.Select(Function(c) c.DataPropertyName & ":" & c.Width))
+            If options(8) Then row("RowHeight") = _grid.RowTemplate.Height.ToString
+        End If
+        If options(5) Then row("PrintInfo") = _defaultTitle & ""
+        If options(6) Then
+            row("MergeCols") = If(_mergeCols Is Nothing, "", String.Join("|", _mergeCols))
+            row("MergeSort") = _mergeSort & ""
+            row("MergeMode") = CInt(_mergeMode).ToString
+        End If
+        If options(7) Then row("Subtotal") = _isSubtotalMode.ToString
+        views.Rows.Add(row)
+    End Sub
+
+    ''' <summary>
+    ''' 按视图恢复所保存的各项
+    ''' </summary>
+    Friend Sub ApplyView(ByVal row As DataRow)
+        If Not row.IsNull("Filter") Then _View.Filter = If(CStr(row("Filter")) = "", Nothing, CStr(row("Filter")))
+        If Not row.IsNull("Sort") Then _View.Sort = If(CStr(row("Sort")) = "", Nothing, CStr(row("Sort")))
+        If Not row.IsNull("PrintInfo") Then _defaultTitle = CStr(row("PrintInfo"))
+        If Not row.IsNull("MergeCols") Then
+            _mergeCols = CStr(row("MergeCols")).Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).ToList
+            _mergeSort = CStr(row("MergeSort"))
+            _mergeMode = CType(CInt(row("MergeMode")), MergeModeEnum)
+        End If
+        If Not row.IsNull("Subtotal") Then _isSubtotalMode = CBool(row("Subtotal"))
+        _appliedView = row
+        ApplyViewToGrid()
+    End Sub
+
+    ''' <summary>
+    ''' 按最近应用的视图排列表格中的列：位置、显示与否、列宽和行高
+    ''' </summary>
+    Private Sub ApplyViewToGrid()
+        If _appliedView Is Nothing OrElse _appliedView.RowState = DataRowState.Detached OrElse _grid Is Nothing OrElse _grid.DataSource IsNot _View Then Exit Sub
+        Dim row As DataRow = _appliedView
+        Dim columns As Dictionary(Of String, DataGridViewColumn) = _grid.Columns.Cast(Of DataGridViewColumn).ToDictionary(Function(c) c.DataPropertyName, StringComparer.OrdinalIgnoreCase)
+        If Not row.IsNull("ColumnString") Then
+            Dim i As Integer = 0
+            For Each name As String In CStr(row("ColumnString")).Split("|"c)
+                If columns.ContainsKey(name) Then columns(name).DisplayIndex = i : i += 1
+            Next
+        End If
+        If Not row.IsNull("ColumnVisible") Then
+            Dim hidden() As String = CStr(row("ColumnVisible")).Split("|"c)
+            For Each c As DataGridViewColumn In columns.Values
+                c.Visible = Not hidden.Contains(c.DataPropertyName, StringComparer.OrdinalIgnoreCase)
+            Next
+        End If
+        If Not row.IsNull("ColumnWidth") Then
+            For Each item As String In CStr(row("ColumnWidth")).Split("|"c)
+                Dim pair() As String = item.Split(":"c)
+                If pair.Length = 2 AndAlso columns.ContainsKey(pair(0)) Then columns(pair(0)).Width = CInt(pair(1))
+            Next
+        End If
+        If Not row.IsNull("RowHeight") Then
+            _grid.RowTemplate.Height = CInt(row("RowHeight"))
+            For Each r As DataGridViewRow In _grid.Rows
+                r.Height = _grid.RowTemplate.Height
+            Next
+        End If
     End Sub
 End Class

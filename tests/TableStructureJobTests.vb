@@ -404,6 +404,66 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
+    Public Sub ASavedViewAppliedAfterTheLayoutChangedBringsItBackAndSurvivesASave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.Tables("订单")
+                orders.View.Sort = "数量 DESC"
+                orders.View.Filter = "数量 > 3"
+                form.Grid.Columns("产品").Width = 150
+                form.Grid.Columns("数量").Visible = False
+                OnDialog(Of frmSaveTableView)(Sub(f)
+                                                  f.ComboBox1.Text = "大单"
+                                                  f.chkColWidth.Checked = False
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "保存视图")
+                OnDialog(Of frmSaveTableView)(Sub(f)
+                                                  f.ComboBox1.Text = "宽列"
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "保存视图")
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.Tables("订单")
+                Dim names As String() = Nothing
+                OnDialog(Of frmTableViewList)(Sub(f)
+                                                  names = f.ListBox1.Items.Cast(Of System.Data.DataRowView).Select(Function(v) CStr(v("Name"))).ToArray()
+                                                  f.ListBox1.SelectedIndex = 0
+                                                  f.btnOk.PerformClick()
+                                              End Sub)
+                Click(form, "视图列表")
+                Assert.Equal({"大单", "宽列"}, names)
+                Assert.Equal({"7", "5"}, orders.View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray())
+                Assert.False(form.Grid.Columns("数量").Visible)
+                Assert.NotEqual(150, form.Grid.Columns("产品").Width)
+                OnDialog(Of frmTableViewList)(Sub(f)
+                                                  f.ListBox1.SelectedIndex = 1
+                                                  f.btnOk.PerformClick()
+                                              End Sub)
+                Click(form, "视图列表")
+                Assert.Equal(150, form.Grid.Columns("产品").Width)
+                form.tabControl1.SelectedIndex = 0
+                form.tabControl1.SelectedIndex = 1
+                Assert.Equal(150, form.Grid.Columns("产品").Width)
+                OnDialog(Of frmTableViewList)(Sub(f)
+                                                  f.ListBox1.SelectedIndex = 0
+                                                  f.btnDelete.PerformClick()
+                                                  f.btnCancel.PerformClick()
+                                              End Sub)
+                Click(form, "视图列表")
+                Assert.Equal({"宽列"}, Table.ViewsTable().Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("Name"))).ToArray())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
         Dim path = WriteProject()
         Try
