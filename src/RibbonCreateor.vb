@@ -33,6 +33,7 @@ Public Class RibbonCreateor
         AddButton(AddGroup(tabTable, "关系"), "表间关系", AddressOf btnRelations_Click)
         AddButton(tableGroup, "表属性", AddressOf btnTableProperty_Click)
         AddButton(tableGroup, "停靠设置", AddressOf btnDockSetting_Click)
+        AddButton(tableGroup, "初始化", AddressOf btnInitialize_Click)
         Dim viewGroup As RibbonItemCollection = AddGroup(tabTable, "视图")
         AddButton(viewGroup, "保存视图", AddressOf btnSaveView_Click)
         AddButton(viewGroup, "视图列表", AddressOf btnViewList_Click)
@@ -100,6 +101,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnInitialize_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.DataTables Is Nothing Then Exit Sub
+        Using f As New frmInitialize : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
     Private Sub btnSaveView_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmSaveTableView(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using

@@ -464,6 +464,31 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
+    Public Sub InitializeEmptiesTheCheckedTablesAndListsOnlyThoseThatAllowIt()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                GlobalProperties.DataTables("产品").Settings.AllowInitialize = False
+                Dim listed As String() = Nothing
+                OnDialog(Of frmInitialize)(Sub(f)
+                                               listed = f.lstTables.Items.Cast(Of String).ToArray()
+                                               f.lstTables.SetItemChecked(0, True)
+                                               f.btnOk.PerformClick()
+                                           End Sub)
+                Click(form, "初始化")
+                Assert.Equal({"订单"}, listed)
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal(0, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+                Assert.Equal(2, GlobalProperties.DataTables("产品").BaseTable.Rows.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
         Dim path = WriteProject()
         Try
