@@ -69,3 +69,31 @@ Partial Class MainForm
         Return tabControl1.TabPages.OfType(Of C1MainTablePage).FirstOrDefault(Function(p) p.Table Is t)
     End Function
 End Class
+
+''' <summary>
+''' 主窗口：表格左边的筛选树和加载树
+''' </summary>
+Partial Class MainForm
+    '放置筛选树和加载树的面板，用到时建立
+    Private TreePanel As Panel
+
+    ''' <summary>
+    ''' 在表格左边显示表 t 的筛选树和（或）加载树；都不显示时隐藏面板
+    ''' </summary>
+    Friend Sub ShowTrees(ByVal t As Table, ByVal filterTree As Boolean, ByVal loadTree As Boolean)
+        filterTree = filterTree AndAlso t.TreeColumns(t.FilterTreeColumns).Count > 0
+        loadTree = loadTree AndAlso t.TreeColumns(t.LoadTreeColumns).Count > 0
+        If TreePanel Is Nothing Then
+            If Not filterTree AndAlso Not loadTree Then Exit Sub
+            TreePanel = New Panel With {.Name = "TreePanel", .Dock = DockStyle.Left, .Width = 200}
+            Controls.Add(TreePanel)
+            Controls.SetChildIndex(TreePanel, Controls.GetChildIndex(Grid) + 1)
+        End If
+        For Each c As Control In TreePanel.Controls.Cast(Of Control).ToList
+            c.Dispose()
+        Next
+        If filterTree Then TreePanel.Controls.Add(New FilterTree(t) With {.Name = "FilterTree", .Dock = DockStyle.Fill})
+        If loadTree Then TreePanel.Controls.Add(New LoadTree(t) With {.Name = "LoadTree", .Dock = If(filterTree, DockStyle.Top, DockStyle.Fill), .Height = TreePanel.Height \ 2})
+        TreePanel.Visible = filterTree OrElse loadTree
+    End Sub
+End Class

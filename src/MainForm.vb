@@ -90,6 +90,7 @@ Public Class MainForm
         Grid.Table = page.Table
         Grid.DataSource = page.Table.View
         page.Table.ApplySettingsToGrid()
+        ShowTrees(page.Table, page.Table.AutoOpenFilterTree, page.Table.AutoOpenLoadTree)
         GlobalProperties.CurrentTable = page.Table
     End Sub
 

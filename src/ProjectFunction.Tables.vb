@@ -98,7 +98,7 @@ End Module
 ''' </summary>
 Partial Module ProjectFunction
 
-    '表的停靠设置的保存名：表名加此后缀
+    '表的选项（停靠设置、筛选树和加载树）的保存名：表名加此后缀
     Friend Const DockSettingsSuffix As String = ":Dock"
 
     Private Function SettingsTable() As System.Data.DataTable

@@ -37,6 +37,9 @@ Public Class RibbonCreateor
         Dim viewGroup As RibbonItemCollection = AddGroup(tabTable, "视图")
         AddButton(viewGroup, "保存视图", AddressOf btnSaveView_Click)
         AddButton(viewGroup, "视图列表", AddressOf btnViewList_Click)
+        Dim treeGroup As RibbonItemCollection = AddGroup(tabTable, "树")
+        AddButton(treeGroup, "筛选树", AddressOf btnFilterTree_Click)
+        AddButton(treeGroup, "加载树", AddressOf btnLoadTree_Click)
         Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
         AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
         AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
@@ -101,6 +104,36 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    ''' <summary>
+    ''' 选择当前表筛选树的各级列，并在表格左边打开筛选树
+    ''' </summary>
+    Private Sub btnFilterTree_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Exit Sub
+        Using f As New frmSelectField(t.BaseTable)
+            f.Fields = t.FilterTreeColumns
+            If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            t.FilterTreeColumns = f.Fields
+        End Using
+        ProjectFunction.SaveSheet(t, t._displayName & ProjectFunction.DockSettingsSuffix)
+        MainForm.Instance.ShowTrees(t, True, False)
+    End Sub
+
+    ''' <summary>
+    ''' 选择当前表加载树的各级列，并在表格左边打开加载树
+    ''' </summary>
+    Private Sub btnLoadTree_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Exit Sub
+        Using f As New frmSelectField(t.BaseTable)
+            f.Fields = t.LoadTreeColumns
+            If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            t.LoadTreeColumns = f.Fields
+        End Using
+        ProjectFunction.SaveSheet(t, t._displayName & ProjectFunction.DockSettingsSuffix)
+        MainForm.Instance.ShowTrees(t, False, True)
+    End Sub
+
     Private Sub btnInitialize_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.DataTables Is Nothing Then Exit Sub
         Using f As New frmInitialize : f.ShowDialog(MainForm.Instance) : End Using

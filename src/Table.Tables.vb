@@ -185,3 +185,28 @@ Partial Public Class Table
         End If
     End Sub
 End Class
+
+Partial Public Class Table
+    ''' <summary>
+    ''' 只显示各列依次等于各值的行（值为空时为该列为空的行）；没有列时显示全部行
+    ''' </summary>
+    Friend Sub FilterByValues(ByVal cols As IList(Of String), ByVal values As IList(Of Object))
+        Dim parts As New List(Of String)
+        For i As Integer = 0 To cols.Count - 1
+            Dim col As String = Syscmd.Filter.ColumnReference(cols(i))
+            If values(i) Is Nothing OrElse values(i) Is DBNull.Value Then
+                parts.Add(col & " IS NULL")
+            Else
+                parts.Add("Convert(" & col & ", 'System.String') = '" & Convert.ToString(values(i)).Replace("'", "''") & "'")
+            End If
+        Next
+        _View.Filter = If(parts.Count = 0, Nothing, String.Join(" AND ", parts))
+    End Sub
+
+    ''' <summary>
+    ''' 由列表 "列1|列2" 得出列名；没有的列略去
+    ''' </summary>
+    Friend Function TreeColumns(ByVal list As String) As List(Of String)
+        Return (list & "").Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).Where(Function(c) BaseTable.Columns.Contains(c)).ToList
+    End Function
+End Class

@@ -238,31 +238,46 @@ Partial Public Class Table
         End Set
     End Property
 
-    Public WriteOnly Property FilterTreeColumns() As String
+    Public Property FilterTreeColumns() As String
+        Get
+            Return _filterTreeColumns
+        End Get
         Set(ByVal value As String)
             _filterTreeColumns = value
         End Set
     End Property
 
-    Public WriteOnly Property LoadTreeColumns() As String
+    Public Property LoadTreeColumns() As String
+        Get
+            Return _loadTreeColumns
+        End Get
         Set(ByVal value As String)
             _loadTreeColumns = value
         End Set
     End Property
 
-    Public WriteOnly Property LoadTreePageRows() As Integer
+    Public Property LoadTreePageRows() As Integer
+        Get
+            Return _loadTreePageRows
+        End Get
         Set(ByVal value As Integer)
             _loadTreePageRows = value
         End Set
     End Property
 
-    Public WriteOnly Property AutoOpenLoadTree() As Boolean
+    Public Property AutoOpenLoadTree() As Boolean
+        Get
+            Return _autoOpenLoadTree
+        End Get
         Set(ByVal value As Boolean)
             _autoOpenLoadTree = value
         End Set
     End Property
 
-    Public WriteOnly Property AutoOpenFilterTree() As Boolean
+    Public Property AutoOpenFilterTree() As Boolean
+        Get
+            Return _autoOpenFilterTree
+        End Get
         Set(ByVal value As Boolean)
             _autoOpenFilterTree = value
         End Set

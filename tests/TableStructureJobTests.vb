@@ -489,6 +489,57 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
+    Public Sub ChosenFieldsBuildAFilterTreeAndAPagedLoadTreeBesideTheGridThatFilterIt()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.Tables("订单")
+                OnDialog(Of frmSelectField)(Sub(f)
+                                                f.ListBox1.SelectedItem = "产品"
+                                                f.btnAdd.PerformClick()
+                                                f.btnOK.PerformClick()
+                                            End Sub)
+                Click(form, "筛选树")
+                Assert.Equal("产品", orders.FilterTreeColumns)
+                Dim tree = form.Controls.Find("FilterTree", True).OfType(Of FilterTree).Single()
+                Assert.Equal({"PD01", "PD02"}, tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                tree.SelectedNode = tree.Nodes(0).Nodes(1)
+                Assert.Equal(1, orders.View.Count)
+                tree.SelectedNode = tree.Nodes(0)
+                Assert.Equal(3, orders.View.Count)
+
+                orders.LoadTreePageRows = 2
+                OnDialog(Of frmSelectField)(Sub(f)
+                                                f.ListBox1.SelectedItem = "数量"
+                                                f.btnAdd.PerformClick()
+                                                f.ListBox1.SelectedItem = "产品"
+                                                f.btnAdd.PerformClick()
+                                                f.ListBox2.SelectedIndex = 1
+                                                f.btnUP.PerformClick()
+                                                f.btnOK.PerformClick()
+                                            End Sub)
+                Click(form, "加载树")
+                Assert.Equal("产品|数量", orders.LoadTreeColumns)
+                Dim load = form.Controls.Find("LoadTree", True).OfType(Of LoadTree).Single()
+                Assert.Equal("1/2", load.TextBox1.Text)
+                Assert.Equal({"PD01"}, load.tr.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                load.btnNext.PerformClick()
+                Assert.Equal("2/2", load.TextBox1.Text)
+                load.tr.SelectedNode = load.tr.Nodes(0).Nodes(0).Nodes(0)
+                Assert.Equal({"5"}, orders.View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal("产品", GlobalProperties.Tables("订单").FilterTreeColumns)
+                Assert.Equal(2, GlobalProperties.Tables("订单").LoadTreePageRows)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
         Dim path = WriteProject()
         Try
