@@ -34,6 +34,7 @@ Public Class RibbonCreateor
         AddButton(tableGroup, "表属性", AddressOf btnTableProperty_Click)
         AddButton(tableGroup, "停靠设置", AddressOf btnDockSetting_Click)
         AddButton(tableGroup, "初始化", AddressOf btnInitialize_Click)
+        AddButton(tableGroup, "移动数据库", AddressOf btnMoveDataBase_Click)
         Dim viewGroup As RibbonItemCollection = AddGroup(tabTable, "视图")
         AddButton(viewGroup, "保存视图", AddressOf btnSaveView_Click)
         AddButton(viewGroup, "视图列表", AddressOf btnViewList_Click)
@@ -104,6 +105,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "表"
+    Private Sub btnMoveDataBase_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If String.IsNullOrEmpty(GlobalProperties.ProjectFile) Then Exit Sub
+        Using f As New frmMoveDataBase : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
     ''' <summary>
     ''' 选择当前表筛选树的各级列，并在表格左边打开筛选树
     ''' </summary>

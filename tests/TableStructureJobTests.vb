@@ -540,6 +540,42 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
+    Public Sub MoveDataBaseMovesTheProjectFileToTheNewFolderButNotOverAnotherFile()
+        Dim path = WriteProject()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim moved = IO.Path.Combine(folder, IO.Path.GetFileName(path))
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                Directory.CreateDirectory(folder)
+                File.WriteAllText(moved, "")
+                OnDialog(Of frmMoveDataBase)(Sub(f)
+                                                 f.C1FlexGrid1.Rows(0).Cells(2).Value = folder
+                                                 f.btnOK.PerformClick()
+                                                 f.Close()
+                                             End Sub, messages)
+                Click(form, "移动数据库")
+                Assert.Equal(1, messages.Count)
+                Assert.True(File.Exists(path))
+                File.Delete(moved)
+                OnDialog(Of frmMoveDataBase)(Sub(f)
+                                                 f.C1FlexGrid1.Rows(1).Cells(2).Value = folder
+                                                 f.btnOK.PerformClick()
+                                             End Sub)
+                Click(form, "移动数据库")
+                Assert.False(File.Exists(path))
+                Assert.Equal(moved, GlobalProperties.ProjectFile)
+            End Using
+            Using form = Open(moved)
+                Assert.Equal(3, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+            End Using
+        Finally
+            File.Delete(path)
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
         Dim path = WriteProject()
         Try
