@@ -51,6 +51,12 @@ Partial Class MainForm
         Dim bt As System.Data.DataTable = t.BaseTable
         If Not FriendProperties.DbDataset.Tables.CanRemove(bt) Then Return False
         FriendProperties.DbDataset.Tables.Remove(bt)
+        ProjectFunction.RenameSheets(bt.TableName, Nothing)
+        If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "TableViews") Then
+            For Each r As DataRow In Table.ViewsTable.Rows.Cast(Of DataRow).Where(Function(v) CStr(v("Table")) = bt.TableName).ToList
+                Table.ViewsTable.Rows.Remove(r)
+            Next
+        End If
         GlobalProperties.DataTables.Remove(bt.TableName)
         GlobalProperties.Tables.Remove(t._displayName)
         tabControl1.TabPages.Remove(TablePage(t))

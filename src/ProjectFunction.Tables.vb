@@ -176,13 +176,15 @@ End Module
 
 Partial Module ProjectFunction
     ''' <summary>
-    ''' 表改名时，表、表的各列和停靠设置的保存名随之改名
+    ''' 表改名时，表、表的各列和表的选项的保存名随之改名；newName 为Nothing（表已删除）时删去这些设置
     ''' </summary>
     Friend Sub RenameSheets(ByVal oldName As String, ByVal newName As String)
         If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "TableSettings") Then Exit Sub
-        For Each r As DataRow In SettingsTable.Rows
+        For Each r As DataRow In SettingsTable.Rows.Cast(Of DataRow).ToList
             Dim owner As String = CStr(r("Owner"))
-            If owner = oldName OrElse owner.StartsWith(oldName & ".") OrElse owner = oldName & DockSettingsSuffix Then r("Owner") = newName & owner.Substring(oldName.Length)
+            If owner = oldName OrElse owner.StartsWith(oldName & ".") OrElse owner = oldName & DockSettingsSuffix Then
+                If newName Is Nothing Then SettingsTable.Rows.Remove(r) Else r("Owner") = newName & owner.Substring(oldName.Length)
+            End If
         Next
     End Sub
 End Module
