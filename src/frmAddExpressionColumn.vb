@@ -21,6 +21,7 @@ Friend Class frmAddExpressionColumn
     Private Sub ExpressionEditor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExpressionEditor.Click
         Using f As New frmExpressionEditor(GlobalProperties.CurrentTable.BaseTable)
             f.txtExpression.Text = txtExpression.Text
+            f.ColumnType = frmAddDataColumn.GetSystemType(frmAddDataColumn.DataTypes(cmbDataType.SelectedIndex))
             If f.ShowDialog(Me) = DialogResult.OK Then txtExpression.Text = f.txtExpression.Text
         End Using
     End Sub

@@ -96,10 +96,20 @@ Friend Class frmExpressionEditor
     End Sub
 
     ''' <summary>
-    ''' 先用 Dt.Select 检查表达式，有误时提示并留在窗口中。
+    ''' 为表达式列编写时是列的类型，表达式按列表达式检查；为Nothing时是过滤条件
+    ''' </summary>
+    Friend ColumnType As Type
+
+    ''' <summary>
+    ''' 先检查表达式（过滤条件用 Dt.Select，列表达式用一个同类型的表达式列），有误时提示并留在窗口中。
     ''' </summary>
     Private Sub bnnAccept_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bnnAccept.Click
         Try
+            If ColumnType IsNot Nothing Then
+                Dt.Clone.Columns.Add(Guid.NewGuid.ToString("N"), ColumnType, txtExpression.Text)
+                Me.DialogResult = DialogResult.OK
+                Return
+            End If
             Dt.Select(txtExpression.Text)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "表达式有误", MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -104,8 +104,13 @@ Public Class TableStructureJobTests
 
                 OnDialog(Of frmAddExpressionColumn)(Sub(f)
                                                         f.txtName.Text = "双倍"
-                                                        f.txtExpression.Text = "[件数] * 2"
                                                         f.cmbDataType.SelectedIndex = 7
+                                                        OnDialog(Of frmExpressionEditor)(Sub(x)
+                                                                                             x.txtExpression.Text = "[件数] * 2"
+                                                                                             x.bnnAccept.PerformClick()
+                                                                                             If x.Visible Then x.Close()
+                                                                                         End Sub)
+                                                        f.ExpressionEditor.PerformClick()
                                                         f.btnOK.PerformClick()
                                                     End Sub)
                 Click(form, "增加表达式列")
