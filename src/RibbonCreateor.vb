@@ -35,6 +35,9 @@ Public Class RibbonCreateor
         AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
         AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
         AddButton(groupProject, "表格外观", AddressOf btnLookAndFeel_Click)
+        Dim groupCode As RibbonItemCollection = AddGroup(tabProject, "代码")
+        AddButton(groupCode, "自定义函数", AddressOf btnUserFunctions_Click)
+        AddButton(groupCode, "代码片段", AddressOf btnCodeManager_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
 
         '设计：窗口和功能区设计
@@ -96,6 +99,18 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnUserFunctions_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserFunctions
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnCodeManager_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmCodeManager
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnLookAndFeel_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmLookAndFeelProperty

@@ -140,6 +140,113 @@ Public Class ProjectJobTests
         End Try
     End Sub
 
+    ''' <summary>Answers the input box that click opens with text, and closes a message shown after it.</summary>
+    Private Shared Function Answer(ByVal text As String, ByVal click As Action) As Boolean
+        Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
+        Dim answered = False
+        Dim messaged = False
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms(Application.OpenForms.Count - 1)
+                                       If box Is owner OrElse Not box.Visible Then Return
+                                       If answered Then
+                                           messaged = True
+                                           box.Close()
+                                           Return
+                                       End If
+                                       answered = True
+                                       AllControls(box).OfType(Of TextBox).First.Text = text
+                                       CType(box.AcceptButton, Button).PerformClick()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        Return messaged
+    End Function
+
+    ''' <summary>Closes a message that click shows; True when there was one.</summary>
+    Private Shared Function Dismiss(ByVal click As Action) As Boolean
+        Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
+        Dim messaged = False
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms(Application.OpenForms.Count - 1)
+                                       If box Is owner OrElse Not box.Visible Then Return
+                                       messaged = True
+                                       box.Close()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        Return messaged
+    End Function
+
+    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    <Fact>
+    Public Sub AUserFunctionIsAddedEditedRenamedAndDeletedAndKeptWithTheProject()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmUserFunctions)(
+                    Sub() MainWindowTests.RibbonButton(form, "自定义函数").PerformClick(),
+                    Sub(f)
+                        Answer("Twice", Sub() f.btnAdd.PerformClick())
+                        Answer("Half", Sub() f.btnAdd.PerformClick())
+                        Assert.False(f.RichTextBox1.ReadOnly)
+                        f.RichTextBox1.Text = "Return x / 2"
+                        f.ListBox1.SelectedIndex = 1
+                        Assert.True(f.RichTextBox1.ReadOnly)
+                        f.btnEdit.PerformClick()
+                        f.RichTextBox1.Text = "Return x * 2"
+                        Assert.True(Answer("Half", Sub() f.btnRename.PerformClick()))
+                        Assert.False(Answer("Double", Sub() f.btnRename.PerformClick()))
+                        f.ListBox1.SelectedIndex = f.ListBox1.FindStringExact("Half")
+                        Assert.Equal("Return x / 2", f.RichTextBox1.Text)
+                        f.btnDelete.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim rows = GlobalProperties.Functions.Table.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal("Double", rows(0)("Name"))
+                Assert.Equal("Return x * 2", rows(0)("Code"))
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACodeSnippetIsSavedUnderItsCategoryAndATakenNameIsRefused()
+        Dim folder = TempFolder()
+        Try
+            Using form = OpenMainForm(WriteProject(folder))
+                For Each code In {"MessageBox.Show(1)", "MessageBox.Show(2)"}
+                    WithDialog(Of frmCodeManager)(
+                        Sub() MainWindowTests.RibbonButton(form, "代码片段").PerformClick(),
+                        Sub(f)
+                            f.cmbCategory.Text = "提示"
+                            f.txtName.Text = "显示"
+                            f.txtCode.Text = code
+                            Assert.Equal(code.EndsWith("2)"), Dismiss(Sub() f.Button1.PerformClick()))
+                            Assert.Equal(code.EndsWith("1)"), f.DialogResult = DialogResult.OK)
+                            If code.EndsWith("2)") Then f.Button2.PerformClick()
+                        End Sub)
+                Next
+                Dim rows = frmCodeManager.Snippets.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal({"提示", "显示", "MessageBox.Show(1)"}, rows(0).ItemArray)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
         Dim folder = TempFolder()
