@@ -22,7 +22,7 @@ Public Class ProjectJobTests
     End Function
 
     ''' <summary>Runs drive on the first open dialog of type T once it shows, while click blocks.</summary>
-    Private Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
+    Friend Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
         Dim failure As Exception = Nothing
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
@@ -141,7 +141,7 @@ Public Class ProjectJobTests
     End Sub
 
     ''' <summary>Answers the input box that click opens with text, and closes a message shown after it.</summary>
-    Private Shared Function Answer(ByVal text As String, ByVal click As Action) As Boolean
+    Friend Shared Function Answer(ByVal text As String, ByVal click As Action) As Boolean
         Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
         Dim answered = False
         Dim messaged = False
@@ -181,7 +181,7 @@ Public Class ProjectJobTests
         Return messaged
     End Function
 
-    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+    Friend Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
