@@ -25,7 +25,7 @@ Public Class FtpJobTests
     End Function
 
     ''' <summary>Gives the file dialog that click opens the path and accepts it.</summary>
-    Private Shared Sub PickFile(ByVal path As String, ByVal click As Action)
+    Friend Shared Sub PickFile(ByVal path As String, ByVal click As Action)
         Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()

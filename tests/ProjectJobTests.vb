@@ -248,6 +248,46 @@ Public Class ProjectJobTests
     End Sub
 
     <Fact>
+    Public Sub APublishWritesTheProgramTheProjectAndTheListedFilesIntoItsFolder()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Dim extra = Directory.CreateDirectory(IO.Path.Combine(folder, "资料")).FullName
+        File.WriteAllText(IO.Path.Combine(extra, "说明.txt"), "x")
+        File.WriteAllText(IO.Path.Combine(folder, "readme.txt"), "y")
+        Dim exe = IO.Path.Combine(folder, "out", "订单.exe")
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmPublish)(
+                    Sub() MainWindowTests.RibbonButton(form, "发布").PerformClick(),
+                    Sub(f)
+                        Assert.Equal(IO.Path.Combine(folder, "发布", "orders.exe"), f.txtFileName.Text)
+                        f.txtFileName.Text = exe
+                        f.txtAssemblyTitle.Text = "订单""管理"""
+                        f.txtAssemblyVersion.Text = "2.1.0.0"
+                        FtpJobTests.PickFile(IO.Path.Combine(folder, "readme.txt"), Sub() f.btnAddFile.PerformClick())
+                        f.lstFiles.Items.Add(extra)
+                        f.btnPublish.PerformClick()
+                        Assert.Equal(DialogResult.OK, f.DialogResult)
+                    End Sub)
+                Dim out = IO.Path.GetDirectoryName(exe)
+                For Each name In {"Evvivia.exe", "Stubs.dll", "orders.xml", "readme.txt", IO.Path.Combine("资料", "说明.txt")}
+                    Assert.True(File.Exists(IO.Path.Combine(out, name)), name)
+                Next
+                Assert.Equal(New Version(2, 1, 0, 0), Reflection.AssemblyName.GetAssemblyName(exe).Version)
+                WithDialog(Of frmPublish)(
+                    Sub() MainWindowTests.RibbonButton(form, "发布").PerformClick(),
+                    Sub(f)
+                        Assert.Equal(exe, f.txtFileName.Text)
+                        Assert.Equal("订单""管理""", f.txtAssemblyTitle.Text)
+                        Assert.Equal(2, f.lstFiles.Items.Count)
+                    End Sub)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
         Dim folder = TempFolder()
         Try
