@@ -118,11 +118,14 @@ Public Class ReportJobTests
         t.Columns.Add("编号", GetType(String))
         t.Rows.Add("PD-0042")
         Using host As New Form With {.ClientSize = New Size(300, 300)}
-            Dim bar As New CustomBarCode With {.Dock = DockStyle.Fill}
-            host.Controls.Add(bar)
+            Dim bar = CType(FormFunctions.CreateControl(ControlTypeEnum.BarCode), CustomBarCode)
+            Dim sheet = CType(FormFunctions.CreateSheet(ControlTypeEnum.BarCode), BarCodeProperty)
+            Dim holder As New ControlHolder(ControlTypeEnum.BarCode, bar, Nothing)
+            sheet.Bind(holder)
+            host.Controls.Add(holder)
+            sheet.Width = 280
+            sheet.Height = 260
             bar.DataBindings.Add("Code", t, "编号")
-            Dim sheet As New BarCodeProperty
-            sheet._Holder = New ControlHolder With {.Component = bar}
             host.Show()
             For Each kind In {"QRCode", "Code128", "Code39", "DataMatrix"}
                 sheet.CodeType = kind
@@ -170,6 +173,100 @@ Public Class ReportJobTests
         Finally
             File.Delete(path)
             File.Delete(page)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs drive on the next modal window other than owner, from a timer, and closes that window.
+    ''' </summary>
+    Private Shared Sub OnNextModal(ByVal owner As Form, ByVal drive As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x IsNot owner)
+                                   If f Is Nothing Then Return
+                                   timer.Dispose()
+                                   drive(f)
+                                   If f.Visible Then f.Close()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    <Fact>
+    Public Sub ReportsAreAddedRenamedDeletedKeptWithTheProjectAndPreviewStopsAtTheRegistrationCheck()
+        Dim path = WriteProject()
+        Dim template = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim target = IO.Path.ChangeExtension(template, ".out.xlsx")
+        Dim stopMessage As String = Nothing
+        Try
+            WithProject(path,
+                Sub(main)
+                    ClickModal(main, "Excel报表",
+                        Sub(form)
+                            Dim f = CType(form, frmExcelReport)
+                            f.btnAdd.PerformClick()
+                            f.btnAdd.PerformClick()
+                            Assert.Equal({"报表1", "报表2"}, f.ListBox1.Items.Cast(Of System.Data.DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
+                            Assert.Equal(1, f.ListBox1.SelectedIndex)
+                            f.btnDelete.PerformClick()
+                            f.ListBox1.SelectedIndex = 0
+                            Dim sheet = CType(f.PropertyGrid1.SelectedObject, XLS.ReportProperty)
+                            sheet.Template = template
+                            sheet.FileName = target
+                            OnNextModal(f, Sub(box)
+                                               box.Controls.OfType(Of TextBox).Single().Text = "月报"
+                                               box.AcceptButton.PerformClick()
+                                           End Sub)
+                            f.btnRename.PerformClick()
+                            OnNextModal(f, Sub(box) stopMessage = box.Text)
+                            f.btnPreview.PerformClick()
+                            f.btnOk.PerformClick()
+                        End Sub)
+                    ProjectFunction.SaveProject()
+                End Sub)
+            Assert.Equal("报表", stopMessage)
+            Assert.False(File.Exists(target))
+            WithProject(path,
+                Sub(main)
+                    Dim report = XLS.XLSFunctions.Reports("月报")
+                    Assert.Equal(1, XLS.XLSFunctions.Reports.Count)
+                    Assert.Equal(template, report.TempLate)
+                    Assert.Equal(target, report.FileName)
+                    Assert.Equal("销售", report.TableName)
+                End Sub)
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RtfMergeFillsEachRowsFieldsKeepsTheFormattingAndPrintsAPagePerRow()
+        Dim t As New System.Data.DataTable("Orders")
+        t.Columns.Add("Region", GetType(String))
+        t.Columns.Add("Qty", GetType(Integer))
+        For i = 1 To 3
+            t.Rows.Add("R" & i, i * 10)
+        Next
+        ' Mono's RichTextBox writes only ASCII back to RTF correctly, so the merged text here is ASCII.
+        Dim printer As New RtfPrinter("{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0 {\b [Region]} ordered [Qty] [Qty], \{Clerk\}\par}", t)
+        printer.Values("Clerk") = "Zhang"
+        Dim merged As New RichTextBox With {.Rtf = printer.Merge(t.Rows(1))}
+        Assert.Equal("R2 ordered 20 20, Zhang", merged.Text.TrimEnd())
+        merged.Select(0, 2)
+        Assert.True(merged.SelectionFont.Bold)
+        merged.Select(3, 7)
+        Assert.False(merged.SelectionFont.Bold)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Dim last = IO.Path.ChangeExtension(file, Nothing) & "-3.png"
+        Try
+            Assert.Equal(3, printer.PrintMerged(file))
+            Assert.True(IO.File.Exists(last))
+            Using page As New Bitmap(file)
+                Assert.Contains(Enumerable.Range(50, 300).SelectMany(Function(x) Enumerable.Range(50, 30).Select(Function(y) page.GetPixel(x, y).R)), Function(r) r < 128)
+            End Using
+        Finally
+            For Each f In IO.Directory.GetFiles(IO.Path.GetDirectoryName(file), IO.Path.GetFileNameWithoutExtension(file) & "*.png")
+                IO.File.Delete(f)
+            Next
         End Try
     End Sub
 End Class
