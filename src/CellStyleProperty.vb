@@ -8,7 +8,10 @@ Imports System.ComponentModel
 ''' </summary>
 Public Class CellStyleProperty
     <DisplayName("加粗"), Category("字体"), DefaultValue(False), PropertyOrder(1)> _
-    Public WriteOnly Property FontBold() As Boolean
+    Public Property FontBold() As Boolean
+        Get
+            Return bolFontBold
+        End Get
         Set(ByVal value As Boolean)
             bolFontBold = value
         End Set
@@ -16,7 +19,10 @@ Public Class CellStyleProperty
     Private bolFontBold As Boolean
 
     <DisplayName("下划线"), Category("字体"), DefaultValue(False), PropertyOrder(2)> _
-    Public WriteOnly Property FontUnderLine() As Boolean
+    Public Property FontUnderLine() As Boolean
+        Get
+            Return bolFontUnderLine
+        End Get
         Set(ByVal value As Boolean)
             bolFontUnderLine = value
         End Set
@@ -24,7 +30,10 @@ Public Class CellStyleProperty
     Private bolFontUnderLine As Boolean
 
     <DisplayName("删除线"), Category("字体"), DefaultValue(False), PropertyOrder(3)> _
-    Public WriteOnly Property FontStrikeout() As Boolean
+    Public Property FontStrikeout() As Boolean
+        Get
+            Return bolFontStrikeout
+        End Get
         Set(ByVal value As Boolean)
             bolFontStrikeout = value
         End Set
@@ -36,7 +45,10 @@ Public Class CellStyleProperty
     ''' Color.Empty.
     ''' </summary>
     <DisplayName("字体颜色"), Category("颜色"), PropertyOrder(4)> _
-    Public WriteOnly Property ForeColor() As Color
+    Public Property ForeColor() As Color
+        Get
+            Return clrForeColor
+        End Get
         Set(ByVal value As Color)
             clrForeColor = value
         End Set
@@ -44,7 +56,10 @@ Public Class CellStyleProperty
     Private clrForeColor As Color
 
     <DisplayName("背景颜色"), Category("颜色"), PropertyOrder(5)> _
-    Public WriteOnly Property BackColor() As Color
+    Public Property BackColor() As Color
+        Get
+            Return clrBackColor
+        End Get
         Set(ByVal value As Color)
             clrBackColor = value
         End Set
@@ -55,7 +70,10 @@ Public Class CellStyleProperty
     ''' Listed under 基本 but ordered 6, after the font and colour entries.
     ''' </summary>
     <DisplayName("名称"), Category("基本"), PropertyOrder(6)> _
-    Public WriteOnly Property Name() As String
+    Public Property Name() As String
+        Get
+            Return strName
+        End Get
         Set(ByVal value As String)
             strName = value
         End Set

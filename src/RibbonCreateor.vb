@@ -54,6 +54,7 @@ Public Class RibbonCreateor
         AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
         AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
         AddButton(groupProject, "表格外观", AddressOf btnLookAndFeel_Click)
+        AddButton(groupProject, "自定义样式", AddressOf btnUserStyle_Click)
         AddButton(groupProject, "发布", AddressOf btnPublish_Click)
         Dim groupCode As RibbonItemCollection = AddGroup(tabProject, "代码")
         AddButton(groupCode, "自定义函数", AddressOf btnUserFunctions_Click)
@@ -241,6 +242,12 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnUserStyle_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserStyleEditor
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnPublish_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmPublish
             f.ShowDialog(MainForm.Instance)

@@ -288,6 +288,39 @@ Public Class ProjectJobTests
     End Sub
 
     <Fact>
+    Public Sub UserStylesAreAddedEditedAndAcceptedAndRestoreOrCancelDropsTheRest()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmUserStyleEditor)(
+                    Sub() MainWindowTests.RibbonButton(form, "自定义样式").PerformClick(),
+                    Sub(f)
+                        f.btnAdd.PerformClick()
+                        SetInGrid(f.PropertyGrid1, "FontBold", True)
+                        SetInGrid(f.PropertyGrid1, "BackColor", Color.Red)
+                        f.btnAccept.PerformClick()
+                        f.btnAdd.PerformClick()
+                        Assert.Equal(2, f.ListBox1.Items.Count)
+                        f.btnRestore.PerformClick()
+                        Assert.Equal(1, f.ListBox1.Items.Count)
+                        Assert.Equal(True, FindItem(f.PropertyGrid1, "FontBold").Value)
+                        f.btnAdd.PerformClick()
+                        f.btnCancel.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim rows = frmUserStyleEditor.Styles.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal({"样式1", True, Color.Red.ToArgb}, {rows(0)("Name"), rows(0)("FontBold"), rows(0)("BackColor")})
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
         Dim folder = TempFolder()
         Try
