@@ -88,7 +88,10 @@ Public Class frmPublish
         ProjectFunction.SaveProject()
         Dim folder As String = IO.Path.GetDirectoryName(PublishInfo.FileName)
         IO.Directory.CreateDirectory(folder)
-        CopyAssembly(New Uri(GetType(MainForm).Assembly.CodeBase).LocalPath, folder)
+        Dim program As String = New Uri(GetType(MainForm).Assembly.CodeBase).LocalPath
+        CopyAssembly(program, folder)
+        '发布的程序文件在自己的应用程序域中运行本程序，用本程序的配置（程序集重定向）
+        If IO.File.Exists(program & ".config") Then IO.File.Copy(program & ".config", PublishInfo.FileName & ".config", True)
         Dim project As String = IO.Path.GetFileName(GlobalProperties.ProjectFile)
         IO.File.Copy(GlobalProperties.ProjectFile, IO.Path.Combine(folder, project), True)
         For Each file As String In {PublishInfo.Icon, PublishInfo.SplashFile}.Concat(lstFiles.Items.Cast(Of String))

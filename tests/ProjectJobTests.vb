@@ -270,7 +270,7 @@ Public Class ProjectJobTests
                         Assert.Equal(DialogResult.OK, f.DialogResult)
                     End Sub)
                 Dim out = IO.Path.GetDirectoryName(exe)
-                For Each name In {"Evvivia.exe", "Stubs.dll", "orders.xml", "readme.txt", IO.Path.Combine("资料", "说明.txt")}
+                For Each name In {"Evvivia.exe", "Stubs.dll", "订单.exe.config", "orders.xml", "readme.txt", IO.Path.Combine("资料", "说明.txt")}
                     Assert.True(File.Exists(IO.Path.Combine(out, name)), name)
                 Next
                 Assert.Equal(New Version(2, 1, 0, 0), Reflection.AssemblyName.GetAssemblyName(exe).Version)
@@ -314,6 +314,32 @@ Public Class ProjectJobTests
                 Dim rows = frmUserStyleEditor.Styles.Rows
                 Assert.Equal(1, rows.Count)
                 Assert.Equal({"样式1", True, Color.Red.ToArgb}, {rows(0)("Name"), rows(0)("FontBold"), rows(0)("BackColor")})
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyOrTakenProjectNameIsRefused()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmNewFile)(
+                    Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
+                    Sub(f)
+                        f.chkCreateFolder.Checked = False
+                        f.txtFolder.Text = folder
+                        f.txtName.Text = " "
+                        Assert.True(Dismiss(Sub() f.btnOK.PerformClick()))
+                        f.txtName.Text = "orders"
+                        Assert.True(Dismiss(Sub() f.btnOK.PerformClick()))
+                        Assert.Equal(DialogResult.None, f.DialogResult)
+                        f.btnCancel.PerformClick()
+                    End Sub)
+                Assert.Equal(path, GlobalProperties.ProjectFile)
+                Assert.Equal(1, Directory.GetFiles(folder).Length)
             End Using
         Finally
             Directory.Delete(folder, True)
