@@ -40,6 +40,12 @@ Public Class MainForm
         If GlobalProperties.OpenFileArgs.Count > 0 Then
             Try
                 ProjectFunction.OpenProject(CStr(GlobalProperties.OpenFileArgs(0)))
+                If Not frmLogon.Logon() Then
+                    '取消登录：项目不打开也不保存，程序结束
+                    FriendProperties.DbDataset = Nothing
+                    Close()
+                    Exit Sub
+                End If
                 ShowTables()
             Catch ex As Exception
                 MessageBox.Show(Me, "无法打开项目文件 " & CStr(GlobalProperties.OpenFileArgs(0)) & "：" & ex.Message, Text)

@@ -32,6 +32,7 @@ Public Class RibbonCreateor
         '项目：项目、用户和代码
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
+        AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
@@ -90,6 +91,11 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnUsers_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUsers
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
 #End Region
 
 #Region "设计"
