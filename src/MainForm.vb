@@ -43,7 +43,7 @@ Public Class MainForm
                 If Not frmLogon.Logon() Then
                     '取消登录：项目不打开也不保存，程序结束
                     FriendProperties.DbDataset = Nothing
-                    Close()
+                    BeginInvoke(New MethodInvoker(AddressOf Close))
                     Exit Sub
                 End If
                 ShowTables()
@@ -81,6 +81,8 @@ Public Class MainForm
             GlobalProperties.MainTable = CType(tabControl1.TabPages(0), C1MainTablePage).Table
             ShowPage()
         End If
+        Ribbon.ShowWindows()
+        Ribbon.ShowProjectRibbon()
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged

@@ -28,17 +28,46 @@ Public Class RibbonCreateor
 
         '导入导出
         Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
+        Dim groupImport As RibbonItemCollection = AddGroup(tabImport, "导入")
+        AddButton(groupImport, "从文本文件导入", AddressOf btnImportFromText_Click)
+        AddButton(groupImport, "从XML文件导入", AddressOf btnImportFromXML_Click)
+        AddButton(groupImport, "快速导入", AddressOf btnQuickImport_Click)
+        Dim groupMerge As RibbonItemCollection = AddGroup(tabImport, "合并")
+        AddButton(groupMerge, "从文本文件合并", AddressOf btnMergeFromText_Click)
+        AddButton(groupMerge, "从XML文件合并", AddressOf btnMergeFromXML_Click)
+        Dim groupExport As RibbonItemCollection = AddGroup(tabImport, "导出")
+        AddButton(groupExport, "导出到文本文件", AddressOf btnExportToText_Click)
+        AddButton(groupExport, "导出到XML文件", AddressOf btnExportToXML_Click)
+        AddButton(groupExport, "另存为Excel文件", AddressOf btnSaveAsExcel_Click)
+        AddButton(groupExport, "快速导出", AddressOf btnQuickExport_Click)
+        Dim groupOuter As RibbonItemCollection = AddGroup(tabImport, "外部数据")
+        AddButton(groupOuter, "从外部数据源导入", AddressOf btnImport_Click)
+        AddButton(groupOuter, "从外部数据源合并", AddressOf btnMerge_Click)
+        AddButton(groupOuter, "外部数据源", AddressOf btnOuterDataSources_Click)
+        AddButton(groupOuter, "外部表", AddressOf btnOuterTables_Click)
+        AddButton(groupOuter, "查询", AddressOf btnQueries_Click)
+        AddButton(groupOuter, "执行SQL语句", AddressOf btnExcuteSQL_Click)
 
         '项目：项目、用户和代码
         Dim tabProject As C1.Win.C1Ribbon.RibbonTab = AddTab("项目")
+        Dim groupProject As RibbonItemCollection = AddGroup(tabProject, "项目")
+        AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
+        AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
+        AddButton(groupProject, "表格外观", AddressOf btnLookAndFeel_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
         AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
+        WindowGroup = AddGroup(tabDesign, "窗口")
+        AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
+        AddButton(AddGroup(tabDesign, "功能区"), "功能区设计", AddressOf btnRibbonDesigner_Click)
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
+        AddButton(AddGroup(tabReport, "报表"), "Excel报表", AddressOf btnExcelReport_Click)
+        AddButton(AddGroup(tabReport, "打印"), "打印", AddressOf btnPrint_Click)
+        AddButton(AddGroup(tabReport, "图表"), "图表", AddressOf btnBuildChart_Click)
 
 
         '应用程序按钮打开应用程序菜单
@@ -88,9 +117,146 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "导入导出"
+    Private Sub btnImportFromText_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmImportFromText
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnMergeFromText_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmMergeFromText
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnExportToText_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmExportToText
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnImportFromXML_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmImportFromXML
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnMergeFromXML_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmMergeFromXML
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnExportToXML_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmExportToXML
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 选择快速导出的文件，再选择其中的表和列导入
+    ''' </summary>
+    Private Sub btnQuickImport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim importer As Importer
+        Using dlg As New OpenFileDialog With {.Filter = "XML文件(*.xml)|*.xml|所有文件(*.*)|*.*"}
+            If dlg.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            Try
+                importer = New Importer(dlg.FileName)
+            Catch ex As Exception When TypeOf ex Is Xml.XmlException OrElse TypeOf ex Is IO.IOException OrElse TypeOf ex Is DataException
+                MessageBox.Show(MainForm.Instance, "无法读取文件 " & dlg.FileName & "：" & ex.Message, "快速导入")
+                Exit Sub
+            End Try
+        End Using
+        Using f As New frmQuickImport
+            f.Importer = importer
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnSaveAsExcel_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmSaveAsExcel
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnQuickExport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmQuickExport
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnImport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmImport
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 输入外部数据源的连接字符串，再选择其中的表合并到当前表
+    ''' </summary>
+    Private Sub btnMerge_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Dim row As DataRow = ProjectFunction.OuterDataSources().NewRow()
+        Using ed As New frmOutDataSourceEditor(row)
+            If ed.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+        End Using
+        Using f As New frmMerge
+            f.ConnectionString = CStr(row("ConnectionString"))
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnOuterDataSources_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmOuterDataSourceList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnOuterTables_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmOuterTableList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnQueries_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmQueryList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnExcuteSQL_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmExcuteSQL
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
 #End Region
 
 #Region "项目"
+    Private Sub btnLookAndFeel_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmLookAndFeelProperty
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnProjectProperty_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmProjectProperty
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnNewProject_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmNewFile
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnUsers_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmUsers
             f.ShowDialog(MainForm.Instance)
@@ -99,9 +265,99 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "设计"
+    ''' <summary>
+    ''' 窗口组: 新建窗口和项目中每个窗口设计一个按钮
+    ''' </summary>
+    Private WindowGroup As RibbonItemCollection
+
+    ''' <summary>
+    ''' 为当前表新建一个窗口设计, 并打开它
+    ''' </summary>
+    Private Sub btnNewWindow_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim forms As System.Data.DataTable = frmChild.FormsTable()
+        Dim n As Integer = forms.Rows.Count + 1
+        Do While forms.Select("Name = '窗口" & n & "'").Length > 0
+            n += 1
+        Loop
+        Dim row As DataRow = forms.Rows.Add("窗口" & n, GlobalProperties.CurrentTable.BaseTable.TableName, "")
+        AddButton(WindowGroup, "窗口" & n, AddressOf btnOpenWindow_Click)
+        OpenWindow(row)
+    End Sub
+
+    ''' <summary>
+    ''' 打开按钮所指的窗口设计
+    ''' </summary>
+    Private Sub btnOpenWindow_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim name As String = CType(sender, ToolStripItem).Text
+        OpenWindow(frmChild.FormsTable().Select("Name = '" & name.Replace("'", "''") & "'")(0))
+    End Sub
+
+    ''' <summary>
+    ''' 打开项目后, 窗口组列出项目中的窗口设计
+    ''' </summary>
+    Friend Sub ShowWindows()
+        Do While WindowGroup.Count > 1
+            WindowGroup.RemoveAt(1)
+        Loop
+        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Forms") Then Return
+        For Each row As DataRow In frmChild.FormsTable().Rows
+            AddButton(WindowGroup, CStr(row("Name")), AddressOf btnOpenWindow_Click)
+        Next
+    End Sub
+
+    Private Shared Sub OpenWindow(ByVal row As DataRow)
+        Dim f As New frmChild
+        f.OpenDesign(row)
+        f.Show(MainForm.Instance)
+    End Sub
+
+    ''' <summary>
+    ''' 设计项目的功能区，确定后随项目保存
+    ''' </summary>
+    Private Sub btnRibbonDesigner_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmRibbonDesigner
+            If f.ShowDialog(MainForm.Instance) = DialogResult.OK Then ShowProjectRibbon()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 打开项目后，在内置的功能区之后显示项目设计的功能区，以及它的应用程序菜单、快速访问工具栏、配置工具栏的项目和快捷菜单；
+    ''' 先移去之前显示的（由设计生成的，其 Tag 为设计它的行）
+    ''' </summary>
+    Friend Sub ShowProjectRibbon()
+        For Each tab As TabPage In Ribbon.Tabs.Where(Function(t) TypeOf t.Tag Is DataRow).ToList()
+            Ribbon.Tabs.Remove(tab)
+        Next
+        For Each items As RibbonItemCollection In {Ribbon.ApplicationMenu.Items, Ribbon.Qat.Items, Ribbon.ConfigToolBar.Items}
+            For Each item As ToolStripItem In items.Where(Function(i) TypeOf i.Tag Is DataRow).ToList()
+                items.Remove(item)
+            Next
+        Next
+        For Each name As String In FriendProperties.C1ContextMenus.Where(Function(m) TypeOf m.Value.Tag Is DataRow).Select(Function(m) m.Key).ToList()
+            FriendProperties.C1ContextMenus.Remove(name)
+        Next
+        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "Ribbon") Then Exit Sub
+        Dim design As New Evvivia.Ribbon(ProjectFunction.SystemTable("Ribbon"))
+        design.Build(Ribbon, FriendProperties.C1ContextMenus)
+    End Sub
 #End Region
 
 #Region "报表"
+    Private Sub btnExcelReport_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmExcelReport
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Call New PrintGrid(GlobalProperties.CurrentTable).Print()
+    End Sub
+
+    Private Sub btnBuildChart_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmBuildChart
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
 #End Region
 
     Private Sub EvviviaButton_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -53,4 +53,8 @@ Friend Class frmLogon
         DialogResult = DialogResult.OK
     End Sub
 
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
+        DialogResult = DialogResult.Cancel
+    End Sub
+
 End Class
