@@ -41,7 +41,7 @@ Public Class MainForm
             Try
                 ProjectFunction.OpenProject(CStr(GlobalProperties.OpenFileArgs(0)))
                 If Not frmLogon.Logon() Then
-                    '取消登录：项目不打开也不保存，程序结束
+                    '取消登录：项目不打开也不保存，载入结束后关闭主窗口，程序结束
                     FriendProperties.DbDataset = Nothing
                     BeginInvoke(New MethodInvoker(AddressOf Close))
                     Exit Sub

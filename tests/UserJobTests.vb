@@ -265,6 +265,11 @@ Public Class UserJobTests
             d.Run(Sub() form = OpenMainForm(path))
             Using form
                 d.On(Of frmUsers)(Sub(f) f.btnAdd.PerformClick())
+                d.On(Of frmUserEditor)(Sub(f)
+                                           f.txtName.Text = "bob"
+                                           f.btnCancel.PerformClick()
+                                       End Sub)
+                d.On(Of frmUsers)(Sub(f) f.btnAdd.PerformClick())
                 d.On(Of frmUserEditor)(Sub(f) f.btnOk.PerformClick())
                 d.Message()
                 d.On(Of frmUserEditor)(Sub(f)
