@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class MainForm
 
     ''' <summary>
-    ''' 在主窗口中打开另一个项目：先保存当前项目，再为新项目的每个数据表建立页面
+    ''' 在主窗口中打开另一个项目：先保存当前项目，项目有用户时请用户登录，再为新项目的每个数据表建立页面
     ''' </summary>
     Friend Sub OpenProjectFile(ByVal path As String)
         Grid.EndEdit()
@@ -13,7 +13,7 @@ Partial Public Class MainForm
         GlobalProperties.DataTables = New DataTableCollection
         GlobalProperties.Tables = New TableCollection
         ProjectFunction.OpenProject(path)
-        ShowTables()
+        If frmLogon.Logon() Then ShowTables()
     End Sub
 
     ''' <summary>

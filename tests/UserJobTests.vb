@@ -228,6 +228,33 @@ Public Class UserJobTests
     End Sub
 
     <Fact>
+    Public Sub AProjectOpenedInTheRunningWindowReplacesTheUserAndTheUsers()
+        Dim path = WriteProject({"tom", "a", "财务", "录入"})
+        Dim folder = Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Try
+            Dim d As New Driver
+            LogOn(d, "tom", "a")
+            Dim form As MainForm = Nothing
+            d.Run(Sub() form = OpenMainForm(path))
+            Using form
+                Assert.Equal("tom", GlobalProperties.User.Name)
+                d.On(Of frmNewFile)(Sub(f)
+                                        f.txtFolder.Text = folder
+                                        f.StructureEditor1.DataTable.Rows.Add("名称", "字符型")
+                                        f.btnOK.PerformClick()
+                                    End Sub)
+                d.Run(Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick())
+                Assert.Equal(1, form.tabControl1.TabPages.Count)
+                Assert.Null(GlobalProperties.User)
+                Assert.Empty(GlobalProperties.Users)
+            End Using
+        Finally
+            File.Delete(path)
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FingerprintCaptureReportsTheReaderAndEndsWithNoFingerKept()
         Dim path = WriteProject({"tom", "a", "财务", "录入"})
         Try
