@@ -60,6 +60,7 @@ Public Class RibbonCreateor
         AddButton(groupCode, "自定义函数", AddressOf btnUserFunctions_Click)
         AddButton(groupCode, "代码片段", AddressOf btnCodeManager_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
+        AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
@@ -281,6 +282,12 @@ Public Class RibbonCreateor
 
     Private Sub btnNewProject_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmNewFile
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnUsers_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUsers
             f.ShowDialog(MainForm.Instance)
         End Using
     End Sub
