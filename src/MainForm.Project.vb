@@ -12,6 +12,7 @@ Partial Public Class MainForm
         tabControl1.TabPages.Clear()
         GlobalProperties.DataTables = New DataTableCollection
         GlobalProperties.Tables = New TableCollection
+        GlobalProperties.MainTable = Nothing
         ProjectFunction.OpenProject(path)
         If frmLogon.Logon() Then ShowTables()
     End Sub
