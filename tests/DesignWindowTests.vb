@@ -261,4 +261,56 @@ Public Class DesignWindowTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PageSetupIsKeptWithTheDesignAndRefusesABadMargin()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim refused, tried As Boolean
+                Dim timer As New Timer With {.Interval = 50}
+                AddHandler timer.Tick, Sub()
+                                           Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmChild AndAlso Not TypeOf f Is frmFormPageSetup)
+                                           If box IsNot Nothing Then
+                                               refused = True
+                                               box.Close()
+                                               Return
+                                           End If
+                                           Dim d = Application.OpenForms.OfType(Of frmFormPageSetup).FirstOrDefault()
+                                           If d Is Nothing OrElse Not d.Visible Then Return
+                                           If Not tried Then
+                                               tried = True
+                                               d.txtLeftMargin.Text = "左"
+                                               d.BeginInvoke(New MethodInvoker(AddressOf d.btnOK.PerformClick))
+                                           ElseIf refused Then
+                                               timer.Stop()
+                                               d.txtLeftMargin.Text = "20"
+                                               d.txtPaperWidth.Text = "148"
+                                               d.txtPaperHeight.Text = "210"
+                                               d.rdoLandScape.Checked = True
+                                               d.btnOK.PerformClick()
+                                           End If
+                                       End Sub
+                timer.Start()
+                w.btnPageSetup.PerformClick()
+                timer.Dispose()
+                Assert.True(refused)
+                Assert.True(w.MyFormProperty.Page.Landscape)
+                Assert.Equal(79, w.MyFormProperty.Page.Margins.Left)
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim page = w.MyFormProperty.Page
+                Assert.True(page.Landscape)
+                Assert.Equal(79, page.Margins.Left)
+                Assert.Equal(583, page.PaperSize.Width)
+                Assert.Equal(827, page.PaperSize.Height)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class
