@@ -548,7 +548,7 @@ Public Class PropertyChangedInfo
     End Class
 End Class
 
-Public Class frmTreeViewEditor
+Partial Public Class frmTreeViewEditor
     Inherits frmTreeEditor
 
 #Region " Windows 窗体设计器生成的代码 "
@@ -561,6 +561,42 @@ Public Class frmTreeViewEditor
 #End Region
 
     Dim mTreeView As TreeView
+
+    ''' <summary>
+    ''' 编辑的树: 打开时复制它的节点, 确定时节点写回
+    ''' </summary>
+    Friend Property TreeView() As TreeView
+        Get
+            Return mTreeView
+        End Get
+        Set(ByVal value As TreeView)
+            mTreeView = value
+            NodesText = ToText(value.Nodes)
+        End Set
+    End Property
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+        FromText(NodesText, mTreeView.Nodes)
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+    Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpen.Click
+        Using dlg As New OpenFileDialog With {.Filter = "节点文件|*.txt|所有文件|*.*"}
+            If dlg.ShowDialog(Me) = DialogResult.OK Then NodesText = IO.File.ReadAllText(dlg.FileName)
+        End Using
+    End Sub
+
+    Private Sub btnSaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveAs.Click
+        Using dlg As New SaveFileDialog With {.Filter = "节点文件|*.txt|所有文件|*.*"}
+            If dlg.ShowDialog(Me) = DialogResult.OK Then IO.File.WriteAllText(dlg.FileName, NodesText)
+        End Using
+    End Sub
 
 End Class
 

@@ -37,6 +37,7 @@ Public Class RibbonCreateor
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
         WindowGroup = AddGroup(tabDesign, "窗口")
         AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
+        AddButton(WindowGroup, "编辑节点", AddressOf btnEditNodes_Click)
 
         '报表：报表、打印和图表
         Dim tabReport As C1.Win.C1Ribbon.RibbonTab = AddTab("报表")
@@ -126,13 +127,21 @@ Public Class RibbonCreateor
     ''' 打开项目后, 窗口组列出项目中的窗口设计
     ''' </summary>
     Friend Sub ShowWindows()
-        Do While WindowGroup.Count > 1
-            WindowGroup.RemoveAt(1)
+        Do While WindowGroup.Count > 2
+            WindowGroup.RemoveAt(2)
         Loop
         If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Forms") Then Return
         For Each row As DataRow In frmChild.FormsTable().Rows
             AddButton(WindowGroup, CStr(row("Name")), AddressOf btnOpenWindow_Click)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' 编辑最前面的设计窗口中选择的树的节点
+    ''' </summary>
+    Private Sub btnEditNodes_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim w As frmChild = Application.OpenForms.OfType(Of frmChild)().LastOrDefault()
+        If w IsNot Nothing Then w.EditTreeNodes()
     End Sub
 
     Private Shared Sub OpenWindow(ByVal row As DataRow)

@@ -35,7 +35,7 @@ Class TreeViewProperty
     Private nodeMouseDoubleClickValue As EventString
     Private nodeMouseHoverValue As EventString
     ''' <summary>
-    ''' Backing field for NodesSettingString, which is likewise only held here.
+    ''' Backing field for NodesSettingString; setting it rebuilds the tree's nodes.
     ''' </summary>
     Private nodesSettingValue As String
 
@@ -496,6 +496,8 @@ Class TreeViewProperty
         End Get
         Set(ByVal Value As String)
             Me.nodesSettingValue = Value
+            frmTreeEditor.FromText(Value, tree.Nodes)
+            tree.ExpandAll()
         End Set
     End Property
 #End Region

@@ -200,11 +200,11 @@ Public Class frmChild
     End Function
 
     ''' <summary>
-    ''' 表单中可以在属性表中修改的值, 每行 "名称=值"
+    ''' 表单中可以设置的值, 每行 "名称=值"
     ''' </summary>
     Private Shared Function WriteSettings(ByVal sheet As Object) As String
         Dim text As New System.Text.StringBuilder
-        For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(sheet, New Attribute() {BrowsableAttribute.Yes})
+        For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(sheet)
             If pd.IsReadOnly Then Continue For
             Try
                 Dim value As Object = pd.GetValue(sheet)
@@ -518,6 +518,23 @@ Public Class frmChild
             If btnTabOrder.Checked Then handler.StartSetTabOrder() Else handler.StopSetTabOrder()
         Next
         _currentTabOrder = 0
+    End Sub
+
+    ''' <summary>
+    ''' 在 frmTreeViewEditor 中编辑选择的树的节点, 确定后记下撤销步骤
+    ''' </summary>
+    Friend Sub EditTreeNodes()
+        Dim h As ControlHolder = SelctedLLines.LastOrDefault(Function(x) TypeOf x.ChildControl Is TreeView)
+        If h Is Nothing Then Return
+        Dim sheet As PropertyBase = SheetOf(h)
+        Dim info As New PropertyChangedInfo("NodesSettingString", New Object() {sheet})
+        Using f As New frmTreeViewEditor
+            f.TreeView = CType(h.ChildControl, TreeView)
+            If f.ShowDialog(Me) = DialogResult.OK Then
+                CType(sheet, TreeViewProperty).NodesSettingString = frmTreeEditor.ToText(f.TreeView.Nodes)
+                AddUndo(info)
+            End If
+        End Using
     End Sub
 
     Private Sub btnPageSetup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPageSetup.Click

@@ -313,4 +313,49 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TreeNodesAreEditedUndoneAndKeptWithTheDesign()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim tree = CType(w.InsertControl(ControlTypeEnum.TreeView).ChildControl, TreeView)
+                Dim timer As New Timer With {.Interval = 50}
+                AddHandler timer.Tick, Sub()
+                                           Dim d = Application.OpenForms.OfType(Of frmTreeViewEditor).FirstOrDefault()
+                                           If d Is Nothing OrElse Not d.Visible Then Return
+                                           timer.Stop()
+                                           d.btnAdd.PerformClick()
+                                           d.txtNodeText.Text = "华东"
+                                           d.btnAddChild.PerformClick()
+                                           d.txtNodeText.Text = "上海"
+                                           d.btnAdd.PerformClick()
+                                           d.txtNodeText.Text = "南京"
+                                           d.btnUp.PerformClick()
+                                           d.TreeView1.SelectedNode = d.TreeView1.Nodes(0)
+                                           d.btnAdd.PerformClick()
+                                           d.btnDelete.PerformClick()
+                                           d.btnOK.PerformClick()
+                                       End Sub
+                timer.Start()
+                MainWindowTests.RibbonButton(form, "编辑节点").PerformClick()
+                timer.Dispose()
+                Assert.Equal("华东" & vbLf & vbTab & "南京" & vbLf & vbTab & "上海" & vbLf, frmTreeEditor.ToText(tree.Nodes))
+                w.btnUndo.PerformClick()
+                Assert.Equal(0, tree.Nodes.Count)
+                w.btnRedo.PerformClick()
+                Assert.Equal("南京", tree.Nodes(0).Nodes(0).Text)
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                tree = CType(w.ListContols.Single().ChildControl, TreeView)
+                Assert.Equal("华东" & vbLf & vbTab & "南京" & vbLf & vbTab & "上海" & vbLf, frmTreeEditor.ToText(tree.Nodes))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class
