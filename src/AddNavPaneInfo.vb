@@ -7,6 +7,15 @@ Public Class AddNavPaneInfo
 #Region "内部变量定义"
     Private _NavBar As C1.Win.C1Command.C1NavBar
     Private _NavPanel As C1.Win.C1Command.C1NavBarPanel
+
+    Friend Sub New(ByVal bar As C1.Win.C1Command.C1NavBar, ByVal panel As C1.Win.C1Command.C1NavBarPanel)
+        _NavBar = bar
+        _NavPanel = panel
+    End Sub
+
+    Friend Function Reverse(ByVal form As frmChild) As DeleteNavPaneInfo
+        Return New DeleteNavPaneInfo(_NavBar, _NavPanel, _NavBar.Panels.IndexOf(_NavPanel), form.NewDeleteInfo(_NavPanel))
+    End Function
 #End Region
 
 #Region "IUndo 接口"

@@ -7,6 +7,18 @@ Public Class AddTabPageInfo
     Private _C1DockingTab As C1.Win.C1Command.C1DockingTab
     Private _TabPage As C1.Win.C1Command.C1DockingTabPage
 
+    Friend Sub New(ByVal tab As C1.Win.C1Command.C1DockingTab, ByVal page As C1.Win.C1Command.C1DockingTabPage)
+        _C1DockingTab = tab
+        _TabPage = page
+    End Sub
+
+    ''' <summary>
+    ''' 反向的步骤: 删除该页面 (连同其中的控件)
+    ''' </summary>
+    Friend Function Reverse(ByVal form As frmChild) As DeleteTabPageInfo
+        Return New DeleteTabPageInfo(_C1DockingTab, _TabPage, _C1DockingTab.TabPages.IndexOf(_TabPage), form.NewDeleteInfo(_TabPage))
+    End Function
+
 #End Region
 
 #Region "IUndo 接口"

@@ -689,12 +689,11 @@ Friend Class TabControlProperty
     <Browsable(False)> _
     Public Property Pages() As String
         Get
-            Return _alltext
-
+            Return FormFunctions.PagesText(tb)
         End Get
         Set(ByVal value As String)
             _alltext = value
-
+            FormFunctions.SetPages(tb, value)
         End Set
     End Property
 

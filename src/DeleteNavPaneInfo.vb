@@ -8,6 +8,17 @@ Public Class DeleteNavPaneInfo
     Private _NavPanel As C1.Win.C1Command.C1NavBarPanel
     Private _Index As Integer
     Friend dci As DeleteControlInfo
+
+    Friend Sub New(ByVal bar As C1.Win.C1Command.C1NavBar, ByVal panel As C1.Win.C1Command.C1NavBarPanel, ByVal index As Integer, ByVal info As DeleteControlInfo)
+        _NavBar = bar
+        _NavPanel = panel
+        _Index = index
+        dci = info
+    End Sub
+
+    Friend Function Reverse() As AddNavPaneInfo
+        Return New AddNavPaneInfo(_NavBar, _NavPanel)
+    End Function
 #End Region
 
 #Region "iundo 接口"

@@ -7,6 +7,17 @@ Public Class DeleteTabPageInfo
     Private _TabPage As C1.Win.C1Command.C1DockingTabPage
     Private _Index As Integer
     Friend dci As DeleteControlInfo
+
+    Friend Sub New(ByVal tab As C1.Win.C1Command.C1DockingTab, ByVal page As C1.Win.C1Command.C1DockingTabPage, ByVal index As Integer, ByVal info As DeleteControlInfo)
+        _DockingTab = tab
+        _TabPage = page
+        _Index = index
+        dci = info
+    End Sub
+
+    Friend Function Reverse() As AddTabPageInfo
+        Return New AddTabPageInfo(_DockingTab, _TabPage)
+    End Function
 #End Region
 
 #Region "Iundo 接口"

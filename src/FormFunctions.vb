@@ -44,6 +44,29 @@ Friend Class FormFunctions
 
 #Region "控件"
     ''' <summary>
+    ''' 多页控件或导航栏的页: 每行 "名称|标题"
+    ''' </summary>
+    Public Shared Function PagesText(ByVal tab As TabControl) As String
+        Return String.Join(vbLf, tab.TabPages.Cast(Of TabPage).Select(Function(p) p.Name & "|" & p.Text))
+    End Function
+
+    ''' <summary>
+    ''' 按文字重建多页控件或导航栏的页: 已有的页按次序改名, 多的删去, 少的补上
+    ''' </summary>
+    Public Shared Sub SetPages(ByVal tab As TabControl, ByVal text As String)
+        Dim lines As String() = If(text, "").Split(New Char() {Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
+        For i As Integer = 0 To lines.Length - 1
+            If tab.TabPages.Count <= i Then tab.TabPages.Add(If(TypeOf tab Is C1NavBar, CType(New CustomNavBarPanel, TabPage), New CustomDockingTabPage))
+            Dim parts As String() = lines(i).Split(New Char() {"|"c}, 2)
+            tab.TabPages(i).Name = parts(0)
+            tab.TabPages(i).Text = parts(parts.Length - 1)
+        Next
+        Do While tab.TabPages.Count > lines.Length
+            tab.TabPages.RemoveAt(tab.TabPages.Count - 1)
+        Loop
+    End Sub
+
+    ''' <summary>
     ''' 设计器可以插入的控件类型
     ''' </summary>
     Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.TimeSpanBox}

@@ -6,6 +6,16 @@ Public Class MoveNavPaneInfo
     Private _NavBar As C1.Win.C1Command.C1NavBar
     Private _NavPane As C1.Win.C1Command.C1NavBarPanel
     Private _OldIndex As Integer
+
+    Friend Sub New(ByVal bar As C1.Win.C1Command.C1NavBar, ByVal panel As C1.Win.C1Command.C1NavBarPanel, ByVal oldIndex As Integer)
+        _NavBar = bar
+        _NavPane = panel
+        _OldIndex = oldIndex
+    End Sub
+
+    Friend Function Reverse() As MoveNavPaneInfo
+        Return New MoveNavPaneInfo(_NavBar, _NavPane, _NavBar.Panels.IndexOf(_NavPane))
+    End Function
 #End Region
 
 #Region " Iundo 接口 "

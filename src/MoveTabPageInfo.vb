@@ -6,6 +6,16 @@ Public Class MoveTabPageInfo
     Private _C1DockingTab As C1.Win.C1Command.C1DockingTab
     Private _TabPage As C1.Win.C1Command.C1DockingTabPage
     Private _OldIndex As Integer
+
+    Friend Sub New(ByVal tab As C1.Win.C1Command.C1DockingTab, ByVal page As C1.Win.C1Command.C1DockingTabPage, ByVal oldIndex As Integer)
+        _C1DockingTab = tab
+        _TabPage = page
+        _OldIndex = oldIndex
+    End Sub
+
+    Friend Function Reverse() As MoveTabPageInfo
+        Return New MoveTabPageInfo(_C1DockingTab, _TabPage, _C1DockingTab.TabPages.IndexOf(_TabPage))
+    End Function
 #End Region
 
 #Region "IUndo 接口"

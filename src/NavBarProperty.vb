@@ -129,5 +129,12 @@ Partial Friend Class NavBarProperty
     ''' write.
     ''' </summary>
     <System.ComponentModel.Browsable(False)> Public Property Panels() As String
+        Get
+            Return FormFunctions.PagesText(CType(Me.Control, TabControl))
+        End Get
+        Set(ByVal value As String)
+            FormFunctions.SetPages(CType(Me.Control, TabControl), value)
+        End Set
+    End Property
 
 End Class

@@ -21,6 +21,9 @@ Partial Class frmChild
     Friend WithEvents btnRedo As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnTabOrder As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnPageSetup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAddPage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDeletePage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnMovePage As System.Windows.Forms.ToolStripButton
     Friend WithEvents PropertyGrid1 As System.Windows.Forms.PropertyGrid
 
     <System.Diagnostics.DebuggerStepThrough()> _
@@ -34,13 +37,16 @@ Partial Class frmChild
         Me.btnRedo = New System.Windows.Forms.ToolStripButton()
         Me.btnTabOrder = New System.Windows.Forms.ToolStripButton()
         Me.btnPageSetup = New System.Windows.Forms.ToolStripButton()
+        Me.btnAddPage = New System.Windows.Forms.ToolStripButton()
+        Me.btnDeletePage = New System.Windows.Forms.ToolStripButton()
+        Me.btnMovePage = New System.Windows.Forms.ToolStripButton()
         Me.PropertyGrid1 = New System.Windows.Forms.PropertyGrid()
         Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuInsertColumn, Me.mnuInsertControl, Me.btnDelete, Me.btnCopy, Me.btnUndo, Me.btnRedo, Me.btnTabOrder, Me.btnPageSetup})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuInsertColumn, Me.mnuInsertControl, Me.btnDelete, Me.btnCopy, Me.btnUndo, Me.btnRedo, Me.btnTabOrder, Me.btnPageSetup, Me.btnAddPage, Me.btnDeletePage, Me.btnMovePage})
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.TabIndex = 0
         '
@@ -84,6 +90,21 @@ Partial Class frmChild
         '
         Me.btnPageSetup.Name = "btnPageSetup"
         Me.btnPageSetup.Text = "页面设置"
+        '
+        'btnAddPage
+        '
+        Me.btnAddPage.Name = "btnAddPage"
+        Me.btnAddPage.Text = "增加页面"
+        '
+        'btnDeletePage
+        '
+        Me.btnDeletePage.Name = "btnDeletePage"
+        Me.btnDeletePage.Text = "删除页面"
+        '
+        'btnMovePage
+        '
+        Me.btnMovePage.Name = "btnMovePage"
+        Me.btnMovePage.Text = "页面前移"
         '
         'PropertyGrid1
         '

@@ -269,7 +269,7 @@ Public Class frmChild
     ''' </summary>
     Private Function InsertPlace(ByRef parent As ControlHolder, ByRef location As Point) As Control
         parent = SelctedLLines.FirstOrDefault(Function(x) x.IsContainer)
-        Dim container As Control = If(parent Is Nothing, CType(Me, Control), parent.ContainerOf(0))
+        Dim container As Control = If(parent Is Nothing, CType(Me, Control), parent.ContainerOf(If(TypeOf parent.ChildControl Is TabControl, Math.Max(0, CType(parent.ChildControl, TabControl).SelectedIndex), 0)))
         Dim y As Integer = If(parent Is Nothing, ToolStrip1.Bottom, 15)
         For Each c As Control In container.Controls
             If TypeOf c Is ControlHolder AndAlso c.Height > 0 Then y = Math.Max(y, c.Bottom)
@@ -325,12 +325,7 @@ Public Class frmChild
             If h.Parent IsNot Nothing AndAlso ListContols.Contains(h) Then
                 Dim info As DeleteControlInfo = NewDeleteInfo(h)
                 h.Parent.Controls.Remove(h)
-                For Each pair As ParentChildPair In info.Pairs
-                    ListContols.Remove(pair.Holder)
-                Next
-                For Each key As String In info.ListConrolProperty.Keys
-                    ListConrolProperty.Remove(key)
-                Next
+                RemoveHolders(info)
                 AddUndo(info)
             End If
         Next
@@ -338,15 +333,26 @@ Public Class frmChild
         ShowSelection()
     End Sub
 
-    Private Function NewDeleteInfo(ByVal h As ControlHolder) As DeleteControlInfo
+    ''' <summary>
+    ''' 删除的宿主离开窗口的控件表和属性表
+    ''' </summary>
+    Private Sub RemoveHolders(ByVal info As DeleteControlInfo)
+        For Each pair As ParentChildPair In info.Pairs
+            ListContols.Remove(pair.Holder)
+        Next
+        For Each key As String In info.ListConrolProperty.Keys
+            ListConrolProperty.Remove(key)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 删除控件 (或页面) 的撤销步骤: root 和其中的宿主及它们的属性表
+    ''' </summary>
+    Friend Function NewDeleteInfo(ByVal root As Control) As DeleteControlInfo
         Dim tree As New List(Of ParentChildPair)
         Dim sheets As New Dictionary(Of String, PropertyBase)
         For Each x As ControlHolder In ListContols
-            Dim p As ControlHolder = x
-            Do While p IsNot Nothing AndAlso p IsNot h
-                p = p.ParentHolder
-            Loop
-            If p Is h Then
+            If x Is root OrElse root.Contains(x) Then
                 tree.Add(New ParentChildPair With {.Holder = x, .Parent = x.Parent})
                 For Each item As KeyValuePair(Of String, PropertyBase) In ListConrolProperty
                     If item.Value._Holder Is x Then sheets(item.Key) = item.Value
@@ -475,6 +481,12 @@ Public Class frmChild
         If TypeOf info Is SplitterMovingInfo Then Return CType(info, SplitterMovingInfo).Reverse()
         If TypeOf info Is AddControlInfo Then Return NewDeleteInfo(CType(info, AddControlInfo).Holder)
         If TypeOf info Is DeleteControlInfo Then Return New AddControlInfo(CType(info, DeleteControlInfo).Pairs(0).Holder)
+        If TypeOf info Is AddTabPageInfo Then Return CType(info, AddTabPageInfo).Reverse(Me)
+        If TypeOf info Is DeleteTabPageInfo Then Return CType(info, DeleteTabPageInfo).Reverse()
+        If TypeOf info Is MoveTabPageInfo Then Return CType(info, MoveTabPageInfo).Reverse()
+        If TypeOf info Is AddNavPaneInfo Then Return CType(info, AddNavPaneInfo).Reverse(Me)
+        If TypeOf info Is DeleteNavPaneInfo Then Return CType(info, DeleteNavPaneInfo).Reverse()
+        If TypeOf info Is MoveNavPaneInfo Then Return CType(info, MoveNavPaneInfo).Reverse()
         Return Nothing
     End Function
 
@@ -484,6 +496,8 @@ Public Class frmChild
         from.RemoveAt(from.Count - 1)
         Dim back As IUndoBase = Reverse(info)
         info.Undo()
+        If TypeOf back Is DeleteTabPageInfo Then RemoveHolders(CType(back, DeleteTabPageInfo).dci)
+        If TypeOf back Is DeleteNavPaneInfo Then RemoveHolders(CType(back, DeleteNavPaneInfo).dci)
         If back IsNot Nothing Then into.Add(back)
         IsChanged = True
         ShowSelection()
@@ -535,6 +549,72 @@ Public Class frmChild
                 AddUndo(info)
             End If
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' 选择的多页控件或导航栏
+    ''' </summary>
+    Private Function SelectedPages() As TabControl
+        Dim h As ControlHolder = SelctedLLines.LastOrDefault(Function(x) TypeOf x.ChildControl Is TabControl)
+        Return If(h Is Nothing, Nothing, CType(h.ChildControl, TabControl))
+    End Function
+
+    ''' <summary>
+    ''' 在选择的多页控件或导航栏的最后增加一页
+    ''' </summary>
+    Private Sub btnAddPage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddPage.Click
+        Dim tab As TabControl = SelectedPages()
+        If tab Is Nothing Then Return
+        Dim n As Integer = tab.TabPages.Count + 1
+        Do While tab.TabPages.ContainsKey("Page" & n)
+            n += 1
+        Loop
+        If TypeOf tab Is C1.Win.C1Command.C1NavBar Then
+            Dim panel As New CustomNavBarPanel With {.Name = "Page" & n, .Text = "面板" & n}
+            tab.TabPages.Add(panel)
+            AddUndo(New AddNavPaneInfo(CType(tab, C1.Win.C1Command.C1NavBar), panel))
+        Else
+            Dim page As New CustomDockingTabPage With {.Name = "Page" & n, .Text = "页面" & n}
+            tab.TabPages.Add(page)
+            AddUndo(New AddTabPageInfo(CType(tab, C1.Win.C1Command.C1DockingTab), page))
+        End If
+        tab.SelectedIndex = tab.TabPages.Count - 1
+    End Sub
+
+    ''' <summary>
+    ''' 删除选择的页, 连同其中的控件
+    ''' </summary>
+    Private Sub btnDeletePage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDeletePage.Click
+        Dim tab As TabControl = SelectedPages()
+        If tab Is Nothing OrElse tab.SelectedTab Is Nothing Then Return
+        Dim page As TabPage = tab.SelectedTab
+        Dim index As Integer = tab.SelectedIndex
+        Dim dci As DeleteControlInfo = NewDeleteInfo(page)
+        RemoveHolders(dci)
+        tab.TabPages.Remove(page)
+        If TypeOf tab Is C1.Win.C1Command.C1NavBar Then
+            AddUndo(New DeleteNavPaneInfo(CType(tab, C1.Win.C1Command.C1NavBar), CType(page, C1.Win.C1Command.C1NavBarPanel), index, dci))
+        Else
+            AddUndo(New DeleteTabPageInfo(CType(tab, C1.Win.C1Command.C1DockingTab), CType(page, C1.Win.C1Command.C1DockingTabPage), index, dci))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 选择的页前移一位
+    ''' </summary>
+    Private Sub btnMovePage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnMovePage.Click
+        Dim tab As TabControl = SelectedPages()
+        If tab Is Nothing OrElse tab.SelectedIndex < 1 Then Return
+        Dim page As TabPage = tab.SelectedTab
+        Dim index As Integer = tab.SelectedIndex
+        tab.TabPages.Remove(page)
+        tab.TabPages.Insert(index - 1, page)
+        tab.SelectedTab = page
+        If TypeOf tab Is C1.Win.C1Command.C1NavBar Then
+            AddUndo(New MoveNavPaneInfo(CType(tab, C1.Win.C1Command.C1NavBar), CType(page, C1.Win.C1Command.C1NavBarPanel), index))
+        Else
+            AddUndo(New MoveTabPageInfo(CType(tab, C1.Win.C1Command.C1DockingTab), CType(page, C1.Win.C1Command.C1DockingTabPage), index))
+        End If
     End Sub
 
     Private Sub btnPageSetup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPageSetup.Click

@@ -358,4 +358,44 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TabPagesAreAddedMovedDeletedUndoneAndKeptWithTheDesign()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim holder = w.InsertControl(ControlTypeEnum.TabControl)
+                Dim tab = CType(holder.ChildControl, TabControl)
+                w.btnAddPage.PerformClick()
+                Assert.Equal(1, tab.SelectedIndex)
+                Dim label = w.InsertControl(ControlTypeEnum.Label)
+                Assert.Same(tab.TabPages(1), label.Parent)
+                Raise(tab, "OnClick", EventArgs.Empty)
+                w.btnMovePage.PerformClick()
+                Assert.Same(label.Parent, tab.TabPages(0))
+                w.btnDeletePage.PerformClick()
+                Assert.Equal(1, tab.TabPages.Count)
+                Assert.DoesNotContain(label, w.ListContols)
+                w.btnUndo.PerformClick()
+                Assert.Same(label.Parent, tab.TabPages(0))
+                Assert.Contains(label, w.ListContols)
+                w.btnUndo.PerformClick()
+                Assert.Same(label.Parent, tab.TabPages(1))
+                w.btnRedo.PerformClick()
+                Assert.Equal("Page2|页面2" & vbLf & "Page1|页面1", FormFunctions.PagesText(tab))
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                label = w.ListContols.Single(Function(h) h.HolderType = ControlTypeEnum.Label)
+                tab = CType(label.ParentHolder.ChildControl, TabControl)
+                Assert.Equal("Page2|页面2" & vbLf & "Page1|页面1", FormFunctions.PagesText(tab))
+                Assert.Same(tab.TabPages(0), label.Parent)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class

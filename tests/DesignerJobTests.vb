@@ -58,7 +58,7 @@ Public Class DesignerJobTests
             Dim p0 As New C1DockingTabPage, p1 As New C1DockingTabPage
             tab.TabPages.Add(p0) : tab.TabPages.Add(p1)
             p1.Tag = 5 ' left from an earlier move
-            CType(Make(Of AddTabPageInfo)("_C1DockingTab", tab, "_TabPage", p1), IUndoBase).Undo()
+            CType(New AddTabPageInfo(tab, p1), IUndoBase).Undo()
             Assert.Equal(1, tab.TabPages.Count)
             Assert.Equal(1, p1.Tag)
             Assert.Null(p1.Parent)
@@ -67,7 +67,7 @@ Public Class DesignerJobTests
             Dim n0 As New C1NavBarPanel, n1 As New C1NavBarPanel
             bar.Panels.Add(n0) : bar.Panels.Add(n1)
             n0.Tag = 2
-            CType(Make(Of AddNavPaneInfo)("_NavBar", bar, "_NavPanel", n0), IUndoBase).Undo()
+            CType(New AddNavPaneInfo(bar, n0), IUndoBase).Undo()
             Assert.Same(n1, bar.Panels(0))
             Assert.Equal(0, n0.Tag)
         Finally
@@ -82,14 +82,14 @@ Public Class DesignerJobTests
         tab.TabPages.AddRange(pages)
         tab.TabPages.Remove(pages(0)) : tab.TabPages.Add(pages(0))
         pages(0).Tag = 0
-        CType(Make(Of MoveTabPageInfo)("_C1DockingTab", tab, "_TabPage", pages(0), "_OldIndex", 0), IUndoBase).Undo()
+        CType(New MoveTabPageInfo(tab, pages(0), 0), IUndoBase).Undo()
         Assert.Equal(0, tab.TabPages.IndexOf(pages(0)))
         Assert.Null(pages(0).Tag)
 
         Dim bar As New C1NavBar
         Dim panes = {New C1NavBarPanel, New C1NavBarPanel}
         bar.Panels.Add(panes(1)) : bar.Panels.Add(panes(0))
-        CType(Make(Of MoveNavPaneInfo)("_NavBar", bar, "_NavPane", panes(0), "_OldIndex", 0), IUndoBase).Undo()
+        CType(New MoveNavPaneInfo(bar, panes(0), 0), IUndoBase).Undo()
         Assert.Same(panes(0), bar.Panels(0))
     End Sub
 
@@ -105,7 +105,7 @@ Public Class DesignerJobTests
             Dim tree As New List(Of ParentChildPair) From {New ParentChildPair With {.Holder = holder, .Parent = page}}
             Dim dci As New DeleteControlInfo(w, tree, New Dictionary(Of String, PropertyBase))
             Assert.Equal(1, dci.Count)
-            CType(Make(Of DeleteTabPageInfo)("_DockingTab", tab, "_TabPage", page, "_Index", 0, "dci", dci), IUndoBase).Undo()
+            CType(New DeleteTabPageInfo(tab, page, 0, dci), IUndoBase).Undo()
             Assert.Same(page, tab.TabPages(0))
             Assert.Same(page, holder.Parent)
             Assert.Contains(holder, w.ListContols)
