@@ -293,6 +293,11 @@ Partial Public Class ControlHolder
         AddHandler child.Click, AddressOf ChildControlClickEventHandler
         AddHandler child.GotFocus, AddressOf ControlHolder_GotFocus
         AddHandler child.DoubleClick, AddressOf Child_DoubleClick
+        If TypeOf child Is TreeView Then
+            CType(child, TreeView).LabelEdit = True
+            AddHandler CType(child, TreeView).BeforeLabelEdit, AddressOf Tree_BeforeLabelEdit
+            AddHandler CType(child, TreeView).AfterLabelEdit, AddressOf Tree_AfterLabelEdit
+        End If
         If TypeOf child Is SplitContainer Then
             AddHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
             AddHandler CType(child, SplitContainer).SplitterMoved, AddressOf Split_SplitterMoved
@@ -326,6 +331,18 @@ Partial Public Class ControlHolder
     Private Sub Split_SplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs)
         If SplitterInfo IsNot Nothing AndAlso Me.TableLayout IsNot Nothing Then Me.TableLayout.AddUndo(SplitterInfo)
         SplitterInfo = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' 在设计的树中直接改节点的文字: 开始时记下原文字, 改完后记下撤消步骤
+    ''' </summary>
+    Private Sub Tree_BeforeLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs)
+        LabelEditInfo = New TreeNodeLabelEditInfo(e.Node, Me)
+    End Sub
+
+    Private Sub Tree_AfterLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs)
+        If e.Label IsNot Nothing AndAlso e.Label <> e.Node.Text AndAlso LabelEditInfo IsNot Nothing AndAlso Me.TableLayout IsNot Nothing Then Me.TableLayout.AddUndo(LabelEditInfo)
+        LabelEditInfo = Nothing
     End Sub
 
     Friend ReadOnly Property HolderType() As ControlTypeEnum

@@ -11,6 +11,19 @@ Private _NodeText As String
 #End Region
 
 ''' <summary>
+''' 记下节点当前的文字
+''' </summary>
+Friend Sub New(ByVal node As TreeNode, ByVal holder As ControlHolder)
+_Node = node
+_Holder = holder
+_NodeText = node.Text
+End Sub
+
+Friend Function Reverse() As TreeNodeLabelEditInfo
+Return New TreeNodeLabelEditInfo(_Node, _Holder)
+End Function
+
+''' <summary>
 ''' 撤消节点文字的编辑: 恢复原来的文字
 ''' </summary>
 Public Sub Undo() Implements IUndoBase.Undo

@@ -35,7 +35,7 @@ Class TreeViewProperty
     Private nodeMouseDoubleClickValue As EventString
     Private nodeMouseHoverValue As EventString
     ''' <summary>
-    ''' Backing field for NodesSettingString; setting it rebuilds the tree's nodes.
+    ''' Last value set through NodesSettingString, which reads the tree's nodes and rebuilds them when set.
     ''' </summary>
     Private nodesSettingValue As String
 
@@ -492,7 +492,7 @@ Class TreeViewProperty
     <System.ComponentModel.Browsable(False)> _
      Public Property NodesSettingString() As String
         Get
-            Return Me.nodesSettingValue
+            Return frmTreeEditor.ToText(tree.Nodes)
         End Get
         Set(ByVal Value As String)
             Me.nodesSettingValue = Value

@@ -481,6 +481,7 @@ Public Class frmChild
         If TypeOf info Is SplitterMovingInfo Then Return CType(info, SplitterMovingInfo).Reverse()
         If TypeOf info Is AddControlInfo Then Return NewDeleteInfo(CType(info, AddControlInfo).Holder)
         If TypeOf info Is DeleteControlInfo Then Return New AddControlInfo(CType(info, DeleteControlInfo).Pairs(0).Holder)
+        If TypeOf info Is TreeNodeLabelEditInfo Then Return CType(info, TreeNodeLabelEditInfo).Reverse()
         If TypeOf info Is AddTabPageInfo Then Return CType(info, AddTabPageInfo).Reverse(Me)
         If TypeOf info Is DeleteTabPageInfo Then Return CType(info, DeleteTabPageInfo).Reverse()
         If TypeOf info Is MoveTabPageInfo Then Return CType(info, MoveTabPageInfo).Reverse()

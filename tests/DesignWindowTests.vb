@@ -34,7 +34,7 @@ Public Class DesignWindowTests
     ''' Raises a protected On* method of a control, as Windows Forms does on input.
     ''' </summary>
     Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+        Call If(GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic), c.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)).Invoke(c, {e})
     End Sub
 
     Private Shared Sub Drag(ByVal c As Control, ByVal dx As Integer, ByVal dy As Integer)
@@ -346,6 +346,11 @@ Public Class DesignWindowTests
                 Assert.Equal(0, tree.Nodes.Count)
                 w.btnRedo.PerformClick()
                 Assert.Equal("南京", tree.Nodes(0).Nodes(0).Text)
+                Raise(tree, "OnBeforeLabelEdit", New NodeLabelEditEventArgs(tree.Nodes(0)))
+                Raise(tree, "OnAfterLabelEdit", New NodeLabelEditEventArgs(tree.Nodes(0), "江苏"))
+                tree.Nodes(0).Text = "江苏"
+                w.btnUndo.PerformClick()
+                Assert.Equal("华东", tree.Nodes(0).Text)
                 w.Close()
                 MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
                 w = Application.OpenForms.OfType(Of frmChild).Single()
@@ -391,6 +396,37 @@ Public Class DesignWindowTests
                 tab = CType(label.ParentHolder.ChildControl, TabControl)
                 Assert.Equal("Page2|页面2" & vbLf & "Page1|页面1", FormFunctions.PagesText(tab))
                 Assert.Same(tab.TabPages(0), label.Parent)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyFollowsTheSheetOrTheWindowsTableAndEventScriptsAreKept()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                InsertColumn(w, "产品", Sub(d) d.rdoTextBox.Checked = True)
+                Dim box = CType(w.ListContols.Last().ChildControl, TextBox)
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
+                Assert.True(box.ReadOnly)
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.Default))
+                Assert.Equal(GlobalProperties.Tables("订单").ReadOnly, box.ReadOnly)
+                InsertColumn(w, "已付", Sub(d) d.rdoCheckBox.Checked = True)
+                Dim check = w.ListContols.Last()
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
+                Assert.False(check.ChildControl.Enabled)
+                Assert.True(EditInGrid(w, "Click", New EventString("e.Sender.Text = ""已付""")))
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                check = w.ListContols.Last()
+                Assert.False(check.ChildControl.Enabled)
+                Assert.Equal("e.Sender.Text = ""已付""", CType(w.SheetOf(check), CheckBoxProperty).Click.ToString)
                 w.Close()
             End Using
         Finally
