@@ -74,6 +74,20 @@ Public Class TabPagePropertyChangedInfo
     Private _PropName As String
     Private _OldValue As Object
 
+    ''' <summary>
+    ''' 记下多页控件的表单中选定页面的属性的当前值
+    ''' </summary>
+    Friend Sub New(ByVal sheet As PropertyBase, ByVal page As C1.Win.C1Command.C1DockingTabPage, ByVal propName As String)
+        _PropertyBase = sheet
+        _TabPage = page
+        _PropName = propName
+        _OldValue = CallByName(sheet, propName, CallType.Get)
+    End Sub
+
+    Friend Function Reverse() As TabPagePropertyChangedInfo
+        Return New TabPagePropertyChangedInfo(_PropertyBase, _TabPage, _PropName)
+    End Function
+
 #Region " IUndo 接口 "
 
     Private Sub UnDo() Implements IUndoBase.UnDo
@@ -110,6 +124,20 @@ Public Class TreeNodePropertyChangedInfo
     Private _Node As System.Windows.Forms.TreeNode
     Private _PropertyBase As PropertyBase
     Private _OldValue As Object
+
+    ''' <summary>
+    ''' 记下树的表单中选定节点的属性的当前值
+    ''' </summary>
+    Friend Sub New(ByVal propName As String, ByVal node As System.Windows.Forms.TreeNode, ByVal sheet As PropertyBase)
+        _PropName = propName
+        _Node = node
+        _PropertyBase = sheet
+        _OldValue = CallByName(sheet, propName, CallType.Get)
+    End Sub
+
+    Friend Function Reverse() As TreeNodePropertyChangedInfo
+        Return New TreeNodePropertyChangedInfo(_PropName, _Node, _PropertyBase)
+    End Function
 
 #Region " IUndo 接口 "
 

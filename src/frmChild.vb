@@ -481,6 +481,8 @@ Public Class frmChild
         If TypeOf info Is SplitterMovingInfo Then Return CType(info, SplitterMovingInfo).Reverse()
         If TypeOf info Is AddControlInfo Then Return NewDeleteInfo(CType(info, AddControlInfo).Holder)
         If TypeOf info Is DeleteControlInfo Then Return New AddControlInfo(CType(info, DeleteControlInfo).Pairs(0).Holder)
+        If TypeOf info Is TabPagePropertyChangedInfo Then Return CType(info, TabPagePropertyChangedInfo).Reverse()
+        If TypeOf info Is TreeNodePropertyChangedInfo Then Return CType(info, TreeNodePropertyChangedInfo).Reverse()
         If TypeOf info Is TreeNodeLabelEditInfo Then Return CType(info, TreeNodeLabelEditInfo).Reverse()
         If TypeOf info Is AddTabPageInfo Then Return CType(info, AddTabPageInfo).Reverse(Me)
         If TypeOf info Is DeleteTabPageInfo Then Return CType(info, DeleteTabPageInfo).Reverse()
@@ -637,8 +639,13 @@ Public Class frmChild
         _pending = Nothing
         If e.NewSelection Is Nothing OrElse e.NewSelection.PropertyDescriptor Is Nothing Then Return
         Dim name As String = e.NewSelection.PropertyDescriptor.Name
+        Dim sheet As PropertyBase = TryCast(PropertyGrid1.SelectedObject, PropertyBase)
         If PropertyGrid1.SelectedObject Is MyFormProperty Then
             _pending = New FormPropertyChangedInfo(name, MyFormProperty, e.NewSelection.Value)
+        ElseIf TypeOf sheet Is TabControlProperty AndAlso e.NewSelection.PropertyDescriptor.Category = "选定页面" AndAlso TypeOf CType(sheet._Holder.ChildControl, TabControl).SelectedTab Is C1.Win.C1Command.C1DockingTabPage Then
+            _pending = New TabPagePropertyChangedInfo(sheet, CType(CType(sheet._Holder.ChildControl, TabControl).SelectedTab, C1.Win.C1Command.C1DockingTabPage), name)
+        ElseIf TypeOf sheet Is TreeViewProperty AndAlso e.NewSelection.PropertyDescriptor.Category = "选定节点" AndAlso CType(sheet._Holder.ChildControl, TreeView).SelectedNode IsNot Nothing Then
+            _pending = New TreeNodePropertyChangedInfo(name, CType(sheet._Holder.ChildControl, TreeView).SelectedNode, sheet)
         Else
             _pending = New PropertyChangedInfo(name, PropertyGrid1.SelectedObjects)
         End If
