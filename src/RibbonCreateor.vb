@@ -61,6 +61,7 @@ Public Class RibbonCreateor
         WindowGroup = AddGroup(tabDesign, "窗口")
         AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
         AddButton(WindowGroup, "编辑节点", AddressOf btnEditNodes_Click)
+        AddButton(WindowGroup, "节点文件", AddressOf btnNodeFile_Click)
         AddButton(AddGroup(tabDesign, "功能区"), "功能区设计", AddressOf btnRibbonDesigner_Click)
 
         '报表：报表、打印和图表
@@ -290,8 +291,8 @@ Public Class RibbonCreateor
     ''' 打开项目后, 窗口组列出项目中的窗口设计
     ''' </summary>
     Friend Sub ShowWindows()
-        Do While WindowGroup.Count > 2
-            WindowGroup.RemoveAt(2)
+        Do While WindowGroup.Count > 3
+            WindowGroup.RemoveAt(3)
         Loop
         If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Forms") Then Return
         For Each row As DataRow In frmChild.FormsTable().Rows
@@ -305,6 +306,15 @@ Public Class RibbonCreateor
     Private Sub btnEditNodes_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim w As frmChild = Application.OpenForms.OfType(Of frmChild)().LastOrDefault()
         If w IsNot Nothing Then w.EditTreeNodes()
+    End Sub
+
+    ''' <summary>
+    ''' 编辑节点文件, 它可以在编辑节点时打开
+    ''' </summary>
+    Private Sub btnNodeFile_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserTreeEditor
+            f.ShowDialog(MainForm.Instance)
+        End Using
     End Sub
 
     Private Shared Sub OpenWindow(ByVal row As DataRow)
