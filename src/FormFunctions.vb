@@ -69,7 +69,7 @@ Friend Class FormFunctions
     ''' <summary>
     ''' 设计器可以插入的控件类型
     ''' </summary>
-    Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.TimeSpanBox}
+    Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.RecordGrid, ControlTypeEnum.TimeSpanBox}
 
     ''' <summary>
     ''' 新建一种设计的控件
@@ -112,6 +112,8 @@ Friend Class FormFunctions
             Case ControlTypeEnum.DropDownBox : Return New CustomDropDownBox
             Case ControlTypeEnum.Calendar : Return New MonthCalendar
             Case ControlTypeEnum.TrackBar : Return New CustomTrackBar
+            Case ControlTypeEnum.Chart : Return New CustomChart With {.Size = New Size(200, 150)}
+            Case ControlTypeEnum.RecordGrid : Return New CustomRecordGrid With {.Size = New Size(200, 150)}
         End Select
         Throw New ArgumentException(type.ToString)
     End Function
@@ -151,6 +153,7 @@ Friend Class FormFunctions
             Case ControlTypeEnum.DropDownBox : Return New DropDownBoxProperty
             Case ControlTypeEnum.Calendar : Return New CalendarProperty
             Case ControlTypeEnum.TrackBar : Return New TrackBarProperty
+            Case ControlTypeEnum.RecordGrid : Return New RecordGridProperty
         End Select
         Return New ControlPropertyBase
     End Function
