@@ -498,7 +498,13 @@ Public Class frmChild
         Dim info As IUndoBase = from(from.Count - 1)
         from.RemoveAt(from.Count - 1)
         Dim back As IUndoBase = Reverse(info)
-        info.Undo()
+        Try
+            info.Undo()
+        Catch ex As ArgumentException
+            '表单拒绝恢复的值 (如不能清空的格式符号): 提示, 这一步不再保留
+            MessageBox.Show(Me, ex.Message, Me.Text)
+            Return
+        End Try
         If TypeOf back Is DeleteTabPageInfo Then RemoveHolders(CType(back, DeleteTabPageInfo).dci)
         If TypeOf back Is DeleteNavPaneInfo Then RemoveHolders(CType(back, DeleteNavPaneInfo).dci)
         If back IsNot Nothing Then into.Add(back)

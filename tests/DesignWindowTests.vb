@@ -243,6 +243,14 @@ Public Class DesignWindowTests
             w.btnUndo.PerformClick()
             Assert.Null(sheet.Value)
 
+            w.InsertControl(ControlTypeEnum.NumericComboBox)
+            Assert.False(EditInGrid(w, "FormatString", "X2"))
+            Assert.True(EditInGrid(w, "FormatString", "n4"))
+            Dim split = CType(w.InsertControl(ControlTypeEnum.SplitContainer).ChildControl, SplitContainer)
+            Assert.False(EditInGrid(w, "SplitterWidth", 0))
+            Assert.True(EditInGrid(w, "SplitterWidth", 6))
+            Assert.Equal(6, split.SplitterWidth)
+
             Dim label = w.InsertControl(ControlTypeEnum.Label)
             Raise(label.ChildControl, "OnDoubleClick", EventArgs.Empty)
             label.FocusLabel.Text = "数量"
