@@ -55,6 +55,7 @@ Public Class RibbonCreateor
         AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
         AddButton(groupProject, "表格外观", AddressOf btnLookAndFeel_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
+        AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
@@ -254,6 +255,12 @@ Public Class RibbonCreateor
 
     Private Sub btnNewProject_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmNewFile
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnUsers_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUsers
             f.ShowDialog(MainForm.Instance)
         End Using
     End Sub
