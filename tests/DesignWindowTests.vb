@@ -223,6 +223,12 @@ Public Class DesignWindowTests
             Assert.True(EditInGrid(w, "Value", "12.5"))
             Assert.Equal("12.5", sheet.Value)
 
+            Dim start = box.Location
+            Raise(box.FocusLabel, "OnKeyDown", New System.Windows.Forms.KeyEventArgs(Keys.Right))
+            Assert.Equal(start + New Size(1, 0), box.Location)
+            w.btnUndo.PerformClick()
+            Assert.Equal(start, box.Location)
+
             w.btnCopy.PerformClick()
             Dim copy = w.ListContols.Last()
             Assert.NotSame(box, copy)
