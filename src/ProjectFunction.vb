@@ -89,6 +89,7 @@ Public Module ProjectFunction
     ''' </summary>
     Friend Sub SaveProject()
         If String.IsNullOrEmpty(GlobalProperties.ProjectFile) OrElse FriendProperties.DbDataset Is Nothing Then Exit Sub
+        frmChild.SaveOpenDesigns()
         For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
             For Each row As DataRow In bt.Rows
                 If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()

@@ -708,6 +708,15 @@ Public Class frmChild
     End Sub
 
     ''' <summary>
+    ''' 保存项目前, 打开的设计窗口中有改动的设计写回项目
+    ''' </summary>
+    Friend Shared Sub SaveOpenDesigns()
+        For Each f As frmChild In Application.OpenForms.OfType(Of frmChild)().ToArray
+            If f.IsChanged AndAlso f.RootRow IsNot Nothing Then f.SaveDesign()
+        Next
+    End Sub
+
+    ''' <summary>
     ''' 有改动的设计在关闭时写回项目, 随项目保存
     ''' </summary>
     Private Sub frmChild_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing

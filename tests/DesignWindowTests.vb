@@ -453,4 +453,23 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ADesignStillOpenIsWrittenWhenTheProjectIsSaved()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.Label)
+                form.Close()
+                w.Close()
+            End Using
+            Dim ds As New System.Data.DataSet
+            ds.ReadXml(path)
+            Assert.Equal("Label1", ds.Tables("DYNA_FormControls").Rows(0)("Name"))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class
