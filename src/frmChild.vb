@@ -131,7 +131,7 @@ Public Class frmChild
     ''' </summary>
     Friend Shared Function FormsTable() As System.Data.DataTable
         Dim t As System.Data.DataTable = ProjectFunction.SystemTable("Forms")
-        For Each name As String In New String() {"Name", "TableName", "Settings", "PageSetting"}
+        For Each name As String In New String() {"Name", "TableName", "Settings"}
             If Not t.Columns.Contains(name) Then t.Columns.Add(name, GetType(String))
         Next
         Return t
@@ -155,10 +155,7 @@ Public Class frmChild
         MyFormProperty.ControlHolder.DataRow = row
         MyFormProperty.TablName = CStr(row("TableName"))
         ReadSettings(MyFormProperty, row("Settings"))
-        If TypeOf row("PageSetting") Is String Then
-            MyFormProperty.PageSetting = CStr(row("PageSetting"))
-            MyFormProperty.Page.Setting = MyFormProperty.PageSetting
-        End If
+        MyFormProperty.Page.Setting = MyFormProperty.PageSetting
         Dim holders As New Dictionary(Of String, ControlHolder)
         For Each r As DataRow In ControlsTable().Select("Form = '" & Me.Text.Replace("'", "''") & "'")
             Dim parent As ControlHolder = Nothing
@@ -182,7 +179,6 @@ Public Class frmChild
     ''' </summary>
     Friend Sub SaveDesign()
         RootRow("Settings") = WriteSettings(MyFormProperty)
-        RootRow("PageSetting") = MyFormProperty.PageSetting
         Dim table As System.Data.DataTable = ControlsTable()
         For Each r As DataRow In table.Select("Form = '" & Me.Text.Replace("'", "''") & "'")
             table.Rows.Remove(r)
