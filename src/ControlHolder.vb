@@ -305,15 +305,6 @@ Partial Public Class ControlHolder
     End Sub
 
     ''' <summary>
-    ''' 控件的设置行的值
-    ''' </summary>
-    Friend ReadOnly Property Row() As System.Data.DataRow
-        Get
-            Return _DataRow
-        End Get
-    End Property
-
-    ''' <summary>
     ''' 嵌套控件跟随宿主的大小
     ''' </summary>
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
@@ -367,18 +358,8 @@ Partial Public Class ControlHolder
         If TypeOf _ChildControl Is CustomSplitContainer Then
             Dim split As CustomSplitContainer = CType(_ChildControl, CustomSplitContainer)
             Return If(index = 1, split.Panel2, split.Panel1)
-        ElseIf TypeOf _ChildControl Is C1.Win.C1Command.C1DockingTab Then
-            Dim tab As C1.Win.C1Command.C1DockingTab = CType(_ChildControl, C1.Win.C1Command.C1DockingTab)
-            Do While tab.TabPages.Count <= index
-                tab.TabPages.Add(New CustomDockingTabPage With {.Text = "页面" & (tab.TabPages.Count + 1)})
-            Loop
-            Return tab.TabPages(index)
-        ElseIf TypeOf _ChildControl Is C1.Win.C1Command.C1NavBar Then
-            Dim bar As C1.Win.C1Command.C1NavBar = CType(_ChildControl, C1.Win.C1Command.C1NavBar)
-            Do While bar.Panels.Count <= index
-                bar.Panels.Add(New CustomNavBarPanel With {.Text = "面板" & (bar.Panels.Count + 1)})
-            Loop
-            Return bar.Panels(index)
+        ElseIf TypeOf _ChildControl Is TabControl Then
+            Return CType(_ChildControl, TabControl).TabPages(index)
         End If
         Return _ChildControl
     End Function
