@@ -399,6 +399,55 @@ Partial Public Class ControlHolder
         form.AddUndo(info)
     End Sub
 
+    ''' <summary>
+    ''' 设计的树的节点: Insert 在选定的顶层节点后 (或最后) 加顶层节点, Ctrl+Delete 删除顶层节点, Ctrl+上/下 移动位置,
+    ''' Ctrl+右 降为上一节点的子节点, Ctrl+左 升为父节点的同级节点; 每一步记下撤消步骤
+    ''' </summary>
+    Private Function TreeNodeKey(ByVal tree As TreeView, ByVal key As Keys) As Boolean
+        Dim node As TreeNode = tree.SelectedNode
+        Dim info As IUndoBase = Nothing
+        Select Case key
+            Case Keys.Insert
+                Dim index As Integer = If(node Is Nothing OrElse node.Parent IsNot Nothing, tree.Nodes.Count, node.Index + 1)
+                node = tree.Nodes.Insert(index, "节点" & (tree.GetNodeCount(True) + 1))
+                info = New AddTreeNodeInfo(node, Me)
+            Case Keys.Delete
+                If node Is Nothing OrElse node.Parent IsNot Nothing Then Return False
+                info = New DeleteTreeNodeInfo(node, Me)
+                node.Remove()
+            Case Keys.Up, Keys.Down
+                If node Is Nothing Then Return False
+                Dim nodes As TreeNodeCollection = If(node.Parent Is Nothing, tree.Nodes, node.Parent.Nodes)
+                Dim index As Integer = node.Index + If(key = Keys.Up, -1, 1)
+                If index < 0 OrElse index >= nodes.Count Then Return True
+                info = New TreeNodePositionChangedInfo(node, Me)
+                node.Remove()
+                nodes.Insert(index, node)
+            Case Keys.Right, Keys.Left
+                If node Is Nothing Then Return False
+                Dim target As TreeNodeCollection
+                Dim index As Integer
+                If key = Keys.Right Then
+                    If node.PrevNode Is Nothing Then Return True
+                    target = node.PrevNode.Nodes
+                    index = target.Count
+                Else
+                    If node.Parent Is Nothing Then Return True
+                    target = If(node.Parent.Parent Is Nothing, tree.Nodes, node.Parent.Parent.Nodes)
+                    index = node.Parent.Index + 1
+                End If
+                info = New TreeNodeParentChangedInfo(node, Me)
+                node.Remove()
+                target.Insert(index, node)
+            Case Else
+                Return False
+        End Select
+        Me.OprateTreeNode = node
+        If node.TreeView IsNot Nothing Then tree.SelectedNode = node
+        Me.TableLayout.AddUndo(info)
+        Return True
+    End Function
+
     Private Sub FocusLabel_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles FocusLabel.Leave
         EndLabelEdit(True)
     End Sub
@@ -412,6 +461,10 @@ Partial Public Class ControlHolder
         If FocusLabel.Left >= 0 Then
             If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then EndLabelEdit(e.KeyCode = Keys.Enter)
             Return
+        End If
+        If TypeOf _ChildControl Is TreeView AndAlso (e.KeyCode = Keys.Insert OrElse e.Control) Then
+            e.Handled = TreeNodeKey(CType(_ChildControl, TreeView), e.KeyCode)
+            If e.Handled Then Return
         End If
         Select Case e.KeyCode
             Case Keys.Left : form.MoveSelection(New Point(-1, 0), True)

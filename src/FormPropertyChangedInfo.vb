@@ -184,6 +184,15 @@ Public Class AddTreeNodeInfo
     Private _Node As System.Windows.Forms.TreeNode
     Private _OwnerHolder As ControlHolder
 
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _OwnerHolder = holder
+    End Sub
+
+    Friend Function Reverse() As DeleteTreeNodeInfo
+        Return New DeleteTreeNodeInfo(_Node, _OwnerHolder)
+    End Function
+
 #Region "IUndo 接口"
 
     Private Sub UnDo() Implements IUndoBase.UnDo
@@ -216,6 +225,21 @@ Public Class DeleteTreeNodeInfo
     Private _TreeView As System.Windows.Forms.TreeView
     Private _Index As Integer
     Private _OwnerHolder As ControlHolder
+
+    ''' <summary>
+    ''' 记下要删除的树顶层节点和它的位置
+    ''' </summary>
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _NextNode = node.NextNode
+        _TreeView = node.TreeView
+        _Index = node.Index
+        _OwnerHolder = holder
+    End Sub
+
+    Friend Function Reverse() As AddTreeNodeInfo
+        Return New AddTreeNodeInfo(_Node, _OwnerHolder)
+    End Function
 
 #Region "IUndo 接口"
 
@@ -292,6 +316,20 @@ Public Class TreeNodeParentChangedInfo
     Private _OldParentCol As TreeNodeCollection
     Private _Index As Integer
 
+    ''' <summary>
+    ''' 记下节点当前所在的节点集合和位置
+    ''' </summary>
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _OwnerHolder = holder
+        _OldParentCol = If(node.Parent Is Nothing, node.TreeView.Nodes, node.Parent.Nodes)
+        _Index = node.Index
+    End Sub
+
+    Friend Function Reverse() As TreeNodeParentChangedInfo
+        Return New TreeNodeParentChangedInfo(_Node, _OwnerHolder)
+    End Function
+
 #Region "IUndo 接口"
 
     Private Sub UnDo() Implements IUndoBase.UnDo
@@ -346,6 +384,16 @@ Public Class TreeNodePositionChangedInfo
     Private _Node As System.Windows.Forms.TreeNode
     Private _OwnerHolder As ControlHolder
     Private _OldIndex As Integer
+
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _OwnerHolder = holder
+        _OldIndex = node.Index
+    End Sub
+
+    Friend Function Reverse() As TreeNodePositionChangedInfo
+        Return New TreeNodePositionChangedInfo(_Node, _OwnerHolder)
+    End Function
 #Region "IUndo 接口"
     Private Sub UnDo() Implements IUndoBase.UnDo
         Select Case _OwnerHolder.Form.CurrentAction

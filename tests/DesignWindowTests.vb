@@ -365,6 +365,26 @@ Public Class DesignWindowTests
                 tree.Nodes(0).Text = "江苏"
                 w.btnUndo.PerformClick()
                 Assert.Equal("华东", tree.Nodes(0).Text)
+                Dim press = Sub(k As Keys) Raise(CType(tree.Parent, ControlHolder).FocusLabel, "OnKeyDown", New System.Windows.Forms.KeyEventArgs(k))
+                press(Keys.Insert)
+                press(Keys.Control Or Keys.Right)
+                Assert.Equal("节点4", tree.Nodes(0).Nodes(2).Text)
+                press(Keys.Control Or Keys.Up)
+                Assert.Equal("节点4", tree.Nodes(0).Nodes(1).Text)
+                tree.SelectedNode = tree.Nodes(0)
+                press(Keys.Control Or Keys.Delete)
+                Assert.Equal(0, tree.Nodes.Count)
+                For i = 1 To 4
+                    w.btnUndo.PerformClick()
+                Next
+                Assert.Equal("华东" & vbLf & vbTab & "南京" & vbLf & vbTab & "上海" & vbLf, frmTreeEditor.ToText(tree.Nodes))
+                For i = 1 To 4
+                    w.btnRedo.PerformClick()
+                Next
+                Assert.Equal(0, tree.Nodes.Count)
+                For i = 1 To 4
+                    w.btnUndo.PerformClick()
+                Next
                 w.Close()
                 MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
                 w = Application.OpenForms.OfType(Of frmChild).Single()

@@ -4,30 +4,10 @@ Imports C1.Win.C1Command
 Imports Evvivia
 
 ''' <summary>
-''' Undo records and sheet rules of the form designer. The tab-page, nav-pane and tree-node records
-''' have no creator in the program yet, so their fields are filled by reflection.
+''' Undo records and sheet rules of the form designer, each record made as the design window makes it.
 ''' </summary>
 Public Class DesignerJobTests
 
-    Private Shared Function FieldOf(ByVal t As Type, ByVal name As String) As FieldInfo
-        Do
-            Dim f = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-            If f IsNot Nothing Then Return f
-            t = t.BaseType
-        Loop
-    End Function
-
-    Private Shared Function Make(Of T)(ParamArray ByVal fields() As Object) As T
-        Dim o As T = CType(Activator.CreateInstance(GetType(T), True), T)
-        For i = 0 To fields.Length - 1 Step 2
-            FieldOf(GetType(T), CStr(fields(i))).SetValue(o, fields(i + 1))
-        Next
-        Return o
-    End Function
-
-    ''' <summary>
-    ''' A design window with its form sheet and design model, and a holder in it.
-    ''' </summary>
     Private Shared Function NewWindow(ByRef holder As ControlHolder) As frmChild
         Dim w As New frmChild
         holder = w.AddHolder(ControlTypeEnum.TextBox, Nothing, w, "")
@@ -185,26 +165,6 @@ Public Class DesignerJobTests
             Assert.Equal(CInt(HorizontalAlignment.Right), settings.Rows(0)("TextAlign"))
             sheet.Left = 17
             Assert.Equal(17, box.Left)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UndoOfTreeNodeEditsPutsNodesBackAtAnyLevel()
-        Dim holder As ControlHolder = Nothing
-        Using w = NewWindow(holder)
-            Dim tree As New TreeView
-            Dim a = tree.Nodes.Add("A"), b = tree.Nodes.Add("B"), c = tree.Nodes.Add("C")
-            Dim c1 = c.Nodes.Add("c1"), c2 = c.Nodes.Add("c2")
-            holder.OprateTreeNode = c
-            c1.Remove() : c.Nodes.Add(c1)
-            CType(Make(Of TreeNodePositionChangedInfo)("_Node", c1, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
-            Assert.Same(c1, c.Nodes(0))
-            a.Remove() : tree.Nodes.Add(a)
-            CType(Make(Of TreeNodePositionChangedInfo)("_Node", a, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
-            Assert.Same(a, tree.Nodes(0))
-            CType(Make(Of AddTreeNodeInfo)("_Node", c2, "_OwnerHolder", holder), IUndoBase).Undo()
-            Assert.Null(c2.TreeView)
-            Assert.Equal(1, c.Nodes.Count)
         End Using
     End Sub
 
