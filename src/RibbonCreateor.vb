@@ -54,6 +54,11 @@ Public Class RibbonCreateor
         AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
         AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
         AddButton(groupProject, "表格外观", AddressOf btnLookAndFeel_Click)
+        AddButton(groupProject, "自定义样式", AddressOf btnUserStyle_Click)
+        AddButton(groupProject, "发布", AddressOf btnPublish_Click)
+        Dim groupCode As RibbonItemCollection = AddGroup(tabProject, "代码")
+        AddButton(groupCode, "自定义函数", AddressOf btnUserFunctions_Click)
+        AddButton(groupCode, "代码片段", AddressOf btnCodeManager_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
         AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
 
@@ -240,6 +245,30 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnUserStyle_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserStyleEditor
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnPublish_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmPublish
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnUserFunctions_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserFunctions
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnCodeManager_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmCodeManager
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnLookAndFeel_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmLookAndFeelProperty
