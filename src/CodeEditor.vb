@@ -18,8 +18,8 @@ Public Class DataCol
     Private _locked As Boolean
     Private _editMask As String
     Private _imeMode As BooleanEnum
-    Private _autoDeleteAttachFile As BooleanEnum
-    Private _autoCopyAttachFile As BooleanEnum
+    Private _autoDeleteAttachFile As BooleanEnum = BooleanEnum.Default
+    Private _autoCopyAttachFile As BooleanEnum = BooleanEnum.TrueString
     Private _booleanFormat As String
     Private _dateTimeFormat As DateTimeFormatEnum
     Private _formatString As String

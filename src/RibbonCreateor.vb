@@ -21,6 +21,34 @@ Public Class RibbonCreateor
 
         '数据：当前表的数据命令
         Dim tabData As C1.Win.C1Ribbon.RibbonTab = AddTab("数据")
+        Dim g As RibbonItemCollection = AddGroup(tabData, "筛选")
+        AddButton(g, "开头是", Sub(sender, e) Syscmd.Filter.StartsWith())
+        AddButton(g, "开头不是", Sub(sender, e) Syscmd.Filter.NotStartsWith())
+        AddButton(g, "结尾是", Sub(sender, e) Syscmd.Filter.EndsWith())
+        AddButton(g, "结尾不是", Sub(sender, e) Syscmd.Filter.NotEndsWith())
+        AddButton(g, "包含", Sub(sender, e) Syscmd.Filter.Contains())
+        AddButton(g, "不包含", Sub(sender, e) Syscmd.Filter.NotContains())
+        AddButton(g, "类似", Sub(sender, e) Syscmd.Filter.[Like]())
+        AddButton(g, "唯一值", Sub(sender, e) Syscmd.Filter.HideSameValues())
+        AddButton(g, "重复值", Sub(sender, e) Syscmd.Filter.ShowRedundantValues())
+        AddButton(g, "空值", Sub(sender, e) Syscmd.Filter.Null())
+        AddButton(g, "非空值", Sub(sender, e) Syscmd.Filter.NotNull())
+        g = AddGroup(tabData, "条件筛选")
+        AddButton(g, "等于", AddressOf btnEquals_Click)
+        AddButton(g, "不等于", AddressOf btnNotEquals_Click)
+        AddButton(g, "大于", AddressOf btnGreater_Click)
+        AddButton(g, "不大于", AddressOf btnNotGreater_Click)
+        AddButton(g, "小于", AddressOf btnLess_Click)
+        AddButton(g, "不小于", AddressOf btnNotLess_Click)
+        AddButton(g, "不类似", AddressOf btnNotLike_Click)
+        AddButton(g, "介于", AddressOf btnBetween_Click)
+        AddButton(g, "不介于", AddressOf btnNotBetween_Click)
+        AddButton(g, "选择筛选", AddressOf btnFilterSelect_Click)
+        AddButton(g, "表达式筛选", AddressOf btnFilterExpression_Click)
+        g = AddGroup(tabData, "排序")
+        AddButton(g, "升序", Sub(sender, e) Syscmd.Sort.Ascending())
+        g = AddGroup(tabData, "编辑")
+        AddButton(g, "插入文件", Sub(sender, e) Syscmd.Edit.InsertFile())
 
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
@@ -81,6 +109,97 @@ Public Class RibbonCreateor
     End Sub
 
 #Region "数据"
+    Private Sub btnEquals_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter("等于", "等于", "等于")
+    End Sub
+
+    Private Sub btnNotEquals_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter("不等于", "不等于", "不等于")
+    End Sub
+
+    Private Sub btnGreater_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "大于", "晚于")
+    End Sub
+
+    Private Sub btnNotGreater_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "不大于", "不晚于")
+    End Sub
+
+    Private Sub btnLess_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "小于", "早于")
+    End Sub
+
+    Private Sub btnNotLess_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "不小于", "不早于")
+    End Sub
+
+    Private Sub btnNotLike_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter("不类似", Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' 按当前列的类型打开筛选窗口：文本列以 stringMode，数值列以 numericMode，日期列以 dateMode 为筛选方式；
+    ''' 该类型没有这种方式（Nothing）时什么也不做
+    ''' </summary>
+    Private Shared Sub OpenColumnFilter(ByVal stringMode As String, ByVal numericMode As String, ByVal dateMode As String)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        Dim col As Col = table.CurrentCol
+        Dim f As Form = Nothing
+        Select Case col.DataType
+            Case ColumnDataType.Integer, ColumnDataType.Numeric, ColumnDataType.Currency
+                If numericMode IsNot Nothing Then f = New frmFilterNumeric(table, col, CType([Enum].Parse(GetType(frmFilterNumeric.FilterModeEnum), numericMode), frmFilterNumeric.FilterModeEnum))
+            Case ColumnDataType.ShortDate, ColumnDataType.LongDate
+                If dateMode IsNot Nothing Then f = New frmFilterDate(table, col, CType([Enum].Parse(GetType(frmFilterDate.FilterModeEnum), dateMode), frmFilterDate.FilterModeEnum))
+            Case ColumnDataType.String
+                If stringMode IsNot Nothing Then f = New frmFilterString(table, col, CType([Enum].Parse(GetType(frmFilterString.FilterModeEnum), stringMode), frmFilterString.FilterModeEnum))
+        End Select
+        ShowDataDialog(f)
+    End Sub
+
+    ''' <summary>
+    ''' 以主窗口为父窗口显示对话框 f，关闭后释放；f 为Nothing时什么也不做
+    ''' </summary>
+    Private Shared Sub ShowDataDialog(ByVal f As Form)
+        If f Is Nothing Then Exit Sub
+        Using f
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 数值列打开介于筛选，日期列打开日期介于筛选
+    ''' </summary>
+    Private Sub btnBetween_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        Select Case table.CurrentCol.DataType
+            Case ColumnDataType.Integer, ColumnDataType.Numeric, ColumnDataType.Currency
+                ShowDataDialog(New frmFilterNumericBetween(table, table.CurrentCol, False))
+            Case ColumnDataType.ShortDate, ColumnDataType.LongDate
+                ShowDataDialog(New frmFilterDateBetween(table, table.CurrentCol))
+        End Select
+    End Sub
+
+    Private Sub btnNotBetween_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        Select Case table.CurrentCol.DataType
+            Case ColumnDataType.Integer, ColumnDataType.Numeric, ColumnDataType.Currency
+                ShowDataDialog(New frmFilterNumericBetween(table, table.CurrentCol, True))
+        End Select
+    End Sub
+
+    Private Sub btnFilterSelect_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        ShowDataDialog(New frmFilterSelect(table, table.CurrentCol))
+    End Sub
+
+    Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmFilterExpression(GlobalProperties.CurrentTable))
+    End Sub
 #End Region
 
 #Region "表"

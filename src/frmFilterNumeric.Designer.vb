@@ -13,6 +13,62 @@ Partial Class frmFilterNumeric
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents C1NumericEdit1 As C1.Win.C1Input.C1NumericEdit
 
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.C1NumericEdit1 = New C1.Win.C1Input.C1NumericEdit
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Button2 = New System.Windows.Forms.Button
+        Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 9)
+        Me.Label1.Name = "Label1"
+        Me.Label1.TabIndex = 0
+        '
+        'C1NumericEdit1
+        '
+        Me.C1NumericEdit1.Location = New System.Drawing.Point(12, 30)
+        Me.C1NumericEdit1.Name = "C1NumericEdit1"
+        Me.C1NumericEdit1.Size = New System.Drawing.Size(260, 21)
+        Me.C1NumericEdit1.TabIndex = 1
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(116, 62)
+        Me.Button1.Name = "Button1"
+        Me.Button1.TabIndex = 2
+        Me.Button1.Text = "确定"
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(197, 62)
+        Me.Button2.Name = "Button2"
+        Me.Button2.TabIndex = 3
+        Me.Button2.Text = "取消"
+        '
+        'frmFilterNumeric
+        '
+        Me.AcceptButton = Me.Button1
+        Me.CancelButton = Me.Button2
+        Me.ClientSize = New System.Drawing.Size(284, 97)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.C1NumericEdit1)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Button2)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmFilterNumeric"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "筛选"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+
 #End Region
 
 End Class

@@ -45,21 +45,6 @@ Public Class TableJobTests
     End Function
 
     <Fact>
-    Public Sub StringFiltersMatchTheCurrentCellInTheCurrentColumn()
-        Assert.Equal({"PD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.StartsWith))
-        Assert.Equal({"PD02", "XPD01", "A*B"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.NotStartsWith))
-        Assert.Equal({"PD01", "XPD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.EndsWith))
-        Assert.Equal({"PD01", "XPD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.Contains))
-        Assert.Equal({"PD02", "A*B"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.NotContains))
-    End Sub
-
-    <Fact>
-    Public Sub WildcardsInTheCellAreMatchedLiterally()
-        Assert.Equal({"A*B"}, RunOnCell(3, 0, AddressOf Syscmd.Filter.Contains))
-        Assert.Equal({"PD01", "PD02", "XPD01", "PD01"}, RunOnCell(3, 0, AddressOf Syscmd.Filter.NotEndsWith))
-    End Sub
-
-    <Fact>
     Public Sub SameValueAndNullFiltersAndSortWorkOnTheCurrentColumn()
         Assert.Equal({"5", "7"}, RunOnCell(0, 1, AddressOf Syscmd.Filter.HideSameValues))
         Assert.Equal({"3", "3"}, RunOnCell(0, 1, AddressOf Syscmd.Filter.ShowRedundantValues))

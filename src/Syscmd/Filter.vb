@@ -54,33 +54,14 @@ Partial Public Module Filter
     End Sub
 
     ''' <summary>
-    ''' 按当前单元格的内容筛选当前表的当前列
+    ''' 为当前表的当前列打开文本筛选窗口，筛选方式为 mode
     ''' </summary>
     Private Sub FilterString(ByVal mode As frmFilterString.FilterModeEnum)
         Dim table As Table = GlobalProperties.CurrentTable
-        If table Is Nothing OrElse table.View Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
-        Dim drv As DataRowView = TryCast(table.View.Current, DataRowView)
-        If drv Is Nothing Then Exit Sub
-        Dim value As String = drv(table.CurrentColName).ToString()
-        Dim text As String = "Convert(" & ColumnReference(table.CurrentColName) & ", 'System.String')"
-        Dim pattern As String = LikeLiteral(value)
-        Select Case mode
-            Case frmFilterString.FilterModeEnum.开头是
-                table.View.Filter = text & " LIKE '" & pattern & "*'"
-            Case frmFilterString.FilterModeEnum.开头不是
-                table.View.Filter = text & " NOT LIKE '" & pattern & "*'"
-            Case frmFilterString.FilterModeEnum.结尾是
-                table.View.Filter = text & " LIKE '*" & pattern & "'"
-            Case frmFilterString.FilterModeEnum.结尾不是
-                table.View.Filter = text & " NOT LIKE '*" & pattern & "'"
-            Case frmFilterString.FilterModeEnum.包含
-                table.View.Filter = text & " LIKE '*" & pattern & "*'"
-            Case frmFilterString.FilterModeEnum.不包含
-                table.View.Filter = text & " NOT LIKE '*" & pattern & "*'"
-            Case frmFilterString.FilterModeEnum.类似
-                ' The cell content is itself the pattern: its wildcards stay in force.
-                table.View.Filter = text & " LIKE '" & value.Replace("'", "''") & "'"
-        End Select
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        Using f As New frmFilterString(table, table.CurrentCol, mode)
+            f.ShowDialog(MainForm.Instance)
+        End Using
     End Sub
 
     ''' <summary>
@@ -127,9 +108,45 @@ Partial Public Module Filter
     End Function
 
     ''' <summary>
+    ''' 用筛选条件 filter 筛选 table 的视图；条件有误时提示并返回 False，视图不变
+    ''' </summary>
+    Friend Function ApplyFilter(ByVal table As Table, ByVal filter As String) As Boolean
+        Dim old As String = table.View.Filter
+        Try
+            table.View.Filter = filter
+            Return True
+        Catch ex As Exception When TypeOf ex Is DataException OrElse TypeOf ex Is ArgumentException
+            table.View.Filter = old
+            MessageBox.Show(ex.Message, "筛选条件有误", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 条件 condition 的反面：不满足条件的行，以及列 colName 为空的行
+    ''' </summary>
+    Friend Function Negate(ByVal condition As String, ByVal colName As String) As String
+        Return "NOT (" & condition & ") OR " & ColumnReference(colName) & " IS NULL"
+    End Function
+
+    ''' <summary>
+    ''' 数值在筛选条件中的写法
+    ''' </summary>
+    Friend Function NumberLiteral(ByVal value As Object) As String
+        Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' 日期在筛选条件中的写法
+    ''' </summary>
+    Friend Function DateLiteral(ByVal value As Date) As String
+        Return "#" & value.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
+    End Function
+
+    ''' <summary>
     ''' 把文字写成LIKE模式中按原样匹配的部分
     ''' </summary>
-    Private Function LikeLiteral(ByVal value As String) As String
+    Friend Function LikeLiteral(ByVal value As String) As String
         Dim sb As New System.Text.StringBuilder()
         For Each c As Char In value
             Select Case c
