@@ -74,6 +74,20 @@ Public Class TabPagePropertyChangedInfo
     Private _PropName As String
     Private _OldValue As Object
 
+    ''' <summary>
+    ''' 记下多页控件的表单中选定页面的属性的当前值
+    ''' </summary>
+    Friend Sub New(ByVal sheet As PropertyBase, ByVal page As C1.Win.C1Command.C1DockingTabPage, ByVal propName As String)
+        _PropertyBase = sheet
+        _TabPage = page
+        _PropName = propName
+        _OldValue = CallByName(sheet, propName, CallType.Get)
+    End Sub
+
+    Friend Function Reverse() As TabPagePropertyChangedInfo
+        Return New TabPagePropertyChangedInfo(_PropertyBase, _TabPage, _PropName)
+    End Function
+
 #Region " IUndo 接口 "
 
     Private Sub UnDo() Implements IUndoBase.UnDo
@@ -110,6 +124,20 @@ Public Class TreeNodePropertyChangedInfo
     Private _Node As System.Windows.Forms.TreeNode
     Private _PropertyBase As PropertyBase
     Private _OldValue As Object
+
+    ''' <summary>
+    ''' 记下树的表单中选定节点的属性的当前值
+    ''' </summary>
+    Friend Sub New(ByVal propName As String, ByVal node As System.Windows.Forms.TreeNode, ByVal sheet As PropertyBase)
+        _PropName = propName
+        _Node = node
+        _PropertyBase = sheet
+        _OldValue = CallByName(sheet, propName, CallType.Get)
+    End Sub
+
+    Friend Function Reverse() As TreeNodePropertyChangedInfo
+        Return New TreeNodePropertyChangedInfo(_PropName, _Node, _PropertyBase)
+    End Function
 
 #Region " IUndo 接口 "
 
@@ -156,6 +184,15 @@ Public Class AddTreeNodeInfo
     Private _Node As System.Windows.Forms.TreeNode
     Private _OwnerHolder As ControlHolder
 
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _OwnerHolder = holder
+    End Sub
+
+    Friend Function Reverse() As DeleteTreeNodeInfo
+        Return New DeleteTreeNodeInfo(_Node, _OwnerHolder)
+    End Function
+
 #Region "IUndo 接口"
 
     Private Sub UnDo() Implements IUndoBase.UnDo
@@ -188,6 +225,21 @@ Public Class DeleteTreeNodeInfo
     Private _TreeView As System.Windows.Forms.TreeView
     Private _Index As Integer
     Private _OwnerHolder As ControlHolder
+
+    ''' <summary>
+    ''' 记下要删除的树顶层节点和它的位置
+    ''' </summary>
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _NextNode = node.NextNode
+        _TreeView = node.TreeView
+        _Index = node.Index
+        _OwnerHolder = holder
+    End Sub
+
+    Friend Function Reverse() As AddTreeNodeInfo
+        Return New AddTreeNodeInfo(_Node, _OwnerHolder)
+    End Function
 
 #Region "IUndo 接口"
 
@@ -264,6 +316,20 @@ Public Class TreeNodeParentChangedInfo
     Private _OldParentCol As TreeNodeCollection
     Private _Index As Integer
 
+    ''' <summary>
+    ''' 记下节点当前所在的节点集合和位置
+    ''' </summary>
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _OwnerHolder = holder
+        _OldParentCol = If(node.Parent Is Nothing, node.TreeView.Nodes, node.Parent.Nodes)
+        _Index = node.Index
+    End Sub
+
+    Friend Function Reverse() As TreeNodeParentChangedInfo
+        Return New TreeNodeParentChangedInfo(_Node, _OwnerHolder)
+    End Function
+
 #Region "IUndo 接口"
 
     Private Sub UnDo() Implements IUndoBase.UnDo
@@ -318,6 +384,16 @@ Public Class TreeNodePositionChangedInfo
     Private _Node As System.Windows.Forms.TreeNode
     Private _OwnerHolder As ControlHolder
     Private _OldIndex As Integer
+
+    Friend Sub New(ByVal node As System.Windows.Forms.TreeNode, ByVal holder As ControlHolder)
+        _Node = node
+        _OwnerHolder = holder
+        _OldIndex = node.Index
+    End Sub
+
+    Friend Function Reverse() As TreeNodePositionChangedInfo
+        Return New TreeNodePositionChangedInfo(_Node, _OwnerHolder)
+    End Function
 #Region "IUndo 接口"
     Private Sub UnDo() Implements IUndoBase.UnDo
         Select Case _OwnerHolder.Form.CurrentAction

@@ -69,6 +69,7 @@ Public Module ProjectFunction
                 GlobalProperties.DataTables.Add(bt.TableName, dt)
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
+            LoadTables()
         Finally
             OpeningProjectFile = Nothing
         End Try
@@ -89,6 +90,7 @@ Public Module ProjectFunction
     ''' </summary>
     Friend Sub SaveProject()
         If String.IsNullOrEmpty(GlobalProperties.ProjectFile) OrElse FriendProperties.DbDataset Is Nothing Then Exit Sub
+        frmChild.SaveOpenDesigns()
         For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
             For Each row As DataRow In bt.Rows
                 If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()

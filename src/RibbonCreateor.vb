@@ -21,10 +21,59 @@ Public Class RibbonCreateor
 
         '数据：当前表的数据命令
         Dim tabData As C1.Win.C1Ribbon.RibbonTab = AddTab("数据")
+        Dim g As RibbonItemCollection = AddGroup(tabData, "筛选")
+        AddButton(g, "开头是", Sub(sender, e) Syscmd.Filter.StartsWith())
+        AddButton(g, "开头不是", Sub(sender, e) Syscmd.Filter.NotStartsWith())
+        AddButton(g, "结尾是", Sub(sender, e) Syscmd.Filter.EndsWith())
+        AddButton(g, "结尾不是", Sub(sender, e) Syscmd.Filter.NotEndsWith())
+        AddButton(g, "包含", Sub(sender, e) Syscmd.Filter.Contains())
+        AddButton(g, "不包含", Sub(sender, e) Syscmd.Filter.NotContains())
+        AddButton(g, "类似", Sub(sender, e) Syscmd.Filter.[Like]())
+        AddButton(g, "唯一值", Sub(sender, e) Syscmd.Filter.HideSameValues())
+        AddButton(g, "重复值", Sub(sender, e) Syscmd.Filter.ShowRedundantValues())
+        AddButton(g, "空值", Sub(sender, e) Syscmd.Filter.Null())
+        AddButton(g, "非空值", Sub(sender, e) Syscmd.Filter.NotNull())
+        g = AddGroup(tabData, "条件筛选")
+        AddButton(g, "等于", AddressOf btnEquals_Click)
+        AddButton(g, "不等于", AddressOf btnNotEquals_Click)
+        AddButton(g, "大于", AddressOf btnGreater_Click)
+        AddButton(g, "不大于", AddressOf btnNotGreater_Click)
+        AddButton(g, "小于", AddressOf btnLess_Click)
+        AddButton(g, "不小于", AddressOf btnNotLess_Click)
+        AddButton(g, "不类似", AddressOf btnNotLike_Click)
+        AddButton(g, "介于", AddressOf btnBetween_Click)
+        AddButton(g, "不介于", AddressOf btnNotBetween_Click)
+        AddButton(g, "选择筛选", AddressOf btnFilterSelect_Click)
+        AddButton(g, "表达式筛选", AddressOf btnFilterExpression_Click)
+        g = AddGroup(tabData, "排序")
+        AddButton(g, "升序", Sub(sender, e) Syscmd.Sort.Ascending())
+        g = AddGroup(tabData, "编辑")
+        AddButton(g, "插入文件", Sub(sender, e) Syscmd.Edit.InsertFile())
 
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
         AddButton(AddGroup(tabTable, "显示"), "显示主表", AddressOf btnShowMainTable_Click)
+        Dim tableGroup As RibbonItemCollection = AddGroup(tabTable, "表")
+        AddButton(tableGroup, "新建表", AddressOf btnNewTable_Click)
+        AddButton(tableGroup, "重命名表", AddressOf btnRenameTable_Click)
+        AddButton(tableGroup, "复制表", AddressOf btnCopyTable_Click)
+        AddButton(tableGroup, "删除表", AddressOf btnDeleteTable_Click)
+        AddButton(AddGroup(tabTable, "关系"), "表间关系", AddressOf btnRelations_Click)
+        AddButton(tableGroup, "表属性", AddressOf btnTableProperty_Click)
+        AddButton(tableGroup, "停靠设置", AddressOf btnDockSetting_Click)
+        AddButton(tableGroup, "初始化", AddressOf btnInitialize_Click)
+        AddButton(tableGroup, "移动数据库", AddressOf btnMoveDataBase_Click)
+        Dim viewGroup As RibbonItemCollection = AddGroup(tabTable, "视图")
+        AddButton(viewGroup, "保存视图", AddressOf btnSaveView_Click)
+        AddButton(viewGroup, "视图列表", AddressOf btnViewList_Click)
+        Dim treeGroup As RibbonItemCollection = AddGroup(tabTable, "树")
+        AddButton(treeGroup, "筛选树", AddressOf btnFilterTree_Click)
+        AddButton(treeGroup, "加载树", AddressOf btnLoadTree_Click)
+        Dim colGroup As RibbonItemCollection = AddGroup(tabTable, "列")
+        AddButton(colGroup, "增加列", AddressOf btnAddColumn_Click)
+        AddButton(colGroup, "增加表达式列", AddressOf btnAddExpressionColumn_Click)
+        AddButton(colGroup, "修改列", AddressOf btnModifyColumn_Click)
+        AddButton(colGroup, "删除列", AddressOf btnDeleteColumn_Click)
 
         '导入导出
         Dim tabImport As C1.Win.C1Ribbon.RibbonTab = AddTab("导入导出")
@@ -54,12 +103,20 @@ Public Class RibbonCreateor
         AddButton(groupProject, "新建项目", AddressOf btnNewProject_Click)
         AddButton(groupProject, "项目属性", AddressOf btnProjectProperty_Click)
         AddButton(groupProject, "表格外观", AddressOf btnLookAndFeel_Click)
+        AddButton(groupProject, "自定义样式", AddressOf btnUserStyle_Click)
+        AddButton(groupProject, "发布", AddressOf btnPublish_Click)
+        Dim groupCode As RibbonItemCollection = AddGroup(tabProject, "代码")
+        AddButton(groupCode, "自定义函数", AddressOf btnUserFunctions_Click)
+        AddButton(groupCode, "代码片段", AddressOf btnCodeManager_Click)
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
+        AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
         WindowGroup = AddGroup(tabDesign, "窗口")
         AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
+        AddButton(WindowGroup, "编辑节点", AddressOf btnEditNodes_Click)
+        AddButton(WindowGroup, "节点文件", AddressOf btnNodeFile_Click)
         RunGroup = AddGroup(tabDesign, "运行")
         AddButton(AddGroup(tabDesign, "功能区"), "功能区设计", AddressOf btnRibbonDesigner_Click)
 
@@ -111,9 +168,228 @@ Public Class RibbonCreateor
     End Sub
 
 #Region "数据"
+    Private Sub btnEquals_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter("等于", "等于", "等于")
+    End Sub
+
+    Private Sub btnNotEquals_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter("不等于", "不等于", "不等于")
+    End Sub
+
+    Private Sub btnGreater_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "大于", "晚于")
+    End Sub
+
+    Private Sub btnNotGreater_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "不大于", "不晚于")
+    End Sub
+
+    Private Sub btnLess_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "小于", "早于")
+    End Sub
+
+    Private Sub btnNotLess_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter(Nothing, "不小于", "不早于")
+    End Sub
+
+    Private Sub btnNotLike_Click(ByVal sender As Object, ByVal e As EventArgs)
+        OpenColumnFilter("不类似", Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' 按当前列的类型打开筛选窗口：文本列以 stringMode，数值列以 numericMode，日期列以 dateMode 为筛选方式；
+    ''' 该类型没有这种方式（Nothing）时什么也不做
+    ''' </summary>
+    Private Shared Sub OpenColumnFilter(ByVal stringMode As String, ByVal numericMode As String, ByVal dateMode As String)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        Dim col As Col = table.CurrentCol
+        Dim f As Form = Nothing
+        Select Case col.DataType
+            Case ColumnDataType.Integer, ColumnDataType.Numeric, ColumnDataType.Currency
+                If numericMode IsNot Nothing Then f = New frmFilterNumeric(table, col, CType([Enum].Parse(GetType(frmFilterNumeric.FilterModeEnum), numericMode), frmFilterNumeric.FilterModeEnum))
+            Case ColumnDataType.ShortDate, ColumnDataType.LongDate
+                If dateMode IsNot Nothing Then f = New frmFilterDate(table, col, CType([Enum].Parse(GetType(frmFilterDate.FilterModeEnum), dateMode), frmFilterDate.FilterModeEnum))
+            Case ColumnDataType.String
+                If stringMode IsNot Nothing Then f = New frmFilterString(table, col, CType([Enum].Parse(GetType(frmFilterString.FilterModeEnum), stringMode), frmFilterString.FilterModeEnum))
+        End Select
+        ShowDataDialog(f)
+    End Sub
+
+    ''' <summary>
+    ''' 以主窗口为父窗口显示对话框 f，关闭后释放；f 为Nothing时什么也不做
+    ''' </summary>
+    Private Shared Sub ShowDataDialog(ByVal f As Form)
+        If f Is Nothing Then Exit Sub
+        Using f
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 数值列打开介于筛选，日期列打开日期介于筛选
+    ''' </summary>
+    Private Sub btnBetween_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        Select Case table.CurrentCol.DataType
+            Case ColumnDataType.Integer, ColumnDataType.Numeric, ColumnDataType.Currency
+                ShowDataDialog(New frmFilterNumericBetween(table, table.CurrentCol, False))
+            Case ColumnDataType.ShortDate, ColumnDataType.LongDate
+                ShowDataDialog(New frmFilterDateBetween(table, table.CurrentCol))
+        End Select
+    End Sub
+
+    Private Sub btnNotBetween_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        Select Case table.CurrentCol.DataType
+            Case ColumnDataType.Integer, ColumnDataType.Numeric, ColumnDataType.Currency
+                ShowDataDialog(New frmFilterNumericBetween(table, table.CurrentCol, True))
+        End Select
+    End Sub
+
+    Private Sub btnFilterSelect_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        ShowDataDialog(New frmFilterSelect(table, table.CurrentCol))
+    End Sub
+
+    Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmFilterExpression(GlobalProperties.CurrentTable))
+    End Sub
 #End Region
 
 #Region "表"
+    Private Sub btnMoveDataBase_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If String.IsNullOrEmpty(GlobalProperties.ProjectFile) Then Exit Sub
+        Using f As New frmMoveDataBase : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    ''' <summary>
+    ''' 选择当前表筛选树的各级列，并在表格左边打开筛选树
+    ''' </summary>
+    Private Sub btnFilterTree_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Exit Sub
+        Using f As New frmSelectField(t.BaseTable)
+            f.Fields = t.FilterTreeColumns
+            If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            t.FilterTreeColumns = f.Fields
+        End Using
+        ProjectFunction.SaveSheet(t, t._displayName & ProjectFunction.DockSettingsSuffix)
+        MainForm.Instance.ShowTrees(t, True, False)
+    End Sub
+
+    ''' <summary>
+    ''' 选择当前表加载树的各级列，并在表格左边打开加载树
+    ''' </summary>
+    Private Sub btnLoadTree_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Exit Sub
+        Using f As New frmSelectField(t.BaseTable)
+            f.Fields = t.LoadTreeColumns
+            If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            t.LoadTreeColumns = f.Fields
+        End Using
+        ProjectFunction.SaveSheet(t, t._displayName & ProjectFunction.DockSettingsSuffix)
+        MainForm.Instance.ShowTrees(t, False, True)
+    End Sub
+
+    Private Sub btnInitialize_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.DataTables Is Nothing Then Exit Sub
+        Using f As New frmInitialize : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnSaveView_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmSaveTableView(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnViewList_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmTableViewList(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnDockSetting_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmDockSeting(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnTableProperty_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmDataTableProperty : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnRelations_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.Relations Is Nothing Then Exit Sub
+        Using f As New frmDataRelationList : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnNewTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        RenameTable(True)
+    End Sub
+
+    Private Sub btnRenameTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable IsNot Nothing Then RenameTable(False)
+    End Sub
+
+    ''' <summary>
+    ''' 新建表或重命名当前表；项目中已有的表名不能再用
+    ''' </summary>
+    Private Shared Sub RenameTable(ByVal isNew As Boolean)
+        If FriendProperties.DbDataset Is Nothing Then Exit Sub
+        Using f As New frmRenameTable
+            f._IsNew = isNew
+            f.ExistTableNames = FriendProperties.DbDataset.Tables.Cast(Of System.Data.DataTable).Select(Function(t) t.TableName).ToList
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnCopyTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmCopyTable : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    ''' <summary>
+    ''' 删除当前表及其页面；有关系的表要先删除关系
+    ''' </summary>
+    Private Sub btnDeleteTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Exit Sub
+        If Not MainForm.Instance.RemoveTable(t) Then MessageBox.Show(MainForm.Instance, "表 " & t._displayName & " 用于关系，请先删除它的关系。", "删除表")
+    End Sub
+
+    Private Sub btnAddColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmAddDataColumn : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnAddExpressionColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmAddExpressionColumn : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnModifyColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing OrElse GlobalProperties.CurrentTable.CurrentColName Is Nothing Then Exit Sub
+        Using f As New frmModiDataColumn : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    ''' <summary>
+    ''' 删除当前表的当前列；用于关系、约束或表达式的列不能删除
+    ''' </summary>
+    Private Sub btnDeleteColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim t As Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.CurrentColName Is Nothing Then Exit Sub
+        Try
+            t.BaseTable.Columns.Remove(t.CurrentColName)
+        Catch ex As ArgumentException
+            MessageBox.Show(MainForm.Instance, ex.Message, "删除列")
+            Exit Sub
+        End Try
+        t.ColumnsChanged()
+    End Sub
 #End Region
 
 #Region "导入导出"
@@ -238,6 +514,30 @@ Public Class RibbonCreateor
 #End Region
 
 #Region "项目"
+    Private Sub btnUserStyle_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserStyleEditor
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnPublish_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmPublish
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnUserFunctions_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserFunctions
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnCodeManager_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmCodeManager
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
     Private Sub btnLookAndFeel_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmLookAndFeelProperty
@@ -253,6 +553,12 @@ Public Class RibbonCreateor
 
     Private Sub btnNewProject_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmNewFile
+            f.ShowDialog(MainForm.Instance)
+        End Using
+    End Sub
+
+    Private Sub btnUsers_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUsers
             f.ShowDialog(MainForm.Instance)
         End Using
     End Sub
@@ -291,8 +597,8 @@ Public Class RibbonCreateor
     ''' 打开项目后, 窗口组列出项目中的窗口设计
     ''' </summary>
     Friend Sub ShowWindows()
-        Do While WindowGroup.Count > 1
-            WindowGroup.RemoveAt(1)
+        Do While WindowGroup.Count > 3
+            WindowGroup.RemoveAt(3)
         Loop
         Do While RunGroup.Count > 0
             RunGroup.RemoveAt(0)
@@ -302,6 +608,23 @@ Public Class RibbonCreateor
             AddButton(WindowGroup, CStr(row("Name")), AddressOf btnOpenWindow_Click)
             AddButton(RunGroup, CStr(row("Name")), AddressOf btnRunWindow_Click)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' 编辑最前面的设计窗口中选择的树的节点
+    ''' </summary>
+    Private Sub btnEditNodes_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim w As frmChild = Application.OpenForms.OfType(Of frmChild)().LastOrDefault()
+        If w IsNot Nothing Then w.EditTreeNodes()
+    End Sub
+
+    ''' <summary>
+    ''' 编辑节点文件, 它可以在编辑节点时打开
+    ''' </summary>
+    Private Sub btnNodeFile_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Using f As New frmUserTreeEditor
+            f.ShowDialog(MainForm.Instance)
+        End Using
     End Sub
 
     ''' <summary>

@@ -22,7 +22,7 @@ Public Class ProjectJobTests
     End Function
 
     ''' <summary>Runs drive on the first open dialog of type T once it shows, while click blocks.</summary>
-    Private Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
+    Friend Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
         Dim failure As Exception = Nothing
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
@@ -134,6 +134,212 @@ Public Class ProjectJobTests
             Using form = OpenMainForm(path)
                 Assert.Equal(Color.Yellow, form.Grid.DefaultCellStyle.BackColor)
                 Assert.Equal(DataGridViewCellBorderStyle.SingleHorizontal, form.Grid.CellBorderStyle)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>Answers the input box that click opens with text, and closes a message shown after it.</summary>
+    Friend Shared Function Answer(ByVal text As String, ByVal click As Action) As Boolean
+        Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
+        Dim answered = False
+        Dim messaged = False
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms(Application.OpenForms.Count - 1)
+                                       If box Is owner OrElse Not box.Visible Then Return
+                                       If answered Then
+                                           messaged = True
+                                           box.Close()
+                                           Return
+                                       End If
+                                       answered = True
+                                       AllControls(box).OfType(Of TextBox).First.Text = text
+                                       CType(box.AcceptButton, Button).PerformClick()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        Return messaged
+    End Function
+
+    ''' <summary>Closes a message that click shows; True when there was one.</summary>
+    Private Shared Function Dismiss(ByVal click As Action) As Boolean
+        Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
+        Dim messaged = False
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms(Application.OpenForms.Count - 1)
+                                       If box Is owner OrElse Not box.Visible Then Return
+                                       messaged = True
+                                       box.Close()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        Return messaged
+    End Function
+
+    Friend Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    <Fact>
+    Public Sub AUserFunctionIsAddedEditedRenamedAndDeletedAndKeptWithTheProject()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmUserFunctions)(
+                    Sub() MainWindowTests.RibbonButton(form, "自定义函数").PerformClick(),
+                    Sub(f)
+                        Answer("Twice", Sub() f.btnAdd.PerformClick())
+                        Answer("Half", Sub() f.btnAdd.PerformClick())
+                        Assert.False(f.RichTextBox1.ReadOnly)
+                        f.RichTextBox1.Text = "Return x / 2"
+                        f.ListBox1.SelectedIndex = 1
+                        Assert.True(f.RichTextBox1.ReadOnly)
+                        f.btnEdit.PerformClick()
+                        f.RichTextBox1.Text = "Return x * 2"
+                        Assert.True(Answer("Half", Sub() f.btnRename.PerformClick()))
+                        Assert.False(Answer("Double", Sub() f.btnRename.PerformClick()))
+                        f.ListBox1.SelectedIndex = f.ListBox1.FindStringExact("Half")
+                        Assert.Equal("Return x / 2", f.RichTextBox1.Text)
+                        f.btnDelete.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim rows = GlobalProperties.Functions.Table.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal("Double", rows(0)("Name"))
+                Assert.Equal("Return x * 2", rows(0)("Code"))
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACodeSnippetIsSavedUnderItsCategoryAndATakenNameIsRefused()
+        Dim folder = TempFolder()
+        Try
+            Using form = OpenMainForm(WriteProject(folder))
+                For Each code In {"MessageBox.Show(1)", "MessageBox.Show(2)"}
+                    WithDialog(Of frmCodeManager)(
+                        Sub() MainWindowTests.RibbonButton(form, "代码片段").PerformClick(),
+                        Sub(f)
+                            f.cmbCategory.Text = "提示"
+                            f.txtName.Text = "显示"
+                            f.txtCode.Text = code
+                            Assert.Equal(code.EndsWith("2)"), Dismiss(Sub() f.Button1.PerformClick()))
+                            Assert.Equal(code.EndsWith("1)"), f.DialogResult = DialogResult.OK)
+                            If code.EndsWith("2)") Then f.Button2.PerformClick()
+                        End Sub)
+                Next
+                Dim rows = frmCodeManager.Snippets.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal({"提示", "显示", "MessageBox.Show(1)"}, rows(0).ItemArray)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APublishWritesTheProgramTheProjectAndTheListedFilesIntoItsFolder()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Dim extra = Directory.CreateDirectory(IO.Path.Combine(folder, "资料")).FullName
+        File.WriteAllText(IO.Path.Combine(extra, "说明.txt"), "x")
+        File.WriteAllText(IO.Path.Combine(folder, "readme.txt"), "y")
+        Dim exe = IO.Path.Combine(folder, "out", "订单.exe")
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmPublish)(
+                    Sub() MainWindowTests.RibbonButton(form, "发布").PerformClick(),
+                    Sub(f)
+                        Assert.Equal(IO.Path.Combine(folder, "发布", "orders.exe"), f.txtFileName.Text)
+                        f.txtFileName.Text = exe
+                        f.txtAssemblyTitle.Text = "订单""管理"""
+                        f.txtAssemblyVersion.Text = "2.1.0.0"
+                        FtpJobTests.PickFile(IO.Path.Combine(folder, "readme.txt"), Sub() f.btnAddFile.PerformClick())
+                        f.lstFiles.Items.Add(extra)
+                        f.btnPublish.PerformClick()
+                        Assert.Equal(DialogResult.OK, f.DialogResult)
+                    End Sub)
+                Dim out = IO.Path.GetDirectoryName(exe)
+                For Each name In {"Evvivia.exe", "Stubs.dll", "订单.exe.config", "orders.xml", "readme.txt", IO.Path.Combine("资料", "说明.txt")}
+                    Assert.True(File.Exists(IO.Path.Combine(out, name)), name)
+                Next
+                Assert.Equal(New Version(2, 1, 0, 0), Reflection.AssemblyName.GetAssemblyName(exe).Version)
+                WithDialog(Of frmPublish)(
+                    Sub() MainWindowTests.RibbonButton(form, "发布").PerformClick(),
+                    Sub(f)
+                        Assert.Equal(exe, f.txtFileName.Text)
+                        Assert.Equal("订单""管理""", f.txtAssemblyTitle.Text)
+                        Assert.Equal(2, f.lstFiles.Items.Count)
+                    End Sub)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UserStylesAreAddedEditedAndAcceptedAndRestoreOrCancelDropsTheRest()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmUserStyleEditor)(
+                    Sub() MainWindowTests.RibbonButton(form, "自定义样式").PerformClick(),
+                    Sub(f)
+                        f.btnAdd.PerformClick()
+                        SetInGrid(f.PropertyGrid1, "FontBold", True)
+                        SetInGrid(f.PropertyGrid1, "BackColor", Color.Red)
+                        f.btnAccept.PerformClick()
+                        f.btnAdd.PerformClick()
+                        Assert.Equal(2, f.ListBox1.Items.Count)
+                        f.btnRestore.PerformClick()
+                        Assert.Equal(1, f.ListBox1.Items.Count)
+                        Assert.Equal(True, FindItem(f.PropertyGrid1, "FontBold").Value)
+                        f.btnAdd.PerformClick()
+                        f.btnCancel.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim rows = frmUserStyleEditor.Styles.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal({"样式1", True, Color.Red.ToArgb}, {rows(0)("Name"), rows(0)("FontBold"), rows(0)("BackColor")})
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyOrTakenProjectNameIsRefused()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmNewFile)(
+                    Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
+                    Sub(f)
+                        f.chkCreateFolder.Checked = False
+                        f.txtFolder.Text = folder
+                        f.txtName.Text = " "
+                        Assert.True(Dismiss(Sub() f.btnOK.PerformClick()))
+                        f.txtName.Text = "orders"
+                        Assert.True(Dismiss(Sub() f.btnOK.PerformClick()))
+                        Assert.Equal(DialogResult.None, f.DialogResult)
+                        f.btnCancel.PerformClick()
+                    End Sub)
+                Assert.Equal(path, GlobalProperties.ProjectFile)
+                Assert.Equal(1, Directory.GetFiles(folder).Length)
             End Using
         Finally
             Directory.Delete(folder, True)
