@@ -211,7 +211,7 @@ Public Class CustomChart
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Layout
         Me.Invalidate()
     End Sub
 
@@ -221,7 +221,7 @@ Public Class CustomGroupBox
     Inherits GroupBox
     Implements InterfaceTabindexHandler
 
-    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
         ' Refresh repaints the group box and its children synchronously, not on the next paint
         ' cycle.
         Refresh()
@@ -259,7 +259,7 @@ Public Class CustomMainTableGrid
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Layout
         Me.Invalidate()
     End Sub
 End Class
@@ -269,7 +269,7 @@ Public Class CustomPainter
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Layout
         Me.Invalidate()
     End Sub
 End Class
@@ -304,7 +304,7 @@ Public Class CustomPanel
         FormFunctions.StopSetTabOrder(Me.Controls)
     End Sub
 
-    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
         Refresh()
     End Sub
 
@@ -636,7 +636,7 @@ Partial Public Class CustomCheckBox
         End Set
     End Property
 
-    Private Sub mCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.CheckedChanged
         ' Each change of the checked state re-applies the read-only state.
         SetReadOnly()
     End Sub
@@ -1402,7 +1402,7 @@ Public Class CustomDateTimePicker
         End Set
     End Property
 
-    Private Sub mDropDownClosed(ByVal sender As Object, ByVal e As DropDownClosedEventArgs)
+    Private Sub mDropDownClosed(ByVal sender As Object, ByVal e As DropDownClosedEventArgs) Handles Me.DropDownClosed
         ' When the drop-down closes, the text shown in the box is committed to Value, so a date
         ' picked or typed there is not left only as display text.
         Me.UpdateValueWithCurrentText()

@@ -18,7 +18,7 @@ Public Class CustomTextBox
     LocalizedCategory("CatBehavior"), DefaultValue(BooleanEnum.Default)> _
     Public Property [ReadOnly]() As BooleanEnum Implements SetReadOnlyInterFace.ReadOnly
 
-    Private Sub CustomTextBox_ControlAdded(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CustomTextBox_ControlAdded(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ControlAdded
         CreaterFunctions.SetReadOnly(Me, [ReadOnly])
     End Sub
 

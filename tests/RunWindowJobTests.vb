@@ -197,4 +197,64 @@ Public Class RunWindowJobTests
             File.Delete(path)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The date box's drop-down button, which shows its calendar.
+    ''' </summary>
+    Private Shared Function CalendarButton(ByVal box As Control) As Button
+        Return box.Controls.OfType(Of Button)().First(Function(b) b.Text = "▼")
+    End Function
+
+    <Fact>
+    Public Sub TheDateBoxTakesADateFromItsCalendarAndCommitsTypedTextWhenTheCalendarCloses()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim d = CType(w.Controls("DateTimePicker1"), CustomDateTimePicker)
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(0)
+                CalendarButton(d).PerformClick()
+                Dim calendar = d.Calendar
+                Assert.True(calendar.FindForm().Visible)
+                Dim picked As New DateRangeEventArgs(#2/14/2026#, #2/14/2026#)
+                GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(calendar, {picked})
+                Application.DoEvents()
+                Assert.Equal(#2/14/2026#, row("日期"))
+
+                d.Text = #3/9/2026#.ToShortDateString() & " "
+                Assert.Equal(#2/14/2026#, row("日期"))
+                CalendarButton(d).PerformClick()
+                calendar.FindForm().Close()
+                Assert.Equal(#3/9/2026#, row("日期"))
+                Assert.Equal(#3/9/2026#.ToShortDateString(), d.Text)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyControlsRefuseTheirDropDownsAndClicks()
+        Dim combo As New CustomComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        combo.Items.AddRange({"甲", "乙"})
+        combo.Text = "甲"
+        Dim checkedBox As New CustomCheckedComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        checkedBox.Items.AddRange({"甲", "乙"})
+        Dim check As New CustomCheckBox With {.ReadOnly = BooleanEnum.TrueString}
+        Using host As New Form
+            host.Controls.AddRange({combo, checkedBox, check})
+            host.Show()
+            combo.OpenDropDown()
+            checkedBox.OpenDropDown()
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) f.Visible AndAlso (TypeOf f Is frmListBox OrElse TypeOf f Is frmMultiValueEditor))
+            Assert.Equal("甲", combo.Text)
+            check.Checked = True
+            Assert.False(check.AutoCheck)
+            check.ReadOnly = BooleanEnum.FalseString
+            check.Checked = False
+            Assert.True(check.AutoCheck)
+        End Using
+    End Sub
 End Class
