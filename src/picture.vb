@@ -34,7 +34,7 @@ Partial Public Class RecordGrid
     ''' <summary>
     ''' Every time the grid is entered, the view is refreshed again.
     ''' </summary>
-    Private Sub RecordGrid_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RecordGrid_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
         RefreshView()
     End Sub
 

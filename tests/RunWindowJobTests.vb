@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.IO
 Imports Evvivia
 
@@ -195,6 +196,67 @@ Public Class RunWindowJobTests
             End Using
         Finally
             File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWindowDesignedInTheDesignerRunsWithItsNestedAndCheckedControlsBound()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                Dim orders = GlobalProperties.Tables("订单").BaseTable
+                orders.Columns.Add("已付", GetType(Boolean))
+                orders.Rows(0)("已付") = True
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim design = Application.OpenForms.OfType(Of frmChild).Single()
+                design.InsertControl(ControlTypeEnum.GroupBox)
+                design.InsertColumn(orders.Columns("日期"), ControlTypeEnum.DateTimePicker, True, True, False)
+                design.SelectOnly(Nothing)
+                design.InsertColumn(orders.Columns("已付"), ControlTypeEnum.CheckBox, True, True, False)
+                Dim name = design.Text
+                design.Close()
+
+                RunButton(form, name).PerformClick()
+                Dim w = GlobalProperties.Forms(name)
+                Dim group = w.Pane.Controls.OfType(Of CustomGroupBox).Single()
+                Dim d = group.Controls.OfType(Of CustomDateTimePicker).Single()
+                Assert.Equal(#1/2/2026#, CType(d, C1.Win.C1Input.C1DateEdit).Value)
+                Assert.Equal("日期：", group.Controls.OfType(Of Label).Single().Text)
+                Dim check = w.Pane.Controls.OfType(Of CustomCheckBox).Single()
+                Assert.True(CBool(check.Checked))
+                check.Checked = False
+                Assert.Equal(False, orders.Rows(0)("已付"))
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Equal(#3/4/2026#, CType(d, C1.Win.C1Input.C1DateEdit).Value)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWindowPrintsItsControlsOnAPageOfItsPageSettings()
+        Dim page As New PrintPageProperty With {.Landscape = True, .Margins = New System.Drawing.Printing.Margins(40, 40, 60, 60)}
+        Dim path = WriteProject("订单窗口", "PageSetting=" & Uri.EscapeDataString(page.Setting) & vbLf)
+        Dim png = IO.Path.ChangeExtension(path, ".png")
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                w.Controls("TextBox1").BackColor = Color.Red
+                w.Print(png)
+                w.Close()
+            End Using
+            Using printed As New Bitmap(png)
+                Assert.Equal(New Size(1169, 827), printed.Size)
+                Assert.Equal(Color.White.ToArgb(), printed.GetPixel(30, 70).ToArgb())
+                Dim found = Enumerable.Range(0, 300).SelectMany(Function(x) Enumerable.Range(0, 300).Select(Function(y) New Point(x, y))).FirstOrDefault(Function(p) printed.GetPixel(p.X, p.Y).ToArgb() = Color.Red.ToArgb())
+                Assert.Equal(New Point(40 + 10, 60 + 40), found)
+            End Using
+        Finally
+            File.Delete(path)
+            File.Delete(png)
         End Try
     End Sub
 

@@ -174,6 +174,60 @@ Namespace WinForm
         End Sub
 
         ''' <summary>
+        ''' 打印窗口: 按窗口的页面设置（纸张、方向、边距）把窗口板画在一页上（大于页面时缩小）, 送往默认打印机;
+        ''' fileName 不为空或没有安装打印机时存为PNG文件（每英寸100点; 为空时是项目文件夹中的“窗口名.png”）
+        ''' </summary>
+        Public Sub Print(Optional ByVal fileName As String = "")
+            Dim page As PrintPageProperty = If(_page, New PrintPageProperty)
+            Using image As New Bitmap(Math.Max(1, Pane.Width), Math.Max(1, Pane.Height))
+                DrawControl(Pane, image, Point.Empty)
+                If fileName = "" AndAlso GlobalProperties.InstalledPrinters.Count > 0 Then
+                    Using doc As New System.Drawing.Printing.PrintDocument
+                        doc.DefaultPageSettings.Landscape = page.Landscape
+                        doc.DefaultPageSettings.Margins = page.Margins
+                        doc.DefaultPageSettings.PaperSize = page.PaperSize
+                        AddHandler doc.PrintPage, Sub(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) DrawPage(e.Graphics, image, e.MarginBounds)
+                        doc.Print()
+                    End Using
+                    Exit Sub
+                End If
+                Dim size As New Size(page.PaperSize.Width, page.PaperSize.Height)
+                If page.Landscape Then size = New Size(size.Height, size.Width)
+                Dim m As System.Drawing.Printing.Margins = page.Margins
+                Using sheet As New Bitmap(size.Width, size.Height)
+                    sheet.SetResolution(100, 100)
+                    Using g As Graphics = Graphics.FromImage(sheet)
+                        g.Clear(Color.White)
+                        DrawPage(g, image, New Rectangle(m.Left, m.Top, size.Width - m.Left - m.Right, size.Height - m.Top - m.Bottom))
+                    End Using
+                    sheet.Save(If(fileName <> "", fileName, IO.Path.Combine(GlobalProperties.ProjectPath, _mmName & ".png")), System.Drawing.Imaging.ImageFormat.Png)
+                End Using
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' 画控件, 再在它上面画其中的控件（后面的先画）
+        ''' </summary>
+        Private Shared Sub DrawControl(ByVal c As Control, ByVal image As Bitmap, ByVal location As Point)
+            If c.Width <= 0 OrElse c.Height <= 0 Then Exit Sub
+            Using part As New Bitmap(c.Width, c.Height)
+                c.DrawToBitmap(part, New Rectangle(Point.Empty, c.Size))
+                Using g As Graphics = Graphics.FromImage(image)
+                    g.DrawImage(part, location)
+                End Using
+            End Using
+            For i As Integer = c.Controls.Count - 1 To 0 Step -1
+                Dim child As Control = c.Controls(i)
+                If child.Visible Then DrawControl(child, image, location + CType(child.Location, Size))
+            Next
+        End Sub
+
+        Private Shared Sub DrawPage(ByVal g As Graphics, ByVal image As Image, ByVal bounds As Rectangle)
+            Dim scale As Double = Math.Min(1, Math.Min(bounds.Width / image.Width, bounds.Height / image.Height))
+            g.DrawImage(image, New Rectangle(bounds.Location, New Size(CInt(image.Width * scale), CInt(image.Height * scale))))
+        End Sub
+
+        ''' <summary>
         ''' 控件显示表的当前行
         ''' </summary>
         Private Sub LoadDataRow()
