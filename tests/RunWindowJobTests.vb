@@ -60,6 +60,8 @@ Public Class RunWindowJobTests
         Dim path = WriteProject("订单窗口", "")
         Try
             Using form = OpenMainForm(path)
+                Assert.Null(GlobalProperties.Forms("没有的窗口"))
+                Assert.Equal({"订单窗口"}, GlobalProperties.Forms.Select(Function(f) f.Name).ToArray())
                 RunButton(form, "订单窗口").PerformClick()
                 Dim w = GlobalProperties.Forms("订单窗口")
                 Assert.True(w.Opened)

@@ -15,8 +15,7 @@ Public Class FormCollection
         Get
             Dim f As WinForm.Form = Nothing
             If _forms.TryGetValue(name, f) AndAlso f.Opened Then Return f
-            If FriendProperties.DbDataset Is Nothing Then Return Nothing
-            Dim rows As DataRow() = frmChild.FormsTable().Select("Name = '" & name.Replace("'", "''") & "'")
+            Dim rows As DataRow() = Designs().Where(Function(r) String.Equals(CStr(r("Name")), name, StringComparison.OrdinalIgnoreCase)).ToArray
             If rows.Length = 0 Then Return Nothing
             f = New WinForm.Form(rows(0))
             _forms(name) = f
@@ -29,19 +28,24 @@ Public Class FormCollection
     ''' </summary>
     Public ReadOnly Property Count() As Integer
         Get
-            If FriendProperties.DbDataset Is Nothing Then Return 0
-            Return frmChild.FormsTable().Rows.Count
+            Return Designs().Count
         End Get
     End Property
 
     Public Function GetEnumerator() As IEnumerator(Of WinForm.Form) Implements IEnumerable(Of WinForm.Form).GetEnumerator
         Dim list As New List(Of WinForm.Form)
-        If FriendProperties.DbDataset IsNot Nothing Then
-            For Each row As DataRow In frmChild.FormsTable().Rows
-                list.Add(Item(CStr(row("Name"))))
-            Next
-        End If
+        For Each row As DataRow In Designs()
+            list.Add(Item(CStr(row("Name"))))
+        Next
         Return list.GetEnumerator()
+    End Function
+
+    ''' <summary>
+    ''' 项目中的窗口设计（没有打开项目或没有设计时为空）
+    ''' </summary>
+    Private Shared Function Designs() As List(Of DataRow)
+        If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "Forms") Then Return New List(Of DataRow)
+        Return frmChild.FormsTable().Rows.Cast(Of DataRow).ToList()
     End Function
 
     Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
