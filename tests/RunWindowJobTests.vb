@@ -321,4 +321,48 @@ Public Class RunWindowJobTests
             Assert.True(check.AutoCheck)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub GridCellsOfAComboListColumnSuggestItsItemsAndABuiltInDateColumnDropsDownACalendar()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                Dim columns = GlobalProperties.DataTables("订单").DataCols
+                columns("类别").Settings.ComboList = "食品|饮料|日用"
+                columns("日期").Settings.UsetBuildInEditor = True
+                Dim grid = form.Grid
+                grid.CurrentCell = grid.Rows(0).Cells("类别")
+                grid.BeginEdit(True)
+                Dim box = CType(grid.EditingControl, TextBox)
+                Assert.Equal(AutoCompleteMode.SuggestAppend, box.AutoCompleteMode)
+                Assert.Equal({"食品", "饮料", "日用"}, box.AutoCompleteCustomSource.Cast(Of String).ToArray())
+                grid.EndEdit()
+
+                Dim picked = False
+                Using picker As New Timer With {.Interval = 50}
+                    AddHandler picker.Tick, Sub()
+                                                Dim f = Application.OpenForms.OfType(Of frmMonthCalendar).FirstOrDefault()
+                                                If f Is Nothing Then Return
+                                                picker.Stop()
+                                                picked = True
+                                                f.MonthCalendar1.SetDate(#6/1/2026#)
+                                                GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MonthCalendar1, {New DateRangeEventArgs(#6/1/2026#, #6/1/2026#)})
+                                            End Sub
+                    picker.Start()
+                    grid.CurrentCell = grid.Rows(0).Cells("日期")
+                    grid.BeginEdit(True)
+                End Using
+                Assert.True(picked)
+                Assert.Equal(#6/1/2026#.ToShortDateString(), grid.EditingControl.Text)
+                grid.EndEdit()
+                Assert.Equal(#6/1/2026#, GlobalProperties.Tables("订单").BaseTable.Rows(0)("日期"))
+                grid.CurrentCell = grid.Rows(0).Cells("产品")
+                grid.BeginEdit(True)
+                Assert.Equal(AutoCompleteMode.None, CType(grid.EditingControl, TextBox).AutoCompleteMode)
+                grid.EndEdit()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class
