@@ -12,4 +12,17 @@ Public Class DataReceivedEventArgs
 
 #End Region
 
+    Friend Sub New(ByVal port As Port)
+        _port = port
+    End Sub
+
+    ''' <summary>
+    ''' 收到数据的端口，可从中读出数据
+    ''' </summary>
+    Public ReadOnly Property Port() As Port
+        Get
+            Return _port
+        End Get
+    End Property
+
 End Class

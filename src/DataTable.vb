@@ -24,6 +24,13 @@ Partial Public Class DataTable
     ''' 实际关联的DataTable
     ''' </summary>
     Public Property BaseTable() As System.Data.DataTable
+        Get
+            Return _DataTable
+        End Get
+        Set(ByVal value As System.Data.DataTable)
+            _DataTable = value
+        End Set
+    End Property
 
     Private _Cols As DataColCollection
 

@@ -11,7 +11,7 @@ Public Class KeyEventArgs
         MyBase.New(Keys.None)
         Me.tb = tb
     End Sub
-    Friend Sub New(ByVal key As KeyEventArgs, ByVal tb As Table)
+    Friend Sub New(ByVal key As System.Windows.Forms.KeyEventArgs, ByVal tb As Table)
         ' Only KeyData is taken from key. Its Handled and SuppressKeyPress are not copied, so
         ' cancelling here does not change key.
         MyBase.New(key.KeyData)

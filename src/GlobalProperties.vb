@@ -378,10 +378,25 @@ Public Module GlobalProperties
 
 #End Region
 
+    ''' <summary>
+    ''' 把项目的结构（各数据表及其列的名称、类型和标题）写入项目文件旁的“项目名.Structure.txt”
+    ''' </summary>
     Public Sub ExportStructure()
+        Dim lines As New List(Of String)
+        For Each dt As DataTable In DataTables
+            lines.Add(dt.Name)
+            For Each c As System.Data.DataColumn In dt.BaseTable.Columns
+                lines.Add(ControlChars.Tab & c.ColumnName & ControlChars.Tab & c.DataType.Name & ControlChars.Tab & c.Caption)
+            Next
+        Next
+        File.WriteAllLines(Path.ChangeExtension(ProjectFile, ".Structure.txt"), lines)
     End Sub
 
+    ''' <summary>
+    ''' 把项目的事件代码和自定义函数，按编译时的样子，写入项目文件旁的“项目名.EventCode.vb”
+    ''' </summary>
     Friend Sub ExportEventCode()
+        File.WriteAllText(Path.ChangeExtension(ProjectFile, ".EventCode.vb"), EventCode.Source())
     End Sub
 
 
@@ -468,5 +483,6 @@ Public Module GlobalProperties
         _StatusBar = New Evvivia.RibbonMenu.StatusBar
         _Vars = New VarsCollection
         _Timers = New TimerCollection
+        EventCode.Hook()
     End Sub
 End Module

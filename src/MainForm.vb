@@ -53,6 +53,7 @@ Public Class MainForm
     ''' </summary>
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Grid.EndEdit()
+        EventCode.Raise("BeforeCloseProject", EventArgs.Empty)
         ProjectFunction.SaveProject()
     End Sub
 
@@ -76,6 +77,8 @@ Public Class MainForm
             ShowPage()
         End If
         Ribbon.ShowWindows()
+        EventCode.Raise("AfterOpenProject", EventArgs.Empty)
+        If SharedState._projectSettings IsNot Nothing Then EventCode.Run(SharedState._projectSettings._loadSettingHandler, EventArgs.Empty)
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged

@@ -62,6 +62,7 @@ Public Module ProjectFunction
                 _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
             End If
             If MainForm.Instance IsNot Nothing Then MainForm.Instance.ApplyProjectSettings()
+            EventCode.Compile()
             For Each bt As System.Data.DataTable In ds.Tables
                 If bt.TableName.StartsWith(SystemTablePrefix, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim dt As New DataTable
@@ -69,6 +70,7 @@ Public Module ProjectFunction
                 GlobalProperties.DataTables.Add(bt.TableName, dt)
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
+            EventCode.Run(_projectSettings._initHandler, EventArgs.Empty)
         Finally
             OpeningProjectFile = Nothing
         End Try
@@ -89,6 +91,7 @@ Public Module ProjectFunction
     ''' </summary>
     Friend Sub SaveProject()
         If String.IsNullOrEmpty(GlobalProperties.ProjectFile) OrElse FriendProperties.DbDataset Is Nothing Then Exit Sub
+        EventCode.Raise("BeforeSaveProject", EventArgs.Empty)
         For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
             For Each row As DataRow In bt.Rows
                 If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()
@@ -98,6 +101,7 @@ Public Module ProjectFunction
             FriendProperties.DbDataset.ExtendedProperties("PublishDate") = _projectSettings.PublishDate.ToString("s", Globalization.CultureInfo.InvariantCulture)
         End If
         FriendProperties.DbDataset.WriteXml(GlobalProperties.ProjectFile, XmlWriteMode.WriteSchema)
+        EventCode.Raise("AfterSaveProject", EventArgs.Empty)
     End Sub
 
 End Module

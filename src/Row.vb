@@ -11,6 +11,28 @@ Public Class Row
         _table = table
         _dataRow = dataRow
     End Sub
+
+    ''' <summary>
+    ''' 本行所基于的DataRow
+    ''' </summary>
+    Public ReadOnly Property DataRow() As System.Data.DataRow
+        Get
+            Return _dataRow
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 指定列的值；空值读作Nothing，赋Nothing写入空值
+    ''' </summary>
+    Default Public Property Item(ByVal name As String) As Object
+        Get
+            If IsDBNull(_dataRow(name)) Then Return Nothing
+            Return _dataRow(name)
+        End Get
+        Set(ByVal value As Object)
+            _dataRow(name) = If(value, DBNull.Value)
+        End Set
+    End Property
 End Class
 
 ''' <summary>

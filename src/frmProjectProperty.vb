@@ -53,6 +53,7 @@ Friend Class frmProjectProperty
         If Grid1Changed OrElse Grid3Changed Then
             _projectSettings = CurrentProperty
             ProjectFunction.StoreProjectSettings()
+            EventCode.Compile()
             MainForm.Instance.ApplyProjectSettings()
         End If
     End Sub

@@ -1,0 +1,130 @@
+Option Compare Text
+
+''' <summary>
+''' 表格：绘制、编辑、选择、排序、滚动及鼠标键盘事件时执行项目的事件代码
+''' </summary>
+Partial Public Class C1FlexDataGrid
+
+    '上次选择变化时的当前行，行变化时执行PositionChanged
+    Private _eventPosition As Integer = -1
+
+    ''' <summary>
+    ''' 表格第rowIndex行，不是数据行时为Nothing
+    ''' </summary>
+    Private Function EventRow(ByVal rowIndex As Integer) As Row
+        If Table Is Nothing OrElse rowIndex < 0 OrElse rowIndex >= Rows.Count Then Return Nothing
+        Dim drv As DataRowView = TryCast(Rows(rowIndex).DataBoundItem, DataRowView)
+        If drv Is Nothing Then Return Nothing
+        Return New Row(Table, drv.Row)
+    End Function
+
+    ''' <summary>
+    ''' 表格第colIndex列，不是数据列时为Nothing
+    ''' </summary>
+    Private Function EventCol(ByVal colIndex As Integer) As Col
+        If Table Is Nothing OrElse Table.BaseTable Is Nothing OrElse colIndex < 0 OrElse colIndex >= Columns.Count Then Return Nothing
+        Dim name As String = Columns(colIndex).DataPropertyName
+        If Not Table.BaseTable.Columns.Contains(name) Then Return Nothing
+        Return New Col(Table, Table.BaseTable.Columns(name))
+    End Function
+
+    ''' <summary>
+    ''' 以单元格执行代码m（有的话），返回事件参数；不是数据行时不执行，返回Nothing
+    ''' </summary>
+    Private Function RunCell(ByVal m As Reflection.MethodInfo, ByVal rowIndex As Integer, ByVal colIndex As Integer, Optional ByVal style As DataGridViewCellStyle = Nothing) As RowColEventArgs
+        If m Is Nothing Then Return Nothing
+        Dim r As Row = EventRow(rowIndex)
+        If r Is Nothing Then Return Nothing
+        Dim e As New RowColEventArgs(Table, r, EventCol(colIndex), style)
+        EventCode.Run(m, e)
+        Return e
+    End Function
+
+    Private Shared Function ProjectMethods() As ProjectProperty
+        Return FriendProperties.CurrentProjectProperty
+    End Function
+
+    Private Shared Function Settings() As ProjectSettings
+        Return SharedState._projectSettings
+    End Function
+
+    Private Sub EventCode_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
+        If ProjectMethods() IsNot Nothing Then RunCell(ProjectMethods.DrawCellMethod, e.RowIndex, e.ColumnIndex, e.CellStyle)
+    End Sub
+
+    Private Sub EventCode_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles Me.CellBeginEdit
+        If ProjectMethods() Is Nothing Then Exit Sub
+        Dim args As RowColEventArgs = RunCell(ProjectMethods.PrepareEditMethod, e.RowIndex, e.ColumnIndex)
+        If args IsNot Nothing AndAlso args.Cancel Then e.Cancel = True
+    End Sub
+
+    Private Sub EventCode_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
+        If Settings() IsNot Nothing Then RunCell(Settings._startEditHandler, e.Row, e.Col)
+    End Sub
+
+    Private Sub EventCode_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles Me.CellValidating
+        If Settings() Is Nothing OrElse Not IsCurrentCellInEditMode Then Exit Sub
+        Dim args As RowColEventArgs = RunCell(Settings._validateEditHandler, e.RowIndex, e.ColumnIndex)
+        If args IsNot Nothing AndAlso args.Cancel Then e.Cancel = True
+    End Sub
+
+    Private Sub EventCode_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.AfterEdit
+        If Settings() IsNot Nothing Then RunCell(Settings._afterEditHandler, e.Row, e.Col)
+    End Sub
+
+    Private Sub EventCode_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellClick
+        RunCell(EventCode.Method("Click"), e.RowIndex, e.ColumnIndex)
+    End Sub
+
+    Private Sub EventCode_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellDoubleClick
+        RunCell(EventCode.Method("DoubleClick"), e.RowIndex, e.ColumnIndex)
+    End Sub
+
+    Private Sub EventCode_CellMouseEnter(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellMouseEnter
+        If Settings() IsNot Nothing Then RunCell(Settings.MouseEnterCellMethod, e.RowIndex, e.ColumnIndex)
+    End Sub
+
+    Private Sub EventCode_CellMouseLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellMouseLeave
+        If Settings() IsNot Nothing Then RunCell(Settings.MouseLeaveCellMethod, e.RowIndex, e.ColumnIndex)
+    End Sub
+
+    ''' <summary>
+    ''' KeyDown、KeyUp：代码取消时按键不再传给表格
+    ''' </summary>
+    Private Sub RunKey(ByVal m As Reflection.MethodInfo, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If m Is Nothing OrElse Table Is Nothing Then Exit Sub
+        Dim args As New KeyEventArgs(e, Table)
+        EventCode.Run(m, args)
+        If args.Handled Then e.Handled = True
+        If args.SuppressKeyPress Then e.SuppressKeyPress = True
+    End Sub
+
+    Private Sub EventCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If Settings() IsNot Nothing Then RunKey(Settings._keyDownHandler, e)
+    End Sub
+
+    Private Sub EventCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        If Settings() IsNot Nothing Then RunKey(Settings._keyUpHandler, e)
+    End Sub
+
+    Private Sub EventCode_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles Me.Scroll
+        If Settings() IsNot Nothing AndAlso Table IsNot Nothing Then EventCode.Run(Settings._scrollHandler, New TableEventArgs(Table))
+    End Sub
+
+    Private Sub EventCode_Sorted(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Sorted
+        If Table IsNot Nothing Then EventCode.Raise("AfterSort", New TableEventArgs(Table))
+    End Sub
+
+    ''' <summary>
+    ''' 当前单元格变化后执行AfterSelChange，当前行变化时再执行PositionChanged
+    ''' </summary>
+    Private Sub EventCode_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.AfterRowColChange
+        If Table Is Nothing OrElse e.Row < 0 Then Exit Sub
+        EventCode.Raise("AfterSelChange", New RowColPositionEventArgs(Table, e.Row))
+        If e.Row <> _eventPosition Then
+            _eventPosition = e.Row
+            EventCode.Raise("PositionChanged", New RowColPositionEventArgs(Table, e.Row))
+        End If
+    End Sub
+
+End Class

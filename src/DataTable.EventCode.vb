@@ -1,0 +1,64 @@
+Option Compare Text
+
+''' <summary>
+''' 数据表：列值和行变化时执行项目的事件代码
+''' </summary>
+Partial Public Class DataTable
+
+    ''' <summary>
+    ''' 显示本数据表的表，事件参数中的表
+    ''' </summary>
+    Private Function EventTable() As Table
+        If GlobalProperties.Tables Is Nothing Then Return Nothing
+        Return GlobalProperties.Tables(_DataTable.TableName)
+    End Function
+
+    ''' <summary>
+    ''' 以行row和列column执行代码m（有的话），返回事件参数
+    ''' </summary>
+    Private Function RunRowCol(ByVal m As Reflection.MethodInfo, ByVal row As DataRow, ByVal column As DataColumn) As RowColEventArgs
+        If m Is Nothing Then Return Nothing
+        Dim t As Table = EventTable()
+        Dim e As New RowColEventArgs(t, New Row(t, row), If(column Is Nothing, Nothing, New Col(t, column)))
+        EventCode.Run(m, e)
+        Return e
+    End Function
+
+    ''' <summary>
+    ''' DataColChanging：代码取消时列保持原值
+    ''' </summary>
+    Private Sub _DataTable_ColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanging
+        If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
+        Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangingMethod, e.Row, e.Column)
+        If args IsNot Nothing AndAlso args.Cancel Then e.ProposedValue = e.Row(e.Column)
+    End Sub
+
+    Private Sub _DataTable_ColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanged
+        If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangedMethod, e.Row, e.Column)
+    End Sub
+
+    ''' <summary>
+    ''' DataRowAdding：新行还未加入数据表
+    ''' </summary>
+    Private Sub _DataTable_TableNewRow(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs) Handles _DataTable.TableNewRow
+        If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddingMethod, e.Row, Nothing)
+    End Sub
+
+    Private Sub _DataTable_RowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles _DataTable.RowChanged
+        If FriendProperties.CurrentProjectProperty Is Nothing OrElse e.Action <> DataRowAction.Add Then Exit Sub
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddedMethod, e.Row, Nothing)
+    End Sub
+
+    Private Sub _DataTable_RowDeleting(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles _DataTable.RowDeleting
+        If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowDeletingMethod, e.Row, Nothing)
+    End Sub
+
+    Private Sub _DataTable_RowDeleted(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles _DataTable.RowDeleted
+        If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowDeletedMethod, e.Row, Nothing)
+    End Sub
+
+End Class
