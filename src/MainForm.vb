@@ -59,6 +59,7 @@ Public Class MainForm
     ''' </summary>
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Grid.EndEdit()
+        EventCode.Raise("BeforeCloseProject", EventArgs.Empty)
         ProjectFunction.SaveProject()
     End Sub
 
@@ -83,6 +84,8 @@ Public Class MainForm
         End If
         Ribbon.ShowWindows()
         Ribbon.ShowProjectRibbon()
+        EventCode.Raise("AfterOpenProject", EventArgs.Empty)
+        If SharedState._projectSettings IsNot Nothing Then EventCode.Run(SharedState._projectSettings._loadSettingHandler, EventArgs.Empty)
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged
