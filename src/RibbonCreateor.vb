@@ -49,6 +49,8 @@ Public Class RibbonCreateor
         AddButton(g, "升序", Sub(sender, e) Syscmd.Sort.Ascending())
         g = AddGroup(tabData, "编辑")
         AddButton(g, "插入文件", Sub(sender, e) Syscmd.Edit.InsertFile())
+        AddButton(g, "查找", AddressOf btnFind_Click)
+        AddButton(g, "替换", AddressOf btnReplace_Click)
 
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
@@ -194,6 +196,24 @@ Public Class RibbonCreateor
         Dim table As Table = GlobalProperties.CurrentTable
         If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
         ShowDataDialog(New frmFilterSelect(table, table.CurrentCol))
+    End Sub
+
+    Private Sub btnFind_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowFindReplace(False)
+    End Sub
+
+    Private Sub btnReplace_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowFindReplace(True)
+    End Sub
+
+    ''' <summary>
+    ''' 为当前表打开查找（isReplace 为 False）或替换窗口，窗口不挡住主窗口的操作
+    ''' </summary>
+    Private Shared Sub ShowFindReplace(ByVal isReplace As Boolean)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Dim f As New frmFindReplace(GlobalProperties.CurrentTable)
+        f.IsReplaceWindow = isReplace
+        f.Show(MainForm.Instance)
     End Sub
 
     Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)

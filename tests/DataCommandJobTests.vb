@@ -227,6 +227,66 @@ Public Class DataCommandJobTests
     End Sub
 
     <Fact>
+    Public Sub FindMovesTheCursorToEachMatchAndReplaceChangesTheMatchedCells()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "产品", 0)
+                Click(form, "查找")
+                Dim find = Application.OpenForms.OfType(Of frmFindReplace).Single()
+                Assert.Equal(193, find.Height)
+                Assert.Equal("产品", find.ColList.SelectedItem)
+                find.ColList.SelectedIndex = 0
+                find.MatchMode.SelectedIndex = 1
+                find.ContentFind.Text = "5"
+                find.FindNext.PerformClick()
+                Assert.Equal({1, 1}, {form.Grid.CurrentCell.RowIndex, form.Grid.CurrentCell.OwningColumn.Index})
+                find.FindNext.PerformClick()
+                Assert.Equal({2, 1}, {form.Grid.CurrentCell.RowIndex, form.Grid.CurrentCell.OwningColumn.Index})
+                find.MatchMode.SelectedIndex = 2
+                find.CaseSensitive.Checked = True
+                find.ContentFind.Text = "x"
+                Dim message As String = Nothing
+                Using closer As New Timer With {.Interval = 50}
+                    AddHandler closer.Tick, Sub()
+                                                Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmFindReplace)
+                                                If box Is Nothing Then Return
+                                                closer.Stop()
+                                                message = box.Text
+                                                box.Close()
+                                            End Sub
+                    closer.Start()
+                    find.FindNext.PerformClick()
+                End Using
+                Assert.Equal(find.Text, message)
+                find.Close()
+
+                Click(form, "替换")
+                Dim replace = Application.OpenForms.OfType(Of frmFindReplace).Single()
+                Assert.Equal(311, replace.Height)
+                Assert.Equal(2, replace.MatchMode.SelectedIndex)
+                Assert.True(replace.CaseSensitive.Checked)
+                replace.CaseSensitive.Checked = False
+                Assert.Equal("数量", replace.ColList.SelectedItem)
+                replace.ColList.SelectedIndex = 0
+                replace.ContentFind.Text = "pd"
+                replace.ContentReplace.Text = "QQ"
+                replace.cmdReplace.PerformClick()
+                Assert.Equal("PD01", form.Grid.Rows(0).Cells("产品").Value)
+                replace.cmdReplace.PerformClick()
+                Assert.Equal("QQ01", form.Grid.Rows(0).Cells("产品").Value)
+                Assert.Equal(1, form.Grid.CurrentCell.RowIndex)
+                replace.ReplaceMode.SelectedIndex = 1
+                replace.cmdReplaceAll.PerformClick()
+                Assert.Equal({"QQ01", "QQ", "XB*1", ""}, Shown(form, "产品"))
+                replace.Close()
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FilterRulesEscapeLiteralsNegateWithNullsAndCompareWholeDays()
         Dim t As New System.Data.DataTable
         t.Columns.Add("名称", GetType(String))
