@@ -51,6 +51,11 @@ Public Class RibbonCreateor
         AddButton(g, "插入文件", Sub(sender, e) Syscmd.Edit.InsertFile())
         AddButton(g, "查找", AddressOf btnFind_Click)
         AddButton(g, "替换", AddressOf btnReplace_Click)
+        g = AddGroup(tabData, "格式")
+        AddButton(g, "列宽", AddressOf btnColWidth_Click)
+        AddButton(g, "行高", AddressOf btnRowHeight_Click)
+        AddButton(g, "隐藏列", AddressOf btnHideCol_Click)
+        AddButton(g, "取消隐藏列", AddressOf btnUnHideCol_Click)
 
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
@@ -214,6 +219,31 @@ Public Class RibbonCreateor
         Dim f As New frmFindReplace(GlobalProperties.CurrentTable)
         f.IsReplaceWindow = isReplace
         f.Show(MainForm.Instance)
+    End Sub
+
+    Private Sub btnColWidth_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        ShowDataDialog(New frmColWidth(table))
+    End Sub
+
+    Private Sub btnRowHeight_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmRowHeight(GlobalProperties.CurrentTable))
+    End Sub
+
+    ''' <summary>
+    ''' 在表格中隐藏当前列
+    ''' </summary>
+    Private Sub btnHideCol_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.Grid.CurrentCell Is Nothing Then Exit Sub
+        table.Grid.CurrentCell.OwningColumn.Visible = False
+    End Sub
+
+    Private Sub btnUnHideCol_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmUnHideCol(GlobalProperties.CurrentTable))
     End Sub
 
     Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)

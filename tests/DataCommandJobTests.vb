@@ -287,6 +287,62 @@ Public Class DataCommandJobTests
     End Sub
 
     <Fact>
+    Public Sub WidthHeightAndHiddenColumnsChangeTheGrid()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "数量", 0)
+                form.Grid.Rows(0).Cells("日期").Selected = True
+                Using OnDialog(Of frmColWidth)(Sub(f)
+                                                  Assert.Equal(form.Grid.Columns("数量").Width.ToString(), f.txtColWidth.Text)
+                                                  f.txtColWidth.Text = "155"
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                    Click(form, "列宽")
+                End Using
+                Assert.Equal({155, 155}, {form.Grid.Columns("数量").Width, form.Grid.Columns("日期").Width})
+                Assert.NotEqual(155, form.Grid.Columns("产品").Width)
+
+                Using OnDialog(Of frmRowHeight)(Sub(f)
+                                                   f.txtRowHeight.Text = "40"
+                                                   f.chkSameHeight.Checked = True
+                                                   f.btnOK.PerformClick()
+                                               End Sub)
+                    Click(form, "行高")
+                End Using
+                Assert.True(form.Grid.Rows.Cast(Of DataGridViewRow).All(Function(r) r.Height = 40))
+                form.Grid.Rows(1).Cells("产品").Value = "第一行" & vbCrLf & "第二行" & vbCrLf & "第三行"
+                Using OnDialog(Of frmRowHeight)(Sub(f)
+                                                   f.AutoRowHeight.Checked = True
+                                                   f.chkSameHeight.Checked = False
+                                                   f.btnOK.PerformClick()
+                                               End Sub)
+                    Click(form, "行高")
+                End Using
+                Assert.True(form.Grid.Rows(1).Height > form.Grid.Rows(0).Height)
+
+                SelectCell(form, "产品", 0)
+                Click(form, "隐藏列")
+                SelectCell(form, "日期", 0)
+                Click(form, "隐藏列")
+                Assert.False(form.Grid.Columns("产品").Visible)
+                Using OnDialog(Of frmUnHideCol)(Sub(f)
+                                                   Assert.Equal({"产品", "日期"}, f.CheckedListBox1.Items.Cast(Of String).ToArray())
+                                                   f.Button3.PerformClick()
+                                                   f.CheckedListBox1.SetItemChecked(1, False)
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+                    Click(form, "取消隐藏列")
+                End Using
+                Assert.True(form.Grid.Columns("产品").Visible)
+                Assert.False(form.Grid.Columns("日期").Visible)
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FilterRulesEscapeLiteralsNegateWithNullsAndCompareWholeDays()
         Dim t As New System.Data.DataTable
         t.Columns.Add("名称", GetType(String))
