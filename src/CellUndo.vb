@@ -17,6 +17,15 @@ Partial Friend Class CellUndo
     End Sub
 
     ''' <summary>
+    ''' 单元格的值是否已不同于记录的值
+    ''' </summary>
+    Friend ReadOnly Property Changed() As Boolean
+        Get
+            Return Not Object.Equals(_Row(_Col), _Value)
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Redo runs exactly the same step as Undo, so any change to Undo also changes redo.
     ''' </summary>
     Public Sub Redo() Implements UndoBase.Redo

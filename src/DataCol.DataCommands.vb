@@ -57,4 +57,13 @@ Partial Public Class DataCol
         End Get
     End Property
 
+    ''' <summary>
+    ''' 列是否已锁定
+    ''' </summary>
+    Friend ReadOnly Property IsLocked() As Boolean
+        Get
+            Return _locked
+        End Get
+    End Property
+
 End Class

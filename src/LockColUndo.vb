@@ -10,6 +10,18 @@ Partial Public Class LockColUndo
 
 #End Region
 
+#Region "构造"
+
+    ''' <summary>
+    ''' 记下各列的新锁定状态 lockStates；重做（Redo）时设为新状态，记录随之取反
+    ''' </summary>
+    Friend Sub New(ByVal cols As List(Of DataCol), ByVal lockStates As List(Of Boolean))
+        _cols = cols
+        _lockStates = lockStates
+    End Sub
+
+#End Region
+
 #Region "方法"
 
     ''' <summary>

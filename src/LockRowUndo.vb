@@ -10,6 +10,18 @@ Partial Public Class LockRowUndo
 #End Region
 
 
+#Region "构造"
+
+    ''' <summary>
+    ''' 记下各行锁定列的新值 values；重做（Redo）时换上新值并记下原值
+    ''' </summary>
+    Friend Sub New(ByVal rows As List(Of System.Data.DataRow), ByVal values As List(Of Object))
+        _rows = rows
+        _values = values
+    End Sub
+
+#End Region
+
 #Region "属性"
 
     ''' <summary>

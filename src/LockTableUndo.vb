@@ -10,6 +10,18 @@ Partial Public Class LockTableUndo
 
 #End Region
 
+#Region "构造"
+
+    ''' <summary>
+    ''' 记下表的新锁定状态 locked；重做（Redo）时设为新状态，记录随之取反
+    ''' </summary>
+    Friend Sub New(ByVal table As DataTable, ByVal locked As Boolean)
+        _table = table
+        _locked = locked
+    End Sub
+
+#End Region
+
 #Region "方法"
 
     ''' <summary>

@@ -56,6 +56,16 @@ Public Class RibbonCreateor
         AddButton(g, "行高", AddressOf btnRowHeight_Click)
         AddButton(g, "隐藏列", AddressOf btnHideCol_Click)
         AddButton(g, "取消隐藏列", AddressOf btnUnHideCol_Click)
+        AddButton(g, "左对齐", AddressOf btnAlignLeft_Click)
+        AddButton(g, "居中", AddressOf btnAlignCenter_Click)
+        AddButton(g, "右对齐", AddressOf btnAlignRight_Click)
+        g = AddGroup(tabData, "锁定")
+        AddButton(g, "锁定行", AddressOf btnLockRow_Click)
+        AddButton(g, "锁定列", AddressOf btnLockCol_Click)
+        AddButton(g, "锁定表", AddressOf btnLockTable_Click)
+        g = AddGroup(tabData, "撤销")
+        AddButton(g, "撤销", AddressOf btnUndo_Click)
+        AddButton(g, "重做", AddressOf btnRedo_Click)
 
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
@@ -244,6 +254,88 @@ Public Class RibbonCreateor
     Private Sub btnUnHideCol_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         ShowDataDialog(New frmUnHideCol(GlobalProperties.CurrentTable))
+    End Sub
+
+    Private Sub btnUndo_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        GlobalProperties.CurrentTable.Grid.EndEdit()
+        GlobalProperties.CurrentTable.UndoList.Undo()
+    End Sub
+
+    Private Sub btnRedo_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        GlobalProperties.CurrentTable.UndoList.Redo()
+    End Sub
+
+    ''' <summary>
+    ''' 锁定选定的行（没有选定时为当前行），第一行已锁定时则解锁；表中没有锁定列时先加上
+    ''' </summary>
+    Private Sub btnLockRow_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing Then Exit Sub
+        Dim rows As List(Of DataRow) = table.SelectedRows()
+        If rows.Count = 0 Then Exit Sub
+        If Not table.BaseTable.Columns.Contains(SysLockKey) Then table.BaseTable.Columns.Add(SysLockKey, GetType(Boolean))
+        Dim locked As Boolean = Not Table.IsRowLocked(rows(0))
+        Dim values As New List(Of Object)
+        For i As Integer = 1 To rows.Count
+            values.Add(locked)
+        Next
+        AddUndoStep(table, New LockRowUndo(rows, values))
+    End Sub
+
+    ''' <summary>
+    ''' 锁定当前列，已锁定时则解锁
+    ''' </summary>
+    Private Sub btnLockCol_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
+        Dim dc As DataCol = table.DataColOf(table.CurrentColName)
+        AddUndoStep(table, New LockColUndo(New List(Of DataCol) From {dc}, New List(Of Boolean) From {Not dc.IsLocked}))
+    End Sub
+
+    ''' <summary>
+    ''' 锁定当前表，已锁定时则解锁
+    ''' </summary>
+    Private Sub btnLockTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing Then Exit Sub
+        Dim dt As DataTable = GlobalProperties.DataTables(table.BaseTable.TableName)
+        AddUndoStep(table, New LockTableUndo(dt, Not dt.IsReadOnly))
+    End Sub
+
+    Private Sub btnAlignLeft_Click(ByVal sender As Object, ByVal e As EventArgs)
+        AlignColumns(C1.Win.C1FlexGrid.TextAlignEnum.Left)
+    End Sub
+
+    Private Sub btnAlignCenter_Click(ByVal sender As Object, ByVal e As EventArgs)
+        AlignColumns(C1.Win.C1FlexGrid.TextAlignEnum.Center)
+    End Sub
+
+    Private Sub btnAlignRight_Click(ByVal sender As Object, ByVal e As EventArgs)
+        AlignColumns(C1.Win.C1FlexGrid.TextAlignEnum.Right)
+    End Sub
+
+    ''' <summary>
+    ''' 选定单元格所在的列（没有选定时为当前列）的文字按 align 对齐
+    ''' </summary>
+    Private Shared Sub AlignColumns(ByVal align As C1.Win.C1FlexGrid.TextAlignEnum)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing Then Exit Sub
+        Dim names As List(Of String) = table.SelectedColNames()
+        Dim aligns As New List(Of C1.Win.C1FlexGrid.TextAlignEnum)
+        For Each name As String In names
+            aligns.Add(align)
+        Next
+        AddUndoStep(table, New TextAlignUndo(table, names, aligns))
+    End Sub
+
+    ''' <summary>
+    ''' 做一个记下了新状态的步骤（重做它即做），并记入表的撤销列表
+    ''' </summary>
+    Private Shared Sub AddUndoStep(ByVal table As Table, ByVal [step] As UndoBase)
+        [step].Redo()
+        table.UndoList.Add([step])
     End Sub
 
     Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)

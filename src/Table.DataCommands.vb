@@ -73,4 +73,49 @@ Partial Public Class Table
     End Sub
 #End Region
 
+#Region "撤销"
+    ''' <summary>
+    ''' 本表的撤销列表
+    ''' </summary>
+    Friend ReadOnly Property UndoList() As UndoInfoListClass
+        Get
+            If _undoInfo Is Nothing Then _undoInfo = New UndoInfoListClass
+            Return _undoInfo
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 行 row 是否已锁定（锁定列 SysLockKey 为True）
+    ''' </summary>
+    Friend Shared Function IsRowLocked(ByVal row As DataRow) As Boolean
+        Return row.Table.Columns.Contains(SysLockKey) AndAlso Not IsDBNull(row(SysLockKey)) AndAlso CBool(row(SysLockKey))
+    End Function
+
+    ''' <summary>
+    ''' 表格中选定单元格所在的列（没有选定时为当前列）的列名
+    ''' </summary>
+    Friend Function SelectedColNames() As List(Of String)
+        Dim names As New List(Of String)
+        For Each cell As DataGridViewCell In _grid.SelectedCells
+            If Not names.Contains(cell.OwningColumn.DataPropertyName) Then names.Add(cell.OwningColumn.DataPropertyName)
+        Next
+        If names.Count = 0 AndAlso CurrentColName IsNot Nothing Then names.Add(CurrentColName)
+        Return names
+    End Function
+
+    ''' <summary>
+    ''' 表格中选定单元格所在的行（没有选定时为当前行）
+    ''' </summary>
+    Friend Function SelectedRows() As List(Of DataRow)
+        Dim rows As New List(Of DataRow)
+        For Each cell As DataGridViewCell In _grid.SelectedCells
+            Dim drv As DataRowView = TryCast(cell.OwningRow.DataBoundItem, DataRowView)
+            If drv IsNot Nothing AndAlso Not rows.Contains(drv.Row) Then rows.Add(drv.Row)
+        Next
+        Dim current As DataRowView = TryCast(_View.Current, DataRowView)
+        If rows.Count = 0 AndAlso current IsNot Nothing Then rows.Add(current.Row)
+        Return rows
+    End Function
+#End Region
+
 End Class

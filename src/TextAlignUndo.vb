@@ -14,6 +14,19 @@ Partial Public Class TextAlignUndo
 
 #End Region
 
+#Region "构造"
+
+    ''' <summary>
+    ''' 记下表 table 中各列的新对齐方式 textAligns；重做（Redo）时换上新值并记下原值
+    ''' </summary>
+    Friend Sub New(ByVal table As Table, ByVal columnNames As List(Of String), ByVal textAligns As List(Of C1.Win.C1FlexGrid.TextAlignEnum))
+        _table = table
+        _columnNames = columnNames
+        _textAligns = textAligns
+    End Sub
+
+#End Region
+
 #Region "方法"
 
     ''' <summary>

@@ -343,6 +343,89 @@ Public Class DataCommandJobTests
     End Sub
 
     <Fact>
+    Public Sub EditsLocksAndAlignmentAreUndoneAndRedoneFromTheRibbon()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "数量", 0)
+                form.Grid.BeginEdit(True)
+                form.Grid.EditingControl.Text = "8"
+                form.Grid.EndEdit()
+                Dim row = GlobalProperties.DataTables("订单").BaseTable.Rows(0)
+                Assert.Equal(8, row("数量"))
+                Click(form, "撤销")
+                Assert.Equal(3, row("数量"))
+                Click(form, "重做")
+                Assert.Equal(8, row("数量"))
+
+                Click(form, "锁定行")
+                Assert.False(form.Grid.BeginEdit(True))
+                Assert.DoesNotContain(form.Grid.Columns.Cast(Of DataGridViewColumn), Function(c) c.Visible AndAlso c.DataPropertyName = ProjectFunction.SysLockKey)
+                SelectCell(form, "产品", 1)
+                Click(form, "锁定列")
+                Assert.False(form.Grid.BeginEdit(True))
+                SelectCell(form, "日期", 1)
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                Click(form, "锁定表")
+                Assert.False(form.Grid.BeginEdit(True))
+                Click(form, "居中")
+                Assert.Equal(DataGridViewContentAlignment.MiddleCenter, form.Grid.Columns("日期").DefaultCellStyle.Alignment)
+
+                Click(form, "撤销")
+                Assert.Equal(DataGridViewContentAlignment.MiddleLeft, form.Grid.Columns("日期").DefaultCellStyle.Alignment)
+                Click(form, "撤销")
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                SelectCell(form, "产品", 1)
+                Click(form, "撤销")
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                SelectCell(form, "产品", 0)
+                Click(form, "撤销")
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                Click(form, "撤销")
+                Assert.Equal(3, row("数量"))
+                Click(form, "撤销")
+                Assert.Equal(3, row("数量"))
+                Click(form, "重做")
+                Assert.Equal(8, row("数量"))
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ANewStepClearsTheRedoListAndEmptyListsUndoNothing()
+        Dim t As New System.Data.DataTable
+        t.Columns.Add("数", GetType(Integer))
+        Dim row = t.Rows.Add(1)
+        Dim list As New UndoInfoListClass
+        Assert.False(list.Undo())
+        Dim first As New CellUndo(Nothing, row, "数")
+        row("数") = 2
+        Assert.True(first.Changed)
+        list.Add(first)
+        Assert.True(list.Undo())
+        Assert.Equal(1, row("数"))
+        Dim second As New CellUndo(Nothing, row, "数")
+        row("数") = 5
+        list.Add(second)
+        Assert.False(list.Redo())
+        Assert.True(list.Undo())
+        Assert.Equal(1, row("数"))
+        Assert.False(list.Undo())
+        Assert.True(list.Redo())
+        Assert.Equal(5, row("数"))
+    End Sub
+
+    <Fact>
     Public Sub FilterRulesEscapeLiteralsNegateWithNullsAndCompareWholeDays()
         Dim t As New System.Data.DataTable
         t.Columns.Add("名称", GetType(String))

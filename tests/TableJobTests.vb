@@ -54,32 +54,6 @@ Public Class TableJobTests
     End Sub
 
     <Fact>
-    Public Sub EditingACellRecordsAnUndoThatSwapsTheValueBackAndForth()
-        Dim path = WriteProject()
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Try
-            Using form As New MainForm()
-                form.Show()
-                form.Grid.CurrentCell = form.Grid(1, 1)
-                Assert.True(form.Grid.BeginEdit(False))
-                form.Grid.CancelEdit()
-                form.Grid.EndEdit()
-                Dim undo = CType(GetType(C1FlexDataGrid).GetField("Undo", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.Grid), UndoBase)
-                Assert.NotNull(undo)
-                Dim row = GlobalProperties.DataTables("订单").BaseTable.Rows(1)
-                row("数量") = 9
-                undo.Undo()
-                Assert.Equal(5, row("数量"))
-                undo.Redo()
-                Assert.Equal(9, row("数量"))
-            End Using
-        Finally
-            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
-            File.Delete(path)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub DataTablesAreFoundByNameOrIndexAndAnUnknownNameIsNothing()
         Dim path = WriteProject()
         GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
