@@ -51,6 +51,7 @@ Public Class RibbonCreateor
         AddButton(g, "插入文件", Sub(sender, e) Syscmd.Edit.InsertFile())
         AddButton(g, "查找", AddressOf btnFind_Click)
         AddButton(g, "替换", AddressOf btnReplace_Click)
+        AddButton(g, "回收站", AddressOf btnRecycle_Click)
         g = AddGroup(tabData, "格式")
         AddButton(g, "列宽", AddressOf btnColWidth_Click)
         AddButton(g, "行高", AddressOf btnRowHeight_Click)
@@ -336,6 +337,11 @@ Public Class RibbonCreateor
     Private Shared Sub AddUndoStep(ByVal table As Table, ByVal [step] As UndoBase)
         [step].Redo()
         table.UndoList.Add([step])
+    End Sub
+
+    Private Sub btnRecycle_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmRecyle(GlobalProperties.CurrentTable))
     End Sub
 
     Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)

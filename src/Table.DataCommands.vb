@@ -118,4 +118,31 @@ Partial Public Class Table
     End Function
 #End Region
 
+#Region "回收站"
+    ''' <summary>
+    ''' 本表的回收站：项目自用表 Recycle_表名，列与本表相同，随项目保存
+    ''' </summary>
+    Friend ReadOnly Property RecycleTable() As System.Data.DataTable
+        Get
+            Dim recycle As System.Data.DataTable = ProjectFunction.SystemTable("Recycle_" & BaseTable.TableName)
+            For Each col As DataColumn In BaseTable.Columns
+                If Not recycle.Columns.Contains(col.ColumnName) Then recycle.Columns.Add(col.ColumnName, col.DataType)
+            Next
+            Return recycle
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 删除的行先放进回收站
+    ''' </summary>
+    Private Sub BaseTable_RowDeleting(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+        Dim recycle As System.Data.DataTable = RecycleTable
+        Dim copy As DataRow = recycle.NewRow()
+        For Each col As DataColumn In BaseTable.Columns
+            copy(col.ColumnName) = e.Row(col)
+        Next
+        recycle.Rows.Add(copy)
+    End Sub
+#End Region
+
 End Class

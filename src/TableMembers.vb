@@ -13,6 +13,7 @@ Partial Public Class Table
         _View = New RelatedDataView
         _View.DataSource = dataTable.BaseTable
         _displayName = dataTable.BaseTable.TableName
+        AddHandler dataTable.BaseTable.RowDeleting, AddressOf BaseTable_RowDeleting
     End Sub
 #End Region
 

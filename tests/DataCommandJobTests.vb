@@ -426,6 +426,34 @@ Public Class DataCommandJobTests
     End Sub
 
     <Fact>
+    Public Sub ADeletedRowIsKeptInTheRecycleBinAndRestoredIntoTheTable()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                CType(form.Grid.Rows(1).DataBoundItem, System.Data.DataRowView).Delete()
+                Assert.Equal({"PD01", "XB*1", ""}, Shown(form, "产品"))
+                ProjectFunction.SaveProject()
+            End Using
+            Using form = OpenMainForm(path)
+                Using OnDialog(Of frmRecyle)(Sub(f)
+                                                 Assert.Equal(1, f.C1FlexGrid1.Rows.Count)
+                                                 Assert.Equal("PD02", f.C1FlexGrid1.Rows(0).Cells("产品").Value)
+                                                 f.C1FlexGrid1.Rows(0).Selected = True
+                                                 f.Button1.PerformClick()
+                                                 Assert.Equal(0, f.C1FlexGrid1.Rows.Count)
+                                                 f.Close()
+                                             End Sub)
+                    Click(form, "回收站")
+                End Using
+                Assert.Equal({"PD01", "XB*1", "", "PD02"}, Shown(form, "产品"))
+                Assert.Equal(5, form.Grid.Rows(3).Cells("数量").Value)
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FilterRulesEscapeLiteralsNegateWithNullsAndCompareWholeDays()
         Dim t As New System.Data.DataTable
         t.Columns.Add("名称", GetType(String))
