@@ -45,6 +45,13 @@ Public Class RibbonCreateor
         AddButton(g, "不介于", AddressOf btnNotBetween_Click)
         AddButton(g, "选择筛选", AddressOf btnFilterSelect_Click)
         AddButton(g, "表达式筛选", AddressOf btnFilterExpression_Click)
+        AddButton(g, "去除重复值", AddressOf btnGetUnique_Click)
+        g = AddGroup(tabData, "统计")
+        AddButton(g, "求和", AddressOf btnSum_Click)
+        AddButton(g, "平均值", AddressOf btnAverage_Click)
+        AddButton(g, "计数", AddressOf btnCount_Click)
+        AddButton(g, "最大值", AddressOf btnMax_Click)
+        AddButton(g, "最小值", AddressOf btnMin_Click)
         g = AddGroup(tabData, "排序")
         AddButton(g, "升序", Sub(sender, e) Syscmd.Sort.Ascending())
         g = AddGroup(tabData, "编辑")
@@ -342,6 +349,44 @@ Public Class RibbonCreateor
     Private Sub btnRecycle_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         ShowDataDialog(New frmRecyle(GlobalProperties.CurrentTable))
+    End Sub
+
+    '上次统计的列
+    Private _totalColumns As String
+
+    Private Sub btnSum_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Sum)
+    End Sub
+
+    Private Sub btnAverage_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Average)
+    End Sub
+
+    Private Sub btnCount_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Count)
+    End Sub
+
+    Private Sub btnMax_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Max)
+    End Sub
+
+    Private Sub btnMin_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Min)
+    End Sub
+
+    ''' <summary>
+    ''' 选择当前表中按 aggregateType 统计的列，表格在列标题下显示统计值
+    ''' </summary>
+    Private Sub ShowTotals(ByVal aggregateType As AggregateEnum)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmSelectTotalColumns(GlobalProperties.CurrentTable, aggregateType, _totalColumns)
+            If f.ShowDialog(MainForm.Instance) = DialogResult.OK Then _totalColumns = f.Values
+        End Using
+    End Sub
+
+    Private Sub btnGetUnique_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmGetUnique(GlobalProperties.CurrentTable))
     End Sub
 
     Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -454,6 +454,49 @@ Public Class DataCommandJobTests
     End Sub
 
     <Fact>
+    Public Sub TotalsShowUnderTheChosenColumnsAndGetUniqueKeepsOneRowPerValue()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
+                                                            Assert.Equal({"数量"}, f.CList.Items.Cast(Of String).ToArray())
+                                                            f.Button1.PerformClick()
+                                                            f.Button3.PerformClick()
+                                                        End Sub)
+                    Click(form, "求和")
+                End Using
+                Assert.Equal("数量" & vbCrLf & "求和：13", form.Grid.Columns("数量").HeaderText)
+                Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
+                                                            Assert.Equal({"产品", "数量", "日期", "附件"}, f.CList.Items.Cast(Of String).ToArray())
+                                                            Assert.Equal({"数量"}, f.CList.CheckedItems.Cast(Of String).ToArray())
+                                                            f.CList.SetItemChecked(0, True)
+                                                            f.Button3.PerformClick()
+                                                        End Sub)
+                    Click(form, "计数")
+                End Using
+                Assert.Equal("产品" & vbCrLf & "计数：3", form.Grid.Columns("产品").HeaderText)
+                Assert.Equal("数量" & vbCrLf & "计数：3", form.Grid.Columns("数量").HeaderText)
+
+                SelectCell(form, "数量", 0)
+                Using OnDialog(Of frmGetUnique)(Sub(f)
+                                                   Assert.Equal("数量", f.ComboBox1.SelectedItem)
+                                                   f.ComboBox2.SelectedIndex = 1
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+                    Click(form, "去除重复值")
+                End Using
+                Assert.Equal({"PD01", "XB*1", ""}, Shown(form, "产品"))
+                ProjectFunction.SaveProject()
+            End Using
+            Using form = OpenMainForm(path)
+                Assert.Equal(4, form.Grid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible))
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FilterRulesEscapeLiteralsNegateWithNullsAndCompareWholeDays()
         Dim t As New System.Data.DataTable
         t.Columns.Add("名称", GetType(String))
