@@ -61,8 +61,116 @@ Partial Public Class PictureViewer
     ''' <summary>
     ''' FTPclient must be assigned before this runs, or the call fails with NullReferenceException.
     ''' </summary>
-    Private Sub OpenFtpManager(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenFtpManager(ByVal sender As Object, ByVal e As System.EventArgs) Handles Manager.Click
         FTPclient.OpenManager()
+    End Sub
+
+    '显示的列
+    Private _ColName As String
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' 显示表 table 中当前行的图片列 colName 的图片
+    ''' </summary>
+    Friend Sub Bind(ByVal table As Table, ByVal colName As String)
+        _Table = table
+        _ColName = colName
+        _DataColumn = table.DataColOf(colName)
+        Manager.Visible = FTPclient IsNot Nothing
+        ShowRecord()
+    End Sub
+
+    Private ReadOnly Property CurrentRow() As DataRow
+        Get
+            Return CType(Table.View.Current, DataRowView).Row
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 列出当前行的图片（FlowLayoutPanel2 中每个图片一项，单击显示），显示第一个
+    ''' </summary>
+    Private Sub ShowRecord()
+        ImageFileList = Table.AttachFiles(CurrentRow(_ColName))
+        _ImageFiles = String.Join(vbCrLf, ImageFileList)
+        FlowLayoutPanel2.Controls.Clear()
+        For i As Integer = 0 To ImageFileList.Count - 1
+            Dim item As New Label With {.AutoSize = True, .Text = ImageFileList(i), .Tag = i, .Cursor = Cursors.Hand}
+            AddHandler item.Click, Sub(sender, e) ShowImage(CInt(CType(sender, Label).Tag))
+            FlowLayoutPanel2.Controls.Add(item)
+        Next
+        ShowImage(If(ImageFileList.Count > 0, 0, -1))
+    End Sub
+
+    ''' <summary>
+    ''' 显示第 index 个图片；index 为 -1 或文件不存在时不显示图片
+    ''' </summary>
+    Private Sub ShowImage(ByVal index As Integer)
+        mImageIndex = index
+        _SelectedItem = If(index >= 0, ImageFileList(index), Nothing)
+        Dim old As Image = C1PictureBox1.Image
+        C1PictureBox1.Image = Nothing
+        If old IsNot Nothing Then old.Dispose()
+        If _SelectedItem IsNot Nothing Then
+            Dim path As String = Table.AttachFilePath(_ColName, _SelectedItem)
+            If IO.File.Exists(path) Then C1PictureBox1.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
+        End If
+        RaiseEvent SelectedItemChanged(Me)
+    End Sub
+
+    Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Add.Click
+        Using dlg As New OpenFileDialog With {.Multiselect = True, .Filter = DataColumn.AttachFilter}
+            If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Exit Sub
+            For Each file As String In dlg.FileNames
+                Table.AddAttachFile(CurrentRow, _ColName, file)
+            Next
+        End Using
+        ShowRecord()
+        ShowImage(ImageFileList.Count - 1)
+    End Sub
+
+    Private Sub Delete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Delete.Click
+        If SelectedItem Is Nothing Then Exit Sub
+        Table.RemoveAttachFiles(CurrentRow, _ColName, New List(Of String) From {SelectedItem})
+        ShowRecord()
+    End Sub
+
+    Private Sub Clear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Clear.Click
+        Table.RemoveAttachFiles(CurrentRow, _ColName, New List(Of String)(ImageFileList))
+        ShowRecord()
+    End Sub
+
+    Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click
+        If SelectedItem IsNot Nothing Then Table.OpenAttachFile(Table.AttachFilePath(_ColName, SelectedItem))
+    End Sub
+
+    Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click
+        If SelectedItem Is Nothing Then Exit Sub
+        Using dlg As New SaveFileDialog With {.FileName = IO.Path.GetFileName(SelectedItem)}
+            If dlg.ShowDialog(FindForm()) = DialogResult.OK Then IO.File.Copy(Table.AttachFilePath(_ColName, SelectedItem), dlg.FileName, True)
+        End Using
+    End Sub
+
+    Private Sub Full_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Full.Click
+        SizeMode = PictureBoxSizeMode.Normal
+        C1PictureBox1.SizeMode = SizeMode
+    End Sub
+
+    Private Sub Stretch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Stretch.Click
+        SizeMode = PictureBoxSizeMode.StretchImage
+        C1PictureBox1.SizeMode = SizeMode
+    End Sub
+
+    Private Sub PrevRecord_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PrevRecord.Click
+        Table.View.MovePrevious()
+        ShowRecord()
+    End Sub
+
+    Private Sub NextRecord_Click(ByVal sender As Object, ByVal e As EventArgs) Handles NextRecord.Click
+        Table.View.MoveNext()
+        ShowRecord()
     End Sub
 
 End Class

@@ -59,6 +59,8 @@ Public Class RibbonCreateor
         AddButton(g, "查找", AddressOf btnFind_Click)
         AddButton(g, "替换", AddressOf btnReplace_Click)
         AddButton(g, "回收站", AddressOf btnRecycle_Click)
+        AddButton(g, "编辑文本", AddressOf btnEditMemo_Click)
+        AddButton(g, "附件", AddressOf btnAttachments_Click)
         g = AddGroup(tabData, "格式")
         AddButton(g, "列宽", AddressOf btnColWidth_Click)
         AddButton(g, "行高", AddressOf btnRowHeight_Click)
@@ -387,6 +389,37 @@ Public Class RibbonCreateor
     Private Sub btnGetUnique_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         ShowDataDialog(New frmGetUnique(GlobalProperties.CurrentTable))
+    End Sub
+
+    ''' <summary>
+    ''' 在 frmEditMemo 中编辑当前单元格的文字，确定后写回，可以撤销
+    ''' </summary>
+    Private Sub btnEditMemo_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
+        Dim drv As DataRowView = TryCast(table.View.Current, DataRowView)
+        If drv Is Nothing Then Exit Sub
+        table.Grid.EndEdit()
+        Using f As New frmEditMemo
+            f.Button1.DialogResult = DialogResult.OK
+            f.Button2.DialogResult = DialogResult.Cancel
+            f.TextBox1.Text = Convert.ToString(drv(table.CurrentColName))
+            If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            Dim undo As New CellUndo(table, drv.Row, table.CurrentColName)
+            drv.Row(table.CurrentColName) = If(f.TextBox1.Text = "", CObj(DBNull.Value), f.TextBox1.Text)
+            If undo.Changed Then table.UndoList.Add(undo)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 图片列或文件列的当前单元格，在 frmPictureViewer 中显示和管理附件
+    ''' </summary>
+    Private Sub btnAttachments_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentColName Is Nothing OrElse table.View.Current Is Nothing Then Exit Sub
+        Dim dc As DataCol = table.DataColOf(table.CurrentColName)
+        If dc Is Nothing OrElse dc.AttachKind = ExtendColumnTypeEnum.None Then Exit Sub
+        ShowDataDialog(New frmPictureViewer(table, table.CurrentColName))
     End Sub
 
     Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -71,6 +71,48 @@ Partial Public Class Table
         If Not files.Contains(name) Then files.Add(name)
         row(colName) = String.Join(vbCrLf, files)
     End Sub
+    ''' <summary>
+    ''' 从行 row 的列 colName 的附件中去掉 names，再按列的设置处理附件文件夹中的这些文件
+    ''' </summary>
+    Friend Sub RemoveAttachFiles(ByVal row As DataRow, ByVal colName As String, ByVal names As List(Of String))
+        Dim files As List(Of String) = AttachFiles(row(colName))
+        files.RemoveAll(Function(n) names.Contains(n))
+        row(colName) = If(files.Count = 0, CObj(DBNull.Value), String.Join(vbCrLf, files))
+        DeleteAttachFiles(colName, names)
+    End Sub
+
+    ''' <summary>
+    ''' 删除附件或记录时，复制到附件文件夹中的文件：列设为自动删除附件时删除，设为不删除时保留，
+    ''' 未设置时在 frmDeleteAttachFile 中询问，勾选以后不再询问时把这次的选择记入列的设置
+    ''' </summary>
+    Friend Sub DeleteAttachFiles(ByVal colName As String, ByVal names As List(Of String))
+        Dim dc As DataCol = DataColOf(colName)
+        Dim local As List(Of String) = names.FindAll(Function(n) Not IO.Path.IsPathRooted(n))
+        If dc Is Nothing OrElse local.Count = 0 OrElse dc.DeletesAttachFile = BooleanEnum.FalseString Then Exit Sub
+        If dc.DeletesAttachFile = BooleanEnum.Default Then
+            Using f As New frmDeleteAttachFile
+                If f.ShowDialog(MainForm.Instance) <> DialogResult.OK OrElse Not f.rdoDelete.Checked Then
+                    If f.DialogResult = DialogResult.OK AndAlso f.chkAuto.Checked Then dc.AutoDeleteAttachFile = BooleanEnum.FalseString
+                    Exit Sub
+                End If
+                If f.chkAuto.Checked Then dc.AutoDeleteAttachFile = BooleanEnum.TrueString
+            End Using
+        End If
+        For Each name As String In local
+            IO.File.Delete(AttachFilePath(colName, name))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 用系统中与文件关联的程序打开文件 path
+    ''' </summary>
+    Friend Shared Sub OpenAttachFile(ByVal path As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start(New ProcessStartInfo("xdg-open", """" & path & """") With {.UseShellExecute = False})
+        Else
+            Process.Start(path)
+        End If
+    End Sub
 #End Region
 
 #Region "撤销"
@@ -133,13 +175,15 @@ Partial Public Class Table
     End Property
 
     ''' <summary>
-    ''' 删除的行先放进回收站
+    ''' 删除的行先放进回收站，其附件按列的设置处理
     ''' </summary>
     Private Sub BaseTable_RowDeleting(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
         Dim recycle As System.Data.DataTable = RecycleTable
         Dim copy As DataRow = recycle.NewRow()
         For Each col As DataColumn In BaseTable.Columns
             copy(col.ColumnName) = e.Row(col)
+            Dim dc As DataCol = DataColOf(col.ColumnName)
+            If dc IsNot Nothing AndAlso dc.AttachKind <> ExtendColumnTypeEnum.None Then DeleteAttachFiles(col.ColumnName, AttachFiles(e.Row(col)))
         Next
         recycle.Rows.Add(copy)
     End Sub

@@ -496,6 +496,68 @@ Public Class DataCommandJobTests
         End Try
     End Sub
 
+    Private Shared Sub ClickLabel(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub AMemoIsEditedAndPicturesAreAddedShownAndDeletedWithTheirFiles()
+        Dim path = WriteProject()
+        Dim picture = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Using bmp As New Drawing.Bitmap(4, 3)
+            bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "产品", 0)
+                Using OnDialog(Of frmEditMemo)(Sub(f)
+                                                  Assert.Equal("PD01", f.TextBox1.Text)
+                                                  f.TextBox1.Text = "第一行" & vbCrLf & "第二行"
+                                                  f.Button1.PerformClick()
+                                              End Sub)
+                    Click(form, "编辑文本")
+                End Using
+                Assert.Equal("第一行" & vbCrLf & "第二行", form.Grid.Rows(0).Cells("产品").Value)
+                Click(form, "撤销")
+                Assert.Equal("PD01", form.Grid.Rows(0).Cells("产品").Value)
+
+                GlobalProperties.DataTables("订单").DataCols.ElementAt(3).ExtendColumnType = ExtendColumnTypeEnum.Image
+                SelectCell(form, "附件", 0)
+                Dim copied = IO.Path.Combine(IO.Path.GetDirectoryName(path), "Attachments", IO.Path.GetFileName(picture))
+                Using OnDialog(Of frmPictureViewer)(Sub(f)
+                                                       Assert.Null(f.PictureViewer1.C1PictureBox1.Image)
+                                                       Using PickFile(picture)
+                                                           ClickLabel(f.PictureViewer1.Add)
+                                                       End Using
+                                                       Assert.Equal(4, f.PictureViewer1.C1PictureBox1.Image.Width)
+                                                       Assert.Equal(IO.Path.GetFileName(picture), f.PictureViewer1.ImageFiles)
+                                                       Assert.True(File.Exists(copied))
+                                                       Using OnDialog(Of frmDeleteAttachFile)(Sub(d)
+                                                                                                 d.rdoDelete.Checked = True
+                                                                                                 d.chkAuto.Checked = True
+                                                                                                 d.Button1.PerformClick()
+                                                                                             End Sub)
+                                                           ClickLabel(f.PictureViewer1.Delete)
+                                                       End Using
+                                                       Assert.Null(f.PictureViewer1.C1PictureBox1.Image)
+                                                       f.Close()
+                                                   End Sub)
+                    Click(form, "附件")
+                End Using
+                Assert.False(File.Exists(copied))
+                Assert.Equal(DBNull.Value, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("附件"))
+                Using PickFile(picture)
+                    Click(form, "插入文件")
+                End Using
+                CType(form.Grid.Rows(0).DataBoundItem, System.Data.DataRowView).Delete()
+                Assert.False(File.Exists(copied))
+            End Using
+        Finally
+            File.Delete(picture)
+            Cleanup(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub FilterRulesEscapeLiteralsNegateWithNullsAndCompareWholeDays()
         Dim t As New System.Data.DataTable
