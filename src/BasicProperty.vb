@@ -66,7 +66,7 @@ Friend Class RadioButtonProperty
         End Get
         Set(ByVal value As String)
             _text = value
-
+            CType(MyBase.Control, RadioButton).Text = value
         End Set
     End Property
 
@@ -379,7 +379,7 @@ Friend Class GroupBoxProperty
         End Get
         Set(ByVal value As String)
             _text = value
-
+            ob.Text = value
         End Set
     End Property
 
@@ -689,12 +689,11 @@ Friend Class TabControlProperty
     <Browsable(False)> _
     Public Property Pages() As String
         Get
-            Return _alltext
-
+            Return FormFunctions.PagesText(tb)
         End Get
         Set(ByVal value As String)
             _alltext = value
-
+            FormFunctions.SetPages(tb, value)
         End Set
     End Property
 

@@ -40,6 +40,12 @@ Public Class MainForm
         If GlobalProperties.OpenFileArgs.Count > 0 Then
             Try
                 ProjectFunction.OpenProject(CStr(GlobalProperties.OpenFileArgs(0)))
+                If Not frmLogon.Logon() Then
+                    '取消登录：项目不打开也不保存，载入结束后关闭主窗口，程序结束
+                    FriendProperties.DbDataset = Nothing
+                    BeginInvoke(New MethodInvoker(AddressOf Close))
+                    Exit Sub
+                End If
                 ShowTables()
             Catch ex As Exception
                 MessageBox.Show(Me, "无法打开项目文件 " & CStr(GlobalProperties.OpenFileArgs(0)) & "：" & ex.Message, Text)
@@ -75,6 +81,8 @@ Public Class MainForm
             GlobalProperties.MainTable = CType(tabControl1.TabPages(0), C1MainTablePage).Table
             ShowPage()
         End If
+        Ribbon.ShowWindows()
+        Ribbon.ShowProjectRibbon()
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged
@@ -89,6 +97,8 @@ Public Class MainForm
         If page Is Nothing Then Exit Sub
         Grid.Table = page.Table
         Grid.DataSource = page.Table.View
+        page.Table.ApplySettingsToGrid()
+        ShowTrees(page.Table, page.Table.AutoOpenFilterTree, page.Table.AutoOpenLoadTree)
         GlobalProperties.CurrentTable = page.Table
     End Sub
 

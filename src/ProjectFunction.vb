@@ -30,11 +30,12 @@ Public Module ProjectFunction
 
 
     ''' <summary>
-    ''' 创建一个工程
+    ''' 创建一个工程；给了 tables 时，工程含有其中的各个表
     ''' </summary>
-    Public Function CreateProject(ByVal path As String) As Boolean
+    Public Function CreateProject(ByVal path As String, Optional ByVal tables As DataSet = Nothing) As Boolean
         Try
             Using ds As New DataSet("Project")
+                If tables IsNot Nothing Then ds.Merge(tables)
                 ds.WriteXml(path, XmlWriteMode.WriteSchema)
             End Using
             Return True
@@ -56,10 +57,11 @@ Public Module ProjectFunction
             GlobalProperties.ProjectFile = path
             FriendProperties.DbDataset = ds
             GlobalProperties.Relations = ds.Relations
-            _projectSettings = New ProjectSettings
+            _projectSettings = LoadProjectSettings()
             If ds.ExtendedProperties.Contains("PublishDate") Then
                 _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
             End If
+            If MainForm.Instance IsNot Nothing Then MainForm.Instance.ApplyProjectSettings()
             For Each bt As System.Data.DataTable In ds.Tables
                 If bt.TableName.StartsWith(SystemTablePrefix, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim dt As New DataTable
@@ -67,6 +69,7 @@ Public Module ProjectFunction
                 GlobalProperties.DataTables.Add(bt.TableName, dt)
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
+            LoadTables()
         Finally
             OpeningProjectFile = Nothing
         End Try
@@ -87,6 +90,7 @@ Public Module ProjectFunction
     ''' </summary>
     Friend Sub SaveProject()
         If String.IsNullOrEmpty(GlobalProperties.ProjectFile) OrElse FriendProperties.DbDataset Is Nothing Then Exit Sub
+        frmChild.SaveOpenDesigns()
         For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
             For Each row As DataRow In bt.Rows
                 If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()

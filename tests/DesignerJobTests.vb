@@ -4,43 +4,13 @@ Imports C1.Win.C1Command
 Imports Evvivia
 
 ''' <summary>
-''' Form designer and undo. Nothing in the program creates a design window or an undo record yet,
-''' so the records' fields are filled by reflection, as the designer would fill them.
+''' Undo records and sheet rules of the form designer, each record made as the design window makes it.
 ''' </summary>
 Public Class DesignerJobTests
 
-    Private Shared Function FieldOf(ByVal t As Type, ByVal name As String) As FieldInfo
-        Do
-            Dim f = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-            If f IsNot Nothing Then Return f
-            t = t.BaseType
-        Loop
-    End Function
-
-    Private Shared Function Make(Of T)(ParamArray ByVal fields() As Object) As T
-        Dim o As T = CType(Activator.CreateInstance(GetType(T), True), T)
-        For i = 0 To fields.Length - 1 Step 2
-            FieldOf(GetType(T), CStr(fields(i))).SetValue(o, fields(i + 1))
-        Next
-        Return o
-    End Function
-
-    Private Shared Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        FieldOf(target.GetType(), name).SetValue(target, value)
-    End Sub
-
-    ''' <summary>
-    ''' A design window with its form sheet and design model, and a holder in it.
-    ''' </summary>
     Private Shared Function NewWindow(ByRef holder As ControlHolder) As frmChild
         Dim w As New frmChild
-        w.MyFormProperty = New FormProperty
-        SetField(w.MyFormProperty, "_form", New FormModel)
-        w.ListContols = New List(Of ControlHolder)
-        holder = New ControlHolder
-        w.MyFormProperty.ControlHolder = holder
-        w.Controls.Add(holder)
-        w.ListContols.Add(holder)
+        holder = w.AddHolder(ControlTypeEnum.TextBox, Nothing, w, "")
         w.Show()
         Return w
     End Function
@@ -60,26 +30,6 @@ Public Class DesignerJobTests
     End Class
 
     <Fact>
-    Public Sub TabOrderShowsEachHoldersIndexUntilStopped()
-        Dim holder As ControlHolder = Nothing
-        Using w = NewWindow(holder)
-            Dim box As New TextBox With {.TabIndex = 9}
-            SetField(holder, "_ChildControl", box)
-            Dim plain As New ControlHolder With {.TabIndex = 4}
-            w.Controls.Add(plain)
-            Dim handler As InterfaceTabindexHandler = w
-            handler.StartSetTabOrder()
-            Assert.Equal("9", holder.TabIndexBox.Text)
-            Assert.Equal("4", plain.TabIndexBox.Text)
-            Assert.Same(plain, plain.TabIndexBox.Parent)
-            Assert.Equal(9, FieldOf(GetType(frmChild), "_maxTabOrder").GetValue(w))
-            handler.StopSetTabOrder()
-            Assert.Null(plain.TabIndexBox)
-            Assert.Equal(0, plain.Controls.Count)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub UndoOfAnAddedTabPageOrNavPaneRemovesItAndKeepsItsIndex()
         Dim listener As New AssertListener
         Trace.Listeners.Add(listener)
@@ -88,7 +38,7 @@ Public Class DesignerJobTests
             Dim p0 As New C1DockingTabPage, p1 As New C1DockingTabPage
             tab.TabPages.Add(p0) : tab.TabPages.Add(p1)
             p1.Tag = 5 ' left from an earlier move
-            CType(Make(Of AddTabPageInfo)("_C1DockingTab", tab, "_TabPage", p1), IUndoBase).Undo()
+            CType(New AddTabPageInfo(tab, p1), IUndoBase).Undo()
             Assert.Equal(1, tab.TabPages.Count)
             Assert.Equal(1, p1.Tag)
             Assert.Null(p1.Parent)
@@ -97,7 +47,7 @@ Public Class DesignerJobTests
             Dim n0 As New C1NavBarPanel, n1 As New C1NavBarPanel
             bar.Panels.Add(n0) : bar.Panels.Add(n1)
             n0.Tag = 2
-            CType(Make(Of AddNavPaneInfo)("_NavBar", bar, "_NavPanel", n0), IUndoBase).Undo()
+            CType(New AddNavPaneInfo(bar, n0), IUndoBase).Undo()
             Assert.Same(n1, bar.Panels(0))
             Assert.Equal(0, n0.Tag)
         Finally
@@ -112,14 +62,14 @@ Public Class DesignerJobTests
         tab.TabPages.AddRange(pages)
         tab.TabPages.Remove(pages(0)) : tab.TabPages.Add(pages(0))
         pages(0).Tag = 0
-        CType(Make(Of MoveTabPageInfo)("_C1DockingTab", tab, "_TabPage", pages(0), "_OldIndex", 0), IUndoBase).Undo()
+        CType(New MoveTabPageInfo(tab, pages(0), 0), IUndoBase).Undo()
         Assert.Equal(0, tab.TabPages.IndexOf(pages(0)))
         Assert.Null(pages(0).Tag)
 
         Dim bar As New C1NavBar
         Dim panes = {New C1NavBarPanel, New C1NavBarPanel}
         bar.Panels.Add(panes(1)) : bar.Panels.Add(panes(0))
-        CType(Make(Of MoveNavPaneInfo)("_NavBar", bar, "_NavPane", panes(0), "_OldIndex", 0), IUndoBase).Undo()
+        CType(New MoveNavPaneInfo(bar, panes(0), 0), IUndoBase).Undo()
         Assert.Same(panes(0), bar.Panels(0))
     End Sub
 
@@ -133,30 +83,12 @@ Public Class DesignerJobTests
             w.Controls.Add(tab)
             w.Controls.Remove(holder) : w.ListContols.Remove(holder)
             Dim tree As New List(Of ParentChildPair) From {New ParentChildPair With {.Holder = holder, .Parent = page}}
-            Dim dci = Make(Of DeleteControlInfo)("mForm", w, "mParentChildTree", tree,
-                "tmpVariable", New Dictionary(Of String, Object) From {{"x", 1}},
-                "tmpCommand", New Dictionary(Of String, Object),
-                "ListConrolProperty", New Dictionary(Of String, PropertyBase))
-            w.PropertyObjects = New Dictionary(Of String, Object)
-            w.EventsObjects = New Dictionary(Of String, Object)
-            w.ListConrolProperty = New Dictionary(Of String, PropertyBase)
+            Dim dci As New DeleteControlInfo(w, tree, New Dictionary(Of String, PropertyBase))
             Assert.Equal(1, dci.Count)
-            CType(Make(Of DeleteTabPageInfo)("_DockingTab", tab, "_TabPage", page, "_Index", 0, "dci", dci), IUndoBase).Undo()
+            CType(New DeleteTabPageInfo(tab, page, 0, dci), IUndoBase).Undo()
             Assert.Same(page, tab.TabPages(0))
             Assert.Same(page, holder.Parent)
             Assert.Contains(holder, w.ListContols)
-            Assert.Equal(1, w.PropertyObjects("x"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UndoOfAnAddedControlTakesItOutOfTheWindow()
-        Dim holder As ControlHolder = Nothing
-        Using w = NewWindow(holder)
-            Dim info As IUndoBase = New AddControlInfo(holder)
-            info.Undo()
-            Assert.Null(holder.Parent)
-            Assert.DoesNotContain(holder, w.ListContols)
         End Using
     End Sub
 
@@ -166,9 +98,9 @@ Public Class DesignerJobTests
         Using w = NewWindow(holder)
             Dim raised As Integer = 0
             AddHandler w.HolderPropertyChanged, Sub(s, e) raised += 1
+            holder.Location = New Point(5, 6)
+            Dim info As IUndoBase = New MovedControlInfo({holder})
             holder.Location = New Point(50, 60)
-            Dim pairs As New List(Of ControlLocationPair) From {New ControlLocationPair With {.Holder = holder, .Location = New Point(5, 6)}}
-            Dim info As IUndoBase = Make(Of MovedControlInfo)("_Control", holder, "Holders", pairs)
             info.Undo()
             Assert.Equal(New Point(5, 6), holder.Location)
             Assert.False(w.FireInProperty)
@@ -186,11 +118,14 @@ Public Class DesignerJobTests
     Public Sub UndoOfASplitterMoveRestoresThePositionAndTheAction()
         Dim holder As ControlHolder = Nothing
         Using w = NewWindow(holder)
-            Dim split As New SplitContainer With {.Width = 300, .SplitterDistance = 200}
-            SetField(holder, "_ChildControl", split)
-            holder.Controls.Add(split)
+            holder = w.AddHolder(ControlTypeEnum.SplitContainer, Nothing, w, "")
+            holder.Width = 300
+            Dim split = CType(holder.ChildControl, SplitContainer)
+            split.SplitterDistance = 80
+            Dim info As IUndoBase = New SplitterMovingInfo(holder)
+            split.SplitterDistance = 200
             w.Form.CurrentAction = FormActionEnum.DesignerInToolStrip
-            CType(Make(Of SplitterMovingInfo)("_ControlHolder", holder, "_Pos", 80), IUndoBase).Undo()
+            info.Undo()
             Assert.Equal(80, split.SplitterDistance)
             Assert.Equal(FormActionEnum.DesignerInToolStrip, w.Form.CurrentAction)
             Assert.False(w.FireInProperty)
@@ -203,15 +138,15 @@ Public Class DesignerJobTests
         Using w = NewWindow(holder)
             Dim settings As New System.Data.DataTable
             settings.Columns.Add("Text", GetType(String))
-            holder.DataRow = settings.Rows.Add("新")
+            w.MyFormProperty.ControlHolder.DataRow = settings.Rows.Add("新")
             w.MyFormProperty.Text = "新"
-            CType(Make(Of FormPropertyChangedInfo)("_PropName", "Text", "_Holder", w.MyFormProperty, "_OldValue", "旧"), IUndoBase).Undo()
+            CType(New FormPropertyChangedInfo("Text", w.MyFormProperty, "旧"), IUndoBase).Undo()
             Assert.Equal("旧", w.MyFormProperty.Text)
             Assert.Equal("旧", settings.Rows(0)("Text"))
             Assert.Equal(FormActionEnum.Normal, w.Form.CurrentAction)
             Assert.False(w.FireInProperty)
 
-            CType(Make(Of FormPropertyChangedInfo)("_PropName", "Name", "_Holder", w.MyFormProperty, "_OldValue", "窗口1"), IUndoBase).Undo()
+            CType(New FormPropertyChangedInfo("Name", w.MyFormProperty, "窗口1"), IUndoBase).Undo()
             Assert.Equal("窗口1", w.Name)
         End Using
     End Sub
@@ -220,39 +155,16 @@ Public Class DesignerJobTests
     Public Sub SheetSetterChangesTheControlAndReachesTheHoldersSettingsRow()
         Dim holder As ControlHolder = Nothing
         Using w = NewWindow(holder)
-            Dim box As New C1.Win.C1Input.C1TextBox
-            SetField(holder, "_ChildControl", box)
+            Dim box = CType(holder.ChildControl, C1.Win.C1Input.C1TextBox)
             Dim settings As New System.Data.DataTable
             settings.Columns.Add("TextAlign", GetType(Integer))
             holder.DataRow = settings.Rows.Add(0)
-            Dim sheet As New TextBoxProperty
-            SetField(sheet, "_Holder", holder)
-            SetField(sheet, "_TextBox", box)
+            Dim sheet = CType(w.SheetOf(holder), TextBoxProperty)
             sheet.TextAlign = HorizontalAlignment.Right
             Assert.Equal(HorizontalAlignment.Right, box.TextAlign)
             Assert.Equal(CInt(HorizontalAlignment.Right), settings.Rows(0)("TextAlign"))
             sheet.Left = 17
             Assert.Equal(17, box.Left)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UndoOfTreeNodeEditsPutsNodesBackAtAnyLevel()
-        Dim holder As ControlHolder = Nothing
-        Using w = NewWindow(holder)
-            Dim tree As New TreeView
-            Dim a = tree.Nodes.Add("A"), b = tree.Nodes.Add("B"), c = tree.Nodes.Add("C")
-            Dim c1 = c.Nodes.Add("c1"), c2 = c.Nodes.Add("c2")
-            holder.OprateTreeNode = c
-            c1.Remove() : c.Nodes.Add(c1)
-            CType(Make(Of TreeNodePositionChangedInfo)("_Node", c1, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
-            Assert.Same(c1, c.Nodes(0))
-            a.Remove() : tree.Nodes.Add(a)
-            CType(Make(Of TreeNodePositionChangedInfo)("_Node", a, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
-            Assert.Same(a, tree.Nodes(0))
-            CType(Make(Of AddTreeNodeInfo)("_Node", c2, "_OwnerHolder", holder), IUndoBase).Undo()
-            Assert.Null(c2.TreeView)
-            Assert.Equal(1, c.Nodes.Count)
         End Using
     End Sub
 

@@ -1,0 +1,42 @@
+Option Compare Text
+
+Partial Public Class MainForm
+
+    ''' <summary>
+    ''' 在主窗口中打开另一个项目：先保存当前项目，项目有用户时请用户登录，再为新项目的每个数据表建立页面
+    ''' </summary>
+    Friend Sub OpenProjectFile(ByVal path As String)
+        Grid.EndEdit()
+        ProjectFunction.SaveProject()
+        Grid.DataSource = Nothing
+        tabControl1.TabPages.Clear()
+        GlobalProperties.DataTables = New DataTableCollection
+        GlobalProperties.Tables = New TableCollection
+        GlobalProperties.MainTable = Nothing
+        ProjectFunction.OpenProject(path)
+        If frmLogon.Logon() Then ShowTables()
+    End Sub
+
+    ''' <summary>
+    ''' 把项目设置中主窗口所用的各项用到主窗口：界面风格、窗口大小及按钮、在线升级，以及保存过的表格外观
+    ''' </summary>
+    Friend Sub ApplyProjectSettings()
+        Dim settings As ProjectSettings = SharedState._projectSettings
+        If settings Is Nothing Then Exit Sub
+        VisualStyle = settings.VisualStyle
+        MaximizeBox = settings.MaximizeBox
+        MinimizeBox = settings.MinimizeBox
+        Dim border As FormBorderStyle = If(settings.AllowResize, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle)
+        If FormBorderStyle <> border Then FormBorderStyle = border
+        If settings.MaxForm Then
+            WindowState = FormWindowState.Maximized
+        Else
+            WindowState = FormWindowState.Normal
+            If settings.FormWidth > 0 AndAlso settings.FormHeight > 0 Then Size = New Size(settings.FormWidth, settings.FormHeight)
+        End If
+        _UpdatePath = settings.UpdatePath
+        _RemoteUpdate = settings.RemoteUpdate
+        If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & ProjectFunction.LookAndFeelTable) Then Grid.lf = ProjectFunction.LoadLookAndFeel()
+    End Sub
+
+End Class

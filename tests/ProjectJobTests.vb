@@ -1,0 +1,389 @@
+Imports System.Drawing
+Imports System.IO
+Imports Evvivia
+
+<Collection("GlobalProperties")>
+Public Class ProjectJobTests
+
+    Private Shared Function WriteProject(ByVal folder As String) As String
+        Dim ds As New System.Data.DataSet("Project")
+        ds.Tables.Add("订单").Columns.Add("产品", GetType(String))
+        ds.Tables("订单").Rows.Add("PD01")
+        Dim path = IO.Path.Combine(folder, "orders.xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>Runs drive on the first open dialog of type T once it shows, while click blocks.</summary>
+    Friend Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
+        Dim failure As Exception = Nothing
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                       If f Is Nothing OrElse Not f.Visible Then Return
+                                       timer.Stop()
+                                       Try
+                                           drive(f)
+                                       Catch ex As Exception
+                                           failure = ex
+                                       End Try
+                                       If f.Visible Then f.Close()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception("dialog", failure)
+    End Sub
+
+    Private Shared Function TempFolder() As String
+        Return Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+    End Function
+
+    ''' <summary>Sets a property shown in grid as the user does, raising the grid's PropertyValueChanged.</summary>
+    Private Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+        Dim item = FindItem(grid, name)
+        Dim pd = item.PropertyDescriptor
+        Dim owner = grid.SelectedObject
+        Dim old = pd.GetValue(owner)
+        pd.SetValue(owner, value)
+        grid.SelectedGridItem = item
+        GetType(PropertyGrid).GetMethod("OnPropertyValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New PropertyValueChangedEventArgs(item, old)})
+    End Sub
+
+    Private Shared Function FindItem(ByVal grid As PropertyGrid, ByVal name As String) As GridItem
+        Dim root = grid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Dim found As GridItem = Nothing
+        Dim walk As Action(Of GridItem) = Sub(g)
+                                               If g.PropertyDescriptor IsNot Nothing AndAlso g.PropertyDescriptor.Name = name Then found = g
+                                               For Each c As GridItem In g.GridItems
+                                                   walk(c)
+                                               Next
+                                           End Sub
+        walk(root)
+        Return found
+    End Function
+
+    <Fact>
+    Public Sub AProjectSettingChangedInProjectPropertiesShowsAtOnceAndAfterReopening()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                Assert.True(SharedState._projectSettings.MaxForm)
+                WithDialog(Of frmProjectProperty)(
+                    Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
+                    Sub(f)
+                        Assert.NotNull(FindItem(f.PropertyGrid1, "FormWidth"))
+                        Assert.Null(FindItem(f.PropertyGrid1, "Initialize"))
+                        SetInGrid(f.PropertyGrid1, "MaxForm", False)
+                        SetInGrid(f.PropertyGrid1, "FormWidth", 640)
+                        SetInGrid(f.PropertyGrid1, "FormHeight", 480)
+                        SetInGrid(f.PropertyGrid2, "Initialize", New EventString("Vars(""a"") = 1"))
+                        Assert.Equal("Vars(""a"") = 1", f.txtCode2.Text)
+                        f.btnOK.PerformClick()
+                    End Sub)
+                Assert.Equal(FormWindowState.Normal, form.WindowState)
+                Assert.Equal(New Drawing.Size(640, 480), form.Size)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Assert.Equal(New Drawing.Size(640, 480), form.Size)
+                Assert.False(SharedState._projectSettings.MaxForm)
+                Assert.True(SharedState._projectSettings.MaximizeBox)
+                Assert.Equal("Vars(""a"") = 1", SharedState._projectSettings.Initialize.ToString)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ALookAndFeelChangeShowsInTheGridAndIsKeptWithTheProject()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmLookAndFeelProperty)(
+                    Sub() MainWindowTests.RibbonButton(form, "表格外观").PerformClick(),
+                    Sub(f)
+                        Assert.Null(FindItem(f.PropertyGrid1, "GridLineDirection"))
+                        SetInGrid(f.PropertyGrid1, "BackColor", Color.Yellow)
+                        f.btnApply.PerformClick()
+                        Assert.True(f.Visible)
+                        Assert.Equal(Color.Yellow, form.Grid.DefaultCellStyle.BackColor)
+                        SetInGrid(f.PropertyGrid1, "BackColor", Color.Red)
+                        f.btnCancelChanges.PerformClick()
+                        Assert.Equal(Color.Yellow, FindItem(f.PropertyGrid1, "BackColor").Value)
+                        SetInGrid(f.PropertyGrid2, "GridLineDirection", GridLineDirectionEnum.Horizontal)
+                        f.btnOK.PerformClick()
+                        Assert.False(f.Visible)
+                    End Sub)
+                Assert.Equal(DataGridViewCellBorderStyle.SingleHorizontal, form.Grid.CellBorderStyle)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Assert.Equal(Color.Yellow, form.Grid.DefaultCellStyle.BackColor)
+                Assert.Equal(DataGridViewCellBorderStyle.SingleHorizontal, form.Grid.CellBorderStyle)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>Answers the input box that click opens with text, and closes a message shown after it.</summary>
+    Friend Shared Function Answer(ByVal text As String, ByVal click As Action) As Boolean
+        Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
+        Dim answered = False
+        Dim messaged = False
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms(Application.OpenForms.Count - 1)
+                                       If box Is owner OrElse Not box.Visible Then Return
+                                       If answered Then
+                                           messaged = True
+                                           box.Close()
+                                           Return
+                                       End If
+                                       answered = True
+                                       AllControls(box).OfType(Of TextBox).First.Text = text
+                                       CType(box.AcceptButton, Button).PerformClick()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        Return messaged
+    End Function
+
+    ''' <summary>Closes a message that click shows; True when there was one.</summary>
+    Private Shared Function Dismiss(ByVal click As Action) As Boolean
+        Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
+        Dim messaged = False
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms(Application.OpenForms.Count - 1)
+                                       If box Is owner OrElse Not box.Visible Then Return
+                                       messaged = True
+                                       box.Close()
+                                   End Sub
+            timer.Start()
+            click()
+        End Using
+        Return messaged
+    End Function
+
+    Friend Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    <Fact>
+    Public Sub AUserFunctionIsAddedEditedRenamedAndDeletedAndKeptWithTheProject()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmUserFunctions)(
+                    Sub() MainWindowTests.RibbonButton(form, "自定义函数").PerformClick(),
+                    Sub(f)
+                        Answer("Twice", Sub() f.btnAdd.PerformClick())
+                        Answer("Half", Sub() f.btnAdd.PerformClick())
+                        Assert.False(f.RichTextBox1.ReadOnly)
+                        f.RichTextBox1.Text = "Return x / 2"
+                        f.ListBox1.SelectedIndex = 1
+                        Assert.True(f.RichTextBox1.ReadOnly)
+                        f.btnEdit.PerformClick()
+                        f.RichTextBox1.Text = "Return x * 2"
+                        Assert.True(Answer("Half", Sub() f.btnRename.PerformClick()))
+                        Assert.False(Answer("Double", Sub() f.btnRename.PerformClick()))
+                        f.ListBox1.SelectedIndex = f.ListBox1.FindStringExact("Half")
+                        Assert.Equal("Return x / 2", f.RichTextBox1.Text)
+                        f.btnDelete.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim rows = GlobalProperties.Functions.Table.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal("Double", rows(0)("Name"))
+                Assert.Equal("Return x * 2", rows(0)("Code"))
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACodeSnippetIsSavedUnderItsCategoryAndATakenNameIsRefused()
+        Dim folder = TempFolder()
+        Try
+            Using form = OpenMainForm(WriteProject(folder))
+                For Each code In {"MessageBox.Show(1)", "MessageBox.Show(2)"}
+                    WithDialog(Of frmCodeManager)(
+                        Sub() MainWindowTests.RibbonButton(form, "代码片段").PerformClick(),
+                        Sub(f)
+                            f.cmbCategory.Text = "提示"
+                            f.txtName.Text = "显示"
+                            f.txtCode.Text = code
+                            Assert.Equal(code.EndsWith("2)"), Dismiss(Sub() f.Button1.PerformClick()))
+                            Assert.Equal(code.EndsWith("1)"), f.DialogResult = DialogResult.OK)
+                            If code.EndsWith("2)") Then f.Button2.PerformClick()
+                        End Sub)
+                Next
+                Dim rows = frmCodeManager.Snippets.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal({"提示", "显示", "MessageBox.Show(1)"}, rows(0).ItemArray)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APublishWritesTheProgramTheProjectAndTheListedFilesIntoItsFolder()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Dim extra = Directory.CreateDirectory(IO.Path.Combine(folder, "资料")).FullName
+        File.WriteAllText(IO.Path.Combine(extra, "说明.txt"), "x")
+        File.WriteAllText(IO.Path.Combine(folder, "readme.txt"), "y")
+        Dim exe = IO.Path.Combine(folder, "out", "订单.exe")
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmPublish)(
+                    Sub() MainWindowTests.RibbonButton(form, "发布").PerformClick(),
+                    Sub(f)
+                        Assert.Equal(IO.Path.Combine(folder, "发布", "orders.exe"), f.txtFileName.Text)
+                        f.txtFileName.Text = exe
+                        f.txtAssemblyTitle.Text = "订单""管理"""
+                        f.txtAssemblyVersion.Text = "2.1.0.0"
+                        FtpJobTests.PickFile(IO.Path.Combine(folder, "readme.txt"), Sub() f.btnAddFile.PerformClick())
+                        f.lstFiles.Items.Add(extra)
+                        f.btnPublish.PerformClick()
+                        Assert.Equal(DialogResult.OK, f.DialogResult)
+                    End Sub)
+                Dim out = IO.Path.GetDirectoryName(exe)
+                For Each name In {"Evvivia.exe", "Stubs.dll", "订单.exe.config", "orders.xml", "readme.txt", IO.Path.Combine("资料", "说明.txt")}
+                    Assert.True(File.Exists(IO.Path.Combine(out, name)), name)
+                Next
+                Assert.Equal(New Version(2, 1, 0, 0), Reflection.AssemblyName.GetAssemblyName(exe).Version)
+                WithDialog(Of frmPublish)(
+                    Sub() MainWindowTests.RibbonButton(form, "发布").PerformClick(),
+                    Sub(f)
+                        Assert.Equal(exe, f.txtFileName.Text)
+                        Assert.Equal("订单""管理""", f.txtAssemblyTitle.Text)
+                        Assert.Equal(2, f.lstFiles.Items.Count)
+                    End Sub)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UserStylesAreAddedEditedAndAcceptedAndRestoreOrCancelDropsTheRest()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmUserStyleEditor)(
+                    Sub() MainWindowTests.RibbonButton(form, "自定义样式").PerformClick(),
+                    Sub(f)
+                        f.btnAdd.PerformClick()
+                        SetInGrid(f.PropertyGrid1, "FontBold", True)
+                        SetInGrid(f.PropertyGrid1, "BackColor", Color.Red)
+                        f.btnAccept.PerformClick()
+                        f.btnAdd.PerformClick()
+                        Assert.Equal(2, f.ListBox1.Items.Count)
+                        f.btnRestore.PerformClick()
+                        Assert.Equal(1, f.ListBox1.Items.Count)
+                        Assert.Equal(True, FindItem(f.PropertyGrid1, "FontBold").Value)
+                        f.btnAdd.PerformClick()
+                        f.btnCancel.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            Using form = OpenMainForm(path)
+                Dim rows = frmUserStyleEditor.Styles.Rows
+                Assert.Equal(1, rows.Count)
+                Assert.Equal({"样式1", True, Color.Red.ToArgb}, {rows(0)("Name"), rows(0)("FontBold"), rows(0)("BackColor")})
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyOrTakenProjectNameIsRefused()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Try
+            Using form = OpenMainForm(path)
+                WithDialog(Of frmNewFile)(
+                    Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
+                    Sub(f)
+                        f.chkCreateFolder.Checked = False
+                        f.txtFolder.Text = folder
+                        f.txtName.Text = " "
+                        Assert.True(Dismiss(Sub() f.btnOK.PerformClick()))
+                        f.txtName.Text = "orders"
+                        Assert.True(Dismiss(Sub() f.btnOK.PerformClick()))
+                        Assert.Equal(DialogResult.None, f.DialogResult)
+                        f.btnCancel.PerformClick()
+                    End Sub)
+                Assert.Equal(path, GlobalProperties.ProjectFile)
+                Assert.Equal(1, Directory.GetFiles(folder).Length)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
+        Dim folder = TempFolder()
+        Try
+            Using form = OpenMainForm(WriteProject(folder))
+                WithDialog(Of frmNewFile)(
+                    Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
+                    Sub(f)
+                        Assert.StartsWith("管理项目", f.txtName.Text)
+                        f.txtFolder.Text = folder
+                        f.txtName.Text = "库存"
+                        f.StructureEditor1.DataTable.Rows.Add("名称", "字符型")
+                        f.StructureEditor1.DataTable.Rows.Add("单价", "小数型")
+                        f.StructureEditor1.DataTable.Rows.Add("日期", "日期型")
+                        f.StructureEditor1.C1FlexGrid1.CurrentCell = f.StructureEditor1.C1FlexGrid1(0, 1)
+                        f.btnMoveUp.PerformClick()
+                        f.StructureEditor1.C1FlexGrid1.CurrentCell = f.StructureEditor1.C1FlexGrid1(0, 2)
+                        f.btnDelete.PerformClick()
+                        f.TablePages.SelectedIndex = 1
+                        f.StructureEditor2.DataTable.Rows.Add("数量", "整数型")
+                        f.btnAdd.PerformClick()
+                        Assert.Equal(4, f.TablePages.TabCount)
+                        f.TablePages.SelectedIndex = 2
+                        f.btnDel.PerformClick()
+                        f.btnOK.PerformClick()
+                    End Sub)
+                Dim path = IO.Path.Combine(folder, "库存", "库存.xml")
+                Assert.Equal(path, GlobalProperties.ProjectFile)
+                Assert.Equal({"表A", "表B"}, form.tabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+                Dim a = GlobalProperties.DataTables("表A").BaseTable
+                Assert.Equal({"单价", "名称"}, a.Columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName))
+                Assert.Equal(GetType(Double), a.Columns("单价").DataType)
+                Assert.Equal(GetType(Integer), GlobalProperties.DataTables("表B").BaseTable.Columns("数量").DataType)
+                Assert.True(File.Exists(path))
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+End Class
