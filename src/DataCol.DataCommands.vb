@@ -3,13 +3,6 @@ Option Compare Text
 Partial Public Class DataCol
 
     ''' <summary>
-    ''' 是否包装列 column
-    ''' </summary>
-    Friend Function Wraps(ByVal column As System.Data.DataColumn) As Boolean
-        Return _baseColumn Is column
-    End Function
-
-    ''' <summary>
     ''' 附件的种类：文件列、图片列，或不是附件列（None）
     ''' </summary>
     Friend ReadOnly Property AttachKind() As ExtendColumnTypeEnum

@@ -29,11 +29,8 @@ Partial Public Class Table
     ''' </summary>
     Friend Function DataColOf(ByVal colName As String) As DataCol
         Dim dt As DataTable = GlobalProperties.DataTables(BaseTable.TableName)
-        If dt Is Nothing OrElse Not BaseTable.Columns.Contains(colName) Then Return Nothing
-        For Each dc As DataCol In dt.DataCols
-            If dc.Wraps(BaseTable.Columns(colName)) Then Return dc
-        Next
-        Return Nothing
+        If dt Is Nothing Then Return Nothing
+        Return dt.DataCols(colName)
     End Function
 
     ''' <summary>
@@ -166,19 +163,32 @@ Partial Public Class Table
     ''' </summary>
     Friend ReadOnly Property RecycleTable() As System.Data.DataTable
         Get
-            Dim recycle As System.Data.DataTable = ProjectFunction.SystemTable("Recycle_" & BaseTable.TableName)
-            For Each col As DataColumn In BaseTable.Columns
-                If Not recycle.Columns.Contains(col.ColumnName) Then recycle.Columns.Add(col.ColumnName, col.DataType)
-            Next
-            Return recycle
+            Return RecycleOf(BaseTable, Nothing)
         End Get
     End Property
 
     ''' <summary>
-    ''' 删除的行先放进回收站，其附件按列的设置处理
+    ''' 表 table 的回收站，没有时建立；done 不为Nothing时也为其各级子表建立（跳过 done 中已有的表）
+    ''' </summary>
+    Private Shared Function RecycleOf(ByVal table As System.Data.DataTable, ByVal done As List(Of System.Data.DataTable)) As System.Data.DataTable
+        Dim recycle As System.Data.DataTable = ProjectFunction.SystemTable("Recycle_" & table.TableName)
+        For Each col As DataColumn In table.Columns
+            If Not recycle.Columns.Contains(col.ColumnName) Then recycle.Columns.Add(col.ColumnName, col.DataType)
+        Next
+        If done IsNot Nothing Then
+            done.Add(table)
+            For Each relation As DataRelation In table.ChildRelations
+                If Not done.Contains(relation.ChildTable) Then RecycleOf(relation.ChildTable, done)
+            Next
+        End If
+        Return recycle
+    End Function
+
+    ''' <summary>
+    ''' 删除的行先放进回收站，其附件按列的设置处理。级联删除子表的行时不能再向项目中加表，所以子表的回收站在此先建好
     ''' </summary>
     Private Sub BaseTable_RowDeleting(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
-        Dim recycle As System.Data.DataTable = RecycleTable
+        Dim recycle As System.Data.DataTable = RecycleOf(BaseTable, New List(Of System.Data.DataTable))
         Dim copy As DataRow = recycle.NewRow()
         For Each col As DataColumn In BaseTable.Columns
             copy(col.ColumnName) = e.Row(col)
