@@ -127,7 +127,7 @@ Public Class DataCommandJobTests
         File.WriteAllText(source, "合同")
         Try
             Using form = OpenMainForm(path)
-                GlobalProperties.DataTables("订单").DataCols.ElementAt(3).ExtendColumnType = ExtendColumnTypeEnum.File
+                GlobalProperties.DataTables("订单").DataCols("附件").ExtendColumnType = ExtendColumnTypeEnum.File
                 SelectCell(form, "附件", 1)
                 Using PickFile(source)
                     Click(form, "插入文件")
@@ -521,7 +521,7 @@ Public Class DataCommandJobTests
                 Click(form, "撤销")
                 Assert.Equal("PD01", form.Grid.Rows(0).Cells("产品").Value)
 
-                GlobalProperties.DataTables("订单").DataCols.ElementAt(3).ExtendColumnType = ExtendColumnTypeEnum.Image
+                GlobalProperties.DataTables("订单").DataCols("附件").ExtendColumnType = ExtendColumnTypeEnum.Image
                 SelectCell(form, "附件", 0)
                 Dim copied = IO.Path.Combine(IO.Path.GetDirectoryName(path), "Attachments", IO.Path.GetFileName(picture))
                 Using OnDialog(Of frmPictureViewer)(Sub(f)
@@ -554,6 +554,41 @@ Public Class DataCommandJobTests
             End Using
         Finally
             File.Delete(picture)
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFileColumnListsItsFilesInTheFileManagerAndKeepsThemWhenAutoDeleteIsOff()
+        Dim path = WriteProject()
+        Dim source = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllText(source, "清单")
+        Try
+            Using form = OpenMainForm(path)
+                Dim column = GlobalProperties.DataTables("订单").DataCols("附件")
+                column.ExtendColumnType = ExtendColumnTypeEnum.File
+                column.AutoDeleteAttachFile = BooleanEnum.FalseString
+                SelectCell(form, "附件", 2)
+                Dim copied = IO.Path.Combine(IO.Path.GetDirectoryName(path), "Attachments", IO.Path.GetFileName(source))
+                Using OnDialog(Of frmPictureViewer)(Sub(f)
+                                                       Dim manager = f.Controls.OfType(Of FileManager).Single()
+                                                       Using PickFile(source)
+                                                           ClickLabel(manager.Add)
+                                                       End Using
+                                                       Assert.Equal({IO.Path.GetFileName(source)}, manager.ListBox1.Items.Cast(Of String).ToArray())
+                                                       ClickLabel(manager.FullView)
+                                                       Assert.Equal(copied, manager.ListBox1.Items(0))
+                                                       ClickLabel(manager.Delete)
+                                                       Assert.Equal(0, manager.ListBox1.Items.Count)
+                                                       f.Close()
+                                                   End Sub)
+                    Click(form, "附件")
+                End Using
+                Assert.True(File.Exists(copied))
+                Assert.Equal(DBNull.Value, GlobalProperties.DataTables("订单").BaseTable.Rows(2)("附件"))
+            End Using
+        Finally
+            File.Delete(source)
             Cleanup(path)
         End Try
     End Sub
