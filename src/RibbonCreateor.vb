@@ -45,10 +45,37 @@ Public Class RibbonCreateor
         AddButton(g, "不介于", AddressOf btnNotBetween_Click)
         AddButton(g, "选择筛选", AddressOf btnFilterSelect_Click)
         AddButton(g, "表达式筛选", AddressOf btnFilterExpression_Click)
+        AddButton(g, "去除重复值", AddressOf btnGetUnique_Click)
+        g = AddGroup(tabData, "统计")
+        AddButton(g, "求和", AddressOf btnSum_Click)
+        AddButton(g, "平均值", AddressOf btnAverage_Click)
+        AddButton(g, "计数", AddressOf btnCount_Click)
+        AddButton(g, "最大值", AddressOf btnMax_Click)
+        AddButton(g, "最小值", AddressOf btnMin_Click)
         g = AddGroup(tabData, "排序")
         AddButton(g, "升序", Sub(sender, e) Syscmd.Sort.Ascending())
         g = AddGroup(tabData, "编辑")
         AddButton(g, "插入文件", Sub(sender, e) Syscmd.Edit.InsertFile())
+        AddButton(g, "查找", AddressOf btnFind_Click)
+        AddButton(g, "替换", AddressOf btnReplace_Click)
+        AddButton(g, "回收站", AddressOf btnRecycle_Click)
+        AddButton(g, "编辑文本", AddressOf btnEditMemo_Click)
+        AddButton(g, "附件", AddressOf btnAttachments_Click)
+        g = AddGroup(tabData, "格式")
+        AddButton(g, "列宽", AddressOf btnColWidth_Click)
+        AddButton(g, "行高", AddressOf btnRowHeight_Click)
+        AddButton(g, "隐藏列", AddressOf btnHideCol_Click)
+        AddButton(g, "取消隐藏列", AddressOf btnUnHideCol_Click)
+        AddButton(g, "左对齐", AddressOf btnAlignLeft_Click)
+        AddButton(g, "居中", AddressOf btnAlignCenter_Click)
+        AddButton(g, "右对齐", AddressOf btnAlignRight_Click)
+        g = AddGroup(tabData, "锁定")
+        AddButton(g, "锁定行", AddressOf btnLockRow_Click)
+        AddButton(g, "锁定列", AddressOf btnLockCol_Click)
+        AddButton(g, "锁定表", AddressOf btnLockTable_Click)
+        g = AddGroup(tabData, "撤销")
+        AddButton(g, "撤销", AddressOf btnUndo_Click)
+        AddButton(g, "重做", AddressOf btnRedo_Click)
 
         '表：表、列、关系和视图
         Dim tabTable As C1.Win.C1Ribbon.RibbonTab = AddTab("表")
@@ -253,6 +280,205 @@ Public Class RibbonCreateor
         Dim table As Table = GlobalProperties.CurrentTable
         If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
         ShowDataDialog(New frmFilterSelect(table, table.CurrentCol))
+    End Sub
+
+    Private Sub btnFind_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowFindReplace(False)
+    End Sub
+
+    Private Sub btnReplace_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowFindReplace(True)
+    End Sub
+
+    ''' <summary>
+    ''' 为当前表打开查找（isReplace 为 False）或替换窗口，窗口不挡住主窗口的操作
+    ''' </summary>
+    Private Shared Sub ShowFindReplace(ByVal isReplace As Boolean)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Dim f As New frmFindReplace(GlobalProperties.CurrentTable)
+        f.IsReplaceWindow = isReplace
+        f.Show(MainForm.Instance)
+    End Sub
+
+    Private Sub btnColWidth_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentCol Is Nothing Then Exit Sub
+        ShowDataDialog(New frmColWidth(table))
+    End Sub
+
+    Private Sub btnRowHeight_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmRowHeight(GlobalProperties.CurrentTable))
+    End Sub
+
+    ''' <summary>
+    ''' 在表格中隐藏当前列
+    ''' </summary>
+    Private Sub btnHideCol_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.Grid.CurrentCell Is Nothing Then Exit Sub
+        table.Grid.CurrentCell.OwningColumn.Visible = False
+    End Sub
+
+    Private Sub btnUnHideCol_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmUnHideCol(GlobalProperties.CurrentTable))
+    End Sub
+
+    Private Sub btnUndo_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        GlobalProperties.CurrentTable.Grid.EndEdit()
+        GlobalProperties.CurrentTable.UndoList.Undo()
+    End Sub
+
+    Private Sub btnRedo_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        GlobalProperties.CurrentTable.UndoList.Redo()
+    End Sub
+
+    ''' <summary>
+    ''' 锁定选定的行（没有选定时为当前行），第一行已锁定时则解锁；表中没有锁定列时先加上
+    ''' </summary>
+    Private Sub btnLockRow_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing Then Exit Sub
+        Dim rows As List(Of DataRow) = table.SelectedRows()
+        If rows.Count = 0 Then Exit Sub
+        If Not table.BaseTable.Columns.Contains(SysLockKey) Then table.BaseTable.Columns.Add(SysLockKey, GetType(Boolean))
+        Dim locked As Boolean = Not Table.IsRowLocked(rows(0))
+        Dim values As New List(Of Object)
+        For i As Integer = 1 To rows.Count
+            values.Add(locked)
+        Next
+        AddUndoStep(table, New LockRowUndo(rows, values))
+    End Sub
+
+    ''' <summary>
+    ''' 锁定当前列，已锁定时则解锁
+    ''' </summary>
+    Private Sub btnLockCol_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
+        Dim dc As DataCol = table.DataColOf(table.CurrentColName)
+        AddUndoStep(table, New LockColUndo(New List(Of DataCol) From {dc}, New List(Of Boolean) From {Not dc.IsLocked}))
+    End Sub
+
+    ''' <summary>
+    ''' 锁定当前表，已锁定时则解锁
+    ''' </summary>
+    Private Sub btnLockTable_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing Then Exit Sub
+        Dim dt As DataTable = GlobalProperties.DataTables(table.BaseTable.TableName)
+        AddUndoStep(table, New LockTableUndo(dt, Not dt.IsReadOnly))
+    End Sub
+
+    Private Sub btnAlignLeft_Click(ByVal sender As Object, ByVal e As EventArgs)
+        AlignColumns(C1.Win.C1FlexGrid.TextAlignEnum.Left)
+    End Sub
+
+    Private Sub btnAlignCenter_Click(ByVal sender As Object, ByVal e As EventArgs)
+        AlignColumns(C1.Win.C1FlexGrid.TextAlignEnum.Center)
+    End Sub
+
+    Private Sub btnAlignRight_Click(ByVal sender As Object, ByVal e As EventArgs)
+        AlignColumns(C1.Win.C1FlexGrid.TextAlignEnum.Right)
+    End Sub
+
+    ''' <summary>
+    ''' 选定单元格所在的列（没有选定时为当前列）的文字按 align 对齐
+    ''' </summary>
+    Private Shared Sub AlignColumns(ByVal align As C1.Win.C1FlexGrid.TextAlignEnum)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing Then Exit Sub
+        Dim names As List(Of String) = table.SelectedColNames()
+        Dim aligns As New List(Of C1.Win.C1FlexGrid.TextAlignEnum)
+        For Each name As String In names
+            aligns.Add(align)
+        Next
+        AddUndoStep(table, New TextAlignUndo(table, names, aligns))
+    End Sub
+
+    ''' <summary>
+    ''' 做一个记下了新状态的步骤（重做它即做），并记入表的撤销列表
+    ''' </summary>
+    Private Shared Sub AddUndoStep(ByVal table As Table, ByVal [step] As UndoBase)
+        [step].Redo()
+        table.UndoList.Add([step])
+    End Sub
+
+    Private Sub btnRecycle_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmRecyle(GlobalProperties.CurrentTable))
+    End Sub
+
+    '上次统计的列
+    Private _totalColumns As String
+
+    Private Sub btnSum_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Sum)
+    End Sub
+
+    Private Sub btnAverage_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Average)
+    End Sub
+
+    Private Sub btnCount_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Count)
+    End Sub
+
+    Private Sub btnMax_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Max)
+    End Sub
+
+    Private Sub btnMin_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ShowTotals(AggregateEnum.Min)
+    End Sub
+
+    ''' <summary>
+    ''' 选择当前表中按 aggregateType 统计的列，表格在列标题下显示统计值
+    ''' </summary>
+    Private Sub ShowTotals(ByVal aggregateType As AggregateEnum)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmSelectTotalColumns(GlobalProperties.CurrentTable, aggregateType, _totalColumns)
+            If f.ShowDialog(MainForm.Instance) = DialogResult.OK Then _totalColumns = f.Values
+        End Using
+    End Sub
+
+    Private Sub btnGetUnique_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        ShowDataDialog(New frmGetUnique(GlobalProperties.CurrentTable))
+    End Sub
+
+    ''' <summary>
+    ''' 在 frmEditMemo 中编辑当前单元格的文字，确定后写回，可以撤销
+    ''' </summary>
+    Private Sub btnEditMemo_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
+        Dim drv As DataRowView = TryCast(table.View.Current, DataRowView)
+        If drv Is Nothing Then Exit Sub
+        table.Grid.EndEdit()
+        Using f As New frmEditMemo
+            f.Button1.DialogResult = DialogResult.OK
+            f.Button2.DialogResult = DialogResult.Cancel
+            f.TextBox1.Text = Convert.ToString(drv(table.CurrentColName))
+            If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
+            Dim undo As New CellUndo(table, drv.Row, table.CurrentColName)
+            drv.Row(table.CurrentColName) = If(f.TextBox1.Text = "", CObj(DBNull.Value), f.TextBox1.Text)
+            If undo.Changed Then table.UndoList.Add(undo)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 图片列或文件列的当前单元格，在 frmPictureViewer 中显示和管理附件
+    ''' </summary>
+    Private Sub btnAttachments_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim table As Table = GlobalProperties.CurrentTable
+        If table Is Nothing OrElse table.CurrentColName Is Nothing OrElse table.View.Current Is Nothing Then Exit Sub
+        Dim dc As DataCol = table.DataColOf(table.CurrentColName)
+        If dc Is Nothing OrElse dc.AttachKind = ExtendColumnTypeEnum.None Then Exit Sub
+        ShowDataDialog(New frmPictureViewer(table, table.CurrentColName))
     End Sub
 
     Private Sub btnFilterExpression_Click(ByVal sender As Object, ByVal e As EventArgs)

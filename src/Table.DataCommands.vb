@@ -29,11 +29,8 @@ Partial Public Class Table
     ''' </summary>
     Friend Function DataColOf(ByVal colName As String) As DataCol
         Dim dt As DataTable = GlobalProperties.DataTables(BaseTable.TableName)
-        If dt Is Nothing OrElse Not BaseTable.Columns.Contains(colName) Then Return Nothing
-        For Each dc As DataCol In dt.DataCols
-            If dc.Wraps(BaseTable.Columns(colName)) Then Return dc
-        Next
-        Return Nothing
+        If dt Is Nothing Then Return Nothing
+        Return dt.DataCols(colName)
     End Function
 
     ''' <summary>
@@ -70,6 +67,135 @@ Partial Public Class Table
         Dim files As List(Of String) = AttachFiles(row(colName))
         If Not files.Contains(name) Then files.Add(name)
         row(colName) = String.Join(vbCrLf, files)
+    End Sub
+    ''' <summary>
+    ''' 从行 row 的列 colName 的附件中去掉 names，再按列的设置处理附件文件夹中的这些文件
+    ''' </summary>
+    Friend Sub RemoveAttachFiles(ByVal row As DataRow, ByVal colName As String, ByVal names As List(Of String))
+        Dim files As List(Of String) = AttachFiles(row(colName))
+        files.RemoveAll(Function(n) names.Contains(n))
+        row(colName) = If(files.Count = 0, CObj(DBNull.Value), String.Join(vbCrLf, files))
+        DeleteAttachFiles(colName, names)
+    End Sub
+
+    ''' <summary>
+    ''' 删除附件或记录时，复制到附件文件夹中的文件：列设为自动删除附件时删除，设为不删除时保留，
+    ''' 未设置时在 frmDeleteAttachFile 中询问，勾选以后不再询问时把这次的选择记入列的设置
+    ''' </summary>
+    Friend Sub DeleteAttachFiles(ByVal colName As String, ByVal names As List(Of String))
+        Dim dc As DataCol = DataColOf(colName)
+        Dim local As List(Of String) = names.FindAll(Function(n) Not IO.Path.IsPathRooted(n))
+        If dc Is Nothing OrElse local.Count = 0 OrElse dc.DeletesAttachFile = BooleanEnum.FalseString Then Exit Sub
+        If dc.DeletesAttachFile = BooleanEnum.Default Then
+            Using f As New frmDeleteAttachFile
+                If f.ShowDialog(MainForm.Instance) <> DialogResult.OK OrElse Not f.rdoDelete.Checked Then
+                    If f.DialogResult = DialogResult.OK AndAlso f.chkAuto.Checked Then dc.AutoDeleteAttachFile = BooleanEnum.FalseString
+                    Exit Sub
+                End If
+                If f.chkAuto.Checked Then dc.AutoDeleteAttachFile = BooleanEnum.TrueString
+            End Using
+        End If
+        For Each name As String In local
+            IO.File.Delete(AttachFilePath(colName, name))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 用系统中与文件关联的程序打开文件 path
+    ''' </summary>
+    Friend Shared Sub OpenAttachFile(ByVal path As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start(New ProcessStartInfo("xdg-open", """" & path & """") With {.UseShellExecute = False})
+        Else
+            Process.Start(path)
+        End If
+    End Sub
+#End Region
+
+#Region "撤销"
+    ''' <summary>
+    ''' 本表的撤销列表
+    ''' </summary>
+    Friend ReadOnly Property UndoList() As UndoInfoListClass
+        Get
+            If _undoInfo Is Nothing Then _undoInfo = New UndoInfoListClass
+            Return _undoInfo
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 行 row 是否已锁定（锁定列 SysLockKey 为True）
+    ''' </summary>
+    Friend Shared Function IsRowLocked(ByVal row As DataRow) As Boolean
+        Return row.Table.Columns.Contains(SysLockKey) AndAlso Not IsDBNull(row(SysLockKey)) AndAlso CBool(row(SysLockKey))
+    End Function
+
+    ''' <summary>
+    ''' 表格中选定单元格所在的列（没有选定时为当前列）的列名
+    ''' </summary>
+    Friend Function SelectedColNames() As List(Of String)
+        Dim names As New List(Of String)
+        For Each cell As DataGridViewCell In _grid.SelectedCells
+            If Not names.Contains(cell.OwningColumn.DataPropertyName) Then names.Add(cell.OwningColumn.DataPropertyName)
+        Next
+        If names.Count = 0 AndAlso CurrentColName IsNot Nothing Then names.Add(CurrentColName)
+        Return names
+    End Function
+
+    ''' <summary>
+    ''' 表格中选定单元格所在的行（没有选定时为当前行）
+    ''' </summary>
+    Friend Function SelectedRows() As List(Of DataRow)
+        Dim rows As New List(Of DataRow)
+        For Each cell As DataGridViewCell In _grid.SelectedCells
+            Dim drv As DataRowView = TryCast(cell.OwningRow.DataBoundItem, DataRowView)
+            If drv IsNot Nothing AndAlso Not rows.Contains(drv.Row) Then rows.Add(drv.Row)
+        Next
+        Dim current As DataRowView = TryCast(_View.Current, DataRowView)
+        If rows.Count = 0 AndAlso current IsNot Nothing Then rows.Add(current.Row)
+        Return rows
+    End Function
+#End Region
+
+#Region "回收站"
+    ''' <summary>
+    ''' 本表的回收站：项目自用表 Recycle_表名，列与本表相同，随项目保存
+    ''' </summary>
+    Friend ReadOnly Property RecycleTable() As System.Data.DataTable
+        Get
+            Return RecycleOf(BaseTable, Nothing)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 表 table 的回收站，没有时建立；done 不为Nothing时也为其各级子表建立（跳过 done 中已有的表）
+    ''' </summary>
+    Private Shared Function RecycleOf(ByVal table As System.Data.DataTable, ByVal done As List(Of System.Data.DataTable)) As System.Data.DataTable
+        Dim recycle As System.Data.DataTable = ProjectFunction.SystemTable("Recycle_" & table.TableName)
+        For Each col As DataColumn In table.Columns
+            If Not recycle.Columns.Contains(col.ColumnName) Then recycle.Columns.Add(col.ColumnName, col.DataType)
+        Next
+        If done IsNot Nothing Then
+            done.Add(table)
+            For Each relation As DataRelation In table.ChildRelations
+                If Not done.Contains(relation.ChildTable) Then RecycleOf(relation.ChildTable, done)
+            Next
+        End If
+        Return recycle
+    End Function
+
+    ''' <summary>
+    ''' 删除的行先放进回收站，其附件按列的设置处理。级联删除子表的行时不能再向项目中加表，所以子表的回收站在此先建好
+    ''' </summary>
+    Private Sub BaseTable_RowDeleting(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+        Dim recycle As System.Data.DataTable = RecycleOf(BaseTable, New List(Of System.Data.DataTable))
+        Dim copy As DataRow = recycle.NewRow()
+        For Each col As DataColumn In BaseTable.Columns
+            copy(col.ColumnName) = e.Row(col)
+            Dim dc As DataCol = DataColOf(col.ColumnName)
+            If dc IsNot Nothing AndAlso dc.AttachKind <> ExtendColumnTypeEnum.None Then DeleteAttachFiles(col.ColumnName, AttachFiles(e.Row(col)))
+        Next
+        recycle.Rows.Add(copy)
     End Sub
 #End Region
 
