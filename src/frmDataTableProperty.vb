@@ -73,6 +73,29 @@ Friend Class frmDataTableProperty
     End Sub
 
     ''' <summary>
+    ''' 选中表的一个事件时，代码页显示并编辑它的代码；选中其它设置时显示按表名取得本表的代码样例
+    ''' </summary>
+    Private Sub PropertyGrid1_SelectedGridItemChanged(ByVal sender As Object, ByVal e As SelectedGridItemChangedEventArgs) Handles PropertyGrid1.SelectedGridItemChanged
+        m_IsLoading = True
+        Dim d As System.ComponentModel.PropertyDescriptor = If(e.NewSelection Is Nothing, Nothing, e.NewSelection.PropertyDescriptor)
+        If d IsNot Nothing AndAlso d.PropertyType Is GetType(EventString) Then
+            txtCode.Tag = d
+            txtCode.Text = d.GetValue(m_TableProperty) & ""
+        Else
+            txtCode.Tag = Nothing
+            SetCodeModel()
+        End If
+        m_IsLoading = False
+    End Sub
+
+    Private Sub txtCode_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtCode.TextChanged
+        Dim d As System.ComponentModel.PropertyDescriptor = TryCast(txtCode.Tag, System.ComponentModel.PropertyDescriptor)
+        If m_IsLoading OrElse d Is Nothing Then Exit Sub
+        d.SetValue(m_TableProperty, If(txtCode.Text = "", Nothing, New EventString(txtCode.Text)))
+        m_PropertyChanged = True
+    End Sub
+
+    ''' <summary>
     ''' 保存更改过的设置
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click

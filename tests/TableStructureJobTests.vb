@@ -325,6 +325,16 @@ Public Class TableStructureJobTests
         raise.Invoke(grid, {New PropertyValueChangedEventArgs(grid.SelectedGridItem, old)})
     End Sub
 
+    ''' <summary>
+    ''' Selects a row of the property grid as a click does: the row is selected, then the grid reports it.
+    ''' </summary>
+    Private Shared Sub SelectSetting(ByVal grid As PropertyGrid, ByVal item As GridItem)
+        Dim old = grid.SelectedGridItem
+        grid.SelectedGridItem = item
+        Dim raise = GetType(PropertyGrid).GetMethod("OnSelectedGridItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        raise.Invoke(grid, {New SelectedGridItemChangedEventArgs(old, item)})
+    End Sub
+
     <Fact>
     Public Sub ATableSettingChangesTheGridAtOnceAndIsKeptWhileCancelUndoesIt()
         Dim path = WriteProject()
@@ -337,6 +347,13 @@ Public Class TableStructureJobTests
                                                       EditSetting(f.PropertyGrid1, "AllowAddNew", False)
                                                       EditSetting(f.PropertyGrid2, "AllowEdit", False)
                                                       EditSetting(f.PropertyGrid2, "TextAlign", TextAlignEnum.Right)
+                                                      Dim root = f.PropertyGrid1.SelectedGridItem
+                                                      Do While root.Parent IsNot Nothing
+                                                          root = root.Parent
+                                                      Loop
+                                                      Dim item = root.GridItems.Cast(Of GridItem).SelectMany(Function(c) c.GridItems.Cast(Of GridItem)).Single(Function(i) i.PropertyDescriptor IsNot Nothing AndAlso i.PropertyDescriptor.Name = "AfterEdit")
+                                                      SelectSetting(f.PropertyGrid1, item)
+                                                      f.txtCode.Text = "e.Row(""数量"") = 1"
                                                       whileOpen = {form.Grid.AllowUserToAddRows, form.Grid.Columns("数量").ReadOnly}
                                                       f.btnOK.PerformClick()
                                                   End Sub)
@@ -361,6 +378,7 @@ Public Class TableStructureJobTests
                 Assert.True(form.Grid.Columns("数量").ReadOnly)
                 Assert.False(form.Grid.Columns("产品").ReadOnly)
                 Assert.Equal(DataGridViewContentAlignment.MiddleRight, form.Grid.Columns("数量").DefaultCellStyle.Alignment)
+                Assert.Equal("e.Row(""数量"") = 1", GlobalProperties.DataTables("订单").Settings.AfterEdit.ToString())
             End Using
         Finally
             File.Delete(path)
