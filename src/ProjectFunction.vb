@@ -62,6 +62,7 @@ Public Module ProjectFunction
                 _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
             End If
             If MainForm.Instance IsNot Nothing Then MainForm.Instance.ApplyProjectSettings()
+            EventCode.Compile()
             For Each bt As System.Data.DataTable In ds.Tables
                 If bt.TableName.StartsWith(SystemTablePrefix, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim dt As New DataTable
@@ -70,6 +71,7 @@ Public Module ProjectFunction
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
             LoadTables()
+            EventCode.Run(_projectSettings._initHandler, EventArgs.Empty)
         Finally
             OpeningProjectFile = Nothing
         End Try
@@ -91,6 +93,7 @@ Public Module ProjectFunction
     Friend Sub SaveProject()
         If String.IsNullOrEmpty(GlobalProperties.ProjectFile) OrElse FriendProperties.DbDataset Is Nothing Then Exit Sub
         frmChild.SaveOpenDesigns()
+        EventCode.Raise("BeforeSaveProject", EventArgs.Empty)
         For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
             For Each row As DataRow In bt.Rows
                 If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()
@@ -100,6 +103,7 @@ Public Module ProjectFunction
             FriendProperties.DbDataset.ExtendedProperties("PublishDate") = _projectSettings.PublishDate.ToString("s", Globalization.CultureInfo.InvariantCulture)
         End If
         FriendProperties.DbDataset.WriteXml(GlobalProperties.ProjectFile, XmlWriteMode.WriteSchema)
+        EventCode.Raise("AfterSaveProject", EventArgs.Empty)
     End Sub
 
 End Module

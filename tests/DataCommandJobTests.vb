@@ -127,7 +127,7 @@ Public Class DataCommandJobTests
         File.WriteAllText(source, "合同")
         Try
             Using form = OpenMainForm(path)
-                GlobalProperties.DataTables("订单").DataCols.ElementAt(3).ExtendColumnType = ExtendColumnTypeEnum.File
+                GlobalProperties.DataTables("订单").DataCols("附件").ExtendColumnType = ExtendColumnTypeEnum.File
                 SelectCell(form, "附件", 1)
                 Using PickFile(source)
                     Click(form, "插入文件")
@@ -222,6 +222,373 @@ Public Class DataCommandJobTests
                 Assert.Equal({""}, Shown(form, "产品"))
             End Using
         Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FindMovesTheCursorToEachMatchAndReplaceChangesTheMatchedCells()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "产品", 0)
+                Click(form, "查找")
+                Dim find = Application.OpenForms.OfType(Of frmFindReplace).Single()
+                Assert.Equal(193, find.Height)
+                Assert.Equal("产品", find.ColList.SelectedItem)
+                find.ColList.SelectedIndex = 0
+                find.MatchMode.SelectedIndex = 1
+                find.ContentFind.Text = "5"
+                find.FindNext.PerformClick()
+                Assert.Equal({1, 1}, {form.Grid.CurrentCell.RowIndex, form.Grid.CurrentCell.OwningColumn.Index})
+                find.FindNext.PerformClick()
+                Assert.Equal({2, 1}, {form.Grid.CurrentCell.RowIndex, form.Grid.CurrentCell.OwningColumn.Index})
+                find.MatchMode.SelectedIndex = 2
+                find.CaseSensitive.Checked = True
+                find.ContentFind.Text = "x"
+                Dim message As String = Nothing
+                Using closer As New Timer With {.Interval = 50}
+                    AddHandler closer.Tick, Sub()
+                                                Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmFindReplace)
+                                                If box Is Nothing Then Return
+                                                closer.Stop()
+                                                message = box.Text
+                                                box.Close()
+                                            End Sub
+                    closer.Start()
+                    find.FindNext.PerformClick()
+                End Using
+                Assert.Equal(find.Text, message)
+                find.Close()
+
+                Click(form, "替换")
+                Dim replace = Application.OpenForms.OfType(Of frmFindReplace).Single()
+                Assert.Equal(311, replace.Height)
+                Assert.Equal(2, replace.MatchMode.SelectedIndex)
+                Assert.True(replace.CaseSensitive.Checked)
+                replace.CaseSensitive.Checked = False
+                Assert.Equal("数量", replace.ColList.SelectedItem)
+                replace.ColList.SelectedIndex = 0
+                replace.ContentFind.Text = "pd"
+                replace.ContentReplace.Text = "QQ"
+                replace.cmdReplace.PerformClick()
+                Assert.Equal("PD01", form.Grid.Rows(0).Cells("产品").Value)
+                replace.cmdReplace.PerformClick()
+                Assert.Equal("QQ01", form.Grid.Rows(0).Cells("产品").Value)
+                Assert.Equal(1, form.Grid.CurrentCell.RowIndex)
+                replace.ReplaceMode.SelectedIndex = 1
+                replace.cmdReplaceAll.PerformClick()
+                Assert.Equal({"QQ01", "QQ", "XB*1", ""}, Shown(form, "产品"))
+                replace.Close()
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WidthHeightAndHiddenColumnsChangeTheGrid()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "数量", 0)
+                form.Grid.Rows(0).Cells("日期").Selected = True
+                Using OnDialog(Of frmColWidth)(Sub(f)
+                                                  Assert.Equal(form.Grid.Columns("数量").Width.ToString(), f.txtColWidth.Text)
+                                                  f.txtColWidth.Text = "155"
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                    Click(form, "列宽")
+                End Using
+                Assert.Equal({155, 155}, {form.Grid.Columns("数量").Width, form.Grid.Columns("日期").Width})
+                Assert.NotEqual(155, form.Grid.Columns("产品").Width)
+
+                Using OnDialog(Of frmRowHeight)(Sub(f)
+                                                   f.txtRowHeight.Text = "40"
+                                                   f.chkSameHeight.Checked = True
+                                                   f.btnOK.PerformClick()
+                                               End Sub)
+                    Click(form, "行高")
+                End Using
+                Assert.True(form.Grid.Rows.Cast(Of DataGridViewRow).All(Function(r) r.Height = 40))
+                form.Grid.Rows(1).Cells("产品").Value = "第一行" & vbCrLf & "第二行" & vbCrLf & "第三行"
+                Using OnDialog(Of frmRowHeight)(Sub(f)
+                                                   f.AutoRowHeight.Checked = True
+                                                   f.chkSameHeight.Checked = False
+                                                   f.btnOK.PerformClick()
+                                               End Sub)
+                    Click(form, "行高")
+                End Using
+                Assert.True(form.Grid.Rows(1).Height > form.Grid.Rows(0).Height)
+
+                SelectCell(form, "产品", 0)
+                Click(form, "隐藏列")
+                SelectCell(form, "日期", 0)
+                Click(form, "隐藏列")
+                Assert.False(form.Grid.Columns("产品").Visible)
+                Using OnDialog(Of frmUnHideCol)(Sub(f)
+                                                   Assert.Equal({"产品", "日期"}, f.CheckedListBox1.Items.Cast(Of String).ToArray())
+                                                   f.Button3.PerformClick()
+                                                   f.CheckedListBox1.SetItemChecked(1, False)
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+                    Click(form, "取消隐藏列")
+                End Using
+                Assert.True(form.Grid.Columns("产品").Visible)
+                Assert.False(form.Grid.Columns("日期").Visible)
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditsLocksAndAlignmentAreUndoneAndRedoneFromTheRibbon()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "数量", 0)
+                form.Grid.BeginEdit(True)
+                form.Grid.EditingControl.Text = "8"
+                form.Grid.EndEdit()
+                Dim row = GlobalProperties.DataTables("订单").BaseTable.Rows(0)
+                Assert.Equal(8, row("数量"))
+                Click(form, "撤销")
+                Assert.Equal(3, row("数量"))
+                Click(form, "重做")
+                Assert.Equal(8, row("数量"))
+
+                Click(form, "锁定行")
+                Assert.False(form.Grid.BeginEdit(True))
+                Assert.DoesNotContain(form.Grid.Columns.Cast(Of DataGridViewColumn), Function(c) c.Visible AndAlso c.DataPropertyName = ProjectFunction.SysLockKey)
+                SelectCell(form, "产品", 1)
+                Click(form, "锁定列")
+                Assert.False(form.Grid.BeginEdit(True))
+                SelectCell(form, "日期", 1)
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                Click(form, "锁定表")
+                Assert.False(form.Grid.BeginEdit(True))
+                Click(form, "居中")
+                Assert.Equal(DataGridViewContentAlignment.MiddleCenter, form.Grid.Columns("日期").DefaultCellStyle.Alignment)
+
+                Click(form, "撤销")
+                Assert.Equal(DataGridViewContentAlignment.MiddleLeft, form.Grid.Columns("日期").DefaultCellStyle.Alignment)
+                Click(form, "撤销")
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                SelectCell(form, "产品", 1)
+                Click(form, "撤销")
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                SelectCell(form, "产品", 0)
+                Click(form, "撤销")
+                Assert.True(form.Grid.BeginEdit(True))
+                form.Grid.CancelEdit()
+                form.Grid.EndEdit()
+                Click(form, "撤销")
+                Assert.Equal(3, row("数量"))
+                Click(form, "撤销")
+                Assert.Equal(3, row("数量"))
+                Click(form, "重做")
+                Assert.Equal(8, row("数量"))
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ANewStepClearsTheRedoListAndEmptyListsUndoNothing()
+        Dim t As New System.Data.DataTable
+        t.Columns.Add("数", GetType(Integer))
+        Dim row = t.Rows.Add(1)
+        Dim list As New UndoInfoListClass
+        Assert.False(list.Undo())
+        Dim first As New CellUndo(Nothing, row, "数")
+        row("数") = 2
+        Assert.True(first.Changed)
+        list.Add(first)
+        Assert.True(list.Undo())
+        Assert.Equal(1, row("数"))
+        Dim second As New CellUndo(Nothing, row, "数")
+        row("数") = 5
+        list.Add(second)
+        Assert.False(list.Redo())
+        Assert.True(list.Undo())
+        Assert.Equal(1, row("数"))
+        Assert.False(list.Undo())
+        Assert.True(list.Redo())
+        Assert.Equal(5, row("数"))
+    End Sub
+
+    <Fact>
+    Public Sub ADeletedRowIsKeptInTheRecycleBinAndRestoredIntoTheTable()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                CType(form.Grid.Rows(1).DataBoundItem, System.Data.DataRowView).Delete()
+                Assert.Equal({"PD01", "XB*1", ""}, Shown(form, "产品"))
+                ProjectFunction.SaveProject()
+            End Using
+            Using form = OpenMainForm(path)
+                Using OnDialog(Of frmRecyle)(Sub(f)
+                                                 Assert.Equal(1, f.C1FlexGrid1.Rows.Count)
+                                                 Assert.Equal("PD02", f.C1FlexGrid1.Rows(0).Cells("产品").Value)
+                                                 f.C1FlexGrid1.Rows(0).Selected = True
+                                                 f.Button1.PerformClick()
+                                                 Assert.Equal(0, f.C1FlexGrid1.Rows.Count)
+                                                 f.Close()
+                                             End Sub)
+                    Click(form, "回收站")
+                End Using
+                Assert.Equal({"PD01", "XB*1", "", "PD02"}, Shown(form, "产品"))
+                Assert.Equal(5, form.Grid.Rows(3).Cells("数量").Value)
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TotalsShowUnderTheChosenColumnsAndGetUniqueKeepsOneRowPerValue()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
+                                                            Assert.Equal({"数量"}, f.CList.Items.Cast(Of String).ToArray())
+                                                            f.Button1.PerformClick()
+                                                            f.Button3.PerformClick()
+                                                        End Sub)
+                    Click(form, "求和")
+                End Using
+                Assert.Equal("数量" & vbCrLf & "求和：13", form.Grid.Columns("数量").HeaderText)
+                Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
+                                                            Assert.Equal({"产品", "数量", "日期", "附件"}, f.CList.Items.Cast(Of String).ToArray())
+                                                            Assert.Equal({"数量"}, f.CList.CheckedItems.Cast(Of String).ToArray())
+                                                            f.CList.SetItemChecked(0, True)
+                                                            f.Button3.PerformClick()
+                                                        End Sub)
+                    Click(form, "计数")
+                End Using
+                Assert.Equal("产品" & vbCrLf & "计数：3", form.Grid.Columns("产品").HeaderText)
+                Assert.Equal("数量" & vbCrLf & "计数：3", form.Grid.Columns("数量").HeaderText)
+
+                SelectCell(form, "数量", 0)
+                Using OnDialog(Of frmGetUnique)(Sub(f)
+                                                   Assert.Equal("数量", f.ComboBox1.SelectedItem)
+                                                   f.ComboBox2.SelectedIndex = 1
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+                    Click(form, "去除重复值")
+                End Using
+                Assert.Equal({"PD01", "XB*1", ""}, Shown(form, "产品"))
+                ProjectFunction.SaveProject()
+            End Using
+            Using form = OpenMainForm(path)
+                Assert.Equal(4, form.Grid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible))
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    Private Shared Sub ClickLabel(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub AMemoIsEditedAndPicturesAreAddedShownAndDeletedWithTheirFiles()
+        Dim path = WriteProject()
+        Dim picture = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Using bmp As New Drawing.Bitmap(4, 3)
+            bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Try
+            Using form = OpenMainForm(path)
+                SelectCell(form, "产品", 0)
+                Using OnDialog(Of frmEditMemo)(Sub(f)
+                                                  Assert.Equal("PD01", f.TextBox1.Text)
+                                                  f.TextBox1.Text = "第一行" & vbCrLf & "第二行"
+                                                  f.Button1.PerformClick()
+                                              End Sub)
+                    Click(form, "编辑文本")
+                End Using
+                Assert.Equal("第一行" & vbCrLf & "第二行", form.Grid.Rows(0).Cells("产品").Value)
+                Click(form, "撤销")
+                Assert.Equal("PD01", form.Grid.Rows(0).Cells("产品").Value)
+
+                GlobalProperties.DataTables("订单").DataCols("附件").ExtendColumnType = ExtendColumnTypeEnum.Image
+                SelectCell(form, "附件", 0)
+                Dim copied = IO.Path.Combine(IO.Path.GetDirectoryName(path), "Attachments", IO.Path.GetFileName(picture))
+                Using OnDialog(Of frmPictureViewer)(Sub(f)
+                                                       Assert.Null(f.PictureViewer1.C1PictureBox1.Image)
+                                                       Using PickFile(picture)
+                                                           ClickLabel(f.PictureViewer1.Add)
+                                                       End Using
+                                                       Assert.Equal(4, f.PictureViewer1.C1PictureBox1.Image.Width)
+                                                       Assert.Equal(IO.Path.GetFileName(picture), f.PictureViewer1.ImageFiles)
+                                                       Assert.True(File.Exists(copied))
+                                                       Using OnDialog(Of frmDeleteAttachFile)(Sub(d)
+                                                                                                 d.rdoDelete.Checked = True
+                                                                                                 d.chkAuto.Checked = True
+                                                                                                 d.Button1.PerformClick()
+                                                                                             End Sub)
+                                                           ClickLabel(f.PictureViewer1.Delete)
+                                                       End Using
+                                                       Assert.Null(f.PictureViewer1.C1PictureBox1.Image)
+                                                       f.Close()
+                                                   End Sub)
+                    Click(form, "附件")
+                End Using
+                Assert.False(File.Exists(copied))
+                Assert.Equal(DBNull.Value, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("附件"))
+                Using PickFile(picture)
+                    Click(form, "插入文件")
+                End Using
+                CType(form.Grid.Rows(0).DataBoundItem, System.Data.DataRowView).Delete()
+                Assert.False(File.Exists(copied))
+            End Using
+        Finally
+            File.Delete(picture)
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFileColumnListsItsFilesInTheFileManagerAndKeepsThemWhenAutoDeleteIsOff()
+        Dim path = WriteProject()
+        Dim source = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllText(source, "清单")
+        Try
+            Using form = OpenMainForm(path)
+                Dim column = GlobalProperties.DataTables("订单").DataCols("附件")
+                column.ExtendColumnType = ExtendColumnTypeEnum.File
+                column.AutoDeleteAttachFile = BooleanEnum.FalseString
+                SelectCell(form, "附件", 2)
+                Dim copied = IO.Path.Combine(IO.Path.GetDirectoryName(path), "Attachments", IO.Path.GetFileName(source))
+                Using OnDialog(Of frmPictureViewer)(Sub(f)
+                                                       Dim manager = f.Controls.OfType(Of FileManager).Single()
+                                                       Using PickFile(source)
+                                                           ClickLabel(manager.Add)
+                                                       End Using
+                                                       Assert.Equal({IO.Path.GetFileName(source)}, manager.ListBox1.Items.Cast(Of String).ToArray())
+                                                       ClickLabel(manager.FullView)
+                                                       Assert.Equal(copied, manager.ListBox1.Items(0))
+                                                       ClickLabel(manager.Delete)
+                                                       Assert.Equal(0, manager.ListBox1.Items.Count)
+                                                       f.Close()
+                                                   End Sub)
+                    Click(form, "附件")
+                End Using
+                Assert.True(File.Exists(copied))
+                Assert.Equal(DBNull.Value, GlobalProperties.DataTables("订单").BaseTable.Rows(2)("附件"))
+            End Using
+        Finally
+            File.Delete(source)
             Cleanup(path)
         End Try
     End Sub
