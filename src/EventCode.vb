@@ -81,8 +81,9 @@ Friend Module EventCode
             Next
         End If
         FillCaches()
+        FriendProperties.ExecuteProjectSystemIdle = Method("SystemIdle") IsNot Nothing
         If SharedState._projectSettings IsNot Nothing Then WatchFiles(SharedState._projectSettings)
-        If Errors.Count > 0 Then ReportError("项目代码编译错误：" & vbCrLf & String.Join(vbCrLf, Errors))
+        If Errors.Count > 0 Then ReportError("项目代码编译错误：" & vbCrLf & String.Join(vbCrLf, Errors), False)
     End Sub
 
     ''' <summary>
@@ -185,6 +186,8 @@ Friend Module EventCode
                 Return GetType(KeyEventArgs)
             Case "KeyDownEdit", "KeyUpEdit", "KeyPressEdit"
                 Return GetType(KeyEditEventArgs)
+            Case "BeforeOpenProject"
+                Return GetType(CancelEventArgs)
             Case "FileCreated", "FileDeleted", "FileChanged"
                 Return GetType(IO.FileSystemEventArgs)
             Case "DataReceived"
@@ -270,9 +273,18 @@ Friend Module EventCode
         AddHandler GlobalProperties.MainTableChanged, AddressOf OnMainTableChanged
         RemoveHandler GlobalProperties.CurrentTableChanged, AddressOf OnCurrentTableChanged
         AddHandler GlobalProperties.CurrentTableChanged, AddressOf OnCurrentTableChanged
+        RemoveHandler Application.Idle, AddressOf OnIdle
+        AddHandler Application.Idle, AddressOf OnIdle
         AddHandler GlobalProperties.FileWatcher.Created, AddressOf OnFileEvent
         AddHandler GlobalProperties.FileWatcher.Deleted, AddressOf OnFileEvent
         AddHandler GlobalProperties.FileWatcher.Changed, AddressOf OnFileEvent
+    End Sub
+
+    ''' <summary>
+    ''' 程序空闲时执行项目的SystemIdle代码（有的话）
+    ''' </summary>
+    Private Sub OnIdle(ByVal sender As Object, ByVal e As EventArgs)
+        If FriendProperties.ExecuteProjectSystemIdle Then Raise("SystemIdle", EventArgs.Empty)
     End Sub
 
     Private Sub OnMainTableChanged(ByVal newMain As Table)
@@ -334,7 +346,7 @@ Friend Module EventCode
             m.Invoke(Nothing, New Object() {e})
         Catch ex As Exception
             If TypeOf ex Is TargetInvocationException Then ex = ex.InnerException
-            If _reported.Add(m) Then ReportError(m.Name & "：" & ex.Message)
+            If _reported.Add(m) Then ReportError(m.Name & "：" & ex.Message, True)
         End Try
     End Sub
 
@@ -352,11 +364,16 @@ Friend Module EventCode
     End Function
 
     ''' <summary>
-    ''' 在主窗口上报告代码的错误
+    ''' 在主窗口上报告代码的错误；later为True（执行中的错误）时等当前事件处理完再显示，不打断表格的编辑和绘制
     ''' </summary>
-    Private Sub ReportError(ByVal message As String)
-        If MainForm.Instance Is Nothing Then Exit Sub
-        MessageBox.Show(MainForm.Instance, message, "项目代码", MessageBoxButtons.OK, MessageBoxIcon.Error)
+    Private Sub ReportError(ByVal message As String, ByVal later As Boolean)
+        Dim form As MainForm = MainForm.Instance
+        If form Is Nothing Then Exit Sub
+        If later AndAlso form.IsHandleCreated Then
+            form.BeginInvoke(New MethodInvoker(Sub() MessageBox.Show(form, message, "项目代码", MessageBoxButtons.OK, MessageBoxIcon.Error)))
+        Else
+            MessageBox.Show(form, message, "项目代码", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 
 #End Region

@@ -63,6 +63,9 @@ Public Module ProjectFunction
             End If
             If MainForm.Instance IsNot Nothing Then MainForm.Instance.ApplyProjectSettings()
             EventCode.Compile()
+            Dim before As New System.ComponentModel.CancelEventArgs
+            EventCode.Raise("BeforeOpenProject", before)
+            If before.Cancel Then Exit Sub
             For Each bt As System.Data.DataTable In ds.Tables
                 If bt.TableName.StartsWith(SystemTablePrefix, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim dt As New DataTable

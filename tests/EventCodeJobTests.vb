@@ -36,25 +36,25 @@ Public Class EventCodeJobTests
     End Function
 
     ''' <summary>
-    ''' Opens the project in a new main window; message boxes shown meanwhile are closed and their texts collected.
+    ''' Opens the project in a new main window; until it closes, message boxes are closed and their texts collected.
     ''' </summary>
     Private Shared Function OpenMainForm(ByVal path As String, ByVal messages As List(Of String)) As MainForm
-        Using closer As New Timer With {.Interval = 100}
-            AddHandler closer.Tick, Sub()
-                                        For Each f As Form In Application.OpenForms
-                                            If Not TypeOf f Is MainForm Then
-                                                messages.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(f), String))))
-                                                f.Close()
-                                                Exit For
-                                            End If
-                                        Next
-                                    End Sub
-            closer.Start()
-            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-            Dim form As New MainForm()
-            form.Show()
-            Return form
-        End Using
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms
+                                        If Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmProjectProperty Then
+                                            messages.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(f), String))))
+                                            f.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        closer.Start()
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        AddHandler form.Disposed, Sub() closer.Dispose()
+        form.Show()
+        Return form
     End Function
 
     Private Shared Function NewFolder() As String
@@ -103,6 +103,148 @@ Public Class EventCodeJobTests
                 Assert.Equal(8, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
                 Assert.True(CellHasRed(form.Grid, 1, "数量"))
                 Assert.False(CellHasRed(form.Grid, 0, "数量"))
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ASyntaxErrorIsReportedWithItsLineAndTheOtherEventsStillRun()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String) From {
+            {"AfterOpenProject", "ApplicationTitle = ""仍然执行"""},
+            {"DataColChanged", "Dim a As Integer = 1" & vbCrLf & "If e.Row(""数量"" > 0 Then" & vbCrLf & "e.Row(""金额"") = 1" & vbCrLf & "End If"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(path, messages)
+                Assert.Equal("仍然执行", form.Text)
+                EditCell(form, 0, "数量", "4")
+                Assert.Equal(0, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
+            End Using
+            Assert.Single(messages)
+            Assert.Contains("DataColChanged 第2行", messages(0))
+            Assert.DoesNotContain("AfterOpenProject", messages(0))
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CodeChangedInTheProjectPropertiesRunsOnceTheyClose()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String))
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(path, messages)
+                EditCell(form, 0, "数量", "4")
+                Assert.Equal(0, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
+                Dim failure As Exception = Nothing
+                Using timer As New Timer With {.Interval = 100}
+                    AddHandler timer.Tick, Sub()
+                                               Dim f = Application.OpenForms.OfType(Of frmProjectProperty).FirstOrDefault
+                                               If f Is Nothing OrElse Not f.Visible Then Return
+                                               timer.Stop()
+                                               Try
+                                                   SetInGrid(f.PropertyGrid3, "DataColChanged", New EventString("If e.Col.Name = ""数量"" Then e.Row(""金额"") = 10"))
+                                               Catch ex As Exception
+                                                   failure = ex
+                                               End Try
+                                               f.Close()
+                                           End Sub
+                    timer.Start()
+                    MainWindowTests.RibbonButton(form, "项目属性").PerformClick()
+                End Using
+                Assert.Null(failure)
+                EditCell(form, 0, "数量", "5")
+                Assert.Equal(10, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets a property through the property grid, as the grid's editor does.
+    ''' </summary>
+    Private Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+        Dim root = grid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Dim found As GridItem = Nothing
+        Dim walk As Action(Of GridItem) = Sub(g)
+                                               If g.PropertyDescriptor IsNot Nothing AndAlso g.PropertyDescriptor.Name = name Then found = g
+                                               For Each c As GridItem In g.GridItems
+                                                   walk(c)
+                                               Next
+                                           End Sub
+        walk(root)
+        Dim old = found.PropertyDescriptor.GetValue(grid.SelectedObject)
+        found.PropertyDescriptor.SetValue(grid.SelectedObject, value)
+        grid.SelectedGridItem = found
+        GetType(PropertyGrid).GetMethod("OnPropertyValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New PropertyValueChangedEventArgs(found, old)})
+    End Sub
+
+    <Fact>
+    Public Sub ARuntimeErrorIsReportedOnceAndACancelledChangeKeepsTheOldValue()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String) From {
+            {"DataColChanging", "If e.Col.Name = ""产品"" Then e.Cancel = True"},
+            {"DataColChanged", "If e.Col.Name = ""数量"" Then Throw New InvalidOperationException(""数量出错"")"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(path, messages)
+                EditCell(form, 0, "产品", "PD09")
+                EditCell(form, 0, "数量", "4")
+                EditCell(form, 1, "数量", "6")
+                Dim rows = GlobalProperties.DataTables("订单").BaseTable.Rows
+                Assert.Equal("PD01", rows(0)("产品"))
+                Assert.Equal(4, rows(0)("数量"))
+                Assert.Equal(6, rows(1)("数量"))
+                For i = 1 To 20
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                Next
+            End Using
+            Assert.Single(messages)
+            Assert.Contains("数量出错", messages(0))
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EventCodeCallsAUserFunctionKeepsVarsRunsATimerAndExportsTheProject()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String) From {
+            {"AfterOpenProject", "Vars(""结果"") = Functions.Execute(""加倍"", 21)" & vbCrLf &
+                "Vars(""主表"") = (Tables(""订单"") Is MainTable AndAlso CurrentTable Is MainTable AndAlso DataTables(""订单"") IsNot Nothing)" & vbCrLf &
+                "Dim t As New Timer With {.Interval = 50}" & vbCrLf &
+                "AddHandler t.Tick, Sub()" & vbCrLf & "t.Stop()" & vbCrLf & "Vars(""计时"") = ""到了""" & vbCrLf & "End Sub" & vbCrLf &
+                "MyTimers.Add(""计时器"", t)" & vbCrLf & "t.Start()" & vbCrLf &
+                "ExportStructure()"}},
+            New Dictionary(Of String, String) From {{"加倍", "Return Args(0) * 2"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(path, messages)
+                Assert.Equal(42, GlobalProperties.Vars("结果"))
+                Assert.Equal(True, GlobalProperties.Vars("主表"))
+                Assert.True(GlobalProperties.MyTimers.ContainsKey("计时器"))
+                For i = 1 To 40
+                    If GlobalProperties.Vars("计时") IsNot Nothing Then Exit For
+                    Threading.Thread.Sleep(50)
+                    Application.DoEvents()
+                Next
+                Assert.Equal("到了", GlobalProperties.Vars("计时"))
+                Assert.Equal({"订单", vbTab & "产品" & vbTab & "String" & vbTab & "产品", vbTab & "数量" & vbTab & "Int32" & vbTab & "数量", vbTab & "金额" & vbTab & "Int32" & vbTab & "金额"},
+                             File.ReadAllLines(IO.Path.Combine(folder, "orders.Structure.txt")))
+                GlobalProperties.ExportEventCode()
+                Dim code = File.ReadAllText(IO.Path.Combine(folder, "orders.EventCode.vb"))
+                Assert.Contains("Public Shared Sub AfterOpenProject", code)
+                Assert.Contains("Return Args(0) * 2", code)
             End Using
             Assert.Empty(messages)
         Finally
