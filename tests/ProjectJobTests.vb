@@ -197,15 +197,15 @@ Public Class ProjectJobTests
                         Answer("Twice", Sub() f.btnAdd.PerformClick())
                         Answer("Half", Sub() f.btnAdd.PerformClick())
                         Assert.False(f.RichTextBox1.ReadOnly)
-                        f.RichTextBox1.Text = "Return x / 2"
+                        f.RichTextBox1.Text = "Return Args(0) / 2"
                         f.ListBox1.SelectedIndex = 1
                         Assert.True(f.RichTextBox1.ReadOnly)
                         f.btnEdit.PerformClick()
-                        f.RichTextBox1.Text = "Return x * 2"
+                        f.RichTextBox1.Text = "Return Args(0) * 2"
                         Assert.True(Answer("Half", Sub() f.btnRename.PerformClick()))
                         Assert.False(Answer("Double", Sub() f.btnRename.PerformClick()))
                         f.ListBox1.SelectedIndex = f.ListBox1.FindStringExact("Half")
-                        Assert.Equal("Return x / 2", f.RichTextBox1.Text)
+                        Assert.Equal("Return Args(0) / 2", f.RichTextBox1.Text)
                         f.btnDelete.PerformClick()
                     End Sub)
                 form.Close()
@@ -214,7 +214,7 @@ Public Class ProjectJobTests
                 Dim rows = GlobalProperties.Functions.Table.Rows
                 Assert.Equal(1, rows.Count)
                 Assert.Equal("Double", rows(0)("Name"))
-                Assert.Equal("Return x * 2", rows(0)("Code"))
+                Assert.Equal("Return Args(0) * 2", rows(0)("Code"))
             End Using
         Finally
             Directory.Delete(folder, True)
