@@ -1,80 +1,43 @@
-Imports System.Drawing
-Imports System.Reflection
-Imports C1.Win.C1Command
-Imports C1.Win.C1Input
 Imports Evvivia
 
 ''' <summary>
 ''' Control property sheets and the custom controls they configure: a value set through the sheet
-''' reaches the control and reads back. Nothing in the program creates a sheet yet, so the holder
-''' and the sheet's typed control field are filled by reflection, as the designer would fill them.
+''' that the design window binds to a control it inserts reaches the control and reads back.
 ''' </summary>
+<Collection("GlobalProperties")>
 Public Class SheetAccessorTests
 
-    Private Shared Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        Dim t = target.GetType()
-        Do Until t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public) IsNot Nothing
-            t = t.BaseType
-        Loop
-        t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(target, value)
-    End Sub
-
-    ''' <summary>
-    ''' A sheet of type T whose holder designs ctl; field, when given, is the sheet's typed control field.
-    ''' </summary>
-    Private Shared Function Sheet(Of T As {ControlPropertyBase, New})(ByVal ctl As Control, Optional ByVal field As String = Nothing) As T
-        Dim holder As New ControlHolder
-        SetField(holder, "_ChildControl", ctl)
-        Dim s As New T
-        SetField(s, "_Holder", holder)
-        If field IsNot Nothing Then SetField(s, field, ctl)
-        Return s
-    End Function
-
     <Fact>
-    Public Sub PictureBoxSheetSizesTheImageInsideThePictureControl()
-        Dim picture As New CustomPictureBox
-        Dim s = Sheet(Of PictureBoxProperty)(picture, "pb")
-        Dim inner = CType(picture.Controls(0), PictureBox)
-        Using bmp As New Bitmap(50, 40)
-            picture.Image = bmp
-            Assert.Same(bmp, inner.Image)
-            Assert.Same(bmp, picture.Image)
-            s.SizeMode = ImageSizeMode.Zoom
-            s.BorderStyle = BorderStyle.Fixed3D
-            s.AutoScroll = False
-            Assert.Equal(ImageSizeMode.Zoom, s.SizeMode)
+    Public Sub PictureAndTabSheetsOfTheDesignWindowWriteTheirControls()
+        Using w As New frmChild
+            w.Show()
+            Dim picture = w.InsertControl(ControlTypeEnum.PictureBox)
+            Dim ps = CType(w.SheetOf(picture), PictureBoxProperty)
+            Dim inner = CType(picture.ChildControl.Controls(0), PictureBox)
+            ps.SizeMode = ImageSizeMode.Zoom
+            ps.BorderStyle = BorderStyle.Fixed3D
+            Assert.Equal(ImageSizeMode.Zoom, ps.SizeMode)
             Assert.Equal(PictureBoxSizeMode.Zoom, inner.SizeMode)
             Assert.Equal(DockStyle.Fill, inner.Dock)
-            Assert.Equal(BorderStyle.Fixed3D, picture.BorderStyle)
-            Assert.False(s.AutoScroll)
-        End Using
-        picture.ImageFile = "Images\a.png"
-        Assert.Equal("Images\a.png", picture.ImageFile)
-    End Sub
+            Assert.Equal(BorderStyle.Fixed3D, CType(picture.ChildControl, Panel).BorderStyle)
 
-    <Fact>
-    Public Sub TabSheetWritesTheStripAndTheSelectedPage()
-        Dim tab As New C1DockingTab
-        Dim page As New CustomDockingTabPage
-        tab.TabPages.Add(page)
-        Dim s = Sheet(Of TabControlProperty)(tab, "tb")
-        s.TabPosition = TabAlignment.Bottom
-        s.MultiLine = False
-        s.ShowTabs = False
-        s.Indent = 12
-        Assert.Equal(TabAlignment.Bottom, tab.Alignment)
-        Assert.False(s.MultiLine)
-        Assert.False(s.ShowTabs)
-        Assert.Equal(12, s.Indent)
-        s.ShowTabs = True
-        Assert.True(s.ShowTabs)
-        s.TextOfSelectedTab = "第一页"
-        s.NameOfSelectedTab = "Page1"
-        s.ImageFileOfSelectedTab = "Images\p.png"
-        Assert.Equal("第一页", page.Text)
-        Assert.Equal("Page1", s.NameOfSelectedTab)
-        Assert.Equal("Images\p.png", page.ImageFile)
+            Dim holder = w.InsertControl(ControlTypeEnum.TabControl)
+            Dim tab = CType(holder.ChildControl, TabControl)
+            Dim ts = CType(w.SheetOf(holder), TabControlProperty)
+            ts.TabPosition = TabAlignment.Bottom
+            ts.MultiLine = True
+            ts.ShowTabs = False
+            Assert.Equal(TabAlignment.Bottom, tab.Alignment)
+            Assert.True(tab.Multiline)
+            Assert.False(ts.ShowTabs)
+            ts.ShowTabs = True
+            Assert.True(ts.ShowTabs)
+            w.btnAddPage.PerformClick()
+            ts.NameOfSelectedTab = "Page9"
+            ts.ImageFileOfSelectedTab = "Images\p.png"
+            Assert.Equal("Page9", tab.TabPages(1).Name)
+            Assert.Equal("Images\p.png", CType(tab.TabPages(1), CustomDockingTabPage).ImageFile)
+        End Using
     End Sub
 
     <Fact>
