@@ -5,7 +5,7 @@ Imports System.Windows.Forms.Design
 ''' Settings for one data column, kept alongside the System.Data.DataColumn it wraps in
 ''' _baseColumn.
 ''' </summary>
-Public Class DataCol
+Partial Public Class DataCol
     Private _baseColumn As System.Data.DataColumn
     Private _isTemporary As Boolean
     Private _setting As ColumnProperties
@@ -18,8 +18,8 @@ Public Class DataCol
     Private _locked As Boolean
     Private _editMask As String
     Private _imeMode As BooleanEnum
-    Private _autoDeleteAttachFile As BooleanEnum
-    Private _autoCopyAttachFile As BooleanEnum
+    Private _autoDeleteAttachFile As BooleanEnum = BooleanEnum.Default
+    Private _autoCopyAttachFile As BooleanEnum = BooleanEnum.TrueString
     Private _booleanFormat As String
     Private _dateTimeFormat As DateTimeFormatEnum
     Private _formatString As String

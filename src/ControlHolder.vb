@@ -293,20 +293,16 @@ Partial Public Class ControlHolder
         AddHandler child.Click, AddressOf ChildControlClickEventHandler
         AddHandler child.GotFocus, AddressOf ControlHolder_GotFocus
         AddHandler child.DoubleClick, AddressOf Child_DoubleClick
+        If TypeOf child Is TreeView Then
+            CType(child, TreeView).LabelEdit = True
+            AddHandler CType(child, TreeView).BeforeLabelEdit, AddressOf Tree_BeforeLabelEdit
+            AddHandler CType(child, TreeView).AfterLabelEdit, AddressOf Tree_AfterLabelEdit
+        End If
         If TypeOf child Is SplitContainer Then
             AddHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
             AddHandler CType(child, SplitContainer).SplitterMoved, AddressOf Split_SplitterMoved
         End If
     End Sub
-
-    ''' <summary>
-    ''' 控件的设置行的值
-    ''' </summary>
-    Friend ReadOnly Property Row() As System.Data.DataRow
-        Get
-            Return _DataRow
-        End Get
-    End Property
 
     ''' <summary>
     ''' 嵌套控件跟随宿主的大小
@@ -326,6 +322,18 @@ Partial Public Class ControlHolder
     Private Sub Split_SplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs)
         If SplitterInfo IsNot Nothing AndAlso Me.TableLayout IsNot Nothing Then Me.TableLayout.AddUndo(SplitterInfo)
         SplitterInfo = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' 在设计的树中直接改节点的文字: 开始时记下原文字, 改完后记下撤消步骤
+    ''' </summary>
+    Private Sub Tree_BeforeLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs)
+        LabelEditInfo = New TreeNodeLabelEditInfo(e.Node, Me)
+    End Sub
+
+    Private Sub Tree_AfterLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs)
+        If e.Label IsNot Nothing AndAlso e.Label <> e.Node.Text AndAlso LabelEditInfo IsNot Nothing AndAlso Me.TableLayout IsNot Nothing Then Me.TableLayout.AddUndo(LabelEditInfo)
+        LabelEditInfo = Nothing
     End Sub
 
     Friend ReadOnly Property HolderType() As ControlTypeEnum
@@ -350,18 +358,8 @@ Partial Public Class ControlHolder
         If TypeOf _ChildControl Is CustomSplitContainer Then
             Dim split As CustomSplitContainer = CType(_ChildControl, CustomSplitContainer)
             Return If(index = 1, split.Panel2, split.Panel1)
-        ElseIf TypeOf _ChildControl Is C1.Win.C1Command.C1DockingTab Then
-            Dim tab As C1.Win.C1Command.C1DockingTab = CType(_ChildControl, C1.Win.C1Command.C1DockingTab)
-            Do While tab.TabPages.Count <= index
-                tab.TabPages.Add(New CustomDockingTabPage With {.Text = "页面" & (tab.TabPages.Count + 1)})
-            Loop
-            Return tab.TabPages(index)
-        ElseIf TypeOf _ChildControl Is C1.Win.C1Command.C1NavBar Then
-            Dim bar As C1.Win.C1Command.C1NavBar = CType(_ChildControl, C1.Win.C1Command.C1NavBar)
-            Do While bar.Panels.Count <= index
-                bar.Panels.Add(New CustomNavBarPanel With {.Text = "面板" & (bar.Panels.Count + 1)})
-            Loop
-            Return bar.Panels(index)
+        ElseIf TypeOf _ChildControl Is TabControl Then
+            Return CType(_ChildControl, TabControl).TabPages(index)
         End If
         Return _ChildControl
     End Function
@@ -401,6 +399,55 @@ Partial Public Class ControlHolder
         form.AddUndo(info)
     End Sub
 
+    ''' <summary>
+    ''' 设计的树的节点: Insert 在选定的顶层节点后 (或最后) 加顶层节点, Ctrl+Delete 删除顶层节点, Ctrl+上/下 移动位置,
+    ''' Ctrl+右 降为上一节点的子节点, Ctrl+左 升为父节点的同级节点; 每一步记下撤消步骤
+    ''' </summary>
+    Private Function TreeNodeKey(ByVal tree As TreeView, ByVal key As Keys) As Boolean
+        Dim node As TreeNode = tree.SelectedNode
+        Dim info As IUndoBase = Nothing
+        Select Case key
+            Case Keys.Insert
+                Dim index As Integer = If(node Is Nothing OrElse node.Parent IsNot Nothing, tree.Nodes.Count, node.Index + 1)
+                node = tree.Nodes.Insert(index, "节点" & (tree.GetNodeCount(True) + 1))
+                info = New AddTreeNodeInfo(node, Me)
+            Case Keys.Delete
+                If node Is Nothing OrElse node.Parent IsNot Nothing Then Return False
+                info = New DeleteTreeNodeInfo(node, Me)
+                node.Remove()
+            Case Keys.Up, Keys.Down
+                If node Is Nothing Then Return False
+                Dim nodes As TreeNodeCollection = If(node.Parent Is Nothing, tree.Nodes, node.Parent.Nodes)
+                Dim index As Integer = node.Index + If(key = Keys.Up, -1, 1)
+                If index < 0 OrElse index >= nodes.Count Then Return True
+                info = New TreeNodePositionChangedInfo(node, Me)
+                node.Remove()
+                nodes.Insert(index, node)
+            Case Keys.Right, Keys.Left
+                If node Is Nothing Then Return False
+                Dim target As TreeNodeCollection
+                Dim index As Integer
+                If key = Keys.Right Then
+                    If node.PrevNode Is Nothing Then Return True
+                    target = node.PrevNode.Nodes
+                    index = target.Count
+                Else
+                    If node.Parent Is Nothing Then Return True
+                    target = If(node.Parent.Parent Is Nothing, tree.Nodes, node.Parent.Parent.Nodes)
+                    index = node.Parent.Index + 1
+                End If
+                info = New TreeNodeParentChangedInfo(node, Me)
+                node.Remove()
+                target.Insert(index, node)
+            Case Else
+                Return False
+        End Select
+        Me.OprateTreeNode = node
+        If node.TreeView IsNot Nothing Then tree.SelectedNode = node
+        Me.TableLayout.AddUndo(info)
+        Return True
+    End Function
+
     Private Sub FocusLabel_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles FocusLabel.Leave
         EndLabelEdit(True)
     End Sub
@@ -414,6 +461,10 @@ Partial Public Class ControlHolder
         If FocusLabel.Left >= 0 Then
             If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then EndLabelEdit(e.KeyCode = Keys.Enter)
             Return
+        End If
+        If TypeOf _ChildControl Is TreeView AndAlso (e.KeyCode = Keys.Insert OrElse e.Control) Then
+            e.Handled = TreeNodeKey(CType(_ChildControl, TreeView), e.KeyCode)
+            If e.Handled Then Return
         End If
         Select Case e.KeyCode
             Case Keys.Left : form.MoveSelection(New Point(-1, 0), True)

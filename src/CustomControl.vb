@@ -211,7 +211,7 @@ Public Class CustomChart
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Layout
         Me.Invalidate()
     End Sub
 
@@ -221,7 +221,7 @@ Public Class CustomGroupBox
     Inherits GroupBox
     Implements InterfaceTabindexHandler
 
-    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
         ' Refresh repaints the group box and its children synchronously, not on the next paint
         ' cycle.
         Refresh()
@@ -259,7 +259,7 @@ Public Class CustomMainTableGrid
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Layout
         Me.Invalidate()
     End Sub
 End Class
@@ -269,7 +269,7 @@ Public Class CustomPainter
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Layout
         Me.Invalidate()
     End Sub
 End Class
@@ -304,7 +304,7 @@ Public Class CustomPanel
         FormFunctions.StopSetTabOrder(Me.Controls)
     End Sub
 
-    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub mMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
         Refresh()
     End Sub
 
@@ -548,7 +548,7 @@ Public Class PropertyChangedInfo
     End Class
 End Class
 
-Public Class frmTreeViewEditor
+Partial Public Class frmTreeViewEditor
     Inherits frmTreeEditor
 
 #Region " Windows 窗体设计器生成的代码 "
@@ -561,6 +561,42 @@ Public Class frmTreeViewEditor
 #End Region
 
     Dim mTreeView As TreeView
+
+    ''' <summary>
+    ''' 编辑的树: 打开时复制它的节点, 确定时节点写回
+    ''' </summary>
+    Friend Property TreeView() As TreeView
+        Get
+            Return mTreeView
+        End Get
+        Set(ByVal value As TreeView)
+            mTreeView = value
+            NodesText = ToText(value.Nodes)
+        End Set
+    End Property
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+        FromText(NodesText, mTreeView.Nodes)
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+    Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpen.Click
+        Using dlg As New OpenFileDialog With {.Filter = "节点文件|*.txt|所有文件|*.*"}
+            If dlg.ShowDialog(Me) = DialogResult.OK Then NodesText = IO.File.ReadAllText(dlg.FileName)
+        End Using
+    End Sub
+
+    Private Sub btnSaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveAs.Click
+        Using dlg As New SaveFileDialog With {.Filter = "节点文件|*.txt|所有文件|*.*"}
+            If dlg.ShowDialog(Me) = DialogResult.OK Then IO.File.WriteAllText(dlg.FileName, NodesText)
+        End Using
+    End Sub
 
 End Class
 
@@ -600,7 +636,7 @@ Partial Public Class CustomCheckBox
         End Set
     End Property
 
-    Private Sub mCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.CheckedChanged
         ' Each change of the checked state re-applies the read-only state.
         SetReadOnly()
     End Sub
@@ -647,8 +683,9 @@ Public Class CustomCheckedComboBox
     Public Event Format(ByVal sender As Object, ByVal e As ListControlConvertEventArgs)
 
     Public Sub New()
-        ' frmMultiValueEditor builds no list of its own, so the list gets the binding context a form would give it.
-        CheckedListBox = New CustomCheckedListBox With {.BindingContext = New BindingContext}
+        SeparatorValue = ","c
+        ' The list lives with the box and is lent to each drop-down form, so it gets the binding context a form would give it.
+        CheckedListBox = New CustomCheckedListBox With {.BindingContext = New BindingContext, .CheckOnClick = True}
     End Sub
 #Region "附加属性"
 
@@ -906,13 +943,39 @@ Public Class CustomCheckedComboBox
     End Sub
 
     ''' <summary>
-    ''' 下拉时在下拉窗体中显示复选列表
+    ''' 下拉时在 frmMultiValueEditor 中勾选文本中已有的项目; 关闭后文本是勾选的项目, 以 Separator 连接
     ''' </summary>
     Private Sub Me_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles Me.DropDownOpened
-        Dim form As New DropDownForm With {.ClientSize = New Size(Me.Width, Math.Max(Me.mdropDownHeight, 120)), .Location = PointToScreen(New Point(0, Height))}
-        Me.CheckedListBox.Dock = DockStyle.Fill
-        form.Controls.Add(Me.CheckedListBox)
-        form.Show(FindForm())
+        If MyBase.ReadOnly Then Exit Sub
+        Dim values As String() = Me.Text.Split(SeparatorValue)
+        For i As Integer = 0 To CheckedListBox.Items.Count - 1
+            CheckedListBox.SetItemChecked(i, values.Contains(CheckedListBox.GetItemText(CheckedListBox.Items(i))))
+        Next
+        MultiEditor = New frmMultiValueEditor
+        MultiEditor.Location = PointToScreen(New Point(0, Height))
+        MultiEditor.Size = New Size(Math.Max(Me.Width, Me.mdropDownWidth), Math.Max(Me.mdropDownHeight, MultiEditor.Height))
+        '本控件的列表放在下拉窗体自己的列表的位置
+        Dim own As CustomCheckedListBox = MultiEditor.CheckedListBox
+        CheckedListBox.Bounds = own.Bounds
+        CheckedListBox.Anchor = own.Anchor
+        MultiEditor.Controls.Remove(own)
+        own.Dispose()
+        MultiEditor.Controls.Add(CheckedListBox)
+        MultiEditor.Controls.SetChildIndex(CheckedListBox, 0)
+        MultiEditor.CheckedListBox = CheckedListBox
+        AddHandler MultiEditor.FormClosed, AddressOf MultiEditor_FormClosed
+        MultiEditor.Show(FindForm())
+    End Sub
+
+    ''' <summary>
+    ''' 下拉窗体关闭时（取消除外）文本是勾选的项目; 列表回到本控件
+    ''' </summary>
+    Private Sub MultiEditor_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+        Dim editor As frmMultiValueEditor = CType(sender, frmMultiValueEditor)
+        editor.Controls.Remove(CheckedListBox)
+        If editor.DialogResult <> DialogResult.Cancel Then
+            Me.Text = String.Join(SeparatorValue, CheckedListBox.CheckedItems.Cast(Of Object).Select(Function(item) CheckedListBox.GetItemText(item)))
+        End If
     End Sub
 
     ''' <summary>
@@ -1339,7 +1402,7 @@ Public Class CustomDateTimePicker
         End Set
     End Property
 
-    Private Sub mDropDownClosed(ByVal sender As Object, ByVal e As DropDownClosedEventArgs)
+    Private Sub mDropDownClosed(ByVal sender As Object, ByVal e As DropDownClosedEventArgs) Handles Me.DropDownClosed
         ' When the drop-down closes, the text shown in the box is committed to Value, so a date
         ' picked or typed there is not left only as display text.
         Me.UpdateValueWithCurrentText()

@@ -73,6 +73,7 @@ Public Module ProjectFunction
                 GlobalProperties.DataTables.Add(bt.TableName, dt)
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
+            LoadTables()
             EventCode.Run(_projectSettings._initHandler, EventArgs.Empty)
         Finally
             OpeningProjectFile = Nothing
@@ -94,6 +95,7 @@ Public Module ProjectFunction
     ''' </summary>
     Friend Sub SaveProject()
         If String.IsNullOrEmpty(GlobalProperties.ProjectFile) OrElse FriendProperties.DbDataset Is Nothing Then Exit Sub
+        frmChild.SaveOpenDesigns()
         EventCode.Raise("BeforeSaveProject", EventArgs.Empty)
         For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
             For Each row As DataRow In bt.Rows

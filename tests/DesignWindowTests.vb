@@ -34,7 +34,7 @@ Public Class DesignWindowTests
     ''' Raises a protected On* method of a control, as Windows Forms does on input.
     ''' </summary>
     Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+        Call If(GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic), c.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)).Invoke(c, {e})
     End Sub
 
     Private Shared Sub Drag(ByVal c As Control, ByVal dx As Integer, ByVal dy As Integer)
@@ -223,6 +223,12 @@ Public Class DesignWindowTests
             Assert.True(EditInGrid(w, "Value", "12.5"))
             Assert.Equal("12.5", sheet.Value)
 
+            Dim start = box.Location
+            Raise(box.FocusLabel, "OnKeyDown", New System.Windows.Forms.KeyEventArgs(Keys.Right))
+            Assert.Equal(start + New Size(1, 0), box.Location)
+            w.btnUndo.PerformClick()
+            Assert.Equal(start, box.Location)
+
             w.btnCopy.PerformClick()
             Dim copy = w.ListContols.Last()
             Assert.NotSame(box, copy)
@@ -243,6 +249,14 @@ Public Class DesignWindowTests
             w.btnUndo.PerformClick()
             Assert.Null(sheet.Value)
 
+            w.InsertControl(ControlTypeEnum.NumericComboBox)
+            Assert.False(EditInGrid(w, "FormatString", "X2"))
+            Assert.True(EditInGrid(w, "FormatString", "n4"))
+            Dim split = CType(w.InsertControl(ControlTypeEnum.SplitContainer).ChildControl, SplitContainer)
+            Assert.False(EditInGrid(w, "SplitterWidth", 0))
+            Assert.True(EditInGrid(w, "SplitterWidth", 6))
+            Assert.Equal(6, split.SplitterWidth)
+
             Dim label = w.InsertControl(ControlTypeEnum.Label)
             Raise(label.ChildControl, "OnDoubleClick", EventArgs.Empty)
             label.FocusLabel.Text = "数量"
@@ -259,6 +273,223 @@ Public Class DesignWindowTests
             w.btnRedo.PerformClick()
             Assert.Equal("订单窗口", w.MyFormProperty.Text)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PageSetupIsKeptWithTheDesignAndRefusesABadMargin()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim refused, tried As Boolean
+                Dim timer As New Timer With {.Interval = 50}
+                AddHandler timer.Tick, Sub()
+                                           Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmChild AndAlso Not TypeOf f Is frmFormPageSetup)
+                                           If box IsNot Nothing Then
+                                               refused = True
+                                               box.Close()
+                                               Return
+                                           End If
+                                           Dim d = Application.OpenForms.OfType(Of frmFormPageSetup).FirstOrDefault()
+                                           If d Is Nothing OrElse Not d.Visible Then Return
+                                           If Not tried Then
+                                               tried = True
+                                               d.txtLeftMargin.Text = "左"
+                                               d.BeginInvoke(New MethodInvoker(AddressOf d.btnOK.PerformClick))
+                                           ElseIf refused Then
+                                               timer.Stop()
+                                               d.txtLeftMargin.Text = "20"
+                                               d.txtPaperWidth.Text = "148"
+                                               d.txtPaperHeight.Text = "210"
+                                               d.rdoLandScape.Checked = True
+                                               d.btnOK.PerformClick()
+                                           End If
+                                       End Sub
+                timer.Start()
+                w.btnPageSetup.PerformClick()
+                timer.Dispose()
+                Assert.True(refused)
+                Assert.True(w.MyFormProperty.Page.Landscape)
+                Assert.Equal(79, w.MyFormProperty.Page.Margins.Left)
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim page = w.MyFormProperty.Page
+                Assert.True(page.Landscape)
+                Assert.Equal(79, page.Margins.Left)
+                Assert.Equal(583, page.PaperSize.Width)
+                Assert.Equal(827, page.PaperSize.Height)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TreeNodesAreEditedUndoneAndKeptWithTheDesign()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim tree = CType(w.InsertControl(ControlTypeEnum.TreeView).ChildControl, TreeView)
+                Dim timer As New Timer With {.Interval = 50}
+                AddHandler timer.Tick, Sub()
+                                           Dim d = Application.OpenForms.OfType(Of frmTreeViewEditor).FirstOrDefault()
+                                           If d Is Nothing OrElse Not d.Visible Then Return
+                                           timer.Stop()
+                                           d.btnAdd.PerformClick()
+                                           d.txtNodeText.Text = "华东"
+                                           d.btnAddChild.PerformClick()
+                                           d.txtNodeText.Text = "上海"
+                                           d.btnAdd.PerformClick()
+                                           d.txtNodeText.Text = "南京"
+                                           d.btnUp.PerformClick()
+                                           d.TreeView1.SelectedNode = d.TreeView1.Nodes(0)
+                                           d.btnAdd.PerformClick()
+                                           d.btnDelete.PerformClick()
+                                           d.btnOK.PerformClick()
+                                       End Sub
+                timer.Start()
+                MainWindowTests.RibbonButton(form, "编辑节点").PerformClick()
+                timer.Dispose()
+                Assert.Equal("华东" & vbLf & vbTab & "南京" & vbLf & vbTab & "上海" & vbLf, frmTreeEditor.ToText(tree.Nodes))
+                w.btnUndo.PerformClick()
+                Assert.Equal(0, tree.Nodes.Count)
+                w.btnRedo.PerformClick()
+                Assert.Equal("南京", tree.Nodes(0).Nodes(0).Text)
+                Raise(tree, "OnBeforeLabelEdit", New NodeLabelEditEventArgs(tree.Nodes(0)))
+                Raise(tree, "OnAfterLabelEdit", New NodeLabelEditEventArgs(tree.Nodes(0), "江苏"))
+                tree.Nodes(0).Text = "江苏"
+                w.btnUndo.PerformClick()
+                Assert.Equal("华东", tree.Nodes(0).Text)
+                Dim press = Sub(k As Keys) Raise(CType(tree.Parent, ControlHolder).FocusLabel, "OnKeyDown", New System.Windows.Forms.KeyEventArgs(k))
+                press(Keys.Insert)
+                press(Keys.Control Or Keys.Right)
+                Assert.Equal("节点4", tree.Nodes(0).Nodes(2).Text)
+                press(Keys.Control Or Keys.Up)
+                Assert.Equal("节点4", tree.Nodes(0).Nodes(1).Text)
+                tree.SelectedNode = tree.Nodes(0)
+                press(Keys.Control Or Keys.Delete)
+                Assert.Equal(0, tree.Nodes.Count)
+                For i = 1 To 4
+                    w.btnUndo.PerformClick()
+                Next
+                Assert.Equal("华东" & vbLf & vbTab & "南京" & vbLf & vbTab & "上海" & vbLf, frmTreeEditor.ToText(tree.Nodes))
+                For i = 1 To 4
+                    w.btnRedo.PerformClick()
+                Next
+                Assert.Equal(0, tree.Nodes.Count)
+                For i = 1 To 4
+                    w.btnUndo.PerformClick()
+                Next
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                tree = CType(w.ListContols.Single().ChildControl, TreeView)
+                Assert.Equal("华东" & vbLf & vbTab & "南京" & vbLf & vbTab & "上海" & vbLf, frmTreeEditor.ToText(tree.Nodes))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TabPagesAreAddedMovedDeletedUndoneAndKeptWithTheDesign()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim holder = w.InsertControl(ControlTypeEnum.TabControl)
+                Dim tab = CType(holder.ChildControl, TabControl)
+                w.btnAddPage.PerformClick()
+                Assert.Equal(1, tab.SelectedIndex)
+                Dim label = w.InsertControl(ControlTypeEnum.Label)
+                Assert.Same(tab.TabPages(1), label.Parent)
+                Raise(tab, "OnClick", EventArgs.Empty)
+                w.btnMovePage.PerformClick()
+                Assert.Same(label.Parent, tab.TabPages(0))
+                w.btnDeletePage.PerformClick()
+                Assert.Equal(1, tab.TabPages.Count)
+                Assert.DoesNotContain(label, w.ListContols)
+                w.btnUndo.PerformClick()
+                Assert.Same(label.Parent, tab.TabPages(0))
+                Assert.Contains(label, w.ListContols)
+                w.btnUndo.PerformClick()
+                Assert.Same(label.Parent, tab.TabPages(1))
+                w.btnRedo.PerformClick()
+                Assert.Equal("Page2|页面2" & vbLf & "Page1|页面1", FormFunctions.PagesText(tab))
+                Raise(tab, "OnClick", EventArgs.Empty)
+                Assert.True(EditInGrid(w, "TextOfSelectedTab", "明细"))
+                Assert.IsType(Of TabPagePropertyChangedInfo)(w.UndoInfo.Last())
+                w.btnUndo.PerformClick()
+                Assert.Equal("页面2", tab.TabPages(0).Text)
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                label = w.ListContols.Single(Function(h) h.HolderType = ControlTypeEnum.Label)
+                tab = CType(label.ParentHolder.ChildControl, TabControl)
+                Assert.Equal("Page2|页面2" & vbLf & "Page1|页面1", FormFunctions.PagesText(tab))
+                Assert.Same(tab.TabPages(0), label.Parent)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyFollowsTheSheetOrTheWindowsTableAndEventScriptsAreKept()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                InsertColumn(w, "产品", Sub(d) d.rdoTextBox.Checked = True)
+                Dim box = CType(w.ListContols.Last().ChildControl, TextBox)
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
+                Assert.True(box.ReadOnly)
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.Default))
+                Assert.Equal(GlobalProperties.Tables("订单").ReadOnly, box.ReadOnly)
+                InsertColumn(w, "已付", Sub(d) d.rdoCheckBox.Checked = True)
+                Dim check = w.ListContols.Last()
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
+                Assert.False(check.ChildControl.Enabled)
+                Assert.True(EditInGrid(w, "Click", New EventString("e.Sender.Text = ""已付""")))
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                check = w.ListContols.Last()
+                Assert.False(check.ChildControl.Enabled)
+                Assert.Equal("e.Sender.Text = ""已付""", CType(w.SheetOf(check), CheckBoxProperty).Click.ToString)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADesignStillOpenIsWrittenWhenTheProjectIsSaved()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.Label)
+                form.Close()
+                w.Close()
+            End Using
+            Dim ds As New System.Data.DataSet
+            ds.ReadXml(path)
+            Assert.Equal("Label1", ds.Tables("DYNA_FormControls").Rows(0)("Name"))
+        Finally
+            File.Delete(path)
+        End Try
     End Sub
 
 End Class

@@ -4,30 +4,10 @@ Imports C1.Win.C1Command
 Imports Evvivia
 
 ''' <summary>
-''' Undo records and sheet rules of the form designer. The tab-page, nav-pane and tree-node records
-''' have no creator in the program yet, so their fields are filled by reflection.
+''' Undo records and sheet rules of the form designer, each record made as the design window makes it.
 ''' </summary>
 Public Class DesignerJobTests
 
-    Private Shared Function FieldOf(ByVal t As Type, ByVal name As String) As FieldInfo
-        Do
-            Dim f = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-            If f IsNot Nothing Then Return f
-            t = t.BaseType
-        Loop
-    End Function
-
-    Private Shared Function Make(Of T)(ParamArray ByVal fields() As Object) As T
-        Dim o As T = CType(Activator.CreateInstance(GetType(T), True), T)
-        For i = 0 To fields.Length - 1 Step 2
-            FieldOf(GetType(T), CStr(fields(i))).SetValue(o, fields(i + 1))
-        Next
-        Return o
-    End Function
-
-    ''' <summary>
-    ''' A design window with its form sheet and design model, and a holder in it.
-    ''' </summary>
     Private Shared Function NewWindow(ByRef holder As ControlHolder) As frmChild
         Dim w As New frmChild
         holder = w.AddHolder(ControlTypeEnum.TextBox, Nothing, w, "")
@@ -58,7 +38,7 @@ Public Class DesignerJobTests
             Dim p0 As New C1DockingTabPage, p1 As New C1DockingTabPage
             tab.TabPages.Add(p0) : tab.TabPages.Add(p1)
             p1.Tag = 5 ' left from an earlier move
-            CType(Make(Of AddTabPageInfo)("_C1DockingTab", tab, "_TabPage", p1), IUndoBase).Undo()
+            CType(New AddTabPageInfo(tab, p1), IUndoBase).Undo()
             Assert.Equal(1, tab.TabPages.Count)
             Assert.Equal(1, p1.Tag)
             Assert.Null(p1.Parent)
@@ -67,7 +47,7 @@ Public Class DesignerJobTests
             Dim n0 As New C1NavBarPanel, n1 As New C1NavBarPanel
             bar.Panels.Add(n0) : bar.Panels.Add(n1)
             n0.Tag = 2
-            CType(Make(Of AddNavPaneInfo)("_NavBar", bar, "_NavPanel", n0), IUndoBase).Undo()
+            CType(New AddNavPaneInfo(bar, n0), IUndoBase).Undo()
             Assert.Same(n1, bar.Panels(0))
             Assert.Equal(0, n0.Tag)
         Finally
@@ -82,14 +62,14 @@ Public Class DesignerJobTests
         tab.TabPages.AddRange(pages)
         tab.TabPages.Remove(pages(0)) : tab.TabPages.Add(pages(0))
         pages(0).Tag = 0
-        CType(Make(Of MoveTabPageInfo)("_C1DockingTab", tab, "_TabPage", pages(0), "_OldIndex", 0), IUndoBase).Undo()
+        CType(New MoveTabPageInfo(tab, pages(0), 0), IUndoBase).Undo()
         Assert.Equal(0, tab.TabPages.IndexOf(pages(0)))
         Assert.Null(pages(0).Tag)
 
         Dim bar As New C1NavBar
         Dim panes = {New C1NavBarPanel, New C1NavBarPanel}
         bar.Panels.Add(panes(1)) : bar.Panels.Add(panes(0))
-        CType(Make(Of MoveNavPaneInfo)("_NavBar", bar, "_NavPane", panes(0), "_OldIndex", 0), IUndoBase).Undo()
+        CType(New MoveNavPaneInfo(bar, panes(0), 0), IUndoBase).Undo()
         Assert.Same(panes(0), bar.Panels(0))
     End Sub
 
@@ -105,7 +85,7 @@ Public Class DesignerJobTests
             Dim tree As New List(Of ParentChildPair) From {New ParentChildPair With {.Holder = holder, .Parent = page}}
             Dim dci As New DeleteControlInfo(w, tree, New Dictionary(Of String, PropertyBase))
             Assert.Equal(1, dci.Count)
-            CType(Make(Of DeleteTabPageInfo)("_DockingTab", tab, "_TabPage", page, "_Index", 0, "dci", dci), IUndoBase).Undo()
+            CType(New DeleteTabPageInfo(tab, page, 0, dci), IUndoBase).Undo()
             Assert.Same(page, tab.TabPages(0))
             Assert.Same(page, holder.Parent)
             Assert.Contains(holder, w.ListContols)
@@ -185,26 +165,6 @@ Public Class DesignerJobTests
             Assert.Equal(CInt(HorizontalAlignment.Right), settings.Rows(0)("TextAlign"))
             sheet.Left = 17
             Assert.Equal(17, box.Left)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UndoOfTreeNodeEditsPutsNodesBackAtAnyLevel()
-        Dim holder As ControlHolder = Nothing
-        Using w = NewWindow(holder)
-            Dim tree As New TreeView
-            Dim a = tree.Nodes.Add("A"), b = tree.Nodes.Add("B"), c = tree.Nodes.Add("C")
-            Dim c1 = c.Nodes.Add("c1"), c2 = c.Nodes.Add("c2")
-            holder.OprateTreeNode = c
-            c1.Remove() : c.Nodes.Add(c1)
-            CType(Make(Of TreeNodePositionChangedInfo)("_Node", c1, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
-            Assert.Same(c1, c.Nodes(0))
-            a.Remove() : tree.Nodes.Add(a)
-            CType(Make(Of TreeNodePositionChangedInfo)("_Node", a, "_OwnerHolder", holder, "_OldIndex", 0), IUndoBase).Undo()
-            Assert.Same(a, tree.Nodes(0))
-            CType(Make(Of AddTreeNodeInfo)("_Node", c2, "_OwnerHolder", holder), IUndoBase).Undo()
-            Assert.Null(c2.TreeView)
-            Assert.Equal(1, c.Nodes.Count)
         End Using
     End Sub
 

@@ -45,53 +45,12 @@ Public Class TableJobTests
     End Function
 
     <Fact>
-    Public Sub StringFiltersMatchTheCurrentCellInTheCurrentColumn()
-        Assert.Equal({"PD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.StartsWith))
-        Assert.Equal({"PD02", "XPD01", "A*B"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.NotStartsWith))
-        Assert.Equal({"PD01", "XPD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.EndsWith))
-        Assert.Equal({"PD01", "XPD01", "PD01"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.Contains))
-        Assert.Equal({"PD02", "A*B"}, RunOnCell(0, 0, AddressOf Syscmd.Filter.NotContains))
-    End Sub
-
-    <Fact>
-    Public Sub WildcardsInTheCellAreMatchedLiterally()
-        Assert.Equal({"A*B"}, RunOnCell(3, 0, AddressOf Syscmd.Filter.Contains))
-        Assert.Equal({"PD01", "PD02", "XPD01", "PD01"}, RunOnCell(3, 0, AddressOf Syscmd.Filter.NotEndsWith))
-    End Sub
-
-    <Fact>
     Public Sub SameValueAndNullFiltersAndSortWorkOnTheCurrentColumn()
         Assert.Equal({"5", "7"}, RunOnCell(0, 1, AddressOf Syscmd.Filter.HideSameValues))
         Assert.Equal({"3", "3"}, RunOnCell(0, 1, AddressOf Syscmd.Filter.ShowRedundantValues))
         Assert.Equal({""}, RunOnCell(0, 1, AddressOf Syscmd.Filter.Null))
         Assert.Equal(4, RunOnCell(0, 1, AddressOf Syscmd.Filter.NotNull).Count)
         Assert.Equal({"", "3", "3", "5", "7"}, RunOnCell(0, 1, AddressOf Syscmd.Sort.Ascending))
-    End Sub
-
-    <Fact>
-    Public Sub EditingACellRecordsAnUndoThatSwapsTheValueBackAndForth()
-        Dim path = WriteProject()
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Try
-            Using form As New MainForm()
-                form.Show()
-                form.Grid.CurrentCell = form.Grid(1, 1)
-                Assert.True(form.Grid.BeginEdit(False))
-                form.Grid.CancelEdit()
-                form.Grid.EndEdit()
-                Dim undo = CType(GetType(C1FlexDataGrid).GetField("Undo", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.Grid), UndoBase)
-                Assert.NotNull(undo)
-                Dim row = GlobalProperties.DataTables("订单").BaseTable.Rows(1)
-                row("数量") = 9
-                undo.Undo()
-                Assert.Equal(5, row("数量"))
-                undo.Redo()
-                Assert.Equal(9, row("数量"))
-            End Using
-        Finally
-            GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
-            File.Delete(path)
-        End Try
     End Sub
 
     <Fact>

@@ -1,0 +1,368 @@
+Imports System.Drawing
+Imports System.IO
+Imports Evvivia
+
+''' <summary>
+''' Designed windows at run time: a window designed in the form designer runs from the 设计 tab (运行)
+''' and through GlobalProperties.Forms, its controls bound to its table's current row.
+''' </summary>
+<Collection("GlobalProperties")>
+Public Class RunWindowJobTests
+
+    ''' <summary>
+    ''' A project with a table 订单 and one window design of the given settings holding bound controls.
+    ''' </summary>
+    Private Shared Function WriteProject(ByVal name As String, ByVal settings As String) As String
+        Dim ds As New System.Data.DataSet("Project")
+        Dim orders = ds.Tables.Add("订单")
+        orders.Columns.Add("产品", GetType(String))
+        orders.Columns.Add("日期", GetType(Date))
+        orders.Columns.Add("类别", GetType(String))
+        orders.Columns.Add("标签", GetType(String))
+        orders.Rows.Add("PD01", #1/2/2026#, "食品", "甲")
+        orders.Rows.Add("PD02", #3/4/2026#, "饮料", "乙,丙")
+        Dim forms = ds.Tables.Add("DYNA_Forms")
+        For Each c In {"Name", "TableName", "Settings"}
+            forms.Columns.Add(c, GetType(String))
+        Next
+        forms.Rows.Add(name, "订单", settings)
+        Dim controls = ds.Tables.Add("DYNA_FormControls")
+        For Each c In {"Form", "Name", "Parent", "ControlType", "Bounds", "Settings"}
+            controls.Columns.Add(c, GetType(String))
+        Next
+        controls.Rows.Add(name, "TextBox1", "", CInt(ControlTypeEnum.TextBox).ToString, "10,40,120,21", "BindingField=" & Uri.EscapeDataString("产品") & vbLf)
+        controls.Rows.Add(name, "DateTimePicker1", "", CInt(ControlTypeEnum.DateTimePicker).ToString, "10,70,120,21", "BindingField=" & Uri.EscapeDataString("日期") & vbLf)
+        controls.Rows.Add(name, "ComboBox1", "", CInt(ControlTypeEnum.ComboBox).ToString, "10,100,120,21", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "ComboList=" & Uri.EscapeDataString("食品|饮料|日用") & vbLf)
+        controls.Rows.Add(name, "CheckedComboBox1", "", CInt(ControlTypeEnum.CheckedComboBox).ToString, "10,130,120,21", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' The button of the 设计 tab's 运行 group with this caption.
+    ''' </summary>
+    Private Shared Function RunButton(ByVal form As MainForm, ByVal text As String) As ToolStripItem
+        Dim tab = form.Ribbon.Ribbon.Tabs.Cast(Of C1.Win.C1Ribbon.RibbonTab).First(Function(t) t.Text = "设计")
+        Dim group = tab.Groups.Cast(Of C1.Win.C1Ribbon.RibbonGroup).First(Function(g) g.Text = "运行")
+        Return group.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = text)
+    End Function
+
+    <Fact>
+    Public Sub ARunWindowShowsTheCurrentRowFollowsTheGridAndWritesEditsIntoTheTable()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                Assert.Null(GlobalProperties.Forms("没有的窗口"))
+                Assert.Equal({"订单窗口"}, GlobalProperties.Forms.Select(Function(f) f.Name).ToArray())
+                RunButton(form, "订单窗口").PerformClick()
+                Dim w = GlobalProperties.Forms("订单窗口")
+                Assert.True(w.Opened)
+                Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.Text = "订单窗口")
+                Dim text = CType(w.Controls("TextBox1"), CustomTextBox)
+                Dim d = CType(w.Controls("DateTimePicker1"), CustomDateTimePicker)
+                Assert.Equal("PD01", text.Text)
+                Assert.Equal(#1/2/2026#, CType(d, C1.Win.C1Input.C1DateEdit).Value)
+                Assert.Equal("食品", w.Controls("ComboBox1").Text)
+                Assert.Equal("甲", w.Controls("CheckedComboBox1").Text)
+
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Equal("PD02", text.Text)
+                Assert.Equal("乙,丙", w.Controls("CheckedComboBox1").Text)
+
+                text.Text = "PD09"
+                Dim table = GlobalProperties.Tables("订单").BaseTable
+                Assert.Equal("PD09", table.Rows(1)("产品"))
+                Assert.Equal("PD01", table.Rows(0)("产品"))
+                w.Close()
+                Assert.False(w.Opened)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADockedWindowShowsInItsDockAreaAndAModalOneAsADialog()
+        Dim path = WriteProject("停靠窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Left" & vbLf)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("停靠窗口")
+                w.Show()
+                Dim page = CType(form.tabControl1.TabPages(0), C1MainTablePage)
+                Assert.True(page.HasLeftDockArea)
+                Assert.True(page.LeftDockArea.Visible)
+                Assert.Same(page.LeftDockArea, w.Pane.Parent)
+                Assert.Equal("PD01", w.Controls("TextBox1").Text)
+                w.Close()
+                Assert.False(page.LeftDockArea.Visible)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+        path = WriteProject("对话框", "FormStyle=" & Uri.EscapeDataString("模式") & vbLf & "Text=" & Uri.EscapeDataString("订单") & vbLf)
+        Try
+            Using form = OpenMainForm(path)
+                Dim shown As String = Nothing
+                Using closer As New Timer With {.Interval = 100}
+                    AddHandler closer.Tick, Sub()
+                                                Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                                                If dialog Is Nothing Then Return
+                                                closer.Stop()
+                                                shown = dialog.Text & ":" & dialog.Controls.Find("TextBox1", True)(0).Text
+                                                dialog.Close()
+                                            End Sub
+                    closer.Start()
+                    GlobalProperties.Forms("对话框").Show()
+                End Using
+                Assert.Equal("订单:PD01", shown)
+                Assert.False(GlobalProperties.Forms("对话框").Opened)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens a drop-down list by its button and, from a timer, lets the drop-down form choose.
+    ''' </summary>
+    Private Shared Sub DropDown(ByVal box As C1.Win.C1Input.C1DropDownControl, ByVal choose As Action(Of Form))
+        Dim done = False
+        Using chooser As New Timer With {.Interval = 50}
+            AddHandler chooser.Tick, Sub()
+                                         Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso (TypeOf x Is frmListBox OrElse TypeOf x Is frmMultiValueEditor))
+                                         If f Is Nothing Then Return
+                                         chooser.Stop()
+                                         choose(f)
+                                         done = True
+                                     End Sub
+            chooser.Start()
+            box.OpenDropDown()
+            Dim limit = Date.Now.AddSeconds(5)
+            Do While Not done AndAlso Date.Now < limit
+                Application.DoEvents()
+            Loop
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheComboBoxesDropDownTheirListsAndTheChoiceReachesTheRow()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                RunButton(form, "订单窗口").PerformClick()
+                Dim w = GlobalProperties.Forms("订单窗口")
+                Dim combo = CType(w.Controls("ComboBox1"), CustomComboBox)
+                Dim changed = 0
+                AddHandler combo.SelectedIndexChanged, Sub() changed += 1
+                Dim selected As String = Nothing
+                DropDown(combo, Sub(f)
+                                    Dim list = CType(f, frmListBox).ListBox
+                                    selected = CStr(list.SelectedItem)
+                                    list.SelectedIndex = 1
+                                    list.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
+                                End Sub)
+                Assert.Equal("食品", selected)
+                Assert.Equal("饮料", combo.Text)
+                Assert.Equal(1, combo.SelectedIndex)
+                Assert.Equal(1, changed)
+
+                Dim checkedBox = CType(w.Controls("CheckedComboBox1"), CustomCheckedComboBox)
+                Dim checks As String = Nothing
+                DropDown(checkedBox, Sub(f)
+                                         Dim editor = CType(f, frmMultiValueEditor)
+                                         checks = String.Join(",", editor.CheckedListBox.CheckedItems.Cast(Of String))
+                                         editor.CheckedListBox.SetItemChecked(2, True)
+                                         editor.btnOK.PerformClick()
+                                     End Sub)
+                Assert.Equal("甲", checks)
+                Assert.Equal("甲,丙", checkedBox.Text)
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(0)
+                Assert.Equal("饮料", row("类别"))
+                Assert.Equal("甲,丙", row("标签"))
+
+                DropDown(checkedBox, Sub(f)
+                                         Dim editor = CType(f, frmMultiValueEditor)
+                                         editor.CheckedListBox.SetItemChecked(0, False)
+                                         editor.btnCancel.PerformClick()
+                                     End Sub)
+                Assert.Equal("甲,丙", checkedBox.Text)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWindowDesignedInTheDesignerRunsWithItsNestedAndCheckedControlsBound()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                Dim orders = GlobalProperties.Tables("订单").BaseTable
+                orders.Columns.Add("已付", GetType(Boolean))
+                orders.Rows(0)("已付") = True
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim design = Application.OpenForms.OfType(Of frmChild).Single()
+                design.InsertControl(ControlTypeEnum.GroupBox)
+                design.InsertColumn(orders.Columns("日期"), ControlTypeEnum.DateTimePicker, True, True, False)
+                design.SelectOnly(Nothing)
+                design.InsertColumn(orders.Columns("已付"), ControlTypeEnum.CheckBox, True, True, False)
+                Dim name = design.Text
+                design.Close()
+
+                RunButton(form, name).PerformClick()
+                Dim w = GlobalProperties.Forms(name)
+                Dim group = w.Pane.Controls.OfType(Of CustomGroupBox).Single()
+                Dim d = group.Controls.OfType(Of CustomDateTimePicker).Single()
+                Assert.Equal(#1/2/2026#, CType(d, C1.Win.C1Input.C1DateEdit).Value)
+                Assert.Equal("日期：", group.Controls.OfType(Of Label).Single().Text)
+                Dim check = w.Pane.Controls.OfType(Of CustomCheckBox).Single()
+                Assert.True(CBool(check.Checked))
+                check.Checked = False
+                Assert.Equal(False, orders.Rows(0)("已付"))
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Equal(#3/4/2026#, CType(d, C1.Win.C1Input.C1DateEdit).Value)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWindowPrintsItsControlsOnAPageOfItsPageSettings()
+        Dim page As New PrintPageProperty With {.Landscape = True, .Margins = New System.Drawing.Printing.Margins(40, 40, 60, 60)}
+        Dim path = WriteProject("订单窗口", "PageSetting=" & Uri.EscapeDataString(page.Setting) & vbLf)
+        Dim png = IO.Path.ChangeExtension(path, ".png")
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                w.Controls("TextBox1").BackColor = Color.Red
+                w.Print(png)
+                w.Close()
+            End Using
+            Using printed As New Bitmap(png)
+                Assert.Equal(New Size(1169, 827), printed.Size)
+                Assert.Equal(Color.White.ToArgb(), printed.GetPixel(30, 70).ToArgb())
+                Dim found = Enumerable.Range(0, 300).SelectMany(Function(x) Enumerable.Range(0, 300).Select(Function(y) New Point(x, y))).FirstOrDefault(Function(p) printed.GetPixel(p.X, p.Y).ToArgb() = Color.Red.ToArgb())
+                Assert.Equal(New Point(40 + 10, 60 + 40), found)
+            End Using
+        Finally
+            File.Delete(path)
+            File.Delete(png)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The date box's drop-down button, which shows its calendar.
+    ''' </summary>
+    Private Shared Function CalendarButton(ByVal box As Control) As Button
+        Return box.Controls.OfType(Of Button)().First(Function(b) b.Text = "▼")
+    End Function
+
+    <Fact>
+    Public Sub TheDateBoxTakesADateFromItsCalendarAndCommitsTypedTextWhenTheCalendarCloses()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim d = CType(w.Controls("DateTimePicker1"), CustomDateTimePicker)
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(0)
+                CalendarButton(d).PerformClick()
+                Dim calendar = d.Calendar
+                Assert.True(calendar.FindForm().Visible)
+                Dim picked As New DateRangeEventArgs(#2/14/2026#, #2/14/2026#)
+                GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(calendar, {picked})
+                Application.DoEvents()
+                Assert.Equal(#2/14/2026#, row("日期"))
+
+                d.Text = #3/9/2026#.ToShortDateString() & " "
+                Assert.Equal(#2/14/2026#, row("日期"))
+                CalendarButton(d).PerformClick()
+                calendar.FindForm().Close()
+                Assert.Equal(#3/9/2026#, row("日期"))
+                Assert.Equal(#3/9/2026#.ToShortDateString(), d.Text)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyControlsRefuseTheirDropDownsAndClicks()
+        Dim combo As New CustomComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        combo.Items.AddRange({"甲", "乙"})
+        combo.Text = "甲"
+        Dim checkedBox As New CustomCheckedComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        checkedBox.Items.AddRange({"甲", "乙"})
+        Dim check As New CustomCheckBox With {.ReadOnly = BooleanEnum.TrueString}
+        Using host As New Form
+            host.Controls.AddRange({combo, checkedBox, check})
+            host.Show()
+            combo.OpenDropDown()
+            checkedBox.OpenDropDown()
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) f.Visible AndAlso (TypeOf f Is frmListBox OrElse TypeOf f Is frmMultiValueEditor))
+            Assert.Equal("甲", combo.Text)
+            check.Checked = True
+            Assert.False(check.AutoCheck)
+            check.ReadOnly = BooleanEnum.FalseString
+            check.Checked = False
+            Assert.True(check.AutoCheck)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GridCellsOfAComboListColumnSuggestItsItemsAndABuiltInDateColumnDropsDownACalendar()
+        Dim path = WriteProject("订单窗口", "")
+        Try
+            Using form = OpenMainForm(path)
+                Dim columns = GlobalProperties.DataTables("订单").DataCols
+                columns("类别").Settings.ComboList = "食品|饮料|日用"
+                columns("日期").Settings.UsetBuildInEditor = True
+                Dim grid = form.Grid
+                grid.CurrentCell = grid.Rows(0).Cells("类别")
+                grid.BeginEdit(True)
+                Dim box = CType(grid.EditingControl, TextBox)
+                Assert.Equal(AutoCompleteMode.SuggestAppend, box.AutoCompleteMode)
+                Assert.Equal({"食品", "饮料", "日用"}, box.AutoCompleteCustomSource.Cast(Of String).ToArray())
+                grid.EndEdit()
+
+                Dim picked = False
+                Using picker As New Timer With {.Interval = 50}
+                    AddHandler picker.Tick, Sub()
+                                                Dim f = Application.OpenForms.OfType(Of frmMonthCalendar).FirstOrDefault()
+                                                If f Is Nothing Then Return
+                                                picker.Stop()
+                                                picked = True
+                                                f.MonthCalendar1.SetDate(#6/1/2026#)
+                                                GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MonthCalendar1, {New DateRangeEventArgs(#6/1/2026#, #6/1/2026#)})
+                                            End Sub
+                    picker.Start()
+                    grid.CurrentCell = grid.Rows(0).Cells("日期")
+                    grid.BeginEdit(True)
+                End Using
+                Assert.True(picked)
+                Assert.Equal(#6/1/2026#.ToShortDateString(), grid.EditingControl.Text)
+                grid.EndEdit()
+                Assert.Equal(#6/1/2026#, GlobalProperties.Tables("订单").BaseTable.Rows(0)("日期"))
+                grid.CurrentCell = grid.Rows(0).Cells("产品")
+                grid.BeginEdit(True)
+                Assert.Equal(AutoCompleteMode.None, CType(grid.EditingControl, TextBox).AutoCompleteMode)
+                grid.EndEdit()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,649 @@
+Imports System.IO
+Imports Evvivia
+
+''' <summary>
+''' Issue 11: tables and columns, through the 表 tab of the main window and the screens' own buttons.
+''' </summary>
+<Collection("GlobalProperties")>
+Public Class TableStructureJobTests
+
+    Private Shared Function WriteProject() As String
+        Dim ds As New System.Data.DataSet("Project")
+        Dim products = ds.Tables.Add("产品")
+        products.Columns.Add("名称", GetType(String))
+        products.Rows.Add("PD01")
+        products.Rows.Add("PD02")
+        Dim orders = ds.Tables.Add("订单")
+        orders.Columns.Add("产品", GetType(String))
+        orders.Columns.Add("数量", GetType(Integer))
+        orders.Rows.Add("PD01", 3)
+        orders.Rows.Add("PD02", 5)
+        orders.Rows.Add("PD01", 7)
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    Private Shared Function Open(ByVal path As String) As MainForm
+        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    ' The forms that running OnDialog calls wait for: the message-box closer leaves them alone.
+    Private Shared ReadOnly Awaited As New List(Of Func(Of Form, Boolean))
+
+    ''' <summary>
+    ''' Runs act on the first open form of type T (or that match picks) once it shows (a modal screen blocks the click
+    ''' that opens it). Other forms (message boxes) are closed and their text collected into messages.
+    ''' </summary>
+    Private Shared Sub OnDialog(Of T As Form)(ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing, Optional ByVal match As Func(Of Form, Boolean) = Nothing)
+        If match Is Nothing Then match = Function(f) TypeOf f Is T
+        Dim timer As New Timer With {.Interval = 100}
+        Dim done = False
+        Awaited.Add(match)
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If Not f.Visible Then Continue For
+                                       If match(f) Then
+                                           If done Then Continue For
+                                           done = True
+                                           Dim dialog = CType(f, T)
+                                           dialog.BeginInvoke(New MethodInvoker(Sub()
+                                                                                    act(dialog)
+                                                                                    timer.Dispose()
+                                                                                    Awaited.Remove(match)
+                                                                                End Sub))
+                                       ElseIf Not TypeOf f Is MainForm AndAlso Not Awaited.Any(Function(m) m(f)) Then
+                                           If messages IsNot Nothing Then messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Sub Click(ByVal form As MainForm, ByVal caption As String)
+        Dim item = If(MainWindowTests.RibbonButton(form, caption), form.Ribbon.Ribbon.ApplicationMenu.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = caption))
+        item.PerformClick()
+    End Sub
+
+    Private Shared Sub SelectColumn(ByVal form As MainForm, ByVal name As String)
+        form.Grid.CurrentCell = form.Grid(form.Grid.Columns(name).Index, 0)
+    End Sub
+
+    <Fact>
+    Public Sub ColumnsAreAddedPlainAndAsExpressionsChangedAndDeletedAndKeptBySave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmAddDataColumn)(Sub(f)
+                                                  f.txtName.Text = "单价"
+                                                  f.txtCaption.Text = "价格"
+                                                  f.cmbDataType.SelectedIndex = 8
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "增加列")
+                Dim orders = GlobalProperties.DataTables("订单")
+                Assert.Equal(GetType(Decimal), orders.BaseTable.Columns("单价").DataType)
+                Assert.True(form.Grid.Columns.Contains("单价"))
+                Assert.NotNull(orders.DataCols("单价"))
+
+                SelectColumn(form, "数量")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.txtName.Text = "件数"
+                                                   f.TypeList.SelectedIndex = 7
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+                Click(form, "修改列")
+                Assert.Equal(GetType(Double), orders.BaseTable.Columns("件数").DataType)
+                Assert.Equal(1, orders.BaseTable.Columns("件数").Ordinal)
+                Assert.Equal(5.0, orders.BaseTable.Rows(1)("件数"))
+
+                OnDialog(Of frmAddExpressionColumn)(Sub(f)
+                                                        f.txtName.Text = "双倍"
+                                                        f.cmbDataType.SelectedIndex = 7
+                                                        OnDialog(Of frmExpressionEditor)(Sub(x)
+                                                                                             x.txtExpression.Text = "[件数] * 2"
+                                                                                             x.bnnAccept.PerformClick()
+                                                                                             If x.Visible Then x.Close()
+                                                                                         End Sub)
+                                                        f.ExpressionEditor.PerformClick()
+                                                        f.btnOK.PerformClick()
+                                                    End Sub)
+                Click(form, "增加表达式列")
+                Assert.Equal(10.0, orders.BaseTable.Rows(1)("双倍"))
+
+                SelectColumn(form, "单价")
+                Click(form, "删除列")
+                Assert.False(orders.BaseTable.Columns.Contains("单价"))
+                Assert.False(form.Grid.Columns.Contains("单价"))
+                Assert.Null(orders.DataCols("单价"))
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Dim cols = GlobalProperties.DataTables("订单").BaseTable.Columns
+                Assert.Equal({"产品", "件数", "双倍"}, cols.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
+                Assert.Equal("[件数] * 2", cols("双倍").Expression)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    Private Shared Function PageTexts(ByVal form As MainForm) As String()
+        Return form.tabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub TablesAreCreatedRenamedCopiedAndDeletedEachWithItsPageAndKeptBySave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "客户"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "新建表")
+                Assert.Equal({"产品", "订单", "客户"}, PageTexts(form))
+                Assert.Same(GlobalProperties.Tables("客户"), GlobalProperties.CurrentTable)
+                OnDialog(Of frmAddDataColumn)(Sub(f)
+                                                  f.txtName.Text = "姓名"
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "增加列")
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "顾客"
+                                                f.txtCaption.Text = "顾客名单"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "重命名表")
+                Assert.Equal({"产品", "订单", "顾客"}, PageTexts(form))
+                Assert.NotNull(GlobalProperties.DataTables("顾客"))
+                Assert.Null(GlobalProperties.Tables("客户"))
+
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmCopyTable)(Sub(f)
+                                              f.txtName.Text = "大单"
+                                              f.txtExpression.Text = "数量 > 4"
+                                              f.btnOK.PerformClick()
+                                          End Sub)
+                Click(form, "复制表")
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmCopyTable)(Sub(f)
+                                              f.txtName.Text = "空单"
+                                              f.rdoOnlyStructure.Checked = True
+                                              f.btnOK.PerformClick()
+                                          End Sub)
+                Click(form, "复制表")
+                Assert.Equal(2, GlobalProperties.DataTables("大单").BaseTable.Rows.Count)
+                Assert.Equal(0, GlobalProperties.DataTables("空单").BaseTable.Rows.Count)
+                Assert.Equal(2, GlobalProperties.DataTables("空单").BaseTable.Columns.Count)
+                Assert.Same(GlobalProperties.Tables("空单"), GlobalProperties.CurrentTable)
+
+                Click(form, "删除表")
+                Assert.Equal({"产品", "订单", "顾客", "大单"}, PageTexts(form))
+                Assert.Null(GlobalProperties.DataTables("空单"))
+                Assert.NotNull(GlobalProperties.CurrentTable)
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal({"产品", "订单", "顾客", "大单"}, PageTexts(form))
+                Assert.Equal("顾客名单", GlobalProperties.DataTables("顾客").BaseTable.ExtendedProperties("Caption"))
+                Assert.Equal(2, GlobalProperties.DataTables("大单").BaseTable.Rows.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATakenOrReservedTableNameIsRefusedAndTheDialogStays()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                For Each name In {"订单", "DYNA_Views", ""}
+                    Dim stayed = False
+                    OnDialog(Of frmRenameTable)(Sub(f)
+                                                    f.txtName.Text = name
+                                                    f.btnAccept.PerformClick()
+                                                    stayed = f.Visible
+                                                    f.Close()
+                                                End Sub, messages)
+                    Click(form, "重命名表")
+                    Assert.True(stayed)
+                Next
+                Assert.Equal(3, messages.Count)
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "产品"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "重命名表")
+                Assert.Equal({"产品", "订单"}, PageTexts(form))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds a relation through the list's 增加 button and the editor (parent 产品.名称, child 订单.产品).
+    ''' </summary>
+    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String))
+        OnDialog(Of frmDataRelationList)(Sub(l)
+                                             OnDialog(Of frmDataRelationEditor)(Sub(f)
+                                                                                    f.cmbParentTable.SelectedItem = "产品"
+                                                                                    f.cmbChildTable.SelectedItem = "订单"
+                                                                                    f.grdCols.Rows.Add(parentCol, childCol)
+                                                                                    f.CascateDelete.Checked = True
+                                                                                    f.btnAccept.PerformClick()
+                                                                                    If f.Visible Then f.Close()
+                                                                                End Sub, messages)
+                                             l.btnAdd.PerformClick()
+                                             l.btnClose.PerformClick()
+                                         End Sub, messages)
+        Click(form, "表间关系")
+    End Sub
+
+    <Fact>
+    Public Sub ARelationMakesTheChildPageShowTheCurrentParentRowsChildrenAndIsKeptBySave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                AddRelation(form, "名称", "产品", Nothing)
+                Dim orders = GlobalProperties.Tables("订单")
+                Assert.True(orders.IsChildOf(GlobalProperties.Tables("产品")))
+                Assert.IsType(Of fxDataRelation)(GlobalProperties.Relations("产品_订单"))
+                form.Grid.CurrentCell = form.Grid(0, 1)
+                form.tabControl1.SelectedIndex = 1
+                Assert.Equal(1, form.Grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                Assert.Equal("PD02", form.Grid(0, 0).Value)
+
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedIndex = 0
+                                                     OnDialog(Of Form)(Sub(box)
+                                                                           box.Controls.OfType(Of TextBox).Single().Text = "产品订单"
+                                                                           box.AcceptButton.PerformClick()
+                                                                       End Sub, Nothing, Function(f) f.Text = "重命名关系")
+                                                     l.btnRename.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.True(GlobalProperties.Relations.Contains("产品订单"))
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Dim rel = Assert.IsType(Of fxDataRelation)(GlobalProperties.Relations("产品订单"))
+                Assert.True(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
+                GlobalProperties.DataTables("产品").BaseTable.Rows(0).Delete()
+                Assert.Equal(1, GlobalProperties.DataTables("订单").BaseTable.Select().Length)
+
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedIndex = 0
+                                                     l.btnDelete.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal(0, GlobalProperties.Relations.Count)
+                Assert.False(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
+                Assert.Equal(1, GlobalProperties.Tables("订单").View.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RelationColumnsMustExistPairUpAndMatchInType()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                AddRelation(form, "名称", "数量", messages)
+                AddRelation(form, "名称", "单价", messages)
+                AddRelation(form, "", "产品", messages)
+                Assert.Equal(3, messages.Count)
+                Assert.Equal(0, GlobalProperties.Relations.Count)
+                Assert.Equal(0, ProjectFunction.RelationsTable().Rows.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Changes a setting as the property grid's editor does: the value is written, then the grid reports the change.
+    ''' </summary>
+    Private Shared Sub EditSetting(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+        Dim d = ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)(name)
+        Dim old = d.GetValue(grid.SelectedObject)
+        d.SetValue(grid.SelectedObject, value)
+        Dim raise = GetType(PropertyGrid).GetMethod("OnPropertyValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        raise.Invoke(grid, {New PropertyValueChangedEventArgs(grid.SelectedGridItem, old)})
+    End Sub
+
+    ''' <summary>
+    ''' Selects a row of the property grid as a click does: the row is selected, then the grid reports it.
+    ''' </summary>
+    Private Shared Sub SelectSetting(ByVal grid As PropertyGrid, ByVal item As GridItem)
+        Dim old = grid.SelectedGridItem
+        grid.SelectedGridItem = item
+        Dim raise = GetType(PropertyGrid).GetMethod("OnSelectedGridItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        raise.Invoke(grid, {New SelectedGridItemChangedEventArgs(old, item)})
+    End Sub
+
+    <Fact>
+    Public Sub ATableSettingChangesTheGridAtOnceAndIsKeptWhileCancelUndoesIt()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                SelectColumn(form, "数量")
+                Dim whileOpen As Boolean() = Nothing
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid1, "AllowAddNew", False)
+                                                      EditSetting(f.PropertyGrid2, "AllowEdit", False)
+                                                      EditSetting(f.PropertyGrid2, "TextAlign", TextAlignEnum.Right)
+                                                      Dim root = f.PropertyGrid1.SelectedGridItem
+                                                      Do While root.Parent IsNot Nothing
+                                                          root = root.Parent
+                                                      Loop
+                                                      Dim item = root.GridItems.Cast(Of GridItem).SelectMany(Function(c) c.GridItems.Cast(Of GridItem)).Single(Function(i) i.PropertyDescriptor IsNot Nothing AndAlso i.PropertyDescriptor.Name = "AfterEdit")
+                                                      SelectSetting(f.PropertyGrid1, item)
+                                                      f.txtCode.Text = "e.Row(""数量"") = 1"
+                                                      whileOpen = {form.Grid.AllowUserToAddRows, form.Grid.Columns("数量").ReadOnly}
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                Assert.Equal({False, True}, whileOpen)
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid1, "AllowEdit", False)
+                                                      whileOpen = {form.Grid.ReadOnly}
+                                                      f.btnCancel.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                Assert.Equal({True}, whileOpen)
+                Assert.False(form.Grid.ReadOnly)
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 0
+                Assert.True(form.Grid.AllowUserToAddRows)
+                form.tabControl1.SelectedIndex = 1
+                Assert.False(form.Grid.AllowUserToAddRows)
+                Assert.False(form.Grid.ReadOnly)
+                Assert.True(form.Grid.Columns("数量").ReadOnly)
+                Assert.False(form.Grid.Columns("产品").ReadOnly)
+                Assert.Equal(DataGridViewContentAlignment.MiddleRight, form.Grid.Columns("数量").DefaultCellStyle.Alignment)
+                Assert.Equal("e.Row(""数量"") = 1", GlobalProperties.DataTables("订单").Settings.AfterEdit.ToString())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DockSettingsAreAppliedToTheTableAndFollowItThroughARenameAndASave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                OnDialog(Of frmDockSeting)(Sub(f)
+                                               f.cmbDockArea.SelectedIndex = 2
+                                               f.chkAutoHide.Checked = True
+                                               f.chkShowCaption.Checked = True
+                                               f.Button1.PerformClick()
+                                           End Sub)
+                Click(form, "停靠设置")
+                Dim orders = GlobalProperties.Tables("订单")
+                Assert.Equal(DockAreaEnum.Left, orders.DockArea)
+                Assert.True(orders.AutoHide)
+                OnDialog(Of frmRenameTable)(Sub(f)
+                                                f.txtName.Text = "订单表"
+                                                f.btnAccept.PerformClick()
+                                            End Sub)
+                Click(form, "重命名表")
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Dim orders = GlobalProperties.Tables("订单表")
+                Assert.Equal(DockAreaEnum.Left, orders.DockArea)
+                Assert.Equal({True, True, False}, {orders.AutoHide, orders.ShowCaption, orders.AllowClose})
+                form.tabControl1.SelectedIndex = 1
+                Dim shown As Object() = Nothing
+                OnDialog(Of frmDockSeting)(Sub(f)
+                                               shown = {f.cmbDockArea.SelectedIndex, f.chkAutoHide.Checked}
+                                               f.Button2.PerformClick()
+                                           End Sub)
+                Click(form, "停靠设置")
+                Assert.Equal(New Object() {2, True}, shown)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ASavedViewAppliedAfterTheLayoutChangedBringsItBackAndSurvivesASave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.Tables("订单")
+                orders.View.Sort = "数量 DESC"
+                orders.View.Filter = "数量 > 3"
+                form.Grid.Columns("产品").Width = 150
+                form.Grid.Columns("数量").Visible = False
+                OnDialog(Of frmSaveTableView)(Sub(f)
+                                                  f.ComboBox1.Text = "大单"
+                                                  f.chkColWidth.Checked = False
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "保存视图")
+                OnDialog(Of frmSaveTableView)(Sub(f)
+                                                  f.ComboBox1.Text = "宽列"
+                                                  f.btnOK.PerformClick()
+                                              End Sub)
+                Click(form, "保存视图")
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.Tables("订单")
+                Dim names As String() = Nothing
+                OnDialog(Of frmTableViewList)(Sub(f)
+                                                  names = f.ListBox1.Items.Cast(Of System.Data.DataRowView).Select(Function(v) CStr(v("Name"))).ToArray()
+                                                  f.ListBox1.SelectedIndex = 0
+                                                  f.btnOk.PerformClick()
+                                              End Sub)
+                Click(form, "视图列表")
+                Assert.Equal({"大单", "宽列"}, names)
+                Assert.Equal({"7", "5"}, orders.View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray())
+                Assert.False(form.Grid.Columns("数量").Visible)
+                Assert.NotEqual(150, form.Grid.Columns("产品").Width)
+                OnDialog(Of frmTableViewList)(Sub(f)
+                                                  f.ListBox1.SelectedIndex = 1
+                                                  f.btnOk.PerformClick()
+                                              End Sub)
+                Click(form, "视图列表")
+                Assert.Equal(150, form.Grid.Columns("产品").Width)
+                form.tabControl1.SelectedIndex = 0
+                form.tabControl1.SelectedIndex = 1
+                Assert.Equal(150, form.Grid.Columns("产品").Width)
+                OnDialog(Of frmTableViewList)(Sub(f)
+                                                  f.ListBox1.SelectedIndex = 0
+                                                  f.btnDelete.PerformClick()
+                                                  f.btnCancel.PerformClick()
+                                              End Sub)
+                Click(form, "视图列表")
+                Assert.Equal({"宽列"}, Table.ViewsTable().Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("Name"))).ToArray())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InitializeEmptiesTheCheckedTablesAndListsOnlyThoseThatAllowIt()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                GlobalProperties.DataTables("产品").Settings.AllowInitialize = False
+                Dim listed As String() = Nothing
+                OnDialog(Of frmInitialize)(Sub(f)
+                                               listed = f.lstTables.Items.Cast(Of String).ToArray()
+                                               f.lstTables.SetItemChecked(0, True)
+                                               f.btnOk.PerformClick()
+                                           End Sub)
+                Click(form, "初始化")
+                Assert.Equal({"订单"}, listed)
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal(0, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+                Assert.Equal(2, GlobalProperties.DataTables("产品").BaseTable.Rows.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChosenFieldsBuildAFilterTreeAndAPagedLoadTreeBesideTheGridThatFilterIt()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.Tables("订单")
+                OnDialog(Of frmSelectField)(Sub(f)
+                                                f.ListBox1.SelectedItem = "产品"
+                                                f.btnAdd.PerformClick()
+                                                f.btnOK.PerformClick()
+                                            End Sub)
+                Click(form, "筛选树")
+                Assert.Equal("产品", orders.FilterTreeColumns)
+                Dim tree = form.Controls.Find("FilterTree", True).OfType(Of FilterTree).Single()
+                Assert.Equal({"PD01", "PD02"}, tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                tree.SelectedNode = tree.Nodes(0).Nodes(1)
+                Assert.Equal(1, orders.View.Count)
+                tree.SelectedNode = tree.Nodes(0)
+                Assert.Equal(3, orders.View.Count)
+
+                orders.LoadTreePageRows = 2
+                OnDialog(Of frmSelectField)(Sub(f)
+                                                f.ListBox1.SelectedItem = "数量"
+                                                f.btnAdd.PerformClick()
+                                                f.ListBox1.SelectedItem = "产品"
+                                                f.btnAdd.PerformClick()
+                                                f.ListBox2.SelectedIndex = 1
+                                                f.btnUP.PerformClick()
+                                                f.btnOK.PerformClick()
+                                            End Sub)
+                Click(form, "加载树")
+                Assert.Equal("产品|数量", orders.LoadTreeColumns)
+                Dim load = form.Controls.Find("LoadTree", True).OfType(Of LoadTree).Single()
+                Assert.Equal("1/2", load.TextBox1.Text)
+                Assert.Equal({"PD01"}, load.tr.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                load.btnNext.PerformClick()
+                Assert.Equal("2/2", load.TextBox1.Text)
+                load.tr.SelectedNode = load.tr.Nodes(0).Nodes(0).Nodes(0)
+                Assert.Equal({"5"}, orders.View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal("产品", GlobalProperties.Tables("订单").FilterTreeColumns)
+                Assert.Equal(2, GlobalProperties.Tables("订单").LoadTreePageRows)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MoveDataBaseMovesTheProjectFileToTheNewFolderButNotOverAnotherFile()
+        Dim path = WriteProject()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim moved = IO.Path.Combine(folder, IO.Path.GetFileName(path))
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                Directory.CreateDirectory(folder)
+                File.WriteAllText(moved, "")
+                OnDialog(Of frmMoveDataBase)(Sub(f)
+                                                 f.C1FlexGrid1.Rows(0).Cells(2).Value = folder
+                                                 f.btnOK.PerformClick()
+                                                 f.Close()
+                                             End Sub, messages)
+                Click(form, "移动数据库")
+                Assert.Equal(1, messages.Count)
+                Assert.True(File.Exists(path))
+                File.Delete(moved)
+                OnDialog(Of frmMoveDataBase)(Sub(f)
+                                                 f.C1FlexGrid1.Rows(1).Cells(2).Value = folder
+                                                 f.btnOK.PerformClick()
+                                             End Sub)
+                Click(form, "移动数据库")
+                Assert.False(File.Exists(path))
+                Assert.Equal(moved, GlobalProperties.ProjectFile)
+            End Using
+            Using form = Open(moved)
+                Assert.Equal(3, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+            End Using
+        Finally
+            File.Delete(path)
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATakenColumnNameIsRefusedAColumnAnExpressionUsesStaysAndUnconvertibleValuesBecomeEmpty()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.DataTables("订单").BaseTable
+                Dim messages As New List(Of String)
+                Dim stayed = False
+                OnDialog(Of frmAddDataColumn)(Sub(f)
+                                                  f.txtName.Text = "数量"
+                                                  f.btnOK.PerformClick()
+                                                  stayed = f.Visible
+                                                  f.Close()
+                                              End Sub, messages)
+                Click(form, "增加列")
+                Assert.True(stayed)
+                Assert.Equal(2, orders.Columns.Count)
+
+                orders.Columns.Add("双倍", GetType(Integer), "[数量] * 2")
+                GlobalProperties.CurrentTable.ColumnsChanged()
+                SelectColumn(form, "数量")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.TypeList.SelectedIndex = 0
+                                                   f.Button1.PerformClick()
+                                                   f.Close()
+                                               End Sub, messages)
+                Click(form, "删除列")
+                Assert.True(orders.Columns.Contains("数量"))
+                Click(form, "修改列")
+                Assert.Equal(GetType(Integer), orders.Columns("数量").DataType)
+                Assert.Equal(3, messages.Count)
+
+                orders.Rows(1)("产品") = "12"
+                SelectColumn(form, "产品")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.TypeList.SelectedIndex = 2
+                                                   f.Button1.PerformClick()
+                                               End Sub, messages)
+                Click(form, "修改列")
+                Assert.Equal(GetType(Integer), orders.Columns("产品").DataType)
+                Assert.True(orders.Rows(0).IsNull("产品"))
+                Assert.Equal(12, orders.Rows(1)("产品"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+End Class
