@@ -29,14 +29,16 @@ Partial Public Class C1FlexDataGrid
     End Function
 
     ''' <summary>
-    ''' 以单元格执行代码m（有的话），返回事件参数；不是数据行时不执行，返回Nothing
+    ''' 以单元格执行项目的代码m，再执行本表表属性中事件eventName的代码（都是有的话），返回事件参数；不是数据行时不执行，返回Nothing
     ''' </summary>
-    Private Function RunCell(ByVal m As Reflection.MethodInfo, ByVal rowIndex As Integer, ByVal colIndex As Integer, Optional ByVal style As DataGridViewCellStyle = Nothing) As RowColEventArgs
-        If m Is Nothing Then Return Nothing
+    Private Function RunCell(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal rowIndex As Integer, ByVal colIndex As Integer, Optional ByVal style As DataGridViewCellStyle = Nothing) As RowColEventArgs
         Dim r As Row = EventRow(rowIndex)
-        If r Is Nothing Then Return Nothing
+        If r Is Nothing OrElse Table.BaseTable Is Nothing Then Return Nothing
+        Dim tm As Reflection.MethodInfo = EventCode.TableMethod(Table.BaseTable.TableName, eventName)
+        If m Is Nothing AndAlso tm Is Nothing Then Return Nothing
         Dim e As New RowColEventArgs(Table, r, EventCol(colIndex), style)
         EventCode.Run(m, e)
+        EventCode.Run(tm, e)
         Return e
     End Function
 
@@ -49,43 +51,43 @@ Partial Public Class C1FlexDataGrid
     End Function
 
     Private Sub EventCode_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
-        If ProjectMethods() IsNot Nothing Then RunCell(ProjectMethods.DrawCellMethod, e.RowIndex, e.ColumnIndex, e.CellStyle)
+        If ProjectMethods() IsNot Nothing Then RunCell(ProjectMethods.DrawCellMethod, "DrawCell", e.RowIndex, e.ColumnIndex, e.CellStyle)
     End Sub
 
     Private Sub EventCode_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles Me.CellBeginEdit
         If ProjectMethods() Is Nothing Then Exit Sub
-        Dim args As RowColEventArgs = RunCell(ProjectMethods.PrepareEditMethod, e.RowIndex, e.ColumnIndex)
+        Dim args As RowColEventArgs = RunCell(ProjectMethods.PrepareEditMethod, "PrepareEdit", e.RowIndex, e.ColumnIndex)
         If args IsNot Nothing AndAlso args.Cancel Then e.Cancel = True
     End Sub
 
     Private Sub EventCode_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
-        If Settings() IsNot Nothing Then RunCell(Settings._startEditHandler, e.Row, e.Col)
+        If Settings() IsNot Nothing Then RunCell(Settings._startEditHandler, "StartEdit", e.Row, e.Col)
     End Sub
 
     Private Sub EventCode_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles Me.CellValidating
         If Settings() Is Nothing OrElse Not IsCurrentCellInEditMode Then Exit Sub
-        Dim args As RowColEventArgs = RunCell(Settings._validateEditHandler, e.RowIndex, e.ColumnIndex)
+        Dim args As RowColEventArgs = RunCell(Settings._validateEditHandler, "ValidateEdit", e.RowIndex, e.ColumnIndex)
         If args IsNot Nothing AndAlso args.Cancel Then e.Cancel = True
     End Sub
 
     Private Sub EventCode_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.AfterEdit
-        If Settings() IsNot Nothing Then RunCell(Settings._afterEditHandler, e.Row, e.Col)
+        If Settings() IsNot Nothing Then RunCell(Settings._afterEditHandler, "AfterEdit", e.Row, e.Col)
     End Sub
 
     Private Sub EventCode_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellClick
-        RunCell(EventCode.Method("Click"), e.RowIndex, e.ColumnIndex)
+        RunCell(EventCode.Method("Click"), "Click", e.RowIndex, e.ColumnIndex)
     End Sub
 
     Private Sub EventCode_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellDoubleClick
-        RunCell(EventCode.Method("DoubleClick"), e.RowIndex, e.ColumnIndex)
+        RunCell(EventCode.Method("DoubleClick"), "DoubleClick", e.RowIndex, e.ColumnIndex)
     End Sub
 
     Private Sub EventCode_CellMouseEnter(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellMouseEnter
-        If Settings() IsNot Nothing Then RunCell(Settings.MouseEnterCellMethod, e.RowIndex, e.ColumnIndex)
+        If Settings() IsNot Nothing Then RunCell(Settings.MouseEnterCellMethod, "MouseEnterCell", e.RowIndex, e.ColumnIndex)
     End Sub
 
     Private Sub EventCode_CellMouseLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellMouseLeave
-        If Settings() IsNot Nothing Then RunCell(Settings.MouseLeaveCellMethod, e.RowIndex, e.ColumnIndex)
+        If Settings() IsNot Nothing Then RunCell(Settings.MouseLeaveCellMethod, "MouseLeaveCell", e.RowIndex, e.ColumnIndex)
     End Sub
 
     ''' <summary>

@@ -14,13 +14,15 @@ Partial Public Class DataTable
     End Function
 
     ''' <summary>
-    ''' 以行row和列column执行代码m（有的话），返回事件参数
+    ''' 以行row和列column执行项目的代码m，再执行本表表属性中事件eventName的代码（都是有的话），返回事件参数
     ''' </summary>
-    Private Function RunRowCol(ByVal m As Reflection.MethodInfo, ByVal row As DataRow, ByVal column As DataColumn) As RowColEventArgs
-        If m Is Nothing Then Return Nothing
+    Private Function RunRowCol(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal row As DataRow, ByVal column As DataColumn) As RowColEventArgs
+        Dim tm As Reflection.MethodInfo = EventCode.TableMethod(_DataTable.TableName, eventName)
+        If m Is Nothing AndAlso tm Is Nothing Then Return Nothing
         Dim t As Table = EventTable()
         Dim e As New RowColEventArgs(t, New Row(t, row), If(column Is Nothing, Nothing, New Col(t, column)))
         EventCode.Run(m, e)
+        EventCode.Run(tm, e)
         Return e
     End Function
 
@@ -29,13 +31,13 @@ Partial Public Class DataTable
     ''' </summary>
     Private Sub _DataTable_ColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanging
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
-        Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangingMethod, e.Row, e.Column)
+        Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangingMethod, "DataColChanging", e.Row, e.Column)
         If args IsNot Nothing AndAlso args.Cancel Then e.ProposedValue = e.Row(e.Column)
     End Sub
 
     Private Sub _DataTable_ColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanged
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
-        RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangedMethod, e.Row, e.Column)
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangedMethod, "DataColChanged", e.Row, e.Column)
     End Sub
 
     ''' <summary>
@@ -43,22 +45,22 @@ Partial Public Class DataTable
     ''' </summary>
     Private Sub _DataTable_TableNewRow(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs) Handles _DataTable.TableNewRow
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
-        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddingMethod, e.Row, Nothing)
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddingMethod, "DataRowAdding", e.Row, Nothing)
     End Sub
 
     Private Sub _DataTable_RowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles _DataTable.RowChanged
         If FriendProperties.CurrentProjectProperty Is Nothing OrElse e.Action <> DataRowAction.Add Then Exit Sub
-        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddedMethod, e.Row, Nothing)
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddedMethod, "DataRowAdded", e.Row, Nothing)
     End Sub
 
     Private Sub _DataTable_RowDeleting(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles _DataTable.RowDeleting
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
-        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowDeletingMethod, e.Row, Nothing)
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowDeletingMethod, "DataRowDeleting", e.Row, Nothing)
     End Sub
 
     Private Sub _DataTable_RowDeleted(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles _DataTable.RowDeleted
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
-        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowDeletedMethod, e.Row, Nothing)
+        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowDeletedMethod, "DataRowDeleted", e.Row, Nothing)
     End Sub
 
 End Class

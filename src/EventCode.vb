@@ -21,6 +21,7 @@ Friend Module EventCode
     ''' </summary>
     Private Class CodeSlot
         Friend Name As String
+        Friend TableName As String
         Friend ClassName As String
         Friend MethodName As String
         Friend Header As String
@@ -34,6 +35,8 @@ Friend Module EventCode
     '编译好的项目事件（按事件名）和自定义函数（按函数名）
     Private _methods As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
     Private _functions As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
+    '各表的表属性（GridSettings）中编译好的事件：表名、事件名
+    Private _tableMethods As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
     '执行出错后已报告过的代码，每次编译后重新报告
     Private _reported As New HashSet(Of MethodInfo)
 
@@ -52,6 +55,7 @@ Friend Module EventCode
         _reported.Clear()
         _methods.Clear()
         _functions.Clear()
+        _tableMethods.Clear()
         Dim slots As List(Of CodeSlot) = CollectSlots()
         Dim asm As Assembly = Nothing
         Do While slots.Count > 0
@@ -77,7 +81,13 @@ Friend Module EventCode
         If FriendProperties.CurrentProjectAssembly IsNot Nothing Then
             For Each s As CodeSlot In slots
                 Dim m As MethodInfo = asm.GetType(s.ClassName).GetMethod(s.MethodName)
-                If s.ClassName = ProjectClassName Then _methods(s.MethodName) = m Else _functions(s.Name.Substring(s.Name.IndexOf(" ") + 1)) = m
+                If s.ClassName = ProjectClassName Then
+                    _methods(s.MethodName) = m
+                ElseIf s.TableName IsNot Nothing Then
+                    _tableMethods(s.TableName & "|" & s.MethodName) = m
+                Else
+                    _functions(s.Name.Substring(s.Name.IndexOf(" ") + 1)) = m
+                End If
             Next
         End If
         FillCaches()
@@ -107,7 +117,20 @@ Friend Module EventCode
                     .Header = "Public Shared Sub " & pd.Name & "(ByVal e As Global." & ArgsType(pd.Name).FullName & ")", .Footer = "End Sub"})
             Next
         End If
-        If FriendProperties.DbDataset IsNot Nothing AndAlso FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & UserFunctionsTable) Then
+        If FriendProperties.DbDataset Is Nothing Then Return slots
+        For Each bt As System.Data.DataTable In FriendProperties.DbDataset.Tables
+            If bt.TableName.StartsWith(ProjectFunction.SystemTablePrefix, StringComparison.OrdinalIgnoreCase) Then Continue For
+            Dim className As String = "Table" & slots.Count
+            Dim sheet As GridSettings = ProjectFunction.LoadSheet(Of GridSettings)(bt.TableName)
+            For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(sheet)
+                If pd.PropertyType IsNot GetType(EventString) Then Continue For
+                Dim value As Object = pd.GetValue(sheet)
+                If value Is Nothing OrElse value.ToString.Trim = "" Then Continue For
+                slots.Add(New CodeSlot With {.Name = bt.TableName & "." & pd.Name, .TableName = bt.TableName, .ClassName = className, .MethodName = pd.Name, .Code = value.ToString,
+                    .Header = "Public Shared Sub " & pd.Name & "(ByVal e As Global." & ArgsType(pd.Name).FullName & ")", .Footer = "End Sub"})
+            Next
+        Next
+        If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & UserFunctionsTable) Then
             For Each row As DataRow In ProjectFunction.SystemTable(UserFunctionsTable).Rows
                 If row.RowState = DataRowState.Deleted OrElse IsDBNull(row("Name")) Then Continue For
                 Dim name As String = "F" & slots.Count
@@ -123,7 +146,7 @@ Friend Module EventCode
     ''' </summary>
     Private Function BuildSource(ByVal slots As List(Of CodeSlot)) As String
         Dim lines As New List(Of String)
-        For Each className As String In {ProjectClassName, FunctionClassName}
+        For Each className As String In slots.Select(Function(s) s.ClassName).Union({ProjectClassName, FunctionClassName}).Distinct.ToList
             lines.Add("Public Class " & className)
             For Each s As CodeSlot In slots.Where(Function(x) x.ClassName = className)
                 s.FirstLine = lines.Count
@@ -327,6 +350,15 @@ Friend Module EventCode
     Friend Function Method(ByVal eventName As String) As MethodInfo
         Dim m As MethodInfo = Nothing
         _methods.TryGetValue(eventName, m)
+        Return m
+    End Function
+
+    ''' <summary>
+    ''' 表tableName的表属性中编译好的事件代码，没有时为Nothing
+    ''' </summary>
+    Friend Function TableMethod(ByVal tableName As String, ByVal eventName As String) As MethodInfo
+        Dim m As MethodInfo = Nothing
+        _tableMethods.TryGetValue(tableName & "|" & eventName, m)
         Return m
     End Function
 

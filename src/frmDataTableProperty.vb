@@ -101,6 +101,7 @@ Friend Class frmDataTableProperty
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         If m_PropertyChanged Then
             ProjectFunction.SaveSheet(m_TableProperty, m_TableName)
+            EventCode.Compile()
             If PropertyGrid2.SelectedObject IsNot Nothing Then ProjectFunction.SaveSheet(PropertyGrid2.SelectedObject, CurrentCol.SettingsOwner)
             m_Applied = True
         End If

@@ -8,7 +8,7 @@ Public Class EventCodeJobTests
     ''' <summary>
     ''' A project with table 订单 (产品, 数量, 金额), the given event code in its settings and the given user functions.
     ''' </summary>
-    Private Shared Function WriteProject(ByVal folder As String, ByVal events As Dictionary(Of String, String), Optional ByVal functions As Dictionary(Of String, String) = Nothing) As String
+    Private Shared Function WriteProject(ByVal folder As String, ByVal events As Dictionary(Of String, String), Optional ByVal functions As Dictionary(Of String, String) = Nothing, Optional ByVal tableEvents As Dictionary(Of String, String) = Nothing) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim orders = ds.Tables.Add("订单")
         orders.Columns.Add("产品", GetType(String))
@@ -28,6 +28,15 @@ Public Class EventCodeJobTests
             f.Columns.Add("Code", GetType(String))
             For Each pair In functions
                 f.Rows.Add(pair.Key, pair.Value)
+            Next
+        End If
+        If tableEvents IsNot Nothing Then
+            Dim t = ds.Tables.Add("DYNA_TableSettings")
+            t.Columns.Add("Owner", GetType(String))
+            t.Columns.Add("Name", GetType(String))
+            t.Columns.Add("Value", GetType(String))
+            For Each pair In tableEvents
+                t.Rows.Add("订单", pair.Key, pair.Value)
             Next
         End If
         Dim path = IO.Path.Combine(folder, "orders.xml")
@@ -245,6 +254,24 @@ Public Class EventCodeJobTests
                 Dim code = File.ReadAllText(IO.Path.Combine(folder, "orders.EventCode.vb"))
                 Assert.Contains("Public Shared Sub AfterOpenProject", code)
                 Assert.Contains("Return Args(0) * 2", code)
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATablesOwnEventCodeRunsAfterTheProjectsForThatTable()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String) From {
+            {"DataColChanged", "If e.Col.Name = ""数量"" Then e.Row(""金额"") = 1"}}, Nothing, New Dictionary(Of String, String) From {
+            {"DataColChanged", "If e.Col.Name = ""数量"" Then e.Row(""金额"") = e.Row(""金额"") + 10"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(path, messages)
+                EditCell(form, 0, "数量", "4")
+                Assert.Equal(11, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
             End Using
             Assert.Empty(messages)
         Finally
