@@ -50,7 +50,7 @@ Namespace C1.Win.C1Ribbon
         Private ReadOnly _groups As RibbonGroupCollection
 
         Public Sub New()
-            Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill}
+            Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
             Controls.Add(flow)
             _groups = New RibbonGroupCollection(flow)
         End Sub
@@ -71,9 +71,10 @@ Namespace C1.Win.C1Ribbon
         Private ReadOnly _items As RibbonItemCollection
 
         Public Sub New()
-            Dim strip As New ToolStrip With {.Dock = DockStyle.Fill, .GripStyle = ToolStripGripStyle.Hidden}
+            Dim strip As New ToolStrip With {.Dock = DockStyle.None, .Location = New Point(3, 18), .GripStyle = ToolStripGripStyle.Hidden, .CanOverflow = False}
             Controls.Add(strip)
-            Size = New Size(200, 64)
+            AutoSize = True
+            AutoSizeMode = AutoSizeMode.GrowAndShrink
             _items = New RibbonItemCollection(strip.Items)
         End Sub
 
