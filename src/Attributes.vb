@@ -83,6 +83,15 @@ Public NotInheritable Class CodeCategoryAttribute
     Public Sub New(ByVal category As String)
         _Category = category
     End Sub
+
+    ''' <summary>
+    ''' 类别；功能区项目的事件代码以“类别EventArgs”为参数（有这样的类型时）。
+    ''' </summary>
+    Public ReadOnly Property Category() As String
+        Get
+            Return _Category
+        End Get
+    End Property
 End Class
 
 ''' <summary>

@@ -5,6 +5,10 @@ Option Compare Text
 Public Class ContextCommandEventArgs
 	Private _Command As RibbonMenu.ContextCommand
 
+	Friend Sub New(ByVal command As RibbonMenu.ContextCommand)
+		_Command = command
+	End Sub
+
 	''' <summary>
 	''' 获取或者设置正在处理的命令。
 	''' </summary>

@@ -5,6 +5,10 @@ Option Compare Text
 Public Class ContextCommandMenuEventArgs
 	Private _CommandMenu As RibbonMenu.ContextCommandMenu
 
+	Friend Sub New(ByVal commandMenu As RibbonMenu.ContextCommandMenu)
+		_CommandMenu = commandMenu
+	End Sub
+
 	''' <summary>
 	''' 获取或者设置菜单
 	''' </summary>

@@ -6,6 +6,10 @@ Option Compare Text
 Public Class ContextMenuEventArgs
 	Private _ContextMenu As RibbonMenu.ContextMenu
 
+	Friend Sub New(ByVal contextMenu As RibbonMenu.ContextMenu)
+		_ContextMenu = contextMenu
+	End Sub
+
 	''' <summary>
 	''' 获取或者设置菜单。
 	''' </summary>

@@ -22,6 +22,7 @@ Friend Module EventCode
     Private Class CodeSlot
         Friend Name As String
         Friend TableName As String
+        Friend ItemName As String
         Friend ClassName As String
         Friend MethodName As String
         Friend Header As String
@@ -37,6 +38,8 @@ Friend Module EventCode
     Private _functions As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
     '各表的表属性（GridSettings）中编译好的事件：表名、事件名
     Private _tableMethods As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
+    '功能区设计中各项目编译好的事件：项目名、事件名
+    Private _itemMethods As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
     '执行出错后已报告过的代码，每次编译后重新报告
     Private _reported As New HashSet(Of MethodInfo)
 
@@ -56,6 +59,7 @@ Friend Module EventCode
         _methods.Clear()
         _functions.Clear()
         _tableMethods.Clear()
+        _itemMethods.Clear()
         Dim slots As List(Of CodeSlot) = CollectSlots()
         Dim asm As Assembly = Nothing
         Do While slots.Count > 0
@@ -85,6 +89,8 @@ Friend Module EventCode
                     _methods(s.MethodName) = m
                 ElseIf s.TableName IsNot Nothing Then
                     _tableMethods(s.TableName & "|" & s.MethodName) = m
+                ElseIf s.ItemName IsNot Nothing Then
+                    _itemMethods(s.ItemName & "|" & s.MethodName) = m
                 Else
                     _functions(s.Name.Substring(s.Name.IndexOf(" ") + 1)) = m
                 End If
@@ -130,6 +136,20 @@ Friend Module EventCode
                     .Header = "Public Shared Sub " & pd.Name & "(ByVal e As Global." & ArgsType(pd.Name).FullName & ")", .Footer = "End Sub"})
             Next
         Next
+        If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "Ribbon") Then
+            For Each row As DataRow In ProjectFunction.SystemTable("Ribbon").Rows
+                If row.RowState = DataRowState.Deleted OrElse CInt(row("Type")) = RibbonItemTypeEnum.Ribbon Then Continue For
+                Dim className As String = "Item" & slots.Count
+                Dim sheet As RibbonItem2 = Ribbon.Sheet(row)
+                For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(sheet)
+                    If pd.PropertyType IsNot GetType(EventString) Then Continue For
+                    Dim value As Object = pd.GetValue(sheet)
+                    If value Is Nothing OrElse value.ToString.Trim = "" Then Continue For
+                    slots.Add(New CodeSlot With {.Name = CStr(row("Name")) & "." & pd.Name, .ItemName = CStr(row("Name")), .ClassName = className, .MethodName = pd.Name, .Code = value.ToString,
+                        .Header = "Public Shared Sub " & pd.Name & "(ByVal e As Global." & ItemArgsType(sheet).FullName & ")", .Footer = "End Sub"})
+                Next
+            Next
+        End If
         If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & UserFunctionsTable) Then
             For Each row As DataRow In ProjectFunction.SystemTable(UserFunctionsTable).Rows
                 If row.RowState = DataRowState.Deleted OrElse IsDBNull(row("Name")) Then Continue For
@@ -236,6 +256,15 @@ Friend Module EventCode
                 Return GetType(RowColEventArgs)
         End Select
         Return GetType(EventArgs)
+    End Function
+
+    ''' <summary>
+    ''' 功能区项目的事件代码所得参数的类型：按项目的代码类别（CodeCategory）为“类别EventArgs”，如ContextCommandEventArgs；没有这样的类型时为EventArgs
+    ''' </summary>
+    Private Function ItemArgsType(ByVal sheet As Object) As Type
+        Dim category As CodeCategoryAttribute = CType(Attribute.GetCustomAttribute(sheet.GetType, GetType(CodeCategoryAttribute)), CodeCategoryAttribute)
+        Dim t As Type = If(category Is Nothing, Nothing, GetType(EventCode).Assembly.GetType(GetType(EventCode).Namespace & "." & category.Category & "EventArgs"))
+        Return If(t, GetType(EventArgs))
     End Function
 
     ''' <summary>
@@ -361,6 +390,64 @@ Friend Module EventCode
         _tableMethods.TryGetValue(tableName & "|" & eventName, m)
         Return m
     End Function
+
+    ''' <summary>
+    ''' 功能区设计中项目itemName编译好的事件代码，没有时为Nothing
+    ''' </summary>
+    Friend Function ItemMethod(ByVal itemName As String, ByVal eventName As String) As MethodInfo
+        Dim m As MethodInfo = Nothing
+        _itemMethods.TryGetValue(itemName & "|" & eventName, m)
+        Return m
+    End Function
+
+    ''' <summary>
+    ''' 主窗口中由设计生成的功能区和快捷菜单（其Tag为设计它的行）：各项目的事件发生时执行它在设计中的代码
+    ''' </summary>
+    Friend Sub HookRibbon(ByVal ribbon As C1.Win.C1Ribbon.C1Ribbon, ByVal menus As Dictionary(Of String, C1ContextMenu))
+        For Each tab As C1.Win.C1Ribbon.RibbonTab In ribbon.Tabs.Where(Function(t) TypeOf t.Tag Is DataRow)
+            HookItem(tab, tab.Name, EventArgs.Empty)
+            For Each group As C1.Win.C1Ribbon.RibbonGroup In tab.Groups
+                HookItem(group, group.Name, EventArgs.Empty)
+                HookItems(group.Items)
+            Next
+        Next
+        For Each items As IEnumerable In {ribbon.ApplicationMenu.Items, ribbon.Qat.Items, ribbon.ConfigToolBar.Items}
+            HookItems(items)
+        Next
+        For Each menu As C1ContextMenu In menus.Values.Where(Function(m) TypeOf m.Tag Is DataRow)
+            HookItem(menu, menu.Name, New ContextMenuEventArgs(New RibbonMenu.ContextMenu With {.Menu = menu}))
+            HookCommands(menu.CommandLinks)
+        Next
+    End Sub
+
+    Private Sub HookItems(ByVal items As IEnumerable)
+        For Each item As ToolStripItem In items
+            If Not TypeOf item.Tag Is DataRow Then Continue For
+            Dim separator As C1.Win.C1Ribbon.RibbonSeparator = TryCast(item, C1.Win.C1Ribbon.RibbonSeparator)
+            HookItem(item, item.Name, If(separator Is Nothing, CObj(EventArgs.Empty), New RibbonSeparatorEventArgs(New RibbonMenu.Separator With {.RibbonSeparator = separator})))
+            If TypeOf item Is ToolStripDropDownItem Then HookItems(CType(item, ToolStripDropDownItem).DropDownItems)
+        Next
+    End Sub
+
+    Private Sub HookCommands(ByVal links As C1.Win.C1Command.C1CommandLinks)
+        For Each link As C1.Win.C1Command.C1CommandLink In links
+            Dim menu As C1.Win.C1Command.C1CommandMenu = TryCast(link.Command, C1.Win.C1Command.C1CommandMenu)
+            HookItem(link.Command, link.Command.Name, If(menu Is Nothing, CObj(New ContextCommandEventArgs(New RibbonMenu.ContextCommand(link))), New ContextCommandMenuEventArgs(New RibbonMenu.ContextCommandMenu(link))))
+            If menu IsNot Nothing Then HookCommands(menu.CommandLinks)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 项目item的每个与设计中有代码的事件同名的事件，发生时以参数e执行该代码
+    ''' </summary>
+    Private Sub HookItem(ByVal item As Object, ByVal itemName As String, ByVal e As Object)
+        For Each ev As EventInfo In item.GetType.GetEvents
+            If ItemMethod(itemName, ev.Name) Is Nothing Then Continue For
+            Dim eventName As String = ev.Name
+            Dim handler As EventHandler = Sub(sender, args) Run(ItemMethod(itemName, eventName), e)
+            ev.AddEventHandler(item, [Delegate].CreateDelegate(ev.EventHandlerType, handler.Target, handler.Method))
+        Next
+    End Sub
 
     ''' <summary>
     ''' 执行事件eventName的代码（有的话）

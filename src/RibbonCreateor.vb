@@ -872,17 +872,17 @@ Public Class RibbonCreateor
     End Sub
 
     ''' <summary>
-    ''' 设计项目的功能区，确定后随项目保存
+    ''' 设计项目的功能区，确定后随项目保存，并重新编译项目的代码
     ''' </summary>
     Private Sub btnRibbonDesigner_Click(ByVal sender As Object, ByVal e As EventArgs)
         Using f As New frmRibbonDesigner
-            If f.ShowDialog(MainForm.Instance) = DialogResult.OK Then ShowProjectRibbon()
+            If f.ShowDialog(MainForm.Instance) = DialogResult.OK Then EventCode.Compile() : ShowProjectRibbon()
         End Using
     End Sub
 
     ''' <summary>
     ''' 打开项目后，在内置的功能区之后显示项目设计的功能区，以及它的应用程序菜单、快速访问工具栏、配置工具栏的项目和快捷菜单；
-    ''' 先移去之前显示的（由设计生成的，其 Tag 为设计它的行）
+    ''' 先移去之前显示的（由设计生成的，其 Tag 为设计它的行）；各项目的事件执行设计中的代码
     ''' </summary>
     Friend Sub ShowProjectRibbon()
         For Each tab As TabPage In Ribbon.Tabs.Where(Function(t) TypeOf t.Tag Is DataRow).ToList()
@@ -899,6 +899,7 @@ Public Class RibbonCreateor
         If FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "Ribbon") Then Exit Sub
         Dim design As New Evvivia.Ribbon(ProjectFunction.SystemTable("Ribbon"))
         design.Build(Ribbon, FriendProperties.C1ContextMenus)
+        EventCode.HookRibbon(Ribbon, FriendProperties.C1ContextMenus)
     End Sub
 #End Region
 

@@ -47,7 +47,7 @@ Public Class EventCodeJobTests
     ''' <summary>
     ''' Opens the project in a new main window; until it closes, message boxes are closed and their texts collected.
     ''' </summary>
-    Private Shared Function OpenMainForm(ByVal path As String, ByVal messages As List(Of String)) As MainForm
+    Friend Shared Function OpenMainForm(ByVal path As String, ByVal messages As List(Of String)) As MainForm
         Dim closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms
@@ -66,7 +66,7 @@ Public Class EventCodeJobTests
         Return form
     End Function
 
-    Private Shared Function NewFolder() As String
+    Friend Shared Function NewFolder() As String
         Return Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
     End Function
 

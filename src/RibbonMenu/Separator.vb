@@ -28,6 +28,10 @@ End Namespace
 ''' Event arguments carrying the separator being handled. The property is read-only.
 ''' </summary>
 Public Class RibbonSeparatorEventArgs
+	Friend Sub New(ByVal separator As RibbonMenu.Separator)
+		_Separator = separator
+	End Sub
+
 	''' <summary>
 	''' 获取或者设置分隔符
 	''' </summary>
