@@ -130,6 +130,7 @@ Friend Module EventCode
                     .Header = "Public Shared Sub " & pd.Name & "(ByVal e As Global." & ArgsType(pd.Name).FullName & ")", .Footer = "End Sub"})
             Next
         Next
+        slots.AddRange(FormSlots(slots.Count))
         If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & UserFunctionsTable) Then
             For Each row As DataRow In ProjectFunction.SystemTable(UserFunctionsTable).Rows
                 If row.RowState = DataRowState.Deleted OrElse IsDBNull(row("Name")) Then Continue For

@@ -45,6 +45,7 @@ Namespace WinForm
                     '设计中后放的控件在前面
                     If container Is Pane Then c.BringToFront() Else container.Controls.SetChildIndex(c, index)
                     Bind(c, design.SheetOf(h))
+                    HookEvents(c)
                 Next
                 Dim size As New Size(sheet.Width, sheet.Height)
                 For Each c As Control In Pane.Controls
@@ -118,6 +119,7 @@ Namespace WinForm
             Dim table As Table = GlobalProperties.Tables(_tableName)
             _view = table.View
             LoadDataRow()
+            RaiseFormEvent("AfterLoad", EventArgs.Empty)
             If _timerInterval > 0 Then
                 Timer = New System.Windows.Forms.Timer With {.Interval = _timerInterval}
                 Timer.Start()
@@ -132,6 +134,7 @@ Namespace WinForm
             _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ShowInTaskbar = False}
             Pane.Dock = DockStyle.Fill
             _host.Controls.Add(Pane)
+            AddHandler _host.FormClosing, Sub(sender As Object, e As FormClosingEventArgs) RaiseFormEvent("BeforeClose", e)
             AddHandler _host.FormClosed, AddressOf Host_FormClosed
             If _isModal Then
                 Dim host As System.Windows.Forms.Form = _host
@@ -149,6 +152,9 @@ Namespace WinForm
             If _host IsNot Nothing Then
                 _host.Close()
             ElseIf _dock IsNot Nothing Then
+                Dim e As New CancelEventArgs
+                RaiseFormEvent("BeforeClose", e)
+                If e.Cancel Then Exit Sub
                 _dock.RemovePane(Pane)
                 _dock = Nothing
                 Closed()
@@ -171,6 +177,7 @@ Namespace WinForm
             End If
             _view = Nothing
             _dataRow = Nothing
+            RaiseFormEvent("AfterClose", EventArgs.Empty)
         End Sub
 
         ''' <summary>
