@@ -150,6 +150,7 @@ Friend Module EventCode
                 Next
             Next
         End If
+        slots.AddRange(FormSlots(slots.Count))
         If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & UserFunctionsTable) Then
             For Each row As DataRow In ProjectFunction.SystemTable(UserFunctionsTable).Rows
                 If row.RowState = DataRowState.Deleted OrElse IsDBNull(row("Name")) Then Continue For
