@@ -175,7 +175,7 @@ Public Class frmChild
     End Sub
 
     ''' <summary>
-    ''' 把设计写回项目: 窗口的设置和每个控件的一行
+    ''' 把设计写回项目: 窗口的设置和每个控件的一行, 并重新编译项目的代码
     ''' </summary>
     Friend Sub SaveDesign()
         RootRow("Settings") = WriteSettings(MyFormProperty)
@@ -189,6 +189,7 @@ Public Class frmChild
             h.DataRow = table.Rows.Add(Me.Text, h.Name, parent, CInt(h.HolderType).ToString, b.X & "," & b.Y & "," & b.Width & "," & b.Height, WriteSettings(SheetOf(h)))
         Next
         IsChanged = False
+        EventCode.Compile()
     End Sub
 
     Private Shared Function Depth(ByVal h As ControlHolder) As Integer

@@ -459,13 +459,13 @@ Public Class DesignWindowTests
                 Dim check = w.ListContols.Last()
                 Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
                 Assert.False(check.ChildControl.Enabled)
-                Assert.True(EditInGrid(w, "Click", New EventString("e.Sender.Text = ""已付""")))
+                Assert.True(EditInGrid(w, "Click", New EventString("Vars(""状态"") = ""已付""")))
                 w.Close()
                 MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
                 w = Application.OpenForms.OfType(Of frmChild).Single()
                 check = w.ListContols.Last()
                 Assert.False(check.ChildControl.Enabled)
-                Assert.Equal("e.Sender.Text = ""已付""", CType(w.SheetOf(check), CheckBoxProperty).Click.ToString)
+                Assert.Equal("Vars(""状态"") = ""已付""", CType(w.SheetOf(check), CheckBoxProperty).Click.ToString)
                 w.Close()
             End Using
         Finally
