@@ -52,7 +52,7 @@ Public Class EventCodeJobTests
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms
                                         If Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmProjectProperty Then
-                                            messages.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(f), String))))
+                                            messages.Add(MainWindowTests.MessageText(f))
                                             f.Close()
                                             Exit For
                                         End If

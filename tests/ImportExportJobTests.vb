@@ -62,7 +62,7 @@ Public Class ImportExportJobTests
                                            controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = fileName
                                            controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                                        ElseIf typeName.Contains("MessageBox") Then
-                                           messages.Add(String.Join(" ", top.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(top), String))))
+                                           messages.Add(MainWindowTests.MessageText(top))
                                            top.Close()
                                        ElseIf Not acted.Contains(top) AndAlso acted.Count < acts.Length Then
                                            acted.Add(top)

@@ -26,6 +26,13 @@ Public Class MainWindowTests
     End Function
 
     ''' <summary>
+    ''' The text of a message box, which Mono's message box keeps in its own fields, not in controls.
+    ''' </summary>
+    Friend Shared Function MessageText(ByVal box As Form) As String
+        Return String.Join(" ", box.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(box), String)))
+    End Function
+
+    ''' <summary>
     ''' The ribbon button with this caption, in any tab or group of the main window's ribbon.
     ''' </summary>
     Friend Shared Function RibbonButton(ByVal form As MainForm, ByVal text As String) As ToolStripItem
@@ -97,7 +104,7 @@ Public Class MainWindowTests
             AddHandler closer.Tick, Sub()
                                         For Each f As Form In Application.OpenForms
                                             If Not TypeOf f Is MainForm Then
-                                                message = String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(f), String)))
+                                                message = MainWindowTests.MessageText(f)
                                                 f.Close()
                                                 Exit For
                                             End If

@@ -25,7 +25,7 @@ Public Class UserJobTests
             _steps.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(
                 Function(f) f.GetType().Assembly IsNot GetType(MainForm).Assembly,
                 Sub(f)
-                    Messages.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(fi) TryCast(fi.GetValue(f), String))))
+                    Messages.Add(MainWindowTests.MessageText(f))
                     f.Close()
                 End Sub))
         End Sub
