@@ -160,6 +160,8 @@ Public Class RibbonCreateor
         AddButton(Ribbon.ApplicationMenu.Items, "保存", AddressOf btnSave_Click)
         Dim header As New ToolStrip With {.Name = "ApplicationBar", .GripStyle = ToolStripGripStyle.Hidden}
         header.Items.Add(FriendProperties.EvviviaButton)
+        Ribbon.ApplicationMenu.Text = "文件"
+        header.Items.Add(Ribbon.ApplicationMenu)
         Ribbon.Qat.GripStyle = ToolStripGripStyle.Hidden
         Ribbon.ConfigToolBar.GripStyle = ToolStripGripStyle.Hidden
 
@@ -922,8 +924,7 @@ Public Class RibbonCreateor
 #End Region
 
     Private Sub EvviviaButton_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim button As ToolStripItem = FriendProperties.EvviviaButton
-        Ribbon.ApplicationMenu.DropDown.Show(button.Owner, button.Bounds.Left, button.Bounds.Bottom)
+        Ribbon.ApplicationMenu.ShowDropDown()
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs)
