@@ -1,7 +1,7 @@
 Option Compare Text
 
 ''' <summary>
-''' 表格：绘制、编辑、选择、排序、滚动及鼠标键盘事件时执行项目的事件代码
+''' 表格：绘制、编辑、选择、保存行、滚动及鼠标键盘事件时执行项目的事件代码
 ''' </summary>
 Partial Public Class C1FlexDataGrid
 
@@ -110,11 +110,7 @@ Partial Public Class C1FlexDataGrid
     End Sub
 
     Private Sub EventCode_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles Me.Scroll
-        If Settings() IsNot Nothing AndAlso Table IsNot Nothing Then EventCode.Run(Settings._scrollHandler, New TableEventArgs(Table))
-    End Sub
-
-    Private Sub EventCode_Sorted(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Sorted
-        If Table IsNot Nothing Then EventCode.Raise("AfterSort", New TableEventArgs(Table))
+        EventCode.RaiseTable("AfterScroll", Table, New TableEventArgs(Table))
     End Sub
 
     ''' <summary>
@@ -122,11 +118,99 @@ Partial Public Class C1FlexDataGrid
     ''' </summary>
     Private Sub EventCode_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.AfterRowColChange
         If Table Is Nothing OrElse e.Row < 0 Then Exit Sub
-        EventCode.Raise("AfterSelChange", New RowColPositionEventArgs(Table, e.Row))
+        EventCode.RaiseTable("AfterSelChange", Table, New RowColPositionEventArgs(Table, e.Row))
         If e.Row <> _eventPosition Then
             _eventPosition = e.Row
-            EventCode.Raise("PositionChanged", New RowColPositionEventArgs(Table, e.Row))
+            EventCode.RaiseTable("PositionChanged", Table, New RowColPositionEventArgs(Table, e.Row))
         End If
+    End Sub
+
+    '当前行的单元格是否改过，离开该行时执行BeforeSaveDataRow
+    Private _rowChanged As Boolean
+
+    Private Sub EventCode_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellValueChanged
+        If e.RowIndex >= 0 AndAlso e.RowIndex = CurrentCellAddress.Y Then _rowChanged = True
+    End Sub
+
+    ''' <summary>
+    ''' BeforeSaveDataRow：离开改过的行时（行的修改保存之前）执行，代码取消时回到该行
+    ''' </summary>
+    Private Sub EventCode_RowLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.RowLeave
+        If Not _rowChanged OrElse ProjectMethods() Is Nothing Then Exit Sub
+        _rowChanged = False
+        Dim args As RowColEventArgs = RunCell(ProjectMethods.BeforeSaveRowMethod, "BeforeSaveDataRow", e.RowIndex, -1)
+        If args Is Nothing OrElse Not args.Cancel OrElse Not IsHandleCreated Then Exit Sub
+        Dim cell As DataGridViewCell = Rows(e.RowIndex).Cells(Math.Max(0, e.ColumnIndex))
+        BeginInvoke(New MethodInvoker(Sub()
+                                          CurrentCell = cell
+                                          _rowChanged = True
+                                      End Sub))
+    End Sub
+
+    '上次选择变化后的选定区域
+    Private _eventRange As CellRange
+
+    ''' <summary>
+    ''' 选定的单元格变化后执行AfterSelRangeChange，参数中有原来和现在的选定区域
+    ''' </summary>
+    Private Sub EventCode_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SelectionChanged
+        If Table Is Nothing OrElse SelectedCells.Count = 0 Then Exit Sub
+        Dim cells As List(Of DataGridViewCell) = SelectedCells.Cast(Of DataGridViewCell).ToList
+        Dim range As New CellRange(Table, cells.Min(Function(c) c.RowIndex), cells.Min(Function(c) c.ColumnIndex), cells.Max(Function(c) c.RowIndex), cells.Max(Function(c) c.ColumnIndex))
+        EventCode.RaiseTable("AfterSelRangeChange", Table, New CellRangeChangeEventArgs(Table, _eventRange, range))
+        _eventRange = range
+    End Sub
+
+    ''' <summary>
+    ''' 编辑框出现时执行SetupEditor，并让编辑框的按键和内容变化执行KeyDownEdit、KeyUpEdit、KeyPressEdit和ChangeEdit
+    ''' </summary>
+    Private Sub EventCode_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles Me.EditingControlShowing
+        RemoveHandler e.Control.KeyDown, AddressOf EventCode_EditKeyDown
+        AddHandler e.Control.KeyDown, AddressOf EventCode_EditKeyDown
+        RemoveHandler e.Control.KeyUp, AddressOf EventCode_EditKeyUp
+        AddHandler e.Control.KeyUp, AddressOf EventCode_EditKeyUp
+        RemoveHandler e.Control.KeyPress, AddressOf EventCode_EditKeyPress
+        AddHandler e.Control.KeyPress, AddressOf EventCode_EditKeyPress
+        RemoveHandler e.Control.TextChanged, AddressOf EventCode_EditTextChanged
+        AddHandler e.Control.TextChanged, AddressOf EventCode_EditTextChanged
+        RunCell(EventCode.Method("SetupEditor"), "SetupEditor", CurrentCellAddress.Y, CurrentCellAddress.X)
+    End Sub
+
+    ''' <summary>
+    ''' 以当前单元格执行编辑框的按键事件代码；代码设置Handled或SuppressKeyPress时按键不再传给编辑框
+    ''' </summary>
+    Private Sub RunEditKey(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim r As Row = EventRow(CurrentCellAddress.Y)
+        If r Is Nothing Then Exit Sub
+        Dim tm As Reflection.MethodInfo = EventCode.TableMethod(Table.BaseTable.TableName, eventName)
+        If m Is Nothing AndAlso tm Is Nothing Then Exit Sub
+        Dim args As New KeyEditEventArgs(New KeyEventArgs(e, Table), Table, r, EventCol(CurrentCellAddress.X))
+        EventCode.Run(m, args)
+        EventCode.Run(tm, args)
+        If args.Handled Then e.Handled = True
+        If args.SuppressKeyPress Then e.SuppressKeyPress = True
+    End Sub
+
+    Private Sub EventCode_EditKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If Settings() IsNot Nothing Then RunEditKey(Settings._keyDownEditHandler, "KeyDownEdit", e)
+    End Sub
+
+    Private Sub EventCode_EditKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        RunEditKey(EventCode.Method("KeyUpEdit"), "KeyUpEdit", e)
+    End Sub
+
+    ''' <summary>
+    ''' KeyPressEdit：参数的KeyData为输入字符的字符码
+    ''' </summary>
+    Private Sub EventCode_EditKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        If Settings() Is Nothing Then Exit Sub
+        Dim key As New System.Windows.Forms.KeyEventArgs(CType(AscW(e.KeyChar), Keys))
+        RunEditKey(Settings._pressEditHandler, "KeyPressEdit", key)
+        If key.Handled Then e.Handled = True
+    End Sub
+
+    Private Sub EventCode_EditTextChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If Settings() IsNot Nothing AndAlso EditingControl Is sender Then RunCell(Settings._changeEditHandler, "ChangeEdit", CurrentCellAddress.Y, CurrentCellAddress.X)
     End Sub
 
 End Class

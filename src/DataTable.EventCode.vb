@@ -26,17 +26,37 @@ Partial Public Class DataTable
         Return e
     End Function
 
+    '锁定列的值将要改变的行，列值改变后执行AfterLockDataRow或AfterUnlockDataRow
+    Private _lockingRow As DataRow
+
     ''' <summary>
-    ''' DataColChanging：代码取消时列保持原值
+    ''' DataColChanging：代码取消时列保持原值。锁定列（SysLockKey）改变时执行BeforeLockDataRow或BeforeUnlockDataRow和表的DataRowLockedChanging，代码取消时行的锁定不变
     ''' </summary>
     Private Sub _DataTable_ColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanging
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
+        If e.Column.ColumnName = SysLockKey Then
+            Dim locking As Boolean = Not IsDBNull(e.ProposedValue) AndAlso CBool(e.ProposedValue)
+            If locking = Global.Evvivia.Table.IsRowLocked(e.Row) Then Exit Sub
+            With FriendProperties.CurrentProjectProperty
+                Dim lockArgs As RowColEventArgs = RunRowCol(If(locking, .BeforeLockDataRowMethod, .BeforeUnlockDataRowMethod), "DataRowLockedChanging", e.Row, Nothing)
+                If lockArgs IsNot Nothing AndAlso lockArgs.Cancel Then e.ProposedValue = e.Row(e.Column) Else _lockingRow = e.Row
+            End With
+            Exit Sub
+        End If
         Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangingMethod, "DataColChanging", e.Row, e.Column)
         If args IsNot Nothing AndAlso args.Cancel Then e.ProposedValue = e.Row(e.Column)
     End Sub
 
     Private Sub _DataTable_ColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanged
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
+        If e.Column.ColumnName = SysLockKey Then
+            If e.Row IsNot _lockingRow Then Exit Sub
+            _lockingRow = Nothing
+            With FriendProperties.CurrentProjectProperty
+                RunRowCol(If(Global.Evvivia.Table.IsRowLocked(e.Row), .AfterLockDataRowMethod, .AfterUnlockDataRowMethod), "DataRowLockedChanged", e.Row, Nothing)
+            End With
+            Exit Sub
+        End If
         RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangedMethod, "DataColChanged", e.Row, e.Column)
     End Sub
 

@@ -458,6 +458,15 @@ Friend Module EventCode
     End Sub
 
     ''' <summary>
+    ''' 表table的事件：执行事件eventName的项目代码，再执行表table的表属性中同名事件的代码（都是有的话）；table为Nothing时不执行
+    ''' </summary>
+    Friend Sub RaiseTable(ByVal eventName As String, ByVal table As Table, ByVal e As Object)
+        If table Is Nothing Then Exit Sub
+        Raise(eventName, e)
+        If table.BaseTable IsNot Nothing Then Run(TableMethod(table.BaseTable.TableName, eventName), e)
+    End Sub
+
+    ''' <summary>
     ''' 以参数e执行编译好的代码m；m为Nothing时什么也不做。代码执行出错时报告一次错误，程序照常运行
     ''' </summary>
     Friend Sub Run(ByVal m As MethodInfo, ByVal e As Object)
@@ -484,11 +493,12 @@ Friend Module EventCode
     End Function
 
     ''' <summary>
-    ''' 在主窗口上报告代码的错误；later为True（执行中的错误）时等当前事件处理完再显示，不打断表格的编辑和绘制
+    ''' 在主窗口上报告代码的错误，报告前执行BeforeShowErrorMessage；later为True（执行中的错误）时等当前事件处理完再显示，不打断表格的编辑和绘制
     ''' </summary>
     Private Sub ReportError(ByVal message As String, ByVal later As Boolean)
         Dim form As MainForm = MainForm.Instance
         If form Is Nothing Then Exit Sub
+        Raise("BeforeShowErrorMessage", EventArgs.Empty)
         If later AndAlso form.IsHandleCreated Then
             form.BeginInvoke(New MethodInvoker(Sub() MessageBox.Show(form, message, "项目代码", MessageBoxButtons.OK, MessageBoxIcon.Error)))
         Else

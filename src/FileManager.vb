@@ -112,7 +112,7 @@ Partial Public Class FileManager
     End Sub
 
     Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click, ListBox1.DoubleClick
-        If SelectedFile IsNot Nothing Then Table.OpenAttachFile(Table.AttachFilePath(_ColName, SelectedFile))
+        If SelectedFile IsNot Nothing AndAlso Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Table.OpenAttachFile(Table.AttachFilePath(_ColName, SelectedFile))
     End Sub
 
     Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click

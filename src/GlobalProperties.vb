@@ -121,6 +121,7 @@ Public Module GlobalProperties
             ' Assigning the table that is already set does nothing. When the current value is
             ' Nothing, even assigning Nothing passes this test and raises MainTableChanged.
             If _MainTable Is Nothing OrElse Not _MainTable.Equals(value) Then
+                EventCode.Raise("MainTableChanging", New TableEventArgs(value))
                 _MainTable = value
                 ' MainTableChanged fires before CurrentTable is realigned, so its handlers
                 ' still see the previous current table.

@@ -64,7 +64,9 @@ Public Class LoadTree
             values.Insert(0, node.Tag)
             node = node.Parent
         Loop
+        EventCode.RaiseTable("BeforeLoad", CurTable, New TableEventArgs(CurTable))
         CurTable.FilterByValues(Cols.Take(values.Count).ToList, values)
+        EventCode.RaiseTable("AfterLoad", CurTable, New TableEventArgs(CurTable))
     End Sub
 
     Private Sub btnFirst_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFirst.Click

@@ -143,7 +143,7 @@ Partial Public Class PictureViewer
     End Sub
 
     Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click
-        If SelectedItem IsNot Nothing Then Table.OpenAttachFile(Table.AttachFilePath(_ColName, SelectedItem))
+        If SelectedItem IsNot Nothing AndAlso Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Table.OpenAttachFile(Table.AttachFilePath(_ColName, SelectedItem))
     End Sub
 
     Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click

@@ -53,9 +53,10 @@ Partial Public Class Table
     End Function
 
     ''' <summary>
-    ''' 把文件 source 加到行 row 的列 colName 的附件中：列设为自动复制附件时复制到附件文件夹并记下文件名，否则记下完整路径
+    ''' 把文件 source 加到行 row 的列 colName 的附件中（先执行BeforeAttachFile和BeforeAddFile，代码取消时不加）：列设为自动复制附件时复制到附件文件夹并记下文件名，否则记下完整路径
     ''' </summary>
     Friend Sub AddAttachFile(ByVal row As DataRow, ByVal colName As String, ByVal source As String)
+        If Not RunAttachEvents(row, colName, "BeforeAttachFile", "BeforeAddFile") Then Exit Sub
         Dim dc As DataCol = DataColOf(colName)
         Dim name As String = source
         If dc IsNot Nothing AndAlso dc.CopiesAttachFile AndAlso GlobalProperties.AttachPath IsNot Nothing Then

@@ -8,7 +8,7 @@ Public Class EventCodeJobTests
     ''' <summary>
     ''' A project with table 订单 (产品, 数量, 金额), the given event code in its settings and the given user functions.
     ''' </summary>
-    Private Shared Function WriteProject(ByVal folder As String, ByVal events As Dictionary(Of String, String), Optional ByVal functions As Dictionary(Of String, String) = Nothing, Optional ByVal tableEvents As Dictionary(Of String, String) = Nothing) As String
+    Friend Shared Function WriteProject(ByVal folder As String, ByVal events As Dictionary(Of String, String), Optional ByVal functions As Dictionary(Of String, String) = Nothing, Optional ByVal tableEvents As Dictionary(Of String, String) = Nothing) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim orders = ds.Tables.Add("订单")
         orders.Columns.Add("产品", GetType(String))
@@ -73,7 +73,7 @@ Public Class EventCodeJobTests
     ''' <summary>
     ''' Types value into the grid cell of the given row and column, as a user does.
     ''' </summary>
-    Private Shared Sub EditCell(ByVal form As MainForm, ByVal row As Integer, ByVal column As String, ByVal value As String)
+    Friend Shared Sub EditCell(ByVal form As MainForm, ByVal row As Integer, ByVal column As String, ByVal value As String)
         form.Grid.CurrentCell = form.Grid.Rows(row).Cells(column)
         form.Grid.BeginEdit(True)
         form.Grid.EditingControl.Text = value

@@ -1,0 +1,71 @@
+Option Compare Text
+
+''' <summary>
+''' 表的数据视图：筛选、排序和删除行时执行项目的事件代码
+''' </summary>
+Partial Friend Class RelatedDataView
+
+    ''' <summary>
+    ''' 显示本视图的表，不是表的视图（如窗口的视图）时为Nothing
+    ''' </summary>
+    Private Function EventTable() As Table
+        If GlobalProperties.Tables Is Nothing Then Return Nothing
+        Return GlobalProperties.Tables.FirstOrDefault(Function(t) t.View Is Me)
+    End Function
+
+    ''' <summary>
+    ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter
+    ''' </summary>
+    Public Shadows Property Filter() As String
+        Get
+            Return MyBase.Filter
+        End Get
+        Set(ByVal value As String)
+            Dim t As Table = EventTable()
+            EventCode.RaiseTable("BeforeFilter", t, New TableEventArgs(t))
+            MyBase.Filter = value
+            EventCode.RaiseTable("AfterFilter", t, New TableEventArgs(t))
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 排序条件，设置时先后执行BeforeSort和AfterSort
+    ''' </summary>
+    Public Shadows Property Sort() As String
+        Get
+            Return MyBase.Sort
+        End Get
+        Set(ByVal value As String)
+            Dim t As Table = EventTable()
+            EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
+            MyBase.Sort = value
+            EventCode.RaiseTable("AfterSort", t, New TableEventArgs(t))
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 按列排序（排序命令和单击表格的列标题），先后执行BeforeSort和AfterSort
+    ''' </summary>
+    Public Overrides Sub ApplySort(ByVal [property] As ComponentModel.PropertyDescriptor, ByVal sort As ComponentModel.ListSortDirection)
+        Dim t As Table = EventTable()
+        EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
+        MyBase.ApplySort([property], sort)
+        EventCode.RaiseTable("AfterSort", t, New TableEventArgs(t))
+    End Sub
+
+    ''' <summary>
+    ''' 删除第index行（如在表格中按Delete键），先执行BeforeDeleteDataRow，代码取消时不删除
+    ''' </summary>
+    Public Overrides Sub RemoveAt(ByVal index As Integer)
+        Dim t As Table = EventTable()
+        Dim drv As DataRowView = If(index >= 0 AndAlso index < Count, TryCast(Me(index), DataRowView), Nothing)
+        If t IsNot Nothing AndAlso drv IsNot Nothing AndAlso FriendProperties.CurrentProjectProperty IsNot Nothing Then
+            Dim e As New RowColEventArgs(t, New Row(t, drv.Row), Nothing)
+            EventCode.Run(FriendProperties.CurrentProjectProperty.BeforeDeleteDataRowMethod, e)
+            EventCode.Run(EventCode.TableMethod(t.BaseTable.TableName, "BeforeDeleteDataRow"), e)
+            If e.Cancel Then Exit Sub
+        End If
+        MyBase.RemoveAt(index)
+    End Sub
+
+End Class

@@ -1,0 +1,74 @@
+Imports System.IO
+Imports Evvivia
+
+''' <summary>
+''' Event code run where the program locks, sorts, filters, deletes and saves rows, edits cells and reports errors.
+''' </summary>
+<Collection("GlobalProperties")>
+Public Class EventRaiseTests
+
+    <Fact>
+    Public Sub TheLockSortAndFilterCommandsRunTheirEventsAndALockCanBeCancelled()
+        Dim folder = EventCodeJobTests.NewFolder()
+        Dim path = EventCodeJobTests.WriteProject(folder, New Dictionary(Of String, String) From {
+            {"MainTableChanging", "Vars(""主表"") = (e.Table Is Tables(""订单""))"},
+            {"BeforeLockDataRow", "If e.Row(""数量"") < 0 Then e.Cancel = True"},
+            {"AfterLockDataRow", "Vars(""锁定"") = e.Row(""产品"")"},
+            {"BeforeSort", "Vars(""排序"") = ""前"""},
+            {"AfterSort", "Vars(""排序"") = Vars(""排序"") & ""后"""},
+            {"BeforeFilter", "Vars(""筛选"") = ""前"""},
+            {"AfterFilter", "Vars(""筛选"") = Vars(""筛选"") & (e.Table Is CurrentTable)"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                Assert.Equal(True, GlobalProperties.Vars("主表"))
+                Dim rows = GlobalProperties.DataTables("订单").BaseTable.Rows
+                form.Grid.CurrentCell = form.Grid.Rows(0).Cells("产品")
+                MainWindowTests.RibbonButton(form, "锁定行").PerformClick()
+                Assert.True(Table.IsRowLocked(rows(0)))
+                Assert.Equal("PD01", GlobalProperties.Vars("锁定"))
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells("产品")
+                MainWindowTests.RibbonButton(form, "锁定行").PerformClick()
+                Assert.False(Table.IsRowLocked(rows(1)))
+                MainWindowTests.RibbonButton(form, "升序").PerformClick()
+                Assert.Equal("前后", GlobalProperties.Vars("排序"))
+                MainWindowTests.RibbonButton(form, "空值").PerformClick()
+                Assert.Equal("前True", GlobalProperties.Vars("筛选"))
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheGridRunsEditorSelectionSaveAndDeleteEvents()
+        Dim folder = EventCodeJobTests.NewFolder()
+        Dim path = EventCodeJobTests.WriteProject(folder, New Dictionary(Of String, String) From {
+            {"SetupEditor", "Vars(""编辑框"") = e.Col.Name"},
+            {"ChangeEdit", "Vars(""内容"") = e.Col.Name"},
+            {"BeforeSaveDataRow", "Vars(""保存"") = e.Row(""产品"")"},
+            {"BeforeDeleteDataRow", "e.Cancel = True"},
+            {"AfterSelRangeChange", "Vars(""区域"") = e.NewRange.BottomRow"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                EventCodeJobTests.EditCell(form, 0, "数量", "7")
+                Assert.Equal("数量", GlobalProperties.Vars("编辑框"))
+                Assert.Equal("数量", GlobalProperties.Vars("内容"))
+                Assert.Null(GlobalProperties.Vars("保存"))
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells("产品")
+                Assert.Equal("PD01", GlobalProperties.Vars("保存"))
+                Assert.Equal(1, GlobalProperties.Vars("区域"))
+                form.Grid.Rows(1).Selected = True
+                GetType(DataGridView).GetMethod("ProcessDeleteKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.Grid, {Keys.Delete})
+                Assert.Equal(2, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+                Assert.Equal("PD02", form.Grid.Rows(1).Cells("产品").Value)
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+End Class
