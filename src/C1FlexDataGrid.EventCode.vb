@@ -1,7 +1,7 @@
 Option Compare Text
 
 ''' <summary>
-''' 表格：绘制、编辑、选择、保存行、滚动及鼠标键盘事件时执行项目的事件代码
+''' 表格：绘制、编辑、选择、保存行、调整列宽行高、拖动列、滚动及鼠标键盘事件时执行项目的事件代码
 ''' </summary>
 Partial Public Class C1FlexDataGrid
 
@@ -52,6 +52,10 @@ Partial Public Class C1FlexDataGrid
 
     Private Sub EventCode_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
         If ProjectMethods() IsNot Nothing Then RunCell(ProjectMethods.DrawCellMethod, "DrawCell", e.RowIndex, e.ColumnIndex, e.CellStyle)
+    End Sub
+
+    Private Sub EventCode_RowPrePaint(ByVal sender As Object, ByVal e As DataGridViewRowPrePaintEventArgs) Handles Me.RowPrePaint
+        If ProjectMethods() IsNot Nothing Then RunCell(ProjectMethods.BeforeDrawRowMethod, "BeforeDrawRow", e.RowIndex, -1)
     End Sub
 
     Private Sub EventCode_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles Me.CellBeginEdit
@@ -159,6 +163,18 @@ Partial Public Class C1FlexDataGrid
         Dim range As New CellRange(Table, cells.Min(Function(c) c.RowIndex), cells.Min(Function(c) c.ColumnIndex), cells.Max(Function(c) c.RowIndex), cells.Max(Function(c) c.ColumnIndex))
         EventCode.RaiseTable("AfterSelRangeChange", Table, New CellRangeChangeEventArgs(Table, _eventRange, range))
         _eventRange = range
+    End Sub
+
+    Private Sub EventCode_ColumnWidthChanged(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Me.ColumnWidthChanged
+        EventCode.RaiseTable("AfterResizeColumn", Table, New RowColPositionEventArgs(Table, e.Column.Index))
+    End Sub
+
+    Private Sub EventCode_RowHeightChanged(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles Me.RowHeightChanged
+        EventCode.RaiseTable("AfterResizeRow", Table, New RowColPositionEventArgs(Table, e.Row.Index))
+    End Sub
+
+    Private Sub EventCode_ColumnDisplayIndexChanged(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Me.ColumnDisplayIndexChanged
+        EventCode.RaiseTable("AfterDragColumn", Table, New RowColPositionEventArgs(Table, e.Column.DisplayIndex))
     End Sub
 
     ''' <summary>

@@ -135,6 +135,8 @@ Public Class RibbonCreateor
         Dim groupCode As RibbonItemCollection = AddGroup(tabProject, "代码")
         AddButton(groupCode, "自定义函数", AddressOf btnUserFunctions_Click)
         AddButton(groupCode, "代码片段", AddressOf btnCodeManager_Click)
+        AddButton(groupCode, "导出结构", Sub(sender, e) If GlobalProperties.ProjectFile IsNot Nothing Then GlobalProperties.ExportStructure())
+        AddButton(groupCode, "导出代码", Sub(sender, e) If GlobalProperties.ProjectFile IsNot Nothing Then GlobalProperties.ExportEventCode())
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
         AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
 

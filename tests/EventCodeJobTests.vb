@@ -45,13 +45,13 @@ Public Class EventCodeJobTests
     End Function
 
     ''' <summary>
-    ''' Opens the project in a new main window; until it closes, message boxes are closed and their texts collected.
+    ''' Opens the project in a new main window; until it closes, message boxes (not file dialogs) are closed and their texts collected.
     ''' </summary>
     Friend Shared Function OpenMainForm(ByVal path As String, ByVal messages As List(Of String)) As MainForm
         Dim closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms
-                                        If Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmProjectProperty Then
+                                        If Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmProjectProperty AndAlso f.GetType.Name <> "DialogForm" Then
                                             messages.Add(MainWindowTests.MessageText(f))
                                             f.Close()
                                             Exit For
@@ -124,11 +124,13 @@ Public Class EventCodeJobTests
         Dim folder = NewFolder()
         Dim path = WriteProject(folder, New Dictionary(Of String, String) From {
             {"AfterOpenProject", "ApplicationTitle = ""仍然执行"""},
+            {"BeforeShowErrorMessage", "Vars(""报告"") = ""先执行"""},
             {"DataColChanged", "Dim a As Integer = 1" & vbCrLf & "If e.Row(""数量"" > 0 Then" & vbCrLf & "e.Row(""金额"") = 1" & vbCrLf & "End If"}})
         Dim messages As New List(Of String)
         Try
             Using form = OpenMainForm(path, messages)
                 Assert.Equal("仍然执行", form.Text)
+                Assert.Equal("先执行", GlobalProperties.Vars("报告"))
                 EditCell(form, 0, "数量", "4")
                 Assert.Equal(0, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
             End Using
@@ -250,7 +252,7 @@ Public Class EventCodeJobTests
                 Assert.Equal("到了", GlobalProperties.Vars("计时"))
                 Assert.Equal({"订单", vbTab & "产品" & vbTab & "String" & vbTab & "产品", vbTab & "数量" & vbTab & "Int32" & vbTab & "数量", vbTab & "金额" & vbTab & "Int32" & vbTab & "金额"},
                              File.ReadAllLines(IO.Path.Combine(folder, "orders.Structure.txt")))
-                GlobalProperties.ExportEventCode()
+                MainWindowTests.RibbonButton(form, "导出代码").PerformClick()
                 Dim code = File.ReadAllText(IO.Path.Combine(folder, "orders.EventCode.vb"))
                 Assert.Contains("Public Shared Sub AfterOpenProject", code)
                 Assert.Contains("Return Args(0) * 2", code)

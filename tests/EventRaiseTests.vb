@@ -42,17 +42,30 @@ Public Class EventRaiseTests
     End Sub
 
     <Fact>
-    Public Sub TheGridRunsEditorSelectionSaveAndDeleteEvents()
+    Public Sub TheGridRunsItsDrawEditSelectionResizeSaveAndDeleteEvents()
         Dim folder = EventCodeJobTests.NewFolder()
         Dim path = EventCodeJobTests.WriteProject(folder, New Dictionary(Of String, String) From {
             {"SetupEditor", "Vars(""编辑框"") = e.Col.Name"},
             {"ChangeEdit", "Vars(""内容"") = e.Col.Name"},
             {"BeforeSaveDataRow", "Vars(""保存"") = e.Row(""产品"")"},
             {"BeforeDeleteDataRow", "e.Cancel = True"},
-            {"AfterSelRangeChange", "Vars(""区域"") = e.NewRange.BottomRow"}})
+            {"AfterSelRangeChange", "Vars(""区域"") = e.NewRange.BottomRow"},
+            {"BeforeDrawRow", "If e.Row(""数量"") < 0 Then Vars(""绘制"") = e.Row(""产品"")"},
+            {"AfterResizeColumn", "Vars(""列宽"") = Vars(""列宽"") & e.Position"},
+            {"AfterDragColumn", "Vars(""拖动"") = e.Table Is CurrentTable"}})
         Dim messages As New List(Of String)
         Try
             Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                Using bmp As New Drawing.Bitmap(form.Grid.Width, form.Grid.Height)
+                    form.Grid.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, bmp.Width, bmp.Height))
+                End Using
+                Assert.Equal("PD02", GlobalProperties.Vars("绘制"))
+                Assert.Null(GlobalProperties.Vars("列宽"))
+                Assert.Null(GlobalProperties.Vars("拖动"))
+                form.Grid.Columns("金额").Width = 150
+                form.Grid.Columns("金额").DisplayIndex = 0
+                Assert.Equal("2", GlobalProperties.Vars("列宽"))
+                Assert.Equal(True, GlobalProperties.Vars("拖动"))
                 EventCodeJobTests.EditCell(form, 0, "数量", "7")
                 Assert.Equal("数量", GlobalProperties.Vars("编辑框"))
                 Assert.Equal("数量", GlobalProperties.Vars("内容"))
@@ -64,6 +77,35 @@ Public Class EventRaiseTests
                 GetType(DataGridView).GetMethod("ProcessDeleteKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.Grid, {Keys.Delete})
                 Assert.Equal(2, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
                 Assert.Equal("PD02", form.Grid.Rows(1).Cells("产品").Value)
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InsertingAFileRunsTheAttachEventsWhichMayCancelIt()
+        Dim folder = EventCodeJobTests.NewFolder()
+        Dim path = EventCodeJobTests.WriteProject(folder, New Dictionary(Of String, String) From {
+            {"BeforeAttachFile", "If e.Row(""数量"") < 0 Then e.Cancel = True"},
+            {"BeforeAddFile", "Vars(""附件"") = e.Col.Name"}})
+        Dim source = IO.Path.Combine(folder, "合同.txt")
+        File.WriteAllText(source, "合同")
+        Dim messages As New List(Of String)
+        Try
+            Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                GlobalProperties.DataTables("订单").DataCols("产品").ExtendColumnType = ExtendColumnTypeEnum.File
+                For Each row In {0, 1}
+                    form.Grid.CurrentCell = form.Grid.Rows(row).Cells("产品")
+                    Using DataCommandJobTests.PickFile(source)
+                        MainWindowTests.RibbonButton(form, "插入文件").PerformClick()
+                    End Using
+                Next
+                Dim rows = GlobalProperties.DataTables("订单").BaseTable.Rows
+                Assert.Equal("PD01" & vbCrLf & "合同.txt", rows(0)("产品"))
+                Assert.Equal("PD02", rows(1)("产品"))
+                Assert.Equal("产品", GlobalProperties.Vars("附件"))
             End Using
             Assert.Empty(messages)
         Finally
