@@ -107,11 +107,17 @@ Friend Class frmUserStyleEditor
     End Sub
 
     ''' <summary>
-    ''' 结束当前样式的编辑并接受全部更改。
+    ''' 结束当前样式的编辑并接受全部更改；当前样式成为表格外观的自定义样式（UserStyle），各表格的单元格随即使用它
     ''' </summary>
     Private Sub AcceptChange()
         Cm.EndCurrentEdit()
         TableUserStyle.AcceptChanges()
+        Dim lf As LookAndFeelProperty = ProjectFunction.LoadLookAndFeel()
+        lf.UserStyle = If(Cm.Count = 0, Nothing, CStr(CType(Cm.Current, DataRowView)("Name")))
+        ProjectFunction.StoreProperties(lf, ProjectFunction.LookAndFeelTable)
+        For Each t As Table In GlobalProperties.Tables
+            If t.Grid IsNot Nothing Then t.Grid.lf = lf
+        Next
     End Sub
 
 End Class

@@ -288,7 +288,7 @@ Public Class ProjectJobTests
     End Sub
 
     <Fact>
-    Public Sub UserStylesAreAddedEditedAndAcceptedAndRestoreOrCancelDropsTheRest()
+    Public Sub UserStylesAreAddedEditedAndAcceptedIntoTheGridCellsAndRestoreOrCancelDropsTheRest()
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
         Try
@@ -300,6 +300,7 @@ Public Class ProjectJobTests
                         SetInGrid(f.PropertyGrid1, "FontBold", True)
                         SetInGrid(f.PropertyGrid1, "BackColor", Color.Red)
                         f.btnAccept.PerformClick()
+                        Assert.True(GlobalProperties.CurrentTable.Grid.DefaultCellStyle.Font.Bold)
                         f.btnAdd.PerformClick()
                         Assert.Equal(2, f.ListBox1.Items.Count)
                         f.btnRestore.PerformClick()
@@ -314,6 +315,8 @@ Public Class ProjectJobTests
                 Dim rows = frmUserStyleEditor.Styles.Rows
                 Assert.Equal(1, rows.Count)
                 Assert.Equal({"样式1", True, Color.Red.ToArgb}, {rows(0)("Name"), rows(0)("FontBold"), rows(0)("BackColor")})
+                Dim style = GlobalProperties.CurrentTable.Grid.DefaultCellStyle
+                Assert.Equal({True, Color.Red.ToArgb}, {style.Font.Bold, style.BackColor.ToArgb})
             End Using
         Finally
             Directory.Delete(folder, True)
