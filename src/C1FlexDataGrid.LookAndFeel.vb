@@ -31,7 +31,7 @@ Partial Public Class C1FlexDataGrid
     ''' 外观指定了自定义样式（UserStyle）时，单元格使用该样式的字体和颜色（颜色为 0 的不设）
     ''' </summary>
     Private Sub ApplyUserStyle()
-        DefaultCellStyle.Font = Nothing
+        DefaultCellStyle.Font = Font
         If String.IsNullOrEmpty(_LF.UserStyle) OrElse Not FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "UserStyles") Then Exit Sub
         For Each row As DataRow In frmUserStyleEditor.Styles.Rows
             If row.RowState = DataRowState.Deleted OrElse CStr(row("Name")) <> _LF.UserStyle Then Continue For

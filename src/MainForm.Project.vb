@@ -36,7 +36,7 @@ Partial Public Class MainForm
         End If
         _UpdatePath = settings.UpdatePath
         _RemoteUpdate = settings.RemoteUpdate
-        If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & ProjectFunction.LookAndFeelTable) Then Grid.lf = ProjectFunction.LoadLookAndFeel()
+        Grid.lf = ProjectFunction.LoadLookAndFeel()
     End Sub
 
 End Class
