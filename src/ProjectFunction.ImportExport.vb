@@ -64,9 +64,10 @@ Partial Public Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 打开指定名称的外部数据源的连接（需要 Windows 的 OLE DB 提供程序）
+    ''' 打开指定名称的外部数据源的连接（需要 Windows 的 OLE DB 提供程序），连接前执行BeforeConnectOuterDataSource
     ''' </summary>
     Friend Function OpenOuterConnection(ByVal dataSource As String) As OleDb.OleDbConnection
+        EventCode.Raise("BeforeConnectOuterDataSource", EventArgs.Empty)
         Dim cn As New OleDb.OleDbConnection(CStr(OuterDataSources().Rows.Find(dataSource)("ConnectionString")))
         cn.Open()
         Return cn

@@ -19,6 +19,7 @@ Public Class frmGetFinger
     End Sub
 
     Private Sub zk_OnCapture(ByVal sender As Object, ByVal e As AxZKFPEngXControl.IZKFPEngXEvents_OnCaptureEvent) Handles zk.OnCapture
+        EventCode.Raise("FingerCapture", EventArgs.Empty)
         If Not e.actionResult Then
             info.Text = "指纹不清晰，请重新按压"
             Return
