@@ -97,24 +97,30 @@ Partial Public Class C1FlexDataGrid
     ''' <summary>
     ''' KeyDown、KeyUp：代码取消时按键不再传给表格
     ''' </summary>
-    Private Sub RunKey(ByVal m As Reflection.MethodInfo, ByVal e As System.Windows.Forms.KeyEventArgs)
-        If m Is Nothing OrElse Table Is Nothing Then Exit Sub
+    Private Sub RunKey(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If Table Is Nothing OrElse Table.BaseTable Is Nothing Then Exit Sub
+        Dim tm As Reflection.MethodInfo = EventCode.TableMethod(Table.BaseTable.TableName, eventName)
+        If m Is Nothing AndAlso tm Is Nothing Then Exit Sub
         Dim args As New KeyEventArgs(e, Table)
         EventCode.Run(m, args)
+        EventCode.Run(tm, args)
         If args.Handled Then e.Handled = True
         If args.SuppressKeyPress Then e.SuppressKeyPress = True
     End Sub
 
     Private Sub EventCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If Settings() IsNot Nothing Then RunKey(Settings._keyDownHandler, e)
+        If Settings() IsNot Nothing Then RunKey(Settings._keyDownHandler, "KeyDown", e)
     End Sub
 
     Private Sub EventCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        If Settings() IsNot Nothing Then RunKey(Settings._keyUpHandler, e)
+        If Settings() IsNot Nothing Then RunKey(Settings._keyUpHandler, "KeyUp", e)
     End Sub
 
     Private Sub EventCode_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles Me.Scroll
-        EventCode.RaiseTable("AfterScroll", Table, New TableEventArgs(Table))
+        If Settings() Is Nothing OrElse Table Is Nothing OrElse Table.BaseTable Is Nothing Then Exit Sub
+        Dim args As New TableEventArgs(Table)
+        EventCode.Run(Settings._scrollHandler, args)
+        EventCode.Run(EventCode.TableMethod(Table.BaseTable.TableName, "AfterScroll"), args)
     End Sub
 
     ''' <summary>
