@@ -298,6 +298,12 @@ Partial Public Class ControlHolder
             AddHandler CType(child, TreeView).BeforeLabelEdit, AddressOf Tree_BeforeLabelEdit
             AddHandler CType(child, TreeView).AfterLabelEdit, AddressOf Tree_AfterLabelEdit
         End If
+        If TypeOf child Is TabControl Then
+            For Each page As TabPage In CType(child, TabControl).TabPages
+                AddHandler page.Click, AddressOf Page_Click
+            Next
+            AddHandler child.ControlAdded, AddressOf Tab_ControlAdded
+        End If
         If TypeOf child Is SplitContainer Then
             AddHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
             AddHandler CType(child, SplitContainer).SplitterMoved, AddressOf Split_SplitterMoved
@@ -310,6 +316,18 @@ Partial Public Class ControlHolder
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
         MyBase.OnResize(e)
         If _ChildControl IsNot Nothing Then _ChildControl.Size = Me.Size
+    End Sub
+
+    ''' <summary>
+    ''' 单击多页控件或导航栏的页面: 选择宿主, 属性表是该页的表单
+    ''' </summary>
+    Private Sub Page_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If Me.TableLayout IsNot Nothing Then Me.TableLayout.PageClicked(Me, CType(sender, TabPage))
+    End Sub
+
+    Private Sub Tab_ControlAdded(ByVal sender As Object, ByVal e As ControlEventArgs)
+        RemoveHandler e.Control.Click, AddressOf Page_Click
+        AddHandler e.Control.Click, AddressOf Page_Click
     End Sub
 
     ''' <summary>

@@ -71,13 +71,13 @@ Imports System.ComponentModel
     <PropertyOrder(1)> _
     Public Property Left() As Integer
         Get
-            ' Left, Top, Width and Height act on the live control, so writing them moves or
-            ' resizes it at once. When Dock is not None, the container's layout sets the bounds
-            ' and may replace values written here.
-            Return Me.ParentControl.Control.Left
+            ' Left and Top are the control's place in its container: the holder's place plus the
+            ' control's offset in the holder (which ResetLayout moves onto the holder). When Dock
+            ' is not None, the container's layout sets the bounds and may replace values written here.
+            Return Me.ParentControl.Left + Me.ParentControl.Control.Left
         End Get
         Set(ByVal value As Integer)
-            Me.ParentControl.Control.Left = value
+            Me.ParentControl.Control.Left = value - Me.ParentControl.Left
         End Set
     End Property
 
@@ -93,10 +93,10 @@ Imports System.ComponentModel
     <PropertyOrder(2)> _
     Public Property Top() As Integer
         Get
-            Return Me.ParentControl.Control.Top
+            Return Me.ParentControl.Top + Me.ParentControl.Control.Top
         End Get
         Set(ByVal value As Integer)
-            Me.ParentControl.Control.Top = value
+            Me.ParentControl.Control.Top = value - Me.ParentControl.Top
         End Set
     End Property
 

@@ -69,7 +69,7 @@ Friend Class FormFunctions
     ''' <summary>
     ''' 设计器可以插入的控件类型
     ''' </summary>
-    Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.RecordGrid, ControlTypeEnum.TimeSpanBox}
+    Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.RecordGrid, ControlTypeEnum.TimeSpanBox, ControlTypeEnum.Table}
 
     ''' <summary>
     ''' 新建一种设计的控件
@@ -114,6 +114,7 @@ Friend Class FormFunctions
             Case ControlTypeEnum.TrackBar : Return New CustomTrackBar
             Case ControlTypeEnum.Chart : Return New CustomChart With {.Size = New Size(200, 150)}
             Case ControlTypeEnum.RecordGrid : Return New CustomRecordGrid With {.Size = New Size(200, 150)}
+            Case ControlTypeEnum.Table : Return New CustomTable With {.Size = New Size(200, 150), .BorderStyle = BorderStyle.FixedSingle}
         End Select
         Throw New ArgumentException(type.ToString)
     End Function
@@ -154,6 +155,7 @@ Friend Class FormFunctions
             Case ControlTypeEnum.Calendar : Return New CalendarProperty
             Case ControlTypeEnum.TrackBar : Return New TrackBarProperty
             Case ControlTypeEnum.RecordGrid : Return New RecordGridProperty
+            Case ControlTypeEnum.Table : Return New TableGridProperty
         End Select
         Return New ControlPropertyBase
     End Function

@@ -294,13 +294,21 @@ Public Class TableGridProperty
 
     ''' <summary>
     ''' MergableProperty(True) lets one edit set the left edge of every selected control at once.
-    ''' Top, Width, Height, Anchor and Dock behave the same way.
+    ''' Top, Width, Height, Anchor and Dock behave the same way. Left, Top, Width and Height act on the
+    ''' designed grid in its holder, as the other controls' sheets do.
     ''' </summary>
     <MergableProperty(True)> _
     <Category("位置")> _
     <PropertyOrder(1)> _
     <DisplayName("左")> _
     Public Property Left() As Integer
+        Get
+            Return Me._Holder.Left + Me._Holder.ChildControl.Left
+        End Get
+        Set(ByVal value As Integer)
+            Me._Holder.ChildControl.Left = value - Me._Holder.Left
+        End Set
+    End Property
 
 
     <PropertyOrder(2)> _
@@ -308,6 +316,13 @@ Public Class TableGridProperty
     <Category("位置")> _
     <MergableProperty(True)> _
     Public Property Top() As Integer
+        Get
+            Return Me._Holder.Top + Me._Holder.ChildControl.Top
+        End Get
+        Set(ByVal value As Integer)
+            Me._Holder.ChildControl.Top = value - Me._Holder.Top
+        End Set
+    End Property
 
 
     <DisplayName("宽")> _
@@ -315,12 +330,26 @@ Public Class TableGridProperty
     <Category("位置")> _
     <PropertyOrder(3)> _
     Public Property Width() As Integer
+        Get
+            Return Me._Holder.ChildControl.Width
+        End Get
+        Set(ByVal value As Integer)
+            Me._Holder.ChildControl.Width = value
+        End Set
+    End Property
 
     <MergableProperty(True)> _
     <DisplayName("高")> _
     <Category("位置")> _
     <PropertyOrder(4)> _
     Public Property Height() As Integer
+        Get
+            Return Me._Holder.ChildControl.Height
+        End Get
+        Set(ByVal value As Integer)
+            Me._Holder.ChildControl.Height = value
+        End Set
+    End Property
 
 
     ''' <summary>

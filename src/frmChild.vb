@@ -163,6 +163,7 @@ Public Class frmChild
             If place(0) <> "" Then parent = holders(place(0))
             Dim h As ControlHolder = AddHolder(CType(CInt(r("ControlType")), ControlTypeEnum), parent, If(parent Is Nothing, CType(Me, Control), parent.ContainerOf(CInt(place(1)))), CStr(r("Name")))
             ReadSettings(SheetOf(h), r("Settings"))
+            h.ResetLayout()
             Dim b As String() = CStr(r("Bounds")).Split(","c)
             h.Bounds = New Rectangle(CInt(b(0)), CInt(b(1)), CInt(b(2)), CInt(b(3)))
             h.DataRow = r
@@ -368,6 +369,7 @@ Public Class frmChild
             Dim copy As ControlHolder = AddHolder(h.HolderType, h.ParentHolder, h.Parent, "")
             Dim name As String = copy.Name
             ReadSettings(SheetOf(copy), WriteSettings(SheetOf(h)))
+            copy.ResetLayout()
             copy.Name = name
             copy.ChildControl.Name = name
             copy.Bounds = New Rectangle(h.Left + 10, h.Top + 10, h.Width, h.Height)
@@ -405,6 +407,24 @@ Public Class frmChild
         SelctedLLines.Clear()
         If h IsNot Nothing Then SelctedLLines.Add(h)
         ShowSelection()
+    End Sub
+
+    ''' <summary>
+    ''' 页面的表单, 每页一个
+    ''' </summary>
+    Private _pageSheets As New Dictionary(Of TabPage, Object)
+
+    ''' <summary>
+    ''' 单击多页控件或导航栏的页面: 选择它的宿主, 属性表显示该页 (停靠页或导航面板) 的表单
+    ''' </summary>
+    Friend Sub PageClicked(ByVal h As ControlHolder, ByVal page As TabPage)
+        If btnTabOrder.Checked Then Return
+        SelectOnly(h)
+        If Not _pageSheets.ContainsKey(page) Then
+            If TypeOf page Is CustomNavBarPanel Then _pageSheets(page) = New CustomNavBarPanelProperty(CType(page, CustomNavBarPanel))
+            If TypeOf page Is CustomDockingTabPage Then _pageSheets(page) = New CustomDockingTabPageProperty(CType(page, CustomDockingTabPage))
+        End If
+        If _pageSheets.ContainsKey(page) Then PropertyGrid1.SelectedObject = _pageSheets(page)
     End Sub
 
     ''' <summary>
@@ -506,6 +526,9 @@ Public Class frmChild
             MessageBox.Show(Me, ex.Message, Me.Text)
             Return
         End Try
+        For Each h As ControlHolder In ListContols
+            h.ResetLayout()
+        Next
         If TypeOf back Is DeleteTabPageInfo Then RemoveHolders(CType(back, DeleteTabPageInfo).dci)
         If TypeOf back Is DeleteNavPaneInfo Then RemoveHolders(CType(back, DeleteNavPaneInfo).dci)
         If back IsNot Nothing Then into.Add(back)
@@ -664,7 +687,7 @@ Public Class frmChild
     Private Sub PropertyGrid1_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged
         If _pending IsNot Nothing Then AddUndo(_pending)
         PropertyGrid1_SelectedGridItemChanged(s, New SelectedGridItemChangedEventArgs(Nothing, e.ChangedItem))
-        If PropertyGrid1.SelectedObject IsNot MyFormProperty Then
+        If TypeOf PropertyGrid1.SelectedObject Is PropertyBase Then
             For Each h As ControlHolder In SelctedLLines
                 h.ResetLayout()
             Next

@@ -137,6 +137,12 @@ Public Class DesignWindowTests
                 Assert.Equal(start + New Size(30, 20), textBox.Location)
                 Assert.Equal(width + 40, textBox.Width)
                 Assert.Equal(HorizontalAlignment.Right, CType(textBox.ChildControl, TextBox).TextAlign)
+                Dim sheet = w.SheetOf(textBox)
+                Assert.Equal(textBox.Left, TypeDescriptor.GetProperties(sheet)("Left").GetValue(sheet))
+                Assert.Equal(textBox.Top, TypeDescriptor.GetProperties(sheet)("Top").GetValue(sheet))
+                Assert.True(EditInGrid(w, "Left", 120))
+                Assert.Equal(New Point(120, start.Y + 20), textBox.Location)
+                Assert.Equal(Point.Empty, textBox.ChildControl.Location)
 
                 w.btnTabOrder.PerformClick()
                 Assert.NotNull(check.TabIndexBox)
@@ -435,6 +441,59 @@ Public Class DesignWindowTests
                 tab = CType(label.ParentHolder.ChildControl, TabControl)
                 Assert.Equal("Page2|页面2" & vbLf & "Page1|页面1", FormFunctions.PagesText(tab))
                 Assert.Same(tab.TabPages(0), label.Parent)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APageClickedInADesignShowsThePagesSheetAndATableGridIsInsertedWithItsSheet()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim tabHolder = w.InsertControl(ControlTypeEnum.TabControl)
+                Dim tab = CType(tabHolder.ChildControl, TabControl)
+                w.btnAddPage.PerformClick()
+                Raise(tab.TabPages(1), "OnClick", EventArgs.Empty)
+                Assert.IsType(Of CustomDockingTabPageProperty)(w.PropertyGrid1.SelectedObject)
+                Assert.True(EditInGrid(w, "Text", "明细"))
+                Assert.Equal("明细", tab.TabPages(1).Text)
+                Assert.IsType(Of CustomDockingTabPageProperty)(w.PropertyGrid1.SelectedObject)
+                Pick(w.mnuInsertControl, "Label")
+                Assert.Same(tab.TabPages(1), w.ListContols.Last().Parent)
+                Dim bar = CType(w.InsertControl(ControlTypeEnum.NavBar).ChildControl, TabControl)
+                Raise(bar.TabPages(0), "OnClick", EventArgs.Empty)
+                Assert.True(EditInGrid(w, "HeaderText", "客户"))
+                Assert.Equal("客户", bar.TabPages(0).Text)
+                w.btnUndo.PerformClick()
+                Assert.Equal("面板1", bar.TabPages(0).Text)
+                w.btnRedo.PerformClick()
+
+                w.SelectOnly(Nothing)
+                Pick(w.mnuInsertControl, "Table")
+                Dim grid = w.ListContols.Last()
+                Assert.IsType(Of CustomTable)(grid.ChildControl)
+                Assert.IsType(Of TableGridProperty)(w.PropertyGrid1.SelectedObject)
+                Assert.True(EditInGrid(w, "RelationTable", "订单"))
+                Assert.True(EditInGrid(w, "Width", 260))
+                Assert.Equal(260, grid.Width)
+                Assert.True(EditInGrid(w, "Top", 300))
+                Assert.Equal(300, grid.Top)
+                Dim bounds = grid.Bounds
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                grid = w.ListContols.Single(Function(h) h.HolderType = ControlTypeEnum.Table)
+                Assert.Equal(bounds, grid.Bounds)
+                Assert.Equal("订单", CType(w.SheetOf(grid), TableGridProperty).RelationTable)
+                tab = CType(w.ListContols.Single(Function(h) h.HolderType = ControlTypeEnum.TabControl).ChildControl, TabControl)
+                Assert.Equal("Page1|页面1" & vbLf & "Page2|明细", FormFunctions.PagesText(tab))
+                bar = CType(w.ListContols.Single(Function(h) h.HolderType = ControlTypeEnum.NavBar).ChildControl, TabControl)
+                Assert.Equal("客户", bar.TabPages(0).Text)
                 w.Close()
             End Using
         Finally
