@@ -10,6 +10,7 @@ Partial Public Class ControlHolder
         RemoveHandler child.Click, AddressOf ChildControlClickEventHandler
         RemoveHandler child.GotFocus, AddressOf ControlHolder_GotFocus
         RemoveHandler child.DoubleClick, AddressOf Child_DoubleClick
+        RemoveHandler child.MouseDown, AddressOf Child_MouseDown
         If TypeOf child Is SplitContainer Then
             RemoveHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
             RemoveHandler CType(child, SplitContainer).SplitterMoved, AddressOf Split_SplitterMoved

@@ -242,6 +242,8 @@ Partial Public Class ControlHolder
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Public Sub ChildControlClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+        If _checkedAtMouseDown IsNot Nothing Then CallByName(sender, "Checked", CallType.Set, _checkedAtMouseDown)
+        _checkedAtMouseDown = Nothing
         If Me.TableLayout IsNot Nothing Then Me.TableLayout.HolderClicked(Me, (Control.ModifierKeys And Keys.Control) = Keys.Control)
     End Sub
 
@@ -293,6 +295,7 @@ Partial Public Class ControlHolder
         AddHandler child.Click, AddressOf ChildControlClickEventHandler
         AddHandler child.GotFocus, AddressOf ControlHolder_GotFocus
         AddHandler child.DoubleClick, AddressOf Child_DoubleClick
+        AddHandler child.MouseDown, AddressOf Child_MouseDown
         If TypeOf child Is TreeView Then
             CType(child, TreeView).LabelEdit = True
             AddHandler CType(child, TreeView).BeforeLabelEdit, AddressOf Tree_BeforeLabelEdit
@@ -316,6 +319,15 @@ Partial Public Class ControlHolder
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
         MyBase.OnResize(e)
         If _ChildControl IsNot Nothing Then _ChildControl.Size = Me.Size
+    End Sub
+
+    ''' <summary>
+    ''' 设计中单击复选框或单选按钮只选择它: 按下时的勾选状态在单击后恢复
+    ''' </summary>
+    Private _checkedAtMouseDown As Object
+
+    Private Sub Child_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If TypeOf sender Is CheckBox OrElse TypeOf sender Is RadioButton Then _checkedAtMouseDown = CallByName(sender, "Checked", CallType.Get)
     End Sub
 
     ''' <summary>

@@ -430,7 +430,7 @@ Public Class frmChild
     ''' <summary>
     ''' 显示选择: 属性表是选择的控件的表单, 没有选择时是窗口的表单; 最后选择的控件上放调整大小和移动的把手
     ''' </summary>
-    Friend Sub ShowSelection()
+    Friend Sub ShowSelection(Optional ByVal refreshGrid As Boolean = True)
         SelctedLLines.RemoveAll(Function(x) Not ListContols.Contains(x) OrElse x.Parent Is Nothing)
         For Each h As ControlHolder In ListContols
             h.SetSelected(SelctedLLines.Contains(h))
@@ -440,7 +440,13 @@ Public Class frmChild
             Sizer.Visible = False
             Drager.Visible = False
         Else
-            PropertyGrid1.SelectedObjects = SelctedLLines.Select(Function(x) CObj(SheetOf(x))).ToArray
+            Dim sheets As Object() = SelctedLLines.Select(Function(x) CObj(SheetOf(x))).ToArray
+            '同样的选择只刷新属性表的值 (属性表中的改动后不必刷新), 不回到表的开头
+            If Not sheets.SequenceEqual(PropertyGrid1.SelectedObjects) Then
+                PropertyGrid1.SelectedObjects = sheets
+            ElseIf refreshGrid Then
+                PropertyGrid1.Refresh()
+            End If
             Dim last As ControlHolder = SelctedLLines(SelctedLLines.Count - 1)
             last.Parent.Controls.Add(Sizer)
             last.Parent.Controls.Add(Drager)
@@ -691,7 +697,7 @@ Public Class frmChild
             For Each h As ControlHolder In SelctedLLines
                 h.ResetLayout()
             Next
-            ShowSelection()
+            ShowSelection(False)
         End If
     End Sub
 

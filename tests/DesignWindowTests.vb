@@ -143,6 +143,10 @@ Public Class DesignWindowTests
                 Assert.True(EditInGrid(w, "Left", 120))
                 Assert.Equal(New Point(120, start.Y + 20), textBox.Location)
                 Assert.Equal(Point.Empty, textBox.ChildControl.Location)
+                Raise(check.ChildControl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+                Raise(check.ChildControl, "OnClick", EventArgs.Empty)
+                Assert.Same(w.SheetOf(check), w.PropertyGrid1.SelectedObject)
+                Assert.False(CType(check.ChildControl, CheckBox).Checked)
 
                 w.btnTabOrder.PerformClick()
                 Assert.NotNull(check.TabIndexBox)
