@@ -44,10 +44,10 @@ Friend Class FormFunctions
 
 #Region "控件"
     ''' <summary>
-    ''' 多页控件或导航栏的页: 每行 "名称|标题"
+    ''' 多页控件或导航栏的页: 每行 "名称|标题", 停靠页有图标时其后是 Tab 和图标文件
     ''' </summary>
     Public Shared Function PagesText(ByVal tab As TabControl) As String
-        Return String.Join(vbLf, tab.TabPages.Cast(Of TabPage).Select(Function(p) p.Name & "|" & p.Text))
+        Return String.Join(vbLf, tab.TabPages.Cast(Of TabPage).Select(Function(p) p.Name & "|" & p.Text & If(TypeOf p Is CustomDockingTabPage AndAlso CType(p, CustomDockingTabPage).ImageFile <> "", vbTab & CType(p, CustomDockingTabPage).ImageFile, "")))
     End Function
 
     ''' <summary>
@@ -57,9 +57,11 @@ Friend Class FormFunctions
         Dim lines As String() = If(text, "").Split(New Char() {Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
         For i As Integer = 0 To lines.Length - 1
             If tab.TabPages.Count <= i Then tab.TabPages.Add(If(TypeOf tab Is C1NavBar, CType(New CustomNavBarPanel, TabPage), New CustomDockingTabPage))
-            Dim parts As String() = lines(i).Split(New Char() {"|"c}, 2)
+            Dim image As String() = lines(i).Split(New Char() {ControlChars.Tab}, 2)
+            Dim parts As String() = image(0).Split(New Char() {"|"c}, 2)
             tab.TabPages(i).Name = parts(0)
             tab.TabPages(i).Text = parts(parts.Length - 1)
+            If TypeOf tab.TabPages(i) Is CustomDockingTabPage Then CType(tab.TabPages(i), CustomDockingTabPage).ImageFile = If(image.Length > 1, image(1), Nothing)
         Next
         Do While tab.TabPages.Count > lines.Length
             tab.TabPages.RemoveAt(tab.TabPages.Count - 1)
