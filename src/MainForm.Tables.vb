@@ -35,6 +35,7 @@ Partial Class MainForm
         GlobalProperties.Tables.Rename(oldName, name)
         t._displayName = name
         ProjectFunction.RenameSheets(oldName, name)
+        Table.RenameExtendSettings(oldName, name)
         If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "TableViews") Then
             For Each r As DataRow In Table.ViewsTable.Rows
                 If CStr(r("Table")) = oldName Then r("Table") = name
@@ -52,6 +53,7 @@ Partial Class MainForm
         If Not FriendProperties.DbDataset.Tables.CanRemove(bt) Then Return False
         FriendProperties.DbDataset.Tables.Remove(bt)
         ProjectFunction.RenameSheets(bt.TableName, Nothing)
+        Table.RenameExtendSettings(bt.TableName, Nothing)
         If FriendProperties.DbDataset.Tables.Contains(ProjectFunction.SystemTablePrefix & "TableViews") Then
             For Each r As DataRow In Table.ViewsTable.Rows.Cast(Of DataRow).Where(Function(v) CStr(v("Table")) = bt.TableName).ToList
                 Table.ViewsTable.Rows.Remove(r)

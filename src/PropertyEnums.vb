@@ -225,6 +225,8 @@ Public Enum ExtendTablePropertyTypeEnum
     GroupTable
     CrossTable
     TableView
+    SubtotalMode
+    JoinTable
 End Enum
 
 ''' <summary>

@@ -93,6 +93,12 @@ Public Class RibbonCreateor
         Dim viewGroup As RibbonItemCollection = AddGroup(tabTable, "视图")
         AddButton(viewGroup, "保存视图", AddressOf btnSaveView_Click)
         AddButton(viewGroup, "视图列表", AddressOf btnViewList_Click)
+        Dim extendGroup As RibbonItemCollection = AddGroup(tabTable, "扩展")
+        For Each kind As ExtendTablePropertyTypeEnum In {ExtendTablePropertyTypeEnum.SubtotalMode, ExtendTablePropertyTypeEnum.GroupTable, ExtendTablePropertyTypeEnum.CrossTable, ExtendTablePropertyTypeEnum.JoinTable}
+            AddButton(extendGroup, "保存" & Table.ExtendKindCaption(kind), Sub(sender, e) SaveExtendSetting(kind))
+            AddButton(extendGroup, Table.ExtendKindCaption(kind) & "列表", Sub(sender, e) ExtendSettingList(kind))
+        Next
+        AddButton(extendGroup, "取消小计", AddressOf btnCancelSubtotals_Click)
         Dim treeGroup As RibbonItemCollection = AddGroup(tabTable, "树")
         AddButton(treeGroup, "筛选树", AddressOf btnFilterTree_Click)
         AddButton(treeGroup, "加载树", AddressOf btnLoadTree_Click)
@@ -538,6 +544,26 @@ Public Class RibbonCreateor
     Private Sub btnViewList_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
         Using f As New frmTableViewList(GlobalProperties.CurrentTable) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    ''' <summary>
+    ''' 保存当前表 kind 类型的扩展设置
+    ''' </summary>
+    Private Sub SaveExtendSetting(ByVal kind As ExtendTablePropertyTypeEnum)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmSaveExtendTableSetting(GlobalProperties.CurrentTable, kind) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    ''' <summary>
+    ''' 列出当前表 kind 类型的扩展设置：重命名、删除、应用
+    ''' </summary>
+    Private Sub ExtendSettingList(ByVal kind As ExtendTablePropertyTypeEnum)
+        If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        Using f As New frmExtendTableSettingList(GlobalProperties.CurrentTable, kind) : f.ShowDialog(MainForm.Instance) : End Using
+    End Sub
+
+    Private Sub btnCancelSubtotals_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If GlobalProperties.CurrentTable IsNot Nothing Then GlobalProperties.CurrentTable.CancelSubtotals()
     End Sub
 
     Private Sub btnDockSetting_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -81,6 +81,7 @@ Partial Public Class Table
                     If cs.DateTimeFormat <> DateTimeFormatEnum.Default Then c.DefaultCellStyle.Format = {"", "d", "g", "G", "t", "T"}(cs.DateTimeFormat)
             End Select
         Next
+        ShowSubtotals()
     End Sub
 End Class
 
@@ -150,6 +151,7 @@ Partial Public Class Table
         If Not row.IsNull("Subtotal") Then _isSubtotalMode = CBool(row("Subtotal"))
         _appliedView = row
         ApplyViewToGrid()
+        ShowSubtotals()
     End Sub
 
     ''' <summary>
