@@ -15,7 +15,7 @@ Partial Public Class SubtotalGroup
     Friend Totals As List(Of KeyValuePair(Of String, AggregateEnum))
 
     ''' <summary>
-    ''' 由文字建立各分组：分组之间以分号分隔，每个分组写成「分组列:统计列,统计列」，分组列为空时为合计
+    ''' 由文字建立各分组：分组之间以分号分隔，每个分组写成「分组列:统计列,统计列」，前面的分组在外层；分组列为空时为合计，在最外层
     ''' </summary>
     Friend Shared Function Parse(ByVal text As String) As List(Of SubtotalGroup)
         Dim groups As New List(Of SubtotalGroup)
@@ -24,7 +24,7 @@ Partial Public Class SubtotalGroup
             Dim i As Integer = item.IndexOf(":"c)
             groups.Add(New SubtotalGroup With {.GroupOn = If(i < 0, item, item.Substring(0, i)).Trim, .Totals = ParseTotals(If(i < 0, "", item.Substring(i + 1)))})
         Next
-        Return groups
+        Return groups.OrderBy(Function(g) g.GroupOn <> "").ToList
     End Function
 
     ''' <summary>

@@ -172,7 +172,7 @@ Public Class ExtendTableJobTests
     <Fact>
     Public Sub SubtotalsNestAndGoAboveTheirDataWhenAskedAndBadTotalsAreRefused()
         Dim t = Sales()
-        Dim result = SubtotalGroup.Build(t, t.Select("地区 IS NOT NULL"), SubtotalGroup.Parse(":金额;年:金额,Count(地区);地区:Average(金额)"), True)
+        Dim result = SubtotalGroup.Build(t, t.Select("地区 IS NOT NULL"), SubtotalGroup.Parse("年:金额,Count(地区);地区:Average(金额);:金额"), True)
         Assert.Equal({"合计  105", "2024 小计 2 40", "2024 东 小计 10", "2024 东 10", "2024 西 小计 30", "2024 西 30",
                       "2025 小计 3 65", "2025 东 小计 10", "2025 东 15", "2025 东 5", "2025 西 小计 45", "2025 西 45"}, Rows(result))
         Assert.Throws(Of ArgumentException)(Sub() SubtotalGroup.ParseTotals("Median(金额)"))
