@@ -34,9 +34,10 @@ Public Class ExtendTableJobTests
     End Function
 
     ''' <summary>
-    ''' Clicks the ribbon button; the first open T (a modal screen it opens) gets act; message boxes are closed, their text kept.
+    ''' Clicks the ribbon button; the first open T (a modal screen it opens) gets act; an input box gets answer and its OK,
+    ''' message boxes are closed, their text kept.
     ''' </summary>
-    Private Shared Sub ClickWith(Of T As Form)(ByVal form As MainForm, ByVal caption As String, ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing)
+    Private Shared Sub ClickWith(Of T As Form)(ByVal form As MainForm, ByVal caption As String, ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing, Optional ByVal answer As String = Nothing)
         Dim timer As New Timer With {.Interval = 100}
         Dim done = False
         AddHandler timer.Tick, Sub()
@@ -46,6 +47,10 @@ Public Class ExtendTableJobTests
                                            If done Then Continue For
                                            done = True
                                            f.BeginInvoke(New MethodInvoker(Sub() act(CType(f, T))))
+                                       ElseIf answer IsNot Nothing AndAlso f.Controls.OfType(Of TextBox).Any() Then
+                                           f.Controls.OfType(Of TextBox).First().Text = answer
+                                           answer = Nothing
+                                           CType(f.AcceptButton, Button).PerformClick()
                                        Else
                                            If messages IsNot Nothing Then messages.Add(MainWindowTests.MessageText(f))
                                            f.Close()
@@ -143,9 +148,11 @@ Public Class ExtendTableJobTests
                 form.tabControl1.SelectedIndex = 1
                 ClickWith(Of frmExtendTableSettingList)(form, "交叉表列表", Sub(f)
                                                                              f.ListBox1.SelectedIndex = 0
+                                                                             f.btnRename.PerformClick()
                                                                              f.btnDelete.PerformClick()
                                                                              f.btnCancel.PerformClick()
-                                                                         End Sub)
+                                                                         End Sub, messages, "占名")
+                Assert.Contains(messages, Function(m) m.Contains("已经存在名为 占名 的设置"))
                 Assert.Equal({"占名"}, Table.ExtendSettingsTable().Select("Table = '销售' AND Type = 'CrossTable'").Select(Function(r) CStr(r("Name"))).ToArray())
                 form.RemoveTable(orders)
                 Assert.Equal(0, Table.ExtendSettingsTable().Rows.Count)
