@@ -4,29 +4,96 @@ Partial Public Class C1FlexDataGrid
 
     ''' <summary>
     ''' 按列的设置帮助输入: 有自定义项目（以 | 分隔）的列, 输入时下拉列出这些项目;
-    ''' 使用内置输入器的日期列, 编辑时下拉日历（frmMonthCalendar）, 选定的日期填入单元格
+    ''' 有目录树表和目录树列的列, 下拉目录树（frmDropTree）, 选定的节点写入接收列;
+    ''' 有数据表的列, 下拉该表各行（frmJoinColumnSelecter）, 选定行的取值列填入单元格;
+    ''' 使用内置输入器的日期列下拉日历（frmMonthCalendar）, 数值列下拉数值输入器（BuiltInNumericEditor）,
+    ''' 备注列在 frmEditMemo 中编辑多行文字
     ''' </summary>
     Private Sub Editors_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
         Dim box As TextBox = TryCast(EditingControl, TextBox)
-        If box Is Nothing OrElse Table Is Nothing OrElse Table.BaseTable Is Nothing OrElse e.Col < 0 Then Exit Sub
-        Dim data As DataTable = GlobalProperties.DataTables(Table.BaseTable.TableName)
-        Dim column As DataCol = If(data Is Nothing, Nothing, data.DataCols(Columns(e.Col).DataPropertyName))
-        If column Is Nothing Then Exit Sub
+        Dim column As DataCol = EditedColumn(e.Col)
+        If box Is Nothing OrElse column Is Nothing Then Exit Sub
         Dim settings As ColumnProperties = column.Settings
+        Dim cell As Rectangle = GetCellDisplayRectangle(e.Col, e.Row, False)
+        Dim under As Point = PointToScreen(New Point(cell.Left, cell.Bottom))
         box.AutoCompleteMode = AutoCompleteMode.None
         If Not String.IsNullOrEmpty(settings.ComboList) Then
             box.AutoCompleteCustomSource = New AutoCompleteStringCollection
             box.AutoCompleteCustomSource.AddRange(settings.ComboList.Split("|"c))
             box.AutoCompleteSource = AutoCompleteSource.CustomSource
             box.AutoCompleteMode = AutoCompleteMode.SuggestAppend
-        ElseIf settings.UsetBuildInEditor AndAlso column.BaseColumn.DataType Is GetType(Date) Then
-            Dim cell As Rectangle = GetCellDisplayRectangle(e.Col, e.Row, False)
-            Using calendar As New frmMonthCalendar
-                calendar.Location = PointToScreen(New Point(cell.Left, cell.Bottom))
-                Dim d As Date
-                If Date.TryParse(box.Text, d) Then calendar.MonthCalendar1.SetDate(d)
-                If calendar.ShowDialog(FindForm()) = DialogResult.OK Then box.Text = calendar.MonthCalendar1.SelectionStart.ToShortDateString()
+        ElseIf GlobalProperties.DataTables(settings.TreeDataTable & "") IsNot Nothing AndAlso Not String.IsNullOrEmpty(settings.TreeBuildCols) Then
+            Using tree As New frmDropTree
+                tree.TreeSourceTable = GlobalProperties.DataTables(settings.TreeDataTable)
+                tree.TreeBuildCols = settings.TreeBuildCols
+                tree.TreeSourceCols = settings.TreeSourceCols
+                tree.TreeFilter = settings.TreeFilter
+                tree.PathSeparator = settings.TreePathSeparator
+                tree.SeparateContent = settings.TreeSeparateContent
+                tree.ContentSeparator = settings.TreeContentSeparator
+                tree.ReceiveColumns = If(String.IsNullOrEmpty(settings.TreeReceiveCols), column.Name, settings.TreeReceiveCols).Split("|"c)
+                tree.Row = New Row(Table, CType(Rows(e.Row).DataBoundItem, DataRowView).Row)
+                tree.Location = under
+                tree.ShowDialog(FindForm())
+                If tree.Ready Then box.Text = Convert.ToString(tree.Row(column.Name))
             End Using
+        ElseIf GlobalProperties.DataTables(settings.DataSource & "") IsNot Nothing AndAlso (settings.DisplayMember & settings.ValueMember) <> "" Then
+            Using join As New frmJoinColumnSelecter
+                join.Column = settings
+                join.Location = under
+                join.ShowDialog(FindForm())
+                If join.Ready Then box.Text = Convert.ToString(join.Value)
+            End Using
+        ElseIf settings.UsetBuildInEditor Then
+            Select Case Table.Columns(column.Name).DataType
+                Case ColumnDataType.ShortDate
+                    Using calendar As New frmMonthCalendar
+                        calendar.Location = under
+                        Dim d As Date
+                        If Date.TryParse(box.Text, d) Then calendar.MonthCalendar1.SetDate(d)
+                        If calendar.ShowDialog(FindForm()) = DialogResult.OK Then box.Text = calendar.MonthCalendar1.SelectionStart.ToShortDateString()
+                    End Using
+                Case ColumnDataType.Integer, ColumnDataType.Numeric, ColumnDataType.Currency
+                    Using dropDown As New C1.Win.C1Input.DropDownForm
+                        Dim editor As New BuiltInNumericEditor With {.Dock = DockStyle.Fill, .Text = box.Text}
+                        dropDown.ClientSize = New Size(Math.Max(cell.Width, 100), editor.Height)
+                        dropDown.Location = under
+                        dropDown.Controls.Add(editor)
+                        AddHandler editor.KeyDown, Sub(s As Object, k As System.Windows.Forms.KeyEventArgs)
+                                                       If k.KeyCode = Keys.Enter Then dropDown.DialogResult = DialogResult.OK
+                                                       If k.KeyCode = Keys.Escape Then dropDown.Close()
+                                                   End Sub
+                        If dropDown.ShowDialog(FindForm()) = DialogResult.OK Then box.Text = Convert.ToString(editor.Value)
+                    End Using
+                Case ColumnDataType.String
+                    If frmAddDataColumn.GetDataType(column.BaseColumn) <> ColumnDataTypeEnum.Text Then Exit Select
+                    Using memo As New frmEditMemo
+                        memo.Button1.DialogResult = DialogResult.OK
+                        memo.Button2.DialogResult = DialogResult.Cancel
+                        memo.TextBox1.Text = box.Text
+                        If memo.ShowDialog(FindForm()) = DialogResult.OK Then box.Text = memo.TextBox1.Text
+                    End Using
+            End Select
         End If
     End Sub
+
+    ''' <summary>
+    ''' 图片列和文件列不在单元格中编辑，而在 frmPictureViewer 中管理当前行的附件
+    ''' </summary>
+    Private Sub Editors_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles Me.CellBeginEdit
+        Dim column As DataCol = EditedColumn(e.ColumnIndex)
+        If e.Cancel OrElse column Is Nothing OrElse column.AttachKind = ExtendColumnTypeEnum.None Then Exit Sub
+        e.Cancel = True
+        Using viewer As New frmPictureViewer(Table, column.Name)
+            viewer.ShowDialog(FindForm())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 表格第 col 列所显示的数据列；不是数据列时为Nothing
+    ''' </summary>
+    Private Function EditedColumn(ByVal col As Integer) As DataCol
+        If Table Is Nothing OrElse Table.BaseTable Is Nothing OrElse col < 0 Then Return Nothing
+        Return Table.DataColOf(Columns(col).DataPropertyName)
+    End Function
 End Class

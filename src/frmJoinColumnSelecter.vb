@@ -14,5 +14,45 @@ Public Class frmJoinColumnSelecter
     ''' </summary>
     Friend Ready As Boolean
 
+    ''' <summary>
+    ''' 选定节点的取值列的值
+    ''' </summary>
+    Friend Value As Object
+
+    ''' <summary>
+    ''' 列出的列：其设置中的数据表、显示列、取值列、过滤条件和排序方式
+    ''' </summary>
+    Friend Column As ColumnProperties
+
+    ''' <summary>
+    ''' 数据表中符合过滤条件的各行按排序方式各为一个节点，显示显示列，记下取值列（只设其一时两者相同）
+    ''' </summary>
+    Private Sub frmJoinColumnSelecter_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        Dim display As String = If(String.IsNullOrEmpty(Column.DisplayMember), Column.ValueMember, Column.DisplayMember)
+        Dim valueMember As String = If(String.IsNullOrEmpty(Column.ValueMember), display, Column.ValueMember)
+        For Each r As DataRow In GlobalProperties.DataTables(Column.DataSource).BaseTable.Select(Column.DataFilter, Column.DataSort)
+            tre.Nodes.Add(Convert.ToString(r(display))).Tag = r(valueMember)
+        Next
+    End Sub
+
+    Private Sub Pick(ByVal node As TreeNode)
+        If node Is Nothing Then Exit Sub
+        Value = node.Tag
+        Ready = True
+        DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub tre_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles tre.NodeMouseDoubleClick
+        Pick(e.Node)
+    End Sub
+
+    ''' <summary>
+    ''' Enter 选定当前节点，Esc 放弃
+    ''' </summary>
+    Private Sub tre_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tre.KeyDown
+        If e.KeyCode = Keys.Enter Then Pick(tre.SelectedNode)
+        If e.KeyCode = Keys.Escape Then Close()
+    End Sub
+
 #End Region
 End Class
