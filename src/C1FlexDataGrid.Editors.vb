@@ -63,6 +63,9 @@ Partial Public Class C1FlexDataGrid
                                                        If k.KeyCode = Keys.Enter Then dropDown.DialogResult = DialogResult.OK
                                                        If k.KeyCode = Keys.Escape Then dropDown.Close()
                                                    End Sub
+                        For Each b As Button In editor.Controls.OfType(Of Button)()
+                            AddHandler b.Click, Sub() editor.Focus()
+                        Next
                         If dropDown.ShowDialog(FindForm()) = DialogResult.OK Then box.Text = Convert.ToString(editor.Value)
                     End Using
                 Case ColumnDataType.String
