@@ -44,10 +44,10 @@ Friend Class FormFunctions
 
 #Region "控件"
     ''' <summary>
-    ''' 多页控件或导航栏的页: 每行 "名称|标题"
+    ''' 多页控件或导航栏的页: 每行 "名称|标题", 停靠页有图标时其后是 Tab 和图标文件
     ''' </summary>
     Public Shared Function PagesText(ByVal tab As TabControl) As String
-        Return String.Join(vbLf, tab.TabPages.Cast(Of TabPage).Select(Function(p) p.Name & "|" & p.Text))
+        Return String.Join(vbLf, tab.TabPages.Cast(Of TabPage).Select(Function(p) p.Name & "|" & p.Text & If(TypeOf p Is CustomDockingTabPage AndAlso CType(p, CustomDockingTabPage).ImageFile <> "", vbTab & CType(p, CustomDockingTabPage).ImageFile, "")))
     End Function
 
     ''' <summary>
@@ -57,9 +57,11 @@ Friend Class FormFunctions
         Dim lines As String() = If(text, "").Split(New Char() {Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
         For i As Integer = 0 To lines.Length - 1
             If tab.TabPages.Count <= i Then tab.TabPages.Add(If(TypeOf tab Is C1NavBar, CType(New CustomNavBarPanel, TabPage), New CustomDockingTabPage))
-            Dim parts As String() = lines(i).Split(New Char() {"|"c}, 2)
+            Dim image As String() = lines(i).Split(New Char() {ControlChars.Tab}, 2)
+            Dim parts As String() = image(0).Split(New Char() {"|"c}, 2)
             tab.TabPages(i).Name = parts(0)
             tab.TabPages(i).Text = parts(parts.Length - 1)
+            If TypeOf tab.TabPages(i) Is CustomDockingTabPage Then CType(tab.TabPages(i), CustomDockingTabPage).ImageFile = If(image.Length > 1, image(1), Nothing)
         Next
         Do While tab.TabPages.Count > lines.Length
             tab.TabPages.RemoveAt(tab.TabPages.Count - 1)
@@ -69,7 +71,7 @@ Friend Class FormFunctions
     ''' <summary>
     ''' 设计器可以插入的控件类型
     ''' </summary>
-    Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.RecordGrid, ControlTypeEnum.TimeSpanBox}
+    Public Shared ReadOnly ControlTypes As ControlTypeEnum() = {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.TopicBar, ControlTypeEnum.DateTimePicker, ControlTypeEnum.ListBox, ControlTypeEnum.CheckedListBox, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.PictureBox, ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.ProgressBar, ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.ColorLabel, ControlTypeEnum.CheckedComboBox, ControlTypeEnum.NavBar, ControlTypeEnum.WebBrowser, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode, ControlTypeEnum.DropDownBox, ControlTypeEnum.Calendar, ControlTypeEnum.TrackBar, ControlTypeEnum.RecordGrid, ControlTypeEnum.TimeSpanBox, ControlTypeEnum.Table}
 
     ''' <summary>
     ''' 新建一种设计的控件
@@ -114,6 +116,7 @@ Friend Class FormFunctions
             Case ControlTypeEnum.TrackBar : Return New CustomTrackBar
             Case ControlTypeEnum.Chart : Return New CustomChart With {.Size = New Size(200, 150)}
             Case ControlTypeEnum.RecordGrid : Return New CustomRecordGrid With {.Size = New Size(200, 150)}
+            Case ControlTypeEnum.Table : Return New CustomTable With {.Size = New Size(200, 150), .BorderStyle = BorderStyle.FixedSingle}
         End Select
         Throw New ArgumentException(type.ToString)
     End Function
@@ -154,6 +157,7 @@ Friend Class FormFunctions
             Case ControlTypeEnum.Calendar : Return New CalendarProperty
             Case ControlTypeEnum.TrackBar : Return New TrackBarProperty
             Case ControlTypeEnum.RecordGrid : Return New RecordGridProperty
+            Case ControlTypeEnum.Table : Return New TableGridProperty
         End Select
         Return New ControlPropertyBase
     End Function

@@ -163,6 +163,7 @@ Public Class frmChild
             If place(0) <> "" Then parent = holders(place(0))
             Dim h As ControlHolder = AddHolder(CType(CInt(r("ControlType")), ControlTypeEnum), parent, If(parent Is Nothing, CType(Me, Control), parent.ContainerOf(CInt(place(1)))), CStr(r("Name")))
             ReadSettings(SheetOf(h), r("Settings"))
+            h.ResetLayout()
             Dim b As String() = CStr(r("Bounds")).Split(","c)
             h.Bounds = New Rectangle(CInt(b(0)), CInt(b(1)), CInt(b(2)), CInt(b(3)))
             h.DataRow = r
@@ -368,6 +369,7 @@ Public Class frmChild
             Dim copy As ControlHolder = AddHolder(h.HolderType, h.ParentHolder, h.Parent, "")
             Dim name As String = copy.Name
             ReadSettings(SheetOf(copy), WriteSettings(SheetOf(h)))
+            copy.ResetLayout()
             copy.Name = name
             copy.ChildControl.Name = name
             copy.Bounds = New Rectangle(h.Left + 10, h.Top + 10, h.Width, h.Height)
@@ -408,9 +410,27 @@ Public Class frmChild
     End Sub
 
     ''' <summary>
+    ''' 页面的表单, 每页一个
+    ''' </summary>
+    Private _pageSheets As New Dictionary(Of TabPage, Object)
+
+    ''' <summary>
+    ''' 单击多页控件或导航栏的页面: 选择它的宿主, 属性表显示该页 (停靠页或导航面板) 的表单
+    ''' </summary>
+    Friend Sub PageClicked(ByVal h As ControlHolder, ByVal page As TabPage)
+        If btnTabOrder.Checked Then Return
+        SelectOnly(h)
+        If Not _pageSheets.ContainsKey(page) Then
+            If TypeOf page Is CustomNavBarPanel Then _pageSheets(page) = New CustomNavBarPanelProperty(CType(page, CustomNavBarPanel))
+            If TypeOf page Is CustomDockingTabPage Then _pageSheets(page) = New CustomDockingTabPageProperty(CType(page, CustomDockingTabPage))
+        End If
+        If _pageSheets.ContainsKey(page) Then PropertyGrid1.SelectedObject = _pageSheets(page)
+    End Sub
+
+    ''' <summary>
     ''' 显示选择: 属性表是选择的控件的表单, 没有选择时是窗口的表单; 最后选择的控件上放调整大小和移动的把手
     ''' </summary>
-    Friend Sub ShowSelection()
+    Friend Sub ShowSelection(Optional ByVal refreshGrid As Boolean = True)
         SelctedLLines.RemoveAll(Function(x) Not ListContols.Contains(x) OrElse x.Parent Is Nothing)
         For Each h As ControlHolder In ListContols
             h.SetSelected(SelctedLLines.Contains(h))
@@ -420,7 +440,13 @@ Public Class frmChild
             Sizer.Visible = False
             Drager.Visible = False
         Else
-            PropertyGrid1.SelectedObjects = SelctedLLines.Select(Function(x) CObj(SheetOf(x))).ToArray
+            Dim sheets As Object() = SelctedLLines.Select(Function(x) CObj(SheetOf(x))).ToArray
+            '同样的选择只刷新属性表的值 (属性表中的改动后不必刷新), 不回到表的开头
+            If Not sheets.SequenceEqual(PropertyGrid1.SelectedObjects) Then
+                PropertyGrid1.SelectedObjects = sheets
+            ElseIf refreshGrid Then
+                PropertyGrid1.Refresh()
+            End If
             Dim last As ControlHolder = SelctedLLines(SelctedLLines.Count - 1)
             last.Parent.Controls.Add(Sizer)
             last.Parent.Controls.Add(Drager)
@@ -506,6 +532,9 @@ Public Class frmChild
             MessageBox.Show(Me, ex.Message, Me.Text)
             Return
         End Try
+        For Each h As ControlHolder In ListContols
+            h.ResetLayout()
+        Next
         If TypeOf back Is DeleteTabPageInfo Then RemoveHolders(CType(back, DeleteTabPageInfo).dci)
         If TypeOf back Is DeleteNavPaneInfo Then RemoveHolders(CType(back, DeleteNavPaneInfo).dci)
         If back IsNot Nothing Then into.Add(back)
@@ -664,11 +693,11 @@ Public Class frmChild
     Private Sub PropertyGrid1_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged
         If _pending IsNot Nothing Then AddUndo(_pending)
         PropertyGrid1_SelectedGridItemChanged(s, New SelectedGridItemChangedEventArgs(Nothing, e.ChangedItem))
-        If PropertyGrid1.SelectedObject IsNot MyFormProperty Then
+        If TypeOf PropertyGrid1.SelectedObject Is PropertyBase Then
             For Each h As ControlHolder In SelctedLLines
                 h.ResetLayout()
             Next
-            ShowSelection()
+            ShowSelection(False)
         End If
     End Sub
 
