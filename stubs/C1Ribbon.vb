@@ -50,7 +50,7 @@ Namespace C1.Win.C1Ribbon
         Private ReadOnly _groups As RibbonGroupCollection
 
         Public Sub New()
-            Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
+            Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .WrapContents = False}
             Controls.Add(flow)
             _groups = New RibbonGroupCollection(flow)
         End Sub
