@@ -324,10 +324,11 @@ Partial Public Class CustomRecordGrid
     Public Property Table() As String
 
         Get
-
+            Return TablePro
         End Get
         Set(ByVal Value As String)
-
+            TablePro = Value
+            ShowTable()
         End Set
     End Property
 
@@ -347,10 +348,11 @@ Partial Public Class CustomTable
     Public Property Table() As String
 
         Get
-
+            Return TablePro
         End Get
         Set(ByVal Value As String)
-
+            TablePro = Value
+            ShowTable()
         End Set
     End Property
 
@@ -388,7 +390,7 @@ Public Class CustomWebBrowser
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub WebPagePropertyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub WebPagePropertyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Browser.Navigated, Browser.DocumentTitleChanged
         Me.Invalidate()
     End Sub
 
@@ -1256,7 +1258,7 @@ Public Class CustomComboBox
 #End Region
 
 #Region "内部事件"
-    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ReadOnlyChanged
         ' Re-applies the stored ReadOnly value whenever this handler runs. It does not change the
         ' value.
         CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)
@@ -1566,7 +1568,7 @@ Partial Public Class CustomRadioButton
 
     Private ReadOnlyPro As BooleanEnum
 
-    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.CheckedChanged
         SetReadOnly()
     End Sub
 
@@ -1613,7 +1615,7 @@ Public Class CustomNumericComboBox
 
     Private ReadOnlyPro As BooleanEnum
 
-    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ReadOnlyChanged
         ' Re-applies the stored ReadOnly value whenever this handler runs. It does not change the
         ' value.
         CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)

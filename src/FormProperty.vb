@@ -13,6 +13,8 @@ Friend Class FormProperty
 
     Friend Sub New()
         _form = New FormModel
+        AllowResize = True
+        ControlBox = True
     End Sub
 
 #Region "属性定义"

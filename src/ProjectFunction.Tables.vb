@@ -131,6 +131,8 @@ Partial Module ProjectFunction
         For Each p As Reflection.PropertyInfo In SheetProperties(sheet)
             Dim d As ComponentModel.DefaultValueAttribute = CType(Attribute.GetCustomAttribute(p, GetType(ComponentModel.DefaultValueAttribute)), ComponentModel.DefaultValueAttribute)
             If d IsNot Nothing AndAlso d.Value IsNot Nothing AndAlso p.PropertyType.IsInstanceOfType(d.Value) Then p.SetValue(sheet, d.Value, Nothing)
+            '枚举的 DefaultValue 在 VB 中以整数记下
+            If d IsNot Nothing AndAlso TypeOf d.Value Is Integer AndAlso p.PropertyType.IsEnum Then p.SetValue(sheet, [Enum].ToObject(p.PropertyType, d.Value), Nothing)
         Next
         If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "TableSettings") Then Exit Sub
         For Each r As DataRow In OwnerRows(owner)

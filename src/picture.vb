@@ -39,11 +39,32 @@ Partial Public Class RecordGrid
     End Sub
 
     ''' <summary>
-    ''' 重新绑定到数据视图并重绘
+    ''' 重新绑定到表的视图（与表共用当前行）并重绘; 只显示 Names 中的列
     ''' </summary>
     Private Sub RefreshView()
-        DataSource = DataView
+        DataSource = Nothing
+        If Table Is Nothing Then Exit Sub
+        DataSource = Table.View
+        For Each c As DataGridViewColumn In Columns
+            c.Visible = Names.Contains(c.DataPropertyName)
+        Next
         Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' 显示一个表的记录: 在记录窗口显示设置不为否的列
+    ''' </summary>
+    Friend Sub ShowTable(ByVal t As Table)
+        ClearSetting()
+        Table = t
+        Names = New List(Of String)
+        If t IsNot Nothing Then
+            DataTable = t.DataTable
+            For Each c As DataCol In DataTable.DataCols
+                If c.Settings.ShowInRecordGrid <> BooleanEnum.FalseString Then Names.Add(c.Name)
+            Next
+        End If
+        RefreshView()
     End Sub
 
     Public ReadOnly Property DroppedDown As Boolean
@@ -63,15 +84,31 @@ Partial Public Class ChildTableTabPage
     ''' </summary>
     Friend WithEvents Table As Table
 
+    ''' <summary>
+    ''' 显示子表记录的表格
+    ''' </summary>
+    Friend Grid As RecordGrid
+
+    ''' <summary>
+    ''' 子表的页面
+    ''' </summary>
+    Friend Sub New(ByVal child As Table)
+        Table = child
+        InitializeComponent()
+    End Sub
+
     Private Sub InitializeComponent()
         InitializeTabPage()
     End Sub
 
     ''' <summary>
-    ''' 以子表的标题作为本页的标题
+    ''' 以子表的标题作为本页的标题, 页中的表格显示子表的记录
     ''' </summary>
     Private Sub InitializeTabPage()
+        Grid = New RecordGrid With {.Dock = DockStyle.Fill, .Name = "Grid"}
+        Controls.Add(Grid)
         If Table IsNot Nothing Then Text = Table._displayName
+        Grid.ShowTable(Table)
     End Sub
 
 End Class

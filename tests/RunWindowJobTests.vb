@@ -12,7 +12,7 @@ Public Class RunWindowJobTests
     ''' <summary>
     ''' A project with a table 订单 and one window design of the given settings holding bound controls.
     ''' </summary>
-    Private Shared Function WriteProject(ByVal name As String, ByVal settings As String) As String
+    Private Shared Function WriteProject(ByVal name As String, ByVal settings As String, Optional ByVal more As Action(Of System.Data.DataSet) = Nothing) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim orders = ds.Tables.Add("订单")
         orders.Columns.Add("产品", GetType(String))
@@ -34,6 +34,7 @@ Public Class RunWindowJobTests
         controls.Rows.Add(name, "DateTimePicker1", "", CInt(ControlTypeEnum.DateTimePicker).ToString, "10,70,120,21", "BindingField=" & Uri.EscapeDataString("日期") & vbLf)
         controls.Rows.Add(name, "ComboBox1", "", CInt(ControlTypeEnum.ComboBox).ToString, "10,100,120,21", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "ComboList=" & Uri.EscapeDataString("食品|饮料|日用") & vbLf)
         controls.Rows.Add(name, "CheckedComboBox1", "", CInt(ControlTypeEnum.CheckedComboBox).ToString, "10,130,120,21", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
+        If more IsNot Nothing Then more(ds)
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Return path
@@ -364,5 +365,105 @@ Public Class RunWindowJobTests
         Finally
             File.Delete(path)
         End Try
+    End Sub
+    <Fact>
+    Public Sub ARecordGridShowsItsTablesRecordsAndAPageOfEachChildTable()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim items = ds.Tables.Add("明细")
+                                               items.Columns.Add("产品", GetType(String))
+                                               items.Columns.Add("数量", GetType(Integer))
+                                               items.Rows.Add("PD01", 3)
+                                               items.Rows.Add("PD02", 5)
+                                               items.Rows.Add("PD02", 7)
+                                               Dim relations = ds.Tables.Add("DYNA_Relations")
+                                               For Each c In {"Name", "ParentTable", "ChildTable", "ParentColumns", "ChildColumns"}
+                                                   relations.Columns.Add(c, GetType(String))
+                                               Next
+                                               relations.Columns.Add("CascadeUpdate", GetType(Boolean))
+                                               relations.Columns.Add("CascadeDelete", GetType(Boolean))
+                                               relations.Columns.Add("RelationPath", GetType(Integer))
+                                               relations.Rows.Add("订单明细", "订单", "明细", "产品", "产品", False, False, 0)
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "RecordGrid1", "", CInt(ControlTypeEnum.RecordGrid).ToString, "150,10,300,200", "")
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                GlobalProperties.DataTables("订单").DataCols("标签").Settings.ShowInRecordGrid = BooleanEnum.FalseString
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim records = CType(w.Controls("RecordGrid1"), CustomRecordGrid)
+                Assert.Equal({"产品", "日期", "类别"}, records.Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName).ToArray())
+                Dim page = records.Tabs.TabPages.Cast(Of ChildTableTabPage).Single()
+                Assert.Equal("明细", page.Text)
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Equal(1, records.Grid.CurrentCell.RowIndex)
+                Assert.Equal({5, 7}, page.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                records.Grid.CurrentCell = records.Grid.Rows(0).Cells("产品")
+                Assert.Equal("PD01", w.Controls("TextBox1").Text)
+                Assert.Equal({3}, page.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWindowHasAControlBoxAndASizableBorderUnlessItsSheetTurnsThemOff()
+        For Each settings In {"", "ControlBox=False" & vbLf & "AllowResize=False" & vbLf}
+            Dim path = WriteProject("订单窗口", settings)
+            Try
+                Using form = OpenMainForm(path)
+                    Dim w = GlobalProperties.Forms("订单窗口")
+                    w.Show()
+                    Dim host = w.Pane.FindForm()
+                    Assert.Equal(settings = "", host.ControlBox)
+                    Assert.Equal(If(settings = "", FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), host.FormBorderStyle)
+                    w.Close()
+                End Using
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AWindowDockedInTheDocumentAreaTakesAPageBesideItsTableInPlaceOfTheGrid()
+        Dim path = WriteProject("文档窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Document" & vbLf)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("文档窗口")
+                w.Show()
+                Dim document = CType(form.tabControl1.TabPages(1), C1PanelPage)
+                Assert.Equal("文档窗口", document.Text)
+                Assert.Same(document, form.tabControl1.SelectedTab)
+                Assert.True(w.Pane.Parent.Visible)
+                Assert.False(form.Grid.Visible)
+                Assert.Equal("PD01", w.Controls("TextBox1").Text)
+                form.tabControl1.SelectedIndex = 0
+                Assert.False(w.Pane.Parent.Visible)
+                Assert.True(form.Grid.Visible)
+                form.tabControl1.SelectedTab = document
+                w.Close()
+                Assert.DoesNotContain(document, form.tabControl1.TabPages.Cast(Of TabPage))
+                Assert.True(form.Grid.Visible)
+                Assert.Equal(0, form.tabControl1.SelectedIndex)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyInputsPutTheirStateBackWhenTheBaseStateChanges()
+        Dim combo As New CustomComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        CType(combo, TextBox).ReadOnly = False
+        Assert.True(CType(combo, TextBox).ReadOnly)
+        Dim number As New CustomNumericComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        CType(number, TextBox).ReadOnly = False
+        Assert.True(CType(number, TextBox).ReadOnly)
+        Dim radio As New CustomRadioButton With {.ReadOnly = BooleanEnum.TrueString}
+        radio.AutoCheck = True
+        radio.Checked = True
+        Assert.False(radio.AutoCheck)
     End Sub
 End Class

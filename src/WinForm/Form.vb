@@ -12,6 +12,8 @@ Namespace WinForm
         Private _host As System.Windows.Forms.Form
         '停靠时所在的停靠区域
         Private _dock As C1DockArea
+        '停靠时所在的主窗口页面
+        Private _mainPage As C1MainPage
 
         ''' <summary>
         ''' 按窗口设计建立窗口: 设计的控件放在窗口板中, 绑定了列的控件记在 _bindingMap 中
@@ -33,6 +35,8 @@ Namespace WinForm
                 _formTop = sheet.Top
                 _maximizeBox = sheet.MaximizeBox
                 _minimizeBox = sheet.MinimizeBox
+                _controlBox = sheet.ControlBox
+                _allowResize = sheet.AllowResize
                 _timerInterval = If(sheet.TimerEnabled, sheet.TimerInterval, 0)
                 If sheet.TimerTick IsNot Nothing Then _timerCode = sheet.TimerTick.ToString
                 _page = sheet.Page
@@ -67,6 +71,10 @@ Namespace WinForm
                 If TypeOf c Is CustomComboBox Then CType(c, CustomComboBox).Items.AddRange(items.Split("|"c))
                 If TypeOf c Is CustomCheckedComboBox Then CType(c, CustomCheckedComboBox).Items.AddRange(items.Split("|"c))
             End If
+            '记录表格显示窗口的表的记录, 表格显示其绑定表的记录
+            If TypeOf c Is CustomRecordGrid Then CType(c, CustomRecordGrid).Table = _tableName
+            Dim bound As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("RelationTable")
+            If TypeOf c Is CustomTable AndAlso bound IsNot Nothing Then CType(c, CustomTable).Table = TryCast(bound.GetValue(sheet), String)
             Dim pd As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("BindingField")
             Dim field As String = If(pd Is Nothing, Nothing, TryCast(pd.GetValue(sheet), String))
             If String.IsNullOrEmpty(field) Then Exit Sub
@@ -125,13 +133,14 @@ Namespace WinForm
                 Timer.Start()
             End If
             Dim page As C1MainPage = MainForm.Instance.tabControl1.TabPages.OfType(Of C1MainPage).FirstOrDefault(Function(p) p.Table Is table)
-            If _formStyle = FormStyleEnum.停靠 AndAlso page IsNot Nothing AndAlso (_dockArea = DockAreaEnum.Left OrElse _dockArea = DockAreaEnum.Right OrElse _dockArea = DockAreaEnum.Bottom) Then
+            If _formStyle = FormStyleEnum.停靠 AndAlso page IsNot Nothing Then
+                _mainPage = page
                 _dock = page.GetDockArea(_dockArea)
                 _dock.AddPane(Pane)
-                page.ShowDockAreas(GlobalProperties.CurrentTable)
+                If IsDocument() Then page.ShowDocument(_caption) Else page.ShowDockAreas(GlobalProperties.CurrentTable)
                 Exit Sub
             End If
-            _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ShowInTaskbar = False}
+            _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ControlBox = _controlBox, .FormBorderStyle = If(_allowResize, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), .ShowInTaskbar = False}
             Pane.Dock = DockStyle.Fill
             _host.Controls.Add(Pane)
             AddHandler _host.FormClosing, Sub(sender As Object, e As FormClosingEventArgs) RaiseFormEvent("BeforeClose", e)
@@ -157,9 +166,17 @@ Namespace WinForm
                 If e.Cancel Then Exit Sub
                 _dock.RemovePane(Pane)
                 _dock = Nothing
+                If IsDocument() Then _mainPage.CloseDocument()
                 Closed()
             End If
         End Sub
+
+        ''' <summary>
+        ''' 停靠在文档区域（停靠区域为文档或默认）
+        ''' </summary>
+        Private Function IsDocument() As Boolean
+            Return _dockArea = DockAreaEnum.Document OrElse _dockArea = DockAreaEnum.Default
+        End Function
 
         Private Sub Host_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
             _host.Controls.Remove(Pane)

@@ -1,0 +1,90 @@
+Option Compare Text
+
+Partial Public Class CustomRecordGrid
+
+    ''' <summary>
+    ''' 显示 Table 所指的表的记录; 表有子表时, 下方每个子表一页（ChildTableTabPage）
+    ''' </summary>
+    Private Sub ShowTable()
+        Dim t As Table = FindTable(TablePro)
+        Grid.ShowTable(t)
+        Tabs.TabPages.Clear()
+        If t IsNot Nothing Then
+            For Each child As Table In GlobalProperties.Tables.Where(Function(x) x._parentTable Is t)
+                Tabs.TabPages.Add(New ChildTableTabPage(child))
+            Next
+        End If
+        Tabs.Visible = Tabs.TabPages.Count > 0
+    End Sub
+
+    ''' <summary>
+    ''' 项目中的表（没有时为 Nothing）
+    ''' </summary>
+    Friend Shared Function FindTable(ByVal name As String) As Table
+        If String.IsNullOrEmpty(name) OrElse GlobalProperties.Tables Is Nothing Then Return Nothing
+        Return GlobalProperties.Tables(name)
+    End Function
+End Class
+
+Partial Public Class CustomTable
+
+    ''' <summary>
+    ''' 显示 Table 所指的表的记录
+    ''' </summary>
+    Private Sub ShowTable()
+        Grid.ShowTable(CustomRecordGrid.FindTable(TablePro))
+    End Sub
+End Class
+
+Partial Public Class CustomWebBrowser
+
+    ''' <summary>
+    ''' 显示网页的浏览器
+    ''' </summary>
+    Friend WithEvents Browser As WebBrowser
+
+    Private AddressPro As String
+
+    Public Sub New()
+        Browser = New WebBrowser With {.Dock = DockStyle.Fill, .Name = "Browser"}
+        Controls.Add(Browser)
+    End Sub
+
+    ''' <summary>
+    ''' 网页地址: 设置后浏览器打开它
+    ''' </summary>
+    Public Property Address() As String
+        Get
+            Return AddressPro
+        End Get
+        Set(ByVal value As String)
+            AddressPro = value
+            If Not String.IsNullOrEmpty(value) Then Browser.Navigate(value)
+        End Set
+    End Property
+End Class
+
+Partial Public Class CustomChart
+
+    ''' <summary>
+    ''' 图表: 颜色和字体随本控件
+    ''' </summary>
+    Public ReadOnly Chart As New C1.Win.C1Chart.C1Chart With {.Dock = DockStyle.Fill, .Name = "Chart"}
+
+    Public Sub New()
+        Controls.Add(Chart)
+    End Sub
+End Class
+
+Partial Public Class CustomMainTableGrid
+
+    ''' <summary>
+    ''' 主表的记录
+    ''' </summary>
+    Friend ReadOnly Grid As New RecordGrid With {.Dock = DockStyle.Fill, .Name = "Grid"}
+
+    Public Sub New()
+        Controls.Add(Grid)
+        If GlobalProperties.Tables IsNot Nothing Then Grid.ShowTable(GlobalProperties.MainTable)
+    End Sub
+End Class
