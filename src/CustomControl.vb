@@ -124,22 +124,22 @@ Public Class CustomNavBarPanel
     Public Property ImageFile() As String
 
         Get
-
+            Return PagePro
         End Get
 
         Set(ByVal Value As String)
-
+            PagePro = Value
         End Set
     End Property
 
     Public Property SmallImageFile() As String
 
         Get
-
+            Return PagePro2
         End Get
 
         Set(ByVal Value As String)
-
+            PagePro2 = Value
         End Set
     End Property
 
@@ -955,7 +955,7 @@ Public Class CustomCheckedComboBox
         Next
         MultiEditor = New frmMultiValueEditor
         MultiEditor.Location = PointToScreen(New Point(0, Height))
-        MultiEditor.Size = New Size(Math.Max(Me.Width, Me.mdropDownWidth), Math.Max(Me.mdropDownHeight, MultiEditor.Height))
+        MultiEditor.Size = New Size(Math.Max(Math.Max(Me.Width, Me.mdropDownWidth), MultiEditor.Width), Math.Max(Me.mdropDownHeight, MultiEditor.Height))
         '本控件的列表放在下拉窗体自己的列表的位置
         Dim own As CustomCheckedListBox = MultiEditor.CheckedListBox
         CheckedListBox.Bounds = own.Bounds
@@ -1325,7 +1325,8 @@ Public Class CustomPictureBox
         End Get
         Set(ByVal value As String)
             ImageFilePro = value
-
+            ' The picture is read into memory, so the file is not kept open.
+            Image = If(IO.File.Exists(value), System.Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(value))), Nothing)
         End Set
     End Property
 

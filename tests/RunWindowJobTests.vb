@@ -180,6 +180,7 @@ Public Class RunWindowJobTests
                 DropDown(checkedBox, Sub(f)
                                          Dim editor = CType(f, frmMultiValueEditor)
                                          checks = String.Join(",", editor.CheckedListBox.CheckedItems.Cast(Of String))
+                                         Assert.True(editor.btnOK.Left >= 0)
                                          editor.CheckedListBox.SetItemChecked(2, True)
                                          editor.btnOK.PerformClick()
                                      End Sub)
@@ -465,5 +466,32 @@ Public Class RunWindowJobTests
         radio.AutoCheck = True
         radio.Checked = True
         Assert.False(radio.AutoCheck)
+    End Sub
+    <Fact>
+    Public Sub ABoundPictureBoxShowsTheFirstPictureOfTheCurrentRow()
+        Dim png = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Using b As New Bitmap(7, 5)
+            b.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim orders = ds.Tables("订单")
+                                               orders.Columns.Add("图片", GetType(String))
+                                               orders.Rows(0)("图片") = png & vbCrLf & "other.png"
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "PictureBox1", "", CInt(ControlTypeEnum.PictureBox).ToString, "150,10,100,100", "BindingField=" & Uri.EscapeDataString("图片") & vbLf)
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim picture = CType(w.Controls("PictureBox1"), CustomPictureBox)
+                Assert.Equal(New Size(7, 5), picture.Image.Size)
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Null(picture.Image)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+            File.Delete(png)
+        End Try
     End Sub
 End Class

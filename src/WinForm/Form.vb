@@ -263,6 +263,10 @@ Namespace WinForm
                 If _dataRow IsNot Nothing AndAlso _dataRow.Table.Columns.Contains(item.Value) Then value = _dataRow(item.Value)
                 If TypeOf item.Key Is CheckBox Then
                     CType(item.Key, CheckBox).Checked = (TypeOf value Is Boolean AndAlso CBool(value))
+                ElseIf TypeOf item.Key Is CustomPictureBox Then
+                    '图片框显示列中的第一个附件
+                    Dim files As List(Of String) = Table.AttachFiles(value)
+                    CType(item.Key, CustomPictureBox).ImageFile = If(files.Count = 0, Nothing, GlobalProperties.Tables(_tableName).AttachFilePath(item.Value, files(0)))
                 ElseIf TypeOf item.Key Is C1.Win.C1Input.C1TextBox Then
                     CType(item.Key, C1.Win.C1Input.C1TextBox).Value = value
                 Else
