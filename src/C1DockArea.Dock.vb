@@ -14,6 +14,23 @@ Partial Friend Class C1DockArea
     End Sub
 
     ''' <summary>
+    ''' 自动隐藏: 鼠标离开区域（且焦点不在其中）后收起为窄条, 鼠标移到窄条上时展开
+    ''' </summary>
+    Friend WriteOnly Property AutoHide() As Boolean
+        Set(ByVal value As Boolean)
+            _AutoHide = value
+            If value AndAlso Timer Is Nothing Then Timer = New System.Windows.Forms.Timer With {.Interval = 300, .Enabled = True}
+            If Not value Then RefreshDock()
+        End Set
+    End Property
+
+    Private Sub Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer.Tick
+        If Not _AutoHide OrElse Not Visible Then Exit Sub
+        Dim size As Integer = If(ContainsFocus OrElse RectangleToScreen(ClientRectangle).Contains(MousePosition), _DockSize, 6)
+        If Dock = DockStyle.Bottom Then Height = size Else Width = size
+    End Sub
+
+    ''' <summary>
     ''' 移去停靠的窗口板; 区域空了就隐藏
     ''' </summary>
     Friend Sub RemovePane(ByVal pane As Control)

@@ -494,4 +494,40 @@ Public Class RunWindowJobTests
             File.Delete(png)
         End Try
     End Sub
+    ''' <summary>
+    ''' Lets the program run (timers tick) for the given time.
+    ''' </summary>
+    Private Shared Sub Wait(ByVal milliseconds As Integer)
+        Dim limit = Date.Now.AddMilliseconds(milliseconds)
+        Do While Date.Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub ADockedWindowShowsItsCaptionBarClosesFromItAndHidesItsAreaWhenTheMouseIsAway()
+        Dim path = WriteProject("停靠窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Left" & vbLf & "ShowDockCaption=True" & vbLf & "ShowCloseButton=True" & vbLf & "AutoHide=True" & vbLf)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("停靠窗口")
+                w.Show()
+                Dim area = CType(form.tabControl1.TabPages(0), C1MainTablePage).LeftDockArea
+                Assert.Equal("停靠窗口", area.Controls.Find("Caption", True).Single().Text)
+                Dim width = area.Width
+                form.Grid.Focus()
+                Cursor.Position = form.PointToScreen(New Point(form.ClientSize.Width - 5, form.ClientSize.Height - 5))
+                Wait(700)
+                Assert.Equal(6, area.Width)
+                Cursor.Position = area.PointToScreen(New Point(3, 100))
+                Wait(700)
+                Assert.Equal(width, area.Width)
+                CType(area.Controls.Find("CloseButton", True).Single(), Button).PerformClick()
+                Assert.False(w.Opened)
+                Assert.False(area.Visible)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class

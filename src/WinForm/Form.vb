@@ -12,6 +12,8 @@ Namespace WinForm
         Private _host As System.Windows.Forms.Form
         '停靠时所在的停靠区域
         Private _dock As C1DockArea
+        '停靠在区域中的控件: 窗口板, 或带标题栏时包着它的面板
+        Private _docked As Control
         '停靠时所在的主窗口页面
         Private _mainPage As C1MainPage
 
@@ -37,6 +39,9 @@ Namespace WinForm
                 _minimizeBox = sheet.MinimizeBox
                 _controlBox = sheet.ControlBox
                 _allowResize = sheet.AllowResize
+                _showDockCaption = sheet.ShowDockCaption
+                _showCloseButton = sheet.ShowCloseButton
+                _autoHide = sheet.AutoHide
                 _timerInterval = If(sheet.TimerEnabled, sheet.TimerInterval, 0)
                 If sheet.TimerTick IsNot Nothing Then _timerCode = sheet.TimerTick.ToString
                 _page = sheet.Page
@@ -136,7 +141,9 @@ Namespace WinForm
             If _formStyle = FormStyleEnum.停靠 AndAlso page IsNot Nothing Then
                 _mainPage = page
                 _dock = page.GetDockArea(_dockArea)
-                _dock.AddPane(Pane)
+                _docked = DockedPane()
+                _dock.AddPane(_docked)
+                If Not IsDocument() Then _dock.AutoHide = _autoHide
                 If IsDocument() Then page.ShowDocument(_caption) Else page.ShowDockAreas(GlobalProperties.CurrentTable)
                 Exit Sub
             End If
@@ -164,12 +171,32 @@ Namespace WinForm
                 Dim e As New CancelEventArgs
                 RaiseFormEvent("BeforeClose", e)
                 If e.Cancel Then Exit Sub
-                _dock.RemovePane(Pane)
+                _dock.RemovePane(_docked)
+                If _docked IsNot Pane Then _docked.Controls.Remove(Pane)
                 _dock = Nothing
                 If IsDocument() Then _mainPage.CloseDocument()
                 Closed()
             End If
         End Sub
+
+        ''' <summary>
+        ''' 停靠的控件: 显示标题或允许关闭时, 窗口板上面加一个标题栏（窗口标题, 关闭按钮）
+        ''' </summary>
+        Private Function DockedPane() As Control
+            If Not _showDockCaption AndAlso Not _showCloseButton Then Return Pane
+            Dim holder As New Panel With {.Name = _mmName, .Size = New Size(Pane.Width, Pane.Height + 20)}
+            Dim bar As New Panel With {.Name = "CaptionBar", .Dock = DockStyle.Top, .Height = 20, .BackColor = SystemColors.ActiveCaption}
+            If _showDockCaption Then bar.Controls.Add(New Label With {.Name = "Caption", .Text = _caption, .Dock = DockStyle.Fill, .ForeColor = SystemColors.ActiveCaptionText, .TextAlign = ContentAlignment.MiddleLeft})
+            If _showCloseButton Then
+                Dim closeButton As New Button With {.Name = "CloseButton", .Text = "×", .Dock = DockStyle.Right, .Width = 20, .FlatStyle = FlatStyle.Flat}
+                AddHandler closeButton.Click, Sub(sender As Object, e As EventArgs) Close()
+                bar.Controls.Add(closeButton)
+            End If
+            Pane.Dock = DockStyle.Fill
+            holder.Controls.Add(Pane)
+            holder.Controls.Add(bar)
+            Return holder
+        End Function
 
         ''' <summary>
         ''' 停靠在文档区域（停靠区域为文档或默认）
