@@ -242,6 +242,8 @@ Partial Public Class ControlHolder
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Public Sub ChildControlClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+        If _checkedAtMouseDown IsNot Nothing Then CallByName(sender, "Checked", CallType.Set, _checkedAtMouseDown)
+        _checkedAtMouseDown = Nothing
         If Me.TableLayout IsNot Nothing Then Me.TableLayout.HolderClicked(Me, (Control.ModifierKeys And Keys.Control) = Keys.Control)
     End Sub
 
@@ -293,10 +295,17 @@ Partial Public Class ControlHolder
         AddHandler child.Click, AddressOf ChildControlClickEventHandler
         AddHandler child.GotFocus, AddressOf ControlHolder_GotFocus
         AddHandler child.DoubleClick, AddressOf Child_DoubleClick
+        AddHandler child.MouseDown, AddressOf Child_MouseDown
         If TypeOf child Is TreeView Then
             CType(child, TreeView).LabelEdit = True
             AddHandler CType(child, TreeView).BeforeLabelEdit, AddressOf Tree_BeforeLabelEdit
             AddHandler CType(child, TreeView).AfterLabelEdit, AddressOf Tree_AfterLabelEdit
+        End If
+        If TypeOf child Is TabControl Then
+            For Each page As TabPage In CType(child, TabControl).TabPages
+                AddHandler page.Click, AddressOf Page_Click
+            Next
+            AddHandler child.ControlAdded, AddressOf Tab_ControlAdded
         End If
         If TypeOf child Is SplitContainer Then
             AddHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
@@ -310,6 +319,27 @@ Partial Public Class ControlHolder
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
         MyBase.OnResize(e)
         If _ChildControl IsNot Nothing Then _ChildControl.Size = Me.Size
+    End Sub
+
+    ''' <summary>
+    ''' 设计中单击复选框或单选按钮只选择它: 按下时的勾选状态在单击后恢复
+    ''' </summary>
+    Private _checkedAtMouseDown As Object
+
+    Private Sub Child_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If TypeOf sender Is CheckBox OrElse TypeOf sender Is RadioButton Then _checkedAtMouseDown = CallByName(sender, "Checked", CallType.Get)
+    End Sub
+
+    ''' <summary>
+    ''' 单击多页控件或导航栏的页面: 选择宿主, 属性表是该页的表单
+    ''' </summary>
+    Private Sub Page_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If Me.TableLayout IsNot Nothing Then Me.TableLayout.PageClicked(Me, CType(sender, TabPage))
+    End Sub
+
+    Private Sub Tab_ControlAdded(ByVal sender As Object, ByVal e As ControlEventArgs)
+        RemoveHandler e.Control.Click, AddressOf Page_Click
+        AddHandler e.Control.Click, AddressOf Page_Click
     End Sub
 
     ''' <summary>
