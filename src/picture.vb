@@ -45,10 +45,14 @@ Partial Public Class RecordGrid
         DataSource = Nothing
         If Table Is Nothing Then Exit Sub
         DataSource = Table.View
-        For Each c As DataGridViewColumn In Columns
-            c.Visible = Names.Contains(c.DataPropertyName)
-        Next
         Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' 列（绑定时生成）只在 Names 中时显示
+    ''' </summary>
+    Private Sub RecordGrid_ColumnAdded(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Me.ColumnAdded
+        e.Column.Visible = Names IsNot Nothing AndAlso Names.Contains(e.Column.DataPropertyName)
     End Sub
 
     ''' <summary>

@@ -385,6 +385,7 @@ Public Class RunWindowJobTests
                                                relations.Columns.Add("RelationPath", GetType(Integer))
                                                relations.Rows.Add("订单明细", "订单", "明细", "产品", "产品", False, False, 0)
                                                ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "RecordGrid1", "", CInt(ControlTypeEnum.RecordGrid).ToString, "150,10,300,200", "")
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "Table1", "", CInt(ControlTypeEnum.Table).ToString, "150,220,300,100", "RelationTable=" & Uri.EscapeDataString("明细") & vbLf)
                                            End Sub)
         Try
             Using form = OpenMainForm(path)
@@ -401,6 +402,8 @@ Public Class RunWindowJobTests
                 records.Grid.CurrentCell = records.Grid.Rows(0).Cells("产品")
                 Assert.Equal("PD01", w.Controls("TextBox1").Text)
                 Assert.Equal({3}, page.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                Dim items = CType(w.Controls("Table1"), CustomTable)
+                Assert.Equal({3}, items.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
                 w.Close()
             End Using
         Finally
