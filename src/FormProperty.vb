@@ -15,6 +15,7 @@ Friend Class FormProperty
         _form = New FormModel
         AllowResize = True
         ControlBox = True
+        StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
     End Sub
 
 #Region "属性定义"

@@ -412,7 +412,7 @@ Public Class RunWindowJobTests
     End Sub
 
     <Fact>
-    Public Sub AWindowHasAControlBoxAndASizableBorderUnlessItsSheetTurnsThemOff()
+    Public Sub AWindowOpensCentredWithAControlBoxAndASizableBorderUnlessItsSheetSaysOtherwise()
         For Each settings In {"", "ControlBox=False" & vbLf & "AllowResize=False" & vbLf}
             Dim path = WriteProject("订单窗口", settings)
             Try
@@ -422,6 +422,7 @@ Public Class RunWindowJobTests
                     Dim host = w.Pane.FindForm()
                     Assert.Equal(settings = "", host.ControlBox)
                     Assert.Equal(If(settings = "", FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), host.FormBorderStyle)
+                    Assert.Equal(FormStartPosition.CenterScreen, host.StartPosition)
                     w.Close()
                 End Using
             Finally
