@@ -534,4 +534,44 @@ Public Class RunWindowJobTests
             File.Delete(path)
         End Try
     End Sub
+    <Fact>
+    Public Sub ABoundRadioButtonTrackBarAndProgressBarShowTheirColumnsAndTheInputsWriteThem()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim orders = ds.Tables("订单")
+                                               orders.Columns.Add("数量", GetType(Integer))
+                                               orders.Columns.Add("已付", GetType(Boolean))
+                                               orders.Rows(0)("数量") = 3
+                                               orders.Rows(0)("已付") = True
+                                               orders.Rows(1)("数量") = 50
+                                               orders.Rows(1)("已付") = False
+                                               Dim controls = ds.Tables("DYNA_FormControls")
+                                               For Each c In {ControlTypeEnum.RadioButton, ControlTypeEnum.TrackBar, ControlTypeEnum.ProgressBar}
+                                                   controls.Rows.Add("订单窗口", c.ToString() & "1", "", CInt(c).ToString, "150," & (10 + 40 * controls.Rows.Count) & ",100,30", "BindingField=" & Uri.EscapeDataString(If(c = ControlTypeEnum.RadioButton, "已付", "数量")) & vbLf)
+                                               Next
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim radio = CType(w.Controls("RadioButton1"), RadioButton)
+                Dim track = CType(w.Controls("TrackBar1"), TrackBar)
+                Dim progress = CType(w.Controls("ProgressBar1"), ProgressBar)
+                Assert.True(radio.Checked)
+                Assert.Equal(3, track.Value)
+                Assert.Equal(3, progress.Value)
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.False(radio.Checked)
+                Assert.Equal(track.Maximum, track.Value)
+                Assert.Equal(50, progress.Value)
+                track.Value = 4
+                radio.Checked = True
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(1)
+                Assert.Equal(4, row("数量"))
+                Assert.Equal(True, row("已付"))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class

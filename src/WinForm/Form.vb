@@ -86,6 +86,10 @@ Namespace WinForm
             _bindingMap(c) = field
             If TypeOf c Is CheckBox Then
                 AddHandler CType(c, CheckBox).CheckedChanged, AddressOf Control_ValueChanged
+            ElseIf TypeOf c Is RadioButton Then
+                AddHandler CType(c, RadioButton).CheckedChanged, AddressOf Control_ValueChanged
+            ElseIf TypeOf c Is TrackBar Then
+                AddHandler CType(c, TrackBar).ValueChanged, AddressOf Control_ValueChanged
             Else
                 AddHandler c.TextChanged, AddressOf Control_ValueChanged
             End If
@@ -290,6 +294,14 @@ Namespace WinForm
                 If _dataRow IsNot Nothing AndAlso _dataRow.Table.Columns.Contains(item.Value) Then value = _dataRow(item.Value)
                 If TypeOf item.Key Is CheckBox Then
                     CType(item.Key, CheckBox).Checked = (TypeOf value Is Boolean AndAlso CBool(value))
+                ElseIf TypeOf item.Key Is RadioButton Then
+                    CType(item.Key, RadioButton).Checked = (TypeOf value Is Boolean AndAlso CBool(value))
+                ElseIf TypeOf item.Key Is TrackBar Then
+                    Dim bar As TrackBar = CType(item.Key, TrackBar)
+                    bar.Value = Math.Min(bar.Maximum, Math.Max(bar.Minimum, If(IsNumeric(value), CInt(value), bar.Minimum)))
+                ElseIf TypeOf item.Key Is ProgressBar Then
+                    Dim bar As ProgressBar = CType(item.Key, ProgressBar)
+                    bar.Value = Math.Min(bar.Maximum, Math.Max(bar.Minimum, If(IsNumeric(value), CInt(value), bar.Minimum)))
                 ElseIf TypeOf item.Key Is CustomPictureBox Then
                     '图片框显示列中的第一个附件
                     Dim files As List(Of String) = Table.AttachFiles(value)
@@ -318,6 +330,12 @@ Namespace WinForm
             Dim value As Object
             If TypeOf c Is CheckBox Then
                 value = CType(c, CheckBox).Checked
+            ElseIf TypeOf c Is RadioButton Then
+                value = CType(c, RadioButton).Checked
+            ElseIf TypeOf c Is TrackBar Then
+                value = CType(c, TrackBar).Value
+            ElseIf TypeOf c Is ProgressBar Then
+                Exit Sub
             ElseIf TypeOf c Is C1.Win.C1Input.C1TextBox Then
                 value = CType(c, C1.Win.C1Input.C1TextBox).Value
             Else
