@@ -574,4 +574,34 @@ Public Class RunWindowJobTests
             File.Delete(path)
         End Try
     End Sub
+    <Fact>
+    Public Sub ABoundListBoxSelectsAndACheckedListBoxChecksTheValueOfTheCurrentRowAndWriteTheChoice()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim controls = ds.Tables("DYNA_FormControls")
+                                               controls.Rows.Add("订单窗口", "ListBox1", "", CInt(ControlTypeEnum.ListBox).ToString, "150,10,100,60", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "ComboList=" & Uri.EscapeDataString("食品|饮料|日用") & vbLf)
+                                               controls.Rows.Add("订单窗口", "CheckedListBox1", "", CInt(ControlTypeEnum.CheckedListBox).ToString, "150,80,100,60", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim list = CType(w.Controls("ListBox1"), ListBox)
+                Dim checks = CType(w.Controls("CheckedListBox1"), CheckedListBox)
+                Assert.Equal("食品", list.SelectedItem)
+                Assert.Equal({"甲"}, checks.CheckedItems.Cast(Of String).ToArray())
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Equal("饮料", list.SelectedItem)
+                Assert.Equal({"乙", "丙"}, checks.CheckedItems.Cast(Of String).ToArray())
+                list.SelectedIndex = 2
+                checks.SetItemChecked(0, True)
+                Wait(100)
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(1)
+                Assert.Equal("日用", row("类别"))
+                Assert.Equal("甲,乙,丙", row("标签"))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class

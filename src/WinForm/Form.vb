@@ -75,6 +75,7 @@ Namespace WinForm
             If Not String.IsNullOrEmpty(items) Then
                 If TypeOf c Is CustomComboBox Then CType(c, CustomComboBox).Items.AddRange(items.Split("|"c))
                 If TypeOf c Is CustomCheckedComboBox Then CType(c, CustomCheckedComboBox).Items.AddRange(items.Split("|"c))
+                If TypeOf c Is ListBox Then CType(c, ListBox).Items.AddRange(items.Split("|"c))
             End If
             '记录表格显示窗口的表的记录, 表格显示其绑定表的记录
             If TypeOf c Is CustomRecordGrid Then CType(c, CustomRecordGrid).Table = _tableName
@@ -90,6 +91,13 @@ Namespace WinForm
                 AddHandler CType(c, RadioButton).CheckedChanged, AddressOf Control_ValueChanged
             ElseIf TypeOf c Is TrackBar Then
                 AddHandler CType(c, TrackBar).ValueChanged, AddressOf Control_ValueChanged
+            ElseIf TypeOf c Is CheckedListBox Then
+                'ItemCheck 在勾选改变之前发生: 改变之后再写入
+                AddHandler CType(c, CheckedListBox).ItemCheck, Sub(sender As Object, e As ItemCheckEventArgs)
+                                                                    If c.IsHandleCreated Then c.BeginInvoke(New EventHandler(AddressOf Control_ValueChanged), c, EventArgs.Empty)
+                                                                End Sub
+            ElseIf TypeOf c Is ListBox Then
+                AddHandler CType(c, ListBox).SelectedIndexChanged, AddressOf Control_ValueChanged
             Else
                 AddHandler c.TextChanged, AddressOf Control_ValueChanged
             End If
@@ -302,6 +310,16 @@ Namespace WinForm
                 ElseIf TypeOf item.Key Is ProgressBar Then
                     Dim bar As ProgressBar = CType(item.Key, ProgressBar)
                     bar.Value = Math.Min(bar.Maximum, Math.Max(bar.Minimum, If(IsNumeric(value), CInt(value), bar.Minimum)))
+                ElseIf TypeOf item.Key Is CheckedListBox Then
+                    '勾选值中以逗号分隔的各项
+                    Dim list As CheckedListBox = CType(item.Key, CheckedListBox)
+                    Dim values As String() = Convert.ToString(value).Split(","c)
+                    For i As Integer = 0 To list.Items.Count - 1
+                        list.SetItemChecked(i, values.Contains(list.GetItemText(list.Items(i))))
+                    Next
+                ElseIf TypeOf item.Key Is ListBox Then
+                    Dim list As ListBox = CType(item.Key, ListBox)
+                    list.SelectedIndex = list.FindStringExact(Convert.ToString(value))
                 ElseIf TypeOf item.Key Is CustomPictureBox Then
                     '图片框显示列中的第一个附件
                     Dim files As List(Of String) = Table.AttachFiles(value)
@@ -336,6 +354,9 @@ Namespace WinForm
                 value = CType(c, TrackBar).Value
             ElseIf TypeOf c Is ProgressBar Then
                 Exit Sub
+            ElseIf TypeOf c Is CheckedListBox Then
+                Dim list As CheckedListBox = CType(c, CheckedListBox)
+                value = String.Join(",", list.CheckedItems.Cast(Of Object).Select(Function(x) list.GetItemText(x)))
             ElseIf TypeOf c Is C1.Win.C1Input.C1TextBox Then
                 value = CType(c, C1.Win.C1Input.C1TextBox).Value
             Else
