@@ -43,9 +43,21 @@ Public Class CustomDropDownBox
         CreaterFunctions.SetReadOnly(Me, [ReadOnly])
     End Sub
 
-    Friend ReadOnly Property DropFormName() As String
+    Friend Property DropFormName() As String
         Get
             Return _DropFormName
         End Get
+        Set(ByVal value As String)
+            _DropFormName = value
+        End Set
     End Property
+
+    ''' <summary>
+    ''' 下拉按钮打开下拉窗口（名为 DropFormName 的窗口）, 在本框下面; 只读时不打开
+    ''' </summary>
+    Private Sub Me_DropDownOpened(ByVal sender As Object, ByVal e As EventArgs) Handles Me.DropDownOpened
+        If [ReadOnly] = BooleanEnum.TrueString OrElse String.IsNullOrEmpty(_DropFormName) Then Exit Sub
+        Dim f As WinForm.Form = GlobalProperties.Forms(_DropFormName)
+        If f IsNot Nothing Then f.DropDown(Me)
+    End Sub
 End Class

@@ -604,4 +604,32 @@ Public Class RunWindowJobTests
             File.Delete(path)
         End Try
     End Sub
+    <Fact>
+    Public Sub ADropDownBoxOpensItsDropDownWindowUnderItself()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               ds.Tables("DYNA_Forms").Rows.Add("下拉", "订单", "FormStyle=DropDownForm" & vbLf)
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "DropDownBox1", "", CInt(ControlTypeEnum.DropDownBox).ToString, "150,10,100,21", "DropFormName=" & Uri.EscapeDataString("下拉") & vbLf)
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim box = CType(w.Controls("DropDownBox1"), CustomDropDownBox)
+                box.OpenDropDown()
+                Wait(300)
+                Dim dropDown = GlobalProperties.Forms("下拉")
+                Assert.True(dropDown.Opened)
+                Dim host = dropDown.Pane.FindForm()
+                Assert.Equal(FormBorderStyle.None, host.FormBorderStyle)
+                Assert.Equal(box.PointToScreen(New Point(0, box.Height)), host.Location)
+                dropDown.Close()
+                box.ReadOnly = BooleanEnum.TrueString
+                box.OpenDropDown()
+                Assert.False(dropDown.Opened)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class

@@ -16,6 +16,8 @@ Namespace WinForm
         Private _docked As Control
         '停靠时所在的主窗口页面
         Private _mainPage As C1MainPage
+        '作为下拉窗口打开时的下拉框
+        Private _dropDownBox As Control
 
         ''' <summary>
         ''' 按窗口设计建立窗口: 设计的控件放在窗口板中, 绑定了列的控件记在 _bindingMap 中
@@ -79,6 +81,8 @@ Namespace WinForm
             End If
             '记录表格显示窗口的表的记录, 表格显示其绑定表的记录
             If TypeOf c Is CustomRecordGrid Then CType(c, CustomRecordGrid).Table = _tableName
+            Dim dropForm As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("DropFormName")
+            If TypeOf c Is CustomDropDownBox AndAlso dropForm IsNot Nothing Then CType(c, CustomDropDownBox).DropFormName = TryCast(dropForm.GetValue(sheet), String)
             Dim bound As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("RelationTable")
             If TypeOf c Is CustomTable AndAlso bound IsNot Nothing Then CType(c, CustomTable).Table = TryCast(bound.GetValue(sheet), String)
             Dim pd As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("BindingField")
@@ -160,6 +164,13 @@ Namespace WinForm
                 Exit Sub
             End If
             _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ControlBox = _controlBox, .FormBorderStyle = If(_allowResize, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), .ShowInTaskbar = False}
+            If _dropDownBox IsNot Nothing Then
+                '下拉窗口: 无边框, 在下拉框下面, 离开它时关闭
+                _host.FormBorderStyle = FormBorderStyle.None
+                _host.StartPosition = FormStartPosition.Manual
+                _host.Location = _dropDownBox.PointToScreen(New Point(0, _dropDownBox.Height))
+                AddHandler _host.Deactivate, Sub(sender As Object, e As EventArgs) CType(sender, System.Windows.Forms.Form).Close()
+            End If
             Pane.Dock = DockStyle.Fill
             _host.Controls.Add(Pane)
             AddHandler _host.FormClosing, Sub(sender As Object, e As FormClosingEventArgs) RaiseFormEvent("BeforeClose", e)
@@ -217,10 +228,24 @@ Namespace WinForm
             Return _dockArea = DockAreaEnum.Document OrElse _dockArea = DockAreaEnum.Default
         End Function
 
+        ''' <summary>
+        ''' 作为下拉框的下拉窗口打开（DropDownOpening、DropDownOpened, 关闭后 DropDownClosed）
+        ''' </summary>
+        Friend Sub DropDown(ByVal box As Control)
+            If Opened Then Exit Sub
+            RaiseFormEvent("DropDownOpening", EventArgs.Empty)
+            _dropDownBox = box
+            Show()
+            RaiseFormEvent("DropDownOpened", EventArgs.Empty)
+        End Sub
+
         Private Sub Host_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
             _host.Controls.Remove(Pane)
             _host = Nothing
             Closed()
+            If _dropDownBox Is Nothing Then Exit Sub
+            _dropDownBox = Nothing
+            RaiseFormEvent("DropDownClosed", EventArgs.Empty)
         End Sub
 
         ''' <summary>
