@@ -1,7 +1,7 @@
 Option Compare Text
 
 ''' <summary>
-''' 表格：绘制、编辑、选择、排序、滚动及鼠标键盘事件时执行项目的事件代码
+''' 表格：绘制、编辑、选择、保存行、调整列宽行高、拖动列、滚动及鼠标键盘事件时执行项目的事件代码
 ''' </summary>
 Partial Public Class C1FlexDataGrid
 
@@ -54,6 +54,10 @@ Partial Public Class C1FlexDataGrid
         If ProjectMethods() IsNot Nothing Then RunCell(ProjectMethods.DrawCellMethod, "DrawCell", e.RowIndex, e.ColumnIndex, e.CellStyle)
     End Sub
 
+    Private Sub EventCode_RowPrePaint(ByVal sender As Object, ByVal e As DataGridViewRowPrePaintEventArgs) Handles Me.RowPrePaint
+        If ProjectMethods() IsNot Nothing Then RunCell(ProjectMethods.BeforeDrawRowMethod, "BeforeDrawRow", e.RowIndex, -1)
+    End Sub
+
     Private Sub EventCode_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles Me.CellBeginEdit
         If ProjectMethods() Is Nothing Then Exit Sub
         Dim args As RowColEventArgs = RunCell(ProjectMethods.PrepareEditMethod, "PrepareEdit", e.RowIndex, e.ColumnIndex)
@@ -93,28 +97,30 @@ Partial Public Class C1FlexDataGrid
     ''' <summary>
     ''' KeyDown、KeyUp：代码取消时按键不再传给表格
     ''' </summary>
-    Private Sub RunKey(ByVal m As Reflection.MethodInfo, ByVal e As System.Windows.Forms.KeyEventArgs)
-        If m Is Nothing OrElse Table Is Nothing Then Exit Sub
+    Private Sub RunKey(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If Table Is Nothing OrElse Table.BaseTable Is Nothing Then Exit Sub
+        Dim tm As Reflection.MethodInfo = EventCode.TableMethod(Table.BaseTable.TableName, eventName)
+        If m Is Nothing AndAlso tm Is Nothing Then Exit Sub
         Dim args As New KeyEventArgs(e, Table)
         EventCode.Run(m, args)
+        EventCode.Run(tm, args)
         If args.Handled Then e.Handled = True
         If args.SuppressKeyPress Then e.SuppressKeyPress = True
     End Sub
 
     Private Sub EventCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If Settings() IsNot Nothing Then RunKey(Settings._keyDownHandler, e)
+        If Settings() IsNot Nothing Then RunKey(Settings._keyDownHandler, "KeyDown", e)
     End Sub
 
     Private Sub EventCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        If Settings() IsNot Nothing Then RunKey(Settings._keyUpHandler, e)
+        If Settings() IsNot Nothing Then RunKey(Settings._keyUpHandler, "KeyUp", e)
     End Sub
 
     Private Sub EventCode_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles Me.Scroll
-        If Settings() IsNot Nothing AndAlso Table IsNot Nothing Then EventCode.Run(Settings._scrollHandler, New TableEventArgs(Table))
-    End Sub
-
-    Private Sub EventCode_Sorted(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Sorted
-        If Table IsNot Nothing Then EventCode.Raise("AfterSort", New TableEventArgs(Table))
+        If Settings() Is Nothing OrElse Table Is Nothing OrElse Table.BaseTable Is Nothing Then Exit Sub
+        Dim args As New TableEventArgs(Table)
+        EventCode.Run(Settings._scrollHandler, args)
+        EventCode.Run(EventCode.TableMethod(Table.BaseTable.TableName, "AfterScroll"), args)
     End Sub
 
     ''' <summary>
@@ -122,11 +128,111 @@ Partial Public Class C1FlexDataGrid
     ''' </summary>
     Private Sub EventCode_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.AfterRowColChange
         If Table Is Nothing OrElse e.Row < 0 Then Exit Sub
-        EventCode.Raise("AfterSelChange", New RowColPositionEventArgs(Table, e.Row))
+        EventCode.RaiseTable("AfterSelChange", Table, New RowColPositionEventArgs(Table, e.Row))
         If e.Row <> _eventPosition Then
             _eventPosition = e.Row
-            EventCode.Raise("PositionChanged", New RowColPositionEventArgs(Table, e.Row))
+            EventCode.RaiseTable("PositionChanged", Table, New RowColPositionEventArgs(Table, e.Row))
         End If
+    End Sub
+
+    '当前行的单元格是否改过，离开该行时执行BeforeSaveDataRow
+    Private _rowChanged As Boolean
+
+    Private Sub EventCode_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellValueChanged
+        If e.RowIndex >= 0 AndAlso e.RowIndex = CurrentCellAddress.Y Then _rowChanged = True
+    End Sub
+
+    ''' <summary>
+    ''' BeforeSaveDataRow：离开改过的行时（行的修改保存之前）执行，代码取消时回到该行
+    ''' </summary>
+    Private Sub EventCode_RowLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.RowLeave
+        If Not _rowChanged OrElse ProjectMethods() Is Nothing Then Exit Sub
+        _rowChanged = False
+        Dim args As RowColEventArgs = RunCell(ProjectMethods.BeforeSaveRowMethod, "BeforeSaveDataRow", e.RowIndex, -1)
+        If args Is Nothing OrElse Not args.Cancel OrElse Not IsHandleCreated Then Exit Sub
+        Dim cell As DataGridViewCell = Rows(e.RowIndex).Cells(Math.Max(0, e.ColumnIndex))
+        BeginInvoke(New MethodInvoker(Sub()
+                                          CurrentCell = cell
+                                          _rowChanged = True
+                                      End Sub))
+    End Sub
+
+    '上次选择变化后的选定区域
+    Private _eventRange As CellRange
+
+    ''' <summary>
+    ''' 选定的单元格变化后执行AfterSelRangeChange，参数中有原来和现在的选定区域
+    ''' </summary>
+    Private Sub EventCode_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SelectionChanged
+        If Table Is Nothing OrElse SelectedCells.Count = 0 Then Exit Sub
+        Dim cells As List(Of DataGridViewCell) = SelectedCells.Cast(Of DataGridViewCell).ToList
+        Dim range As New CellRange(Table, cells.Min(Function(c) c.RowIndex), cells.Min(Function(c) c.ColumnIndex), cells.Max(Function(c) c.RowIndex), cells.Max(Function(c) c.ColumnIndex))
+        EventCode.RaiseTable("AfterSelRangeChange", Table, New CellRangeChangeEventArgs(Table, _eventRange, range))
+        _eventRange = range
+    End Sub
+
+    Private Sub EventCode_ColumnWidthChanged(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Me.ColumnWidthChanged
+        EventCode.RaiseTable("AfterResizeColumn", Table, New RowColPositionEventArgs(Table, e.Column.Index))
+    End Sub
+
+    Private Sub EventCode_RowHeightChanged(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles Me.RowHeightChanged
+        EventCode.RaiseTable("AfterResizeRow", Table, New RowColPositionEventArgs(Table, e.Row.Index))
+    End Sub
+
+    Private Sub EventCode_ColumnDisplayIndexChanged(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Me.ColumnDisplayIndexChanged
+        EventCode.RaiseTable("AfterDragColumn", Table, New RowColPositionEventArgs(Table, e.Column.DisplayIndex))
+    End Sub
+
+    ''' <summary>
+    ''' 编辑框出现时执行SetupEditor，并让编辑框的按键和内容变化执行KeyDownEdit、KeyUpEdit、KeyPressEdit和ChangeEdit
+    ''' </summary>
+    Private Sub EventCode_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles Me.EditingControlShowing
+        RemoveHandler e.Control.KeyDown, AddressOf EventCode_EditKeyDown
+        AddHandler e.Control.KeyDown, AddressOf EventCode_EditKeyDown
+        RemoveHandler e.Control.KeyUp, AddressOf EventCode_EditKeyUp
+        AddHandler e.Control.KeyUp, AddressOf EventCode_EditKeyUp
+        RemoveHandler e.Control.KeyPress, AddressOf EventCode_EditKeyPress
+        AddHandler e.Control.KeyPress, AddressOf EventCode_EditKeyPress
+        RemoveHandler e.Control.TextChanged, AddressOf EventCode_EditTextChanged
+        AddHandler e.Control.TextChanged, AddressOf EventCode_EditTextChanged
+        RunCell(EventCode.Method("SetupEditor"), "SetupEditor", CurrentCellAddress.Y, CurrentCellAddress.X)
+    End Sub
+
+    ''' <summary>
+    ''' 以当前单元格执行编辑框的按键事件代码；代码设置Handled或SuppressKeyPress时按键不再传给编辑框
+    ''' </summary>
+    Private Sub RunEditKey(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim r As Row = EventRow(CurrentCellAddress.Y)
+        If r Is Nothing Then Exit Sub
+        Dim tm As Reflection.MethodInfo = EventCode.TableMethod(Table.BaseTable.TableName, eventName)
+        If m Is Nothing AndAlso tm Is Nothing Then Exit Sub
+        Dim args As New KeyEditEventArgs(New KeyEventArgs(e, Table), Table, r, EventCol(CurrentCellAddress.X))
+        EventCode.Run(m, args)
+        EventCode.Run(tm, args)
+        If args.Handled Then e.Handled = True
+        If args.SuppressKeyPress Then e.SuppressKeyPress = True
+    End Sub
+
+    Private Sub EventCode_EditKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If Settings() IsNot Nothing Then RunEditKey(Settings._keyDownEditHandler, "KeyDownEdit", e)
+    End Sub
+
+    Private Sub EventCode_EditKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        RunEditKey(EventCode.Method("KeyUpEdit"), "KeyUpEdit", e)
+    End Sub
+
+    ''' <summary>
+    ''' KeyPressEdit：参数的KeyData为输入字符的字符码
+    ''' </summary>
+    Private Sub EventCode_EditKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        If Settings() Is Nothing Then Exit Sub
+        Dim key As New System.Windows.Forms.KeyEventArgs(CType(AscW(e.KeyChar), Keys))
+        RunEditKey(Settings._pressEditHandler, "KeyPressEdit", key)
+        If key.Handled Then e.Handled = True
+    End Sub
+
+    Private Sub EventCode_EditTextChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If Settings() IsNot Nothing AndAlso EditingControl Is sender Then RunCell(Settings._changeEditHandler, "ChangeEdit", CurrentCellAddress.Y, CurrentCellAddress.X)
     End Sub
 
 End Class
