@@ -124,22 +124,22 @@ Public Class CustomNavBarPanel
     Public Property ImageFile() As String
 
         Get
-
+            Return PagePro
         End Get
 
         Set(ByVal Value As String)
-
+            PagePro = Value
         End Set
     End Property
 
     Public Property SmallImageFile() As String
 
         Get
-
+            Return PagePro2
         End Get
 
         Set(ByVal Value As String)
-
+            PagePro2 = Value
         End Set
     End Property
 
@@ -324,10 +324,11 @@ Partial Public Class CustomRecordGrid
     Public Property Table() As String
 
         Get
-
+            Return TablePro
         End Get
         Set(ByVal Value As String)
-
+            TablePro = Value
+            ShowTable()
         End Set
     End Property
 
@@ -347,10 +348,11 @@ Partial Public Class CustomTable
     Public Property Table() As String
 
         Get
-
+            Return TablePro
         End Get
         Set(ByVal Value As String)
-
+            TablePro = Value
+            ShowTable()
         End Set
     End Property
 
@@ -388,7 +390,7 @@ Public Class CustomWebBrowser
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub WebPagePropertyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub WebPagePropertyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Browser.Navigated, Browser.DocumentTitleChanged
         Me.Invalidate()
     End Sub
 
@@ -953,7 +955,7 @@ Public Class CustomCheckedComboBox
         Next
         MultiEditor = New frmMultiValueEditor
         MultiEditor.Location = PointToScreen(New Point(0, Height))
-        MultiEditor.Size = New Size(Math.Max(Me.Width, Me.mdropDownWidth), Math.Max(Me.mdropDownHeight, MultiEditor.Height))
+        MultiEditor.Size = New Size(Math.Max(Math.Max(Me.Width, Me.mdropDownWidth), MultiEditor.Width), Math.Max(Me.mdropDownHeight, MultiEditor.Height))
         '本控件的列表放在下拉窗体自己的列表的位置
         Dim own As CustomCheckedListBox = MultiEditor.CheckedListBox
         CheckedListBox.Bounds = own.Bounds
@@ -1256,7 +1258,7 @@ Public Class CustomComboBox
 #End Region
 
 #Region "内部事件"
-    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ReadOnlyChanged
         ' Re-applies the stored ReadOnly value whenever this handler runs. It does not change the
         ' value.
         CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)
@@ -1323,7 +1325,8 @@ Public Class CustomPictureBox
         End Get
         Set(ByVal value As String)
             ImageFilePro = value
-
+            ' The picture is read into memory, so the file is not kept open.
+            Image = If(IO.File.Exists(value), System.Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(value))), Nothing)
         End Set
     End Property
 
@@ -1566,7 +1569,7 @@ Partial Public Class CustomRadioButton
 
     Private ReadOnlyPro As BooleanEnum
 
-    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.CheckedChanged
         SetReadOnly()
     End Sub
 
@@ -1613,7 +1616,7 @@ Public Class CustomNumericComboBox
 
     Private ReadOnlyPro As BooleanEnum
 
-    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ReadOnlyChanged
         ' Re-applies the stored ReadOnly value whenever this handler runs. It does not change the
         ' value.
         CreaterFunctions.SetReadOnly(Me, Me.ReadOnly)

@@ -13,6 +13,9 @@ Friend Class FormProperty
 
     Friend Sub New()
         _form = New FormModel
+        AllowResize = True
+        ControlBox = True
+        StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
     End Sub
 
 #Region "属性定义"

@@ -12,7 +12,7 @@ Public Class RunWindowJobTests
     ''' <summary>
     ''' A project with a table 订单 and one window design of the given settings holding bound controls.
     ''' </summary>
-    Private Shared Function WriteProject(ByVal name As String, ByVal settings As String) As String
+    Private Shared Function WriteProject(ByVal name As String, ByVal settings As String, Optional ByVal more As Action(Of System.Data.DataSet) = Nothing) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim orders = ds.Tables.Add("订单")
         orders.Columns.Add("产品", GetType(String))
@@ -34,6 +34,7 @@ Public Class RunWindowJobTests
         controls.Rows.Add(name, "DateTimePicker1", "", CInt(ControlTypeEnum.DateTimePicker).ToString, "10,70,120,21", "BindingField=" & Uri.EscapeDataString("日期") & vbLf)
         controls.Rows.Add(name, "ComboBox1", "", CInt(ControlTypeEnum.ComboBox).ToString, "10,100,120,21", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "ComboList=" & Uri.EscapeDataString("食品|饮料|日用") & vbLf)
         controls.Rows.Add(name, "CheckedComboBox1", "", CInt(ControlTypeEnum.CheckedComboBox).ToString, "10,130,120,21", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
+        If more IsNot Nothing Then more(ds)
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Return path
@@ -179,6 +180,7 @@ Public Class RunWindowJobTests
                 DropDown(checkedBox, Sub(f)
                                          Dim editor = CType(f, frmMultiValueEditor)
                                          checks = String.Join(",", editor.CheckedListBox.CheckedItems.Cast(Of String))
+                                         Assert.True(editor.btnOK.Left >= 0)
                                          editor.CheckedListBox.SetItemChecked(2, True)
                                          editor.btnOK.PerformClick()
                                      End Sub)
@@ -360,6 +362,271 @@ Public Class RunWindowJobTests
                 grid.BeginEdit(True)
                 Assert.Equal(AutoCompleteMode.None, CType(grid.EditingControl, TextBox).AutoCompleteMode)
                 grid.EndEdit()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ARecordGridShowsItsTablesRecordsAndAPageOfEachChildTable()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim items = ds.Tables.Add("明细")
+                                               items.Columns.Add("产品", GetType(String))
+                                               items.Columns.Add("数量", GetType(Integer))
+                                               items.Rows.Add("PD01", 3)
+                                               items.Rows.Add("PD02", 5)
+                                               items.Rows.Add("PD02", 7)
+                                               Dim relations = ds.Tables.Add("DYNA_Relations")
+                                               For Each c In {"Name", "ParentTable", "ChildTable", "ParentColumns", "ChildColumns"}
+                                                   relations.Columns.Add(c, GetType(String))
+                                               Next
+                                               relations.Columns.Add("CascadeUpdate", GetType(Boolean))
+                                               relations.Columns.Add("CascadeDelete", GetType(Boolean))
+                                               relations.Columns.Add("RelationPath", GetType(Integer))
+                                               relations.Rows.Add("订单明细", "订单", "明细", "产品", "产品", False, False, 0)
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "RecordGrid1", "", CInt(ControlTypeEnum.RecordGrid).ToString, "150,10,300,200", "")
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "Table1", "", CInt(ControlTypeEnum.Table).ToString, "150,220,300,100", "RelationTable=" & Uri.EscapeDataString("明细") & vbLf)
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                GlobalProperties.DataTables("订单").DataCols("标签").Settings.ShowInRecordGrid = BooleanEnum.FalseString
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim records = CType(w.Controls("RecordGrid1"), CustomRecordGrid)
+                Assert.Equal({"产品", "日期", "类别"}, records.Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName).ToArray())
+                Dim page = records.Tabs.TabPages.Cast(Of ChildTableTabPage).Single()
+                Assert.Equal("明细", page.Text)
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Equal(1, records.Grid.CurrentCell.RowIndex)
+                Assert.Equal({5, 7}, page.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                records.Grid.CurrentCell = records.Grid.Rows(0).Cells("产品")
+                Assert.Equal("PD01", w.Controls("TextBox1").Text)
+                Assert.Equal({3}, page.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                Dim items = CType(w.Controls("Table1"), CustomTable)
+                Assert.Equal({3}, items.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWindowOpensCentredWithAControlBoxAndASizableBorderUnlessItsSheetSaysOtherwise()
+        For Each settings In {"", "ControlBox=False" & vbLf & "AllowResize=False" & vbLf}
+            Dim path = WriteProject("订单窗口", settings)
+            Try
+                Using form = OpenMainForm(path)
+                    Dim w = GlobalProperties.Forms("订单窗口")
+                    w.Show()
+                    Dim host = w.Pane.FindForm()
+                    Assert.Equal(settings = "", host.ControlBox)
+                    Assert.Equal(If(settings = "", FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), host.FormBorderStyle)
+                    Assert.Equal(FormStartPosition.CenterScreen, host.StartPosition)
+                    w.Close()
+                End Using
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AWindowDockedInTheDocumentAreaTakesAPageBesideItsTableInPlaceOfTheGrid()
+        Dim path = WriteProject("文档窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Document" & vbLf)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("文档窗口")
+                w.Show()
+                Dim document = CType(form.tabControl1.TabPages(1), C1PanelPage)
+                Assert.Equal("文档窗口", document.Text)
+                Assert.Same(document, form.tabControl1.SelectedTab)
+                Assert.True(w.Pane.Parent.Visible)
+                Assert.False(form.Grid.Visible)
+                Assert.Equal("PD01", w.Controls("TextBox1").Text)
+                form.tabControl1.SelectedIndex = 0
+                Assert.False(w.Pane.Parent.Visible)
+                Assert.True(form.Grid.Visible)
+                form.tabControl1.SelectedTab = document
+                w.Close()
+                Assert.DoesNotContain(document, form.tabControl1.TabPages.Cast(Of TabPage))
+                Assert.True(form.Grid.Visible)
+                Assert.Equal(0, form.tabControl1.SelectedIndex)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyInputsPutTheirStateBackWhenTheBaseStateChanges()
+        Dim combo As New CustomComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        CType(combo, TextBox).ReadOnly = False
+        Assert.True(CType(combo, TextBox).ReadOnly)
+        Dim number As New CustomNumericComboBox With {.ReadOnly = BooleanEnum.TrueString}
+        CType(number, TextBox).ReadOnly = False
+        Assert.True(CType(number, TextBox).ReadOnly)
+        Dim radio As New CustomRadioButton With {.ReadOnly = BooleanEnum.TrueString}
+        radio.AutoCheck = True
+        radio.Checked = True
+        Assert.False(radio.AutoCheck)
+    End Sub
+    <Fact>
+    Public Sub ABoundPictureBoxShowsTheFirstPictureOfTheCurrentRow()
+        Dim png = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Using b As New Bitmap(7, 5)
+            b.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim orders = ds.Tables("订单")
+                                               orders.Columns.Add("图片", GetType(String))
+                                               orders.Rows(0)("图片") = png & vbCrLf & "other.png"
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "PictureBox1", "", CInt(ControlTypeEnum.PictureBox).ToString, "150,10,100,100", "BindingField=" & Uri.EscapeDataString("图片") & vbLf)
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim picture = CType(w.Controls("PictureBox1"), CustomPictureBox)
+                Assert.Equal(New Size(7, 5), picture.Image.Size)
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Null(picture.Image)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+            File.Delete(png)
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Lets the program run (timers tick) for the given time.
+    ''' </summary>
+    Private Shared Sub Wait(ByVal milliseconds As Integer)
+        Dim limit = Date.Now.AddMilliseconds(milliseconds)
+        Do While Date.Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub ADockedWindowShowsItsCaptionBarClosesFromItAndHidesItsAreaWhenTheMouseIsAway()
+        Dim path = WriteProject("停靠窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Left" & vbLf & "ShowDockCaption=True" & vbLf & "ShowCloseButton=True" & vbLf & "AutoHide=True" & vbLf)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("停靠窗口")
+                w.Show()
+                Dim area = CType(form.tabControl1.TabPages(0), C1MainTablePage).LeftDockArea
+                Assert.Equal("停靠窗口", area.Controls.Find("Caption", True).Single().Text)
+                Dim width = area.Width
+                form.Grid.Focus()
+                Cursor.Position = form.PointToScreen(New Point(form.ClientSize.Width - 5, form.ClientSize.Height - 5))
+                Wait(700)
+                Assert.Equal(6, area.Width)
+                Cursor.Position = area.PointToScreen(New Point(3, 100))
+                Wait(700)
+                Assert.Equal(width, area.Width)
+                CType(area.Controls.Find("CloseButton", True).Single(), Button).PerformClick()
+                Assert.False(w.Opened)
+                Assert.False(area.Visible)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ABoundRadioButtonTrackBarAndProgressBarShowTheirColumnsAndTheInputsWriteThem()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim orders = ds.Tables("订单")
+                                               orders.Columns.Add("数量", GetType(Integer))
+                                               orders.Columns.Add("已付", GetType(Boolean))
+                                               orders.Rows(0)("数量") = 3
+                                               orders.Rows(0)("已付") = True
+                                               orders.Rows(1)("数量") = 50
+                                               orders.Rows(1)("已付") = False
+                                               Dim controls = ds.Tables("DYNA_FormControls")
+                                               For Each c In {ControlTypeEnum.RadioButton, ControlTypeEnum.TrackBar, ControlTypeEnum.ProgressBar}
+                                                   controls.Rows.Add("订单窗口", c.ToString() & "1", "", CInt(c).ToString, "150," & (10 + 40 * controls.Rows.Count) & ",100,30", "BindingField=" & Uri.EscapeDataString(If(c = ControlTypeEnum.RadioButton, "已付", "数量")) & vbLf)
+                                               Next
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim radio = CType(w.Controls("RadioButton1"), RadioButton)
+                Dim track = CType(w.Controls("TrackBar1"), TrackBar)
+                Dim progress = CType(w.Controls("ProgressBar1"), ProgressBar)
+                Assert.True(radio.Checked)
+                Assert.Equal(3, track.Value)
+                Assert.Equal(3, progress.Value)
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.False(radio.Checked)
+                Assert.Equal(track.Maximum, track.Value)
+                Assert.Equal(50, progress.Value)
+                track.Value = 4
+                radio.Checked = True
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(1)
+                Assert.Equal(4, row("数量"))
+                Assert.Equal(True, row("已付"))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ABoundListBoxSelectsAndACheckedListBoxChecksTheValueOfTheCurrentRowAndWriteTheChoice()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               Dim controls = ds.Tables("DYNA_FormControls")
+                                               controls.Rows.Add("订单窗口", "ListBox1", "", CInt(ControlTypeEnum.ListBox).ToString, "150,10,100,60", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "ComboList=" & Uri.EscapeDataString("食品|饮料|日用") & vbLf)
+                                               controls.Rows.Add("订单窗口", "CheckedListBox1", "", CInt(ControlTypeEnum.CheckedListBox).ToString, "150,80,100,60", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim list = CType(w.Controls("ListBox1"), ListBox)
+                Dim checks = CType(w.Controls("CheckedListBox1"), CheckedListBox)
+                Assert.Equal("食品", list.SelectedItem)
+                Assert.Equal({"甲"}, checks.CheckedItems.Cast(Of String).ToArray())
+                form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                Assert.Equal("饮料", list.SelectedItem)
+                Assert.Equal({"乙", "丙"}, checks.CheckedItems.Cast(Of String).ToArray())
+                list.SelectedIndex = 2
+                checks.SetItemChecked(0, True)
+                Wait(100)
+                Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(1)
+                Assert.Equal("日用", row("类别"))
+                Assert.Equal("甲,乙,丙", row("标签"))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ADropDownBoxOpensItsDropDownWindowUnderItself()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               ds.Tables("DYNA_Forms").Rows.Add("下拉", "订单", "FormStyle=DropDownForm" & vbLf)
+                                               ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "DropDownBox1", "", CInt(ControlTypeEnum.DropDownBox).ToString, "150,10,100,21", "DropFormName=" & Uri.EscapeDataString("下拉") & vbLf)
+                                           End Sub)
+        Try
+            Using form = OpenMainForm(path)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim box = CType(w.Controls("DropDownBox1"), CustomDropDownBox)
+                box.OpenDropDown()
+                Wait(300)
+                Dim dropDown = GlobalProperties.Forms("下拉")
+                Assert.True(dropDown.Opened)
+                Dim host = dropDown.Pane.FindForm()
+                Assert.Equal(FormBorderStyle.None, host.FormBorderStyle)
+                Assert.Equal(box.PointToScreen(New Point(0, box.Height)), host.Location)
+                dropDown.Close()
+                box.ReadOnly = BooleanEnum.TrueString
+                box.OpenDropDown()
+                Assert.False(dropDown.Opened)
+                w.Close()
             End Using
         Finally
             File.Delete(path)

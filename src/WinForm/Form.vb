@@ -12,6 +12,12 @@ Namespace WinForm
         Private _host As System.Windows.Forms.Form
         '停靠时所在的停靠区域
         Private _dock As C1DockArea
+        '停靠在区域中的控件: 窗口板, 或带标题栏时包着它的面板
+        Private _docked As Control
+        '停靠时所在的主窗口页面
+        Private _mainPage As C1MainPage
+        '作为下拉窗口打开时的下拉框
+        Private _dropDownBox As Control
 
         ''' <summary>
         ''' 按窗口设计建立窗口: 设计的控件放在窗口板中, 绑定了列的控件记在 _bindingMap 中
@@ -33,6 +39,11 @@ Namespace WinForm
                 _formTop = sheet.Top
                 _maximizeBox = sheet.MaximizeBox
                 _minimizeBox = sheet.MinimizeBox
+                _controlBox = sheet.ControlBox
+                _allowResize = sheet.AllowResize
+                _showDockCaption = sheet.ShowDockCaption
+                _showCloseButton = sheet.ShowCloseButton
+                _autoHide = sheet.AutoHide
                 _timerInterval = If(sheet.TimerEnabled, sheet.TimerInterval, 0)
                 If sheet.TimerTick IsNot Nothing Then _timerCode = sheet.TimerTick.ToString
                 _page = sheet.Page
@@ -66,13 +77,31 @@ Namespace WinForm
             If Not String.IsNullOrEmpty(items) Then
                 If TypeOf c Is CustomComboBox Then CType(c, CustomComboBox).Items.AddRange(items.Split("|"c))
                 If TypeOf c Is CustomCheckedComboBox Then CType(c, CustomCheckedComboBox).Items.AddRange(items.Split("|"c))
+                If TypeOf c Is ListBox Then CType(c, ListBox).Items.AddRange(items.Split("|"c))
             End If
+            '记录表格显示窗口的表的记录, 表格显示其绑定表的记录
+            If TypeOf c Is CustomRecordGrid Then CType(c, CustomRecordGrid).Table = _tableName
+            Dim dropForm As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("DropFormName")
+            If TypeOf c Is CustomDropDownBox AndAlso dropForm IsNot Nothing Then CType(c, CustomDropDownBox).DropFormName = TryCast(dropForm.GetValue(sheet), String)
+            Dim bound As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("RelationTable")
+            If TypeOf c Is CustomTable AndAlso bound IsNot Nothing Then CType(c, CustomTable).Table = TryCast(bound.GetValue(sheet), String)
             Dim pd As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("BindingField")
             Dim field As String = If(pd Is Nothing, Nothing, TryCast(pd.GetValue(sheet), String))
             If String.IsNullOrEmpty(field) Then Exit Sub
             _bindingMap(c) = field
             If TypeOf c Is CheckBox Then
                 AddHandler CType(c, CheckBox).CheckedChanged, AddressOf Control_ValueChanged
+            ElseIf TypeOf c Is RadioButton Then
+                AddHandler CType(c, RadioButton).CheckedChanged, AddressOf Control_ValueChanged
+            ElseIf TypeOf c Is TrackBar Then
+                AddHandler CType(c, TrackBar).ValueChanged, AddressOf Control_ValueChanged
+            ElseIf TypeOf c Is CheckedListBox Then
+                'ItemCheck 在勾选改变之前发生: 改变之后再写入
+                AddHandler CType(c, CheckedListBox).ItemCheck, Sub(sender As Object, e As ItemCheckEventArgs)
+                                                                    If c.IsHandleCreated Then c.BeginInvoke(New EventHandler(AddressOf Control_ValueChanged), c, EventArgs.Empty)
+                                                                End Sub
+            ElseIf TypeOf c Is ListBox Then
+                AddHandler CType(c, ListBox).SelectedIndexChanged, AddressOf Control_ValueChanged
             Else
                 AddHandler c.TextChanged, AddressOf Control_ValueChanged
             End If
@@ -125,13 +154,23 @@ Namespace WinForm
                 Timer.Start()
             End If
             Dim page As C1MainPage = MainForm.Instance.tabControl1.TabPages.OfType(Of C1MainPage).FirstOrDefault(Function(p) p.Table Is table)
-            If _formStyle = FormStyleEnum.停靠 AndAlso page IsNot Nothing AndAlso (_dockArea = DockAreaEnum.Left OrElse _dockArea = DockAreaEnum.Right OrElse _dockArea = DockAreaEnum.Bottom) Then
+            If _formStyle = FormStyleEnum.停靠 AndAlso page IsNot Nothing Then
+                _mainPage = page
                 _dock = page.GetDockArea(_dockArea)
-                _dock.AddPane(Pane)
-                page.ShowDockAreas(GlobalProperties.CurrentTable)
+                _docked = DockedPane()
+                _dock.AddPane(_docked)
+                If Not IsDocument() Then _dock.AutoHide = _autoHide
+                If IsDocument() Then page.ShowDocument(_caption) Else page.ShowDockAreas(GlobalProperties.CurrentTable)
                 Exit Sub
             End If
-            _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ShowInTaskbar = False}
+            _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ControlBox = _controlBox, .FormBorderStyle = If(_allowResize, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), .ShowInTaskbar = False}
+            If _dropDownBox IsNot Nothing Then
+                '下拉窗口: 无边框, 在下拉框下面, 离开它时关闭
+                _host.FormBorderStyle = FormBorderStyle.None
+                _host.StartPosition = FormStartPosition.Manual
+                _host.Location = _dropDownBox.PointToScreen(New Point(0, _dropDownBox.Height))
+                AddHandler _host.Deactivate, Sub(sender As Object, e As EventArgs) CType(sender, System.Windows.Forms.Form).Close()
+            End If
             Pane.Dock = DockStyle.Fill
             _host.Controls.Add(Pane)
             AddHandler _host.FormClosing, Sub(sender As Object, e As FormClosingEventArgs) RaiseFormEvent("BeforeClose", e)
@@ -155,16 +194,58 @@ Namespace WinForm
                 Dim e As New CancelEventArgs
                 RaiseFormEvent("BeforeClose", e)
                 If e.Cancel Then Exit Sub
-                _dock.RemovePane(Pane)
+                _dock.RemovePane(_docked)
+                If _docked IsNot Pane Then _docked.Controls.Remove(Pane)
                 _dock = Nothing
+                If IsDocument() Then _mainPage.CloseDocument()
                 Closed()
             End If
+        End Sub
+
+        ''' <summary>
+        ''' 停靠的控件: 显示标题或允许关闭时, 窗口板上面加一个标题栏（窗口标题, 关闭按钮）
+        ''' </summary>
+        Private Function DockedPane() As Control
+            If Not _showDockCaption AndAlso Not _showCloseButton Then Return Pane
+            Dim holder As New Panel With {.Name = _mmName, .Size = New Size(Pane.Width, Pane.Height + 20)}
+            Dim bar As New Panel With {.Name = "CaptionBar", .Dock = DockStyle.Top, .Height = 20, .BackColor = SystemColors.ActiveCaption}
+            If _showDockCaption Then bar.Controls.Add(New Label With {.Name = "Caption", .Text = _caption, .Dock = DockStyle.Fill, .ForeColor = SystemColors.ActiveCaptionText, .TextAlign = ContentAlignment.MiddleLeft})
+            If _showCloseButton Then
+                Dim closeButton As New Button With {.Name = "CloseButton", .Text = "×", .Dock = DockStyle.Right, .Width = 20, .FlatStyle = FlatStyle.Flat}
+                AddHandler closeButton.Click, Sub(sender As Object, e As EventArgs) Close()
+                bar.Controls.Add(closeButton)
+            End If
+            Pane.Dock = DockStyle.Fill
+            holder.Controls.Add(Pane)
+            holder.Controls.Add(bar)
+            Return holder
+        End Function
+
+        ''' <summary>
+        ''' 停靠在文档区域（停靠区域为文档或默认）
+        ''' </summary>
+        Private Function IsDocument() As Boolean
+            Return _dockArea = DockAreaEnum.Document OrElse _dockArea = DockAreaEnum.Default
+        End Function
+
+        ''' <summary>
+        ''' 作为下拉框的下拉窗口打开（DropDownOpening、DropDownOpened, 关闭后 DropDownClosed）
+        ''' </summary>
+        Friend Sub DropDown(ByVal box As Control)
+            If Opened Then Exit Sub
+            RaiseFormEvent("DropDownOpening", EventArgs.Empty)
+            _dropDownBox = box
+            Show()
+            RaiseFormEvent("DropDownOpened", EventArgs.Empty)
         End Sub
 
         Private Sub Host_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
             _host.Controls.Remove(Pane)
             _host = Nothing
             Closed()
+            If _dropDownBox Is Nothing Then Exit Sub
+            _dropDownBox = Nothing
+            RaiseFormEvent("DropDownClosed", EventArgs.Empty)
         End Sub
 
         ''' <summary>
@@ -246,6 +327,28 @@ Namespace WinForm
                 If _dataRow IsNot Nothing AndAlso _dataRow.Table.Columns.Contains(item.Value) Then value = _dataRow(item.Value)
                 If TypeOf item.Key Is CheckBox Then
                     CType(item.Key, CheckBox).Checked = (TypeOf value Is Boolean AndAlso CBool(value))
+                ElseIf TypeOf item.Key Is RadioButton Then
+                    CType(item.Key, RadioButton).Checked = (TypeOf value Is Boolean AndAlso CBool(value))
+                ElseIf TypeOf item.Key Is TrackBar Then
+                    Dim bar As TrackBar = CType(item.Key, TrackBar)
+                    bar.Value = Math.Min(bar.Maximum, Math.Max(bar.Minimum, If(IsNumeric(value), CInt(value), bar.Minimum)))
+                ElseIf TypeOf item.Key Is ProgressBar Then
+                    Dim bar As ProgressBar = CType(item.Key, ProgressBar)
+                    bar.Value = Math.Min(bar.Maximum, Math.Max(bar.Minimum, If(IsNumeric(value), CInt(value), bar.Minimum)))
+                ElseIf TypeOf item.Key Is CheckedListBox Then
+                    '勾选值中以逗号分隔的各项
+                    Dim list As CheckedListBox = CType(item.Key, CheckedListBox)
+                    Dim values As String() = Convert.ToString(value).Split(","c)
+                    For i As Integer = 0 To list.Items.Count - 1
+                        list.SetItemChecked(i, values.Contains(list.GetItemText(list.Items(i))))
+                    Next
+                ElseIf TypeOf item.Key Is ListBox Then
+                    Dim list As ListBox = CType(item.Key, ListBox)
+                    list.SelectedIndex = list.FindStringExact(Convert.ToString(value))
+                ElseIf TypeOf item.Key Is CustomPictureBox Then
+                    '图片框显示列中的第一个附件
+                    Dim files As List(Of String) = Table.AttachFiles(value)
+                    CType(item.Key, CustomPictureBox).ImageFile = If(files.Count = 0, Nothing, GlobalProperties.Tables(_tableName).AttachFilePath(item.Value, files(0)))
                 ElseIf TypeOf item.Key Is C1.Win.C1Input.C1TextBox Then
                     CType(item.Key, C1.Win.C1Input.C1TextBox).Value = value
                 Else
@@ -270,6 +373,15 @@ Namespace WinForm
             Dim value As Object
             If TypeOf c Is CheckBox Then
                 value = CType(c, CheckBox).Checked
+            ElseIf TypeOf c Is RadioButton Then
+                value = CType(c, RadioButton).Checked
+            ElseIf TypeOf c Is TrackBar Then
+                value = CType(c, TrackBar).Value
+            ElseIf TypeOf c Is ProgressBar Then
+                Exit Sub
+            ElseIf TypeOf c Is CheckedListBox Then
+                Dim list As CheckedListBox = CType(c, CheckedListBox)
+                value = String.Join(",", list.CheckedItems.Cast(Of Object).Select(Function(x) list.GetItemText(x)))
             ElseIf TypeOf c Is C1.Win.C1Input.C1TextBox Then
                 value = CType(c, C1.Win.C1Input.C1TextBox).Value
             Else
