@@ -83,4 +83,23 @@ Partial Public Class DataTable
         RunRowCol(FriendProperties.CurrentProjectProperty.DataRowDeletedMethod, "DataRowDeleted", e.Row, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' 单行模式（记录表格）所用的事件：填入本表表属性中编译好的代码（没有时为Nothing）；
+    ''' 表属性中没有单元格进入离开、鼠标按下松开移动和焦点的事件，那几个保持为Nothing
+    ''' </summary>
+    Friend Sub FillEventCaches()
+        If _DataTable Is Nothing Then Exit Sub
+        Dim name As String = _DataTable.TableName
+        _beforeEditMethod = EventCode.TableMethod(name, "PrepareEdit")
+        _validateEditMethod = EventCode.TableMethod(name, "ValidateEdit")
+        _afterEditMethod = EventCode.TableMethod(name, "AfterEdit")
+        _keyDownMethod = EventCode.TableMethod(name, "KeyDown")
+        _keyPressMethod = EventCode.TableMethod(name, "KeyPressEdit")
+        _keyUpMethod = EventCode.TableMethod(name, "KeyUp")
+        _clickMethod = EventCode.TableMethod(name, "Click")
+        _doubleClickMethod = EventCode.TableMethod(name, "DoubleClick")
+        _frdMouseEnterCellMethod = EventCode.TableMethod(name, "MouseEnterCell")
+        _frdMouseLeaveCellMethod = EventCode.TableMethod(name, "MouseLeaveCell")
+    End Sub
+
 End Class

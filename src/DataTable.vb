@@ -29,6 +29,7 @@ Partial Public Class DataTable
         End Get
         Set(ByVal value As System.Data.DataTable)
             _DataTable = value
+            FillEventCaches()
         End Set
     End Property
 

@@ -292,6 +292,11 @@ Friend Module EventCode
             .DataRowDeletedMethod = Method("DataRowDeleted")
             .DataRowDeletingMethod = Method("DataRowDeleting")
         End With
+        If GlobalProperties.DataTables IsNot Nothing Then
+            For Each dt As DataTable In GlobalProperties.DataTables
+                dt.FillEventCaches()
+            Next
+        End If
         If SharedState._projectSettings Is Nothing Then Exit Sub
         With SharedState._projectSettings
             .MouseEnterCellMethod = Method("MouseEnterCell")

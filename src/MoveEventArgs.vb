@@ -58,12 +58,22 @@ Public Class RowColEventArgs
     Private _RecordGrid As Evvivia.WinForm.RecordGrid
     Private _Style As DataGridViewCellStyle
 
-    Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal col As Col, Optional ByVal style As DataGridViewCellStyle = Nothing)
+    Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal col As Col, Optional ByVal style As DataGridViewCellStyle = Nothing, Optional ByVal recordGrid As Evvivia.WinForm.RecordGrid = Nothing)
         _Table = table
         _Row = row
         _Col = col
         _Style = style
+        _RecordGrid = recordGrid
     End Sub
+
+    ''' <summary>
+    ''' 发生事件的记录表格，只在记录表格的事件中有值
+    ''' </summary>
+    Public ReadOnly Property RecordGrid() As Evvivia.WinForm.RecordGrid
+        Get
+            Return _RecordGrid
+        End Get
+    End Property
 
     ''' <summary>
     ''' 所属的表

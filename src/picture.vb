@@ -32,10 +32,15 @@ Partial Public Class RecordGrid
 
 
     ''' <summary>
-    ''' Every time the grid is entered, the view is refreshed again.
+    ''' Every time the grid is entered, the view is refreshed again: bound again only when not bound to the table's view
+    ''' (the cell's editor coming and going enters the grid, and binding again would end the edit and move to the first column).
     ''' </summary>
     Private Sub RecordGrid_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
-        RefreshView()
+        If Table IsNot Nothing AndAlso DataSource Is Table.View Then
+            Refresh()
+        Else
+            RefreshView()
+        End If
     End Sub
 
     ''' <summary>

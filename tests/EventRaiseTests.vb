@@ -113,4 +113,55 @@ Public Class EventRaiseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ARecordGridInADesignedWindowRunsItsTablesEditClickAndKeyCode()
+        Dim folder = EventCodeJobTests.NewFolder()
+        Dim path = EventCodeJobTests.WriteProject(folder, New Dictionary(Of String, String), tableEvents:=New Dictionary(Of String, String) From {
+            {"PrepareEdit", "If e.Col.Name = ""金额"" Then e.Cancel = True"},
+            {"ValidateEdit", "If e.Col.Name = ""产品"" Then e.Cancel = True"},
+            {"AfterEdit", "Vars(""编辑"") = e.RecordGrid.Name & "":"" & e.Col.Name & ""="" & e.Row(""数量"")"},
+            {"Click", "Vars(""单击"") = e.Row(""产品"")"},
+            {"KeyDown", "Vars(""按键"") = e.KeyCode.ToString"}})
+        Dim ds As New System.Data.DataSet
+        ds.ReadXml(path, System.Data.XmlReadMode.ReadSchema)
+        ds.Tables.Add("DYNA_Forms").Columns.AddRange({New System.Data.DataColumn("Name"), New System.Data.DataColumn("TableName"), New System.Data.DataColumn("Settings")})
+        ds.Tables("DYNA_Forms").Rows.Add("订单窗口", "订单", "")
+        Dim controls = ds.Tables.Add("DYNA_FormControls")
+        For Each c In {"Form", "Name", "Parent", "ControlType", "Bounds", "Settings"}
+            controls.Columns.Add(c, GetType(String))
+        Next
+        controls.Rows.Add("订单窗口", "RecordGrid1", "", CInt(ControlTypeEnum.RecordGrid).ToString, "10,10,300,200", "")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Dim messages As New List(Of String)
+        Try
+            Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                Dim w = GlobalProperties.Forms("订单窗口")
+                w.Show()
+                Dim grid = CType(w.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                grid.CurrentCell = grid.Rows(0).Cells("金额")
+                Assert.False(grid.BeginEdit(True))
+                grid.CurrentCell = grid.Rows(0).Cells("产品")
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = "PD09"
+                Assert.False(grid.EndEdit())
+                grid.CancelEdit()
+                grid.EndEdit()
+                Assert.Equal("PD01", GlobalProperties.DataTables("订单").BaseTable.Rows(0)("产品"))
+                grid.CurrentCell = grid.Rows(1).Cells("数量")
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = "8"
+                grid.EndEdit()
+                Assert.Equal("RecordGrid1:数量=8", GlobalProperties.Vars("编辑"))
+                GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, 1)})
+                Assert.Equal("PD02", GlobalProperties.Vars("单击"))
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New System.Windows.Forms.KeyEventArgs(Keys.F5)})
+                Assert.Equal("F5", GlobalProperties.Vars("按键"))
+                w.Close()
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
 End Class
