@@ -156,6 +156,12 @@ Public Class EventRaiseTests
                 Assert.Equal("PD02", GlobalProperties.Vars("单击"))
                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New System.Windows.Forms.KeyEventArgs(Keys.F5)})
                 Assert.Equal("F5", GlobalProperties.Vars("按键"))
+                Dim sheet = ProjectFunction.LoadSheet(Of GridSettings)("订单")
+                sheet.Click = New EventString("Vars(""单击"") = e.Col.Name")
+                ProjectFunction.SaveSheet(sheet, "订单")
+                EventCode.Compile()
+                GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(2, 0)})
+                Assert.Equal("金额", GlobalProperties.Vars("单击"))
                 w.Close()
             End Using
             Assert.Empty(messages)
