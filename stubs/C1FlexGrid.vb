@@ -54,6 +54,8 @@ Namespace C1.Win.C1FlexGrid
         Private Const ColumnsTag As String = "Columns:"
         Private _columnInfoHead As String = ""
         Private WithEvents _editor As Control
+        ' Mono's new row: the current cell is leaving it; a row is being added to it
+        Private _leavingNewRow, _addingRow As Boolean
 
         ''' <summary>Raised when a cell is about to be edited.</summary>
         Public Event BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
@@ -100,9 +102,78 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+            CommitNewRow(e.RowIndex)
             MyBase.OnCellEndEdit(e)
             RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex, e.ColumnIndex))
         End Sub
+
+#Region "Mono's new row"
+
+        ''' <summary>
+        ''' Mono keeps the row begun in the new row pending and, going on to the next new row, cancels it and fails:
+        ''' an edit ended in the new row adds its row to the list, unannounced, as Mono counts the row as there.
+        ''' </summary>
+        Private Sub CommitNewRow(ByVal rowIndex As Integer)
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If rowIndex <> NewRowIndex OrElse list Is Nothing OrElse list.Position < 0 Then Exit Sub
+            Dim drv As DataRowView = TryCast(list.Current, DataRowView)
+            If drv Is Nothing OrElse Not drv.IsNew Then Exit Sub
+            list.RaiseListChangedEvents = False
+            Try
+                BindingContext(DataSource, DataMember).EndCurrentEdit()
+            Finally
+                list.RaiseListChangedEvents = True
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Mono begins the row with the current cell in the new row, which it removes: the current cell first steps to
+        ''' the row above. No row is begun while the current cell leaves the new row or while one is being begun.
+        ''' </summary>
+        Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+            If _leavingNewRow OrElse _addingRow Then Exit Sub
+            _addingRow = True
+            Try
+                If NewRowIndex > 0 Then MyBase.SetCurrentCellAddressCore(CurrentCellAddress.X, NewRowIndex - 1, True, False, False) Else MyBase.SetCurrentCellAddressCore(-1, -1, True, False, False)
+                MyBase.OnUserAddedRow(e)
+            Finally
+                _addingRow = False
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Leaving the new row, Mono cancels the row begun in it and enters the new row again: no row is begun then.
+        ''' A move to another cell of the new row without an edit goes through the row above.
+        ''' </summary>
+        Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+            Dim current As Point = CurrentCellAddress
+            If _leavingNewRow OrElse current.Y < 0 OrElse current.Y <> NewRowIndex OrElse (current.Y = rowIndex AndAlso current.X = columnIndex) Then
+                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+            End If
+            _leavingNewRow = True
+            Try
+                If rowIndex <> current.Y OrElse IsCurrentCellInEditMode Then Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+                If current.Y > 0 Then MyBase.SetCurrentCellAddressCore(current.X, current.Y - 1, setAnchorCellAddress, False, False) Else MyBase.SetCurrentCellAddressCore(-1, -1, setAnchorCellAddress, False, False)
+            Finally
+                _leavingNewRow = False
+            End Try
+            Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+        End Function
+
+        ''' <summary>
+        ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the edit ends and the next cell of its row is current.
+        ''' </summary>
+        Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+            If (keyData And Keys.KeyCode) <> Keys.Tab OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
+            Dim cell As Point = CurrentCellAddress
+            Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
+            Dim order As Integer = Columns(cell.X).DisplayIndex
+            Dim nextColumn As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso If(back, c.DisplayIndex < order, c.DisplayIndex > order)).OrderBy(Function(c) If(back, -c.DisplayIndex, c.DisplayIndex)).FirstOrDefault()
+            If EndEdit() AndAlso nextColumn IsNot Nothing Then CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
+            Return True
+        End Function
+
+#End Region
 
         Protected Overrides Sub OnCurrentCellChanged(ByVal e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
