@@ -161,7 +161,8 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         ''' <summary>
-        ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the edit ends and the next cell of its row is current.
+        ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the edit ends and the next cell of its row,
+        ''' after its last cell the first cell of the next new row, is current.
         ''' </summary>
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
             If (keyData And Keys.KeyCode) <> Keys.Tab OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
@@ -169,7 +170,12 @@ Namespace C1.Win.C1FlexGrid
             Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
             Dim order As Integer = Columns(cell.X).DisplayIndex
             Dim nextColumn As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso If(back, c.DisplayIndex < order, c.DisplayIndex > order)).OrderBy(Function(c) If(back, -c.DisplayIndex, c.DisplayIndex)).FirstOrDefault()
-            If EndEdit() AndAlso nextColumn IsNot Nothing Then CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
+            If Not EndEdit() Then Return True
+            If nextColumn IsNot Nothing Then
+                CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
+            ElseIf Not back Then
+                CurrentCell = Rows(NewRowIndex).Cells(Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
+            End If
             Return True
         End Function
 
