@@ -22,13 +22,6 @@ Public Class DataCommandJobTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Dim form As New MainForm()
-        form.Show()
-        Return form
-    End Function
-
     Private Shared Sub Click(ByVal form As MainForm, ByVal caption As String)
         MainWindowTests.RibbonButton(form, caption).PerformClick()
     End Sub
@@ -67,7 +60,7 @@ Public Class DataCommandJobTests
     Public Sub SyscmdFilterButtonsFilterTheCurrentColumnAndAscendingSortsIt()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 SelectCell(form, "产品", 0)
                 Using OnDialog(Of frmFilterString)(Sub(f)
                                                       Assert.Equal("PD01", f.TextBox1.Text)
@@ -126,7 +119,7 @@ Public Class DataCommandJobTests
         Dim source = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
         File.WriteAllText(source, "合同")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 GlobalProperties.DataTables("订单").DataCols("附件").ExtendColumnType = ExtendColumnTypeEnum.File
                 SelectCell(form, "附件", 1)
                 Using PickFile(source)
@@ -151,7 +144,7 @@ Public Class DataCommandJobTests
     Public Sub FilterScreensOpenByColumnTypeAndOkFiltersWhileCancelLeavesTheView()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 SelectCell(form, "数量", 1)
                 Using OnDialog(Of frmFilterNumeric)(Sub(f)
                                                        Assert.Equal(5D, f.C1NumericEdit1.Value)
@@ -205,7 +198,7 @@ Public Class DataCommandJobTests
     Public Sub AnEmptyValueMatchesEmptyCellsForEqualsAndLeavesTheViewForOrderingModes()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 SelectCell(form, "产品", 3)
                 Using OnDialog(Of frmFilterString)(Sub(f) f.Button1.PerformClick())
                     Click(form, "等于")
@@ -230,7 +223,7 @@ Public Class DataCommandJobTests
     Public Sub FindMovesTheCursorToEachMatchAndReplaceChangesTheMatchedCells()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 SelectCell(form, "产品", 0)
                 Click(form, "查找")
                 Dim find = Application.OpenForms.OfType(Of frmFindReplace).Single()
@@ -290,7 +283,7 @@ Public Class DataCommandJobTests
     Public Sub WidthHeightAndHiddenColumnsChangeTheGrid()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 SelectCell(form, "数量", 0)
                 form.Grid.Rows(0).Cells("日期").Selected = True
                 Using OnDialog(Of frmColWidth)(Sub(f)
@@ -346,7 +339,7 @@ Public Class DataCommandJobTests
     Public Sub EditsLocksAndAlignmentAreUndoneAndRedoneFromTheRibbon()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 SelectCell(form, "数量", 0)
                 form.Grid.BeginEdit(True)
                 form.Grid.EditingControl.Text = "8"
@@ -429,12 +422,12 @@ Public Class DataCommandJobTests
     Public Sub ADeletedRowIsKeptInTheRecycleBinAndRestoredIntoTheTable()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 CType(form.Grid.Rows(1).DataBoundItem, System.Data.DataRowView).Delete()
                 Assert.Equal({"PD01", "XB*1", ""}, Shown(form, "产品"))
                 ProjectFunction.SaveProject()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Using OnDialog(Of frmRecyle)(Sub(f)
                                                  Assert.Equal(1, f.C1FlexGrid1.Rows.Count)
                                                  Assert.Equal("PD02", f.C1FlexGrid1.Rows(0).Cells("产品").Value)
@@ -457,7 +450,7 @@ Public Class DataCommandJobTests
     Public Sub TotalsShowUnderTheChosenColumnsAndGetUniqueKeepsOneRowPerValue()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
                                                             Assert.Equal({"数量"}, f.CList.Items.Cast(Of String).ToArray())
                                                             f.Button1.PerformClick()
@@ -488,7 +481,7 @@ Public Class DataCommandJobTests
                 Assert.Equal({"PD01", "XB*1", ""}, Shown(form, "产品"))
                 ProjectFunction.SaveProject()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Assert.Equal(4, form.Grid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible))
             End Using
         Finally
@@ -508,7 +501,7 @@ Public Class DataCommandJobTests
             bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
         End Using
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 SelectCell(form, "产品", 0)
                 Using OnDialog(Of frmEditMemo)(Sub(f)
                                                   Assert.Equal("PD01", f.TextBox1.Text)
@@ -564,7 +557,7 @@ Public Class DataCommandJobTests
         Dim source = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
         File.WriteAllText(source, "清单")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim column = GlobalProperties.DataTables("订单").DataCols("附件")
                 column.ExtendColumnType = ExtendColumnTypeEnum.File
                 column.AutoDeleteAttachFile = BooleanEnum.FalseString

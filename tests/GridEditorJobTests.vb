@@ -53,13 +53,6 @@ Public Class GridEditorJobTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Dim form As New MainForm()
-        form.Show()
-        Return form
-    End Function
-
     ''' <summary>
     ''' Starts editing the first row's cell of column col; act gets the editor's form of type T once it shows.
     ''' Returns whether it showed.
@@ -100,7 +93,7 @@ Public Class GridEditorJobTests
     Public Sub ATreeColumnDropsDownItsTreeAndThePickedNodeReachesTheReceivingColumns()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Assert.True(Edit(Of frmDropTree)(form, "地区", Sub(f) DoubleClickNode(f.TreeView1, "浙江\杭州")))
                 form.Grid.EndEdit()
                 Assert.Equal("浙江\杭州", Cell("地区"))
@@ -118,7 +111,7 @@ Public Class GridEditorJobTests
     Public Sub AJoinColumnListsItsSourceRowsAndTakesThePickedRowsValue()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim shown As String() = Nothing
                 Assert.True(Edit(Of frmJoinColumnSelecter)(form, "客户", Sub(f)
                                                                             shown = f.tre.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
@@ -137,7 +130,7 @@ Public Class GridEditorJobTests
     Public Sub NumberMemoAndPictureColumnsEditInTheirOwnEditors()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Assert.True(Edit(Of C1.Win.C1Input.DropDownForm)(form, "数量", Sub(f)
                                                                                 Dim editor = f.Controls.OfType(Of BuiltInNumericEditor).Single()
                                                                                 editor.Controls.OfType(Of Button).Single(Function(b) b.Text = "+").PerformClick()
@@ -163,7 +156,7 @@ Public Class GridEditorJobTests
     Public Sub ATreeKeepsToItsFilterAndSeparatorsAndACancelledOrReadOnlyPickerLeavesTheCell()
         Dim path = WriteProject("订单.地区;TreeFilter;省 = '浙江'", "订单.地区;TreeSeparateContent;True", "订单.地区;TreePathSeparator;/", "订单.客户;AllowEdit;False")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim nodes As String() = Nothing
                 Assert.True(Edit(Of frmDropTree)(form, "地区", Sub(f)
                                                                  nodes = f.TreeView1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).Concat(f.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text)).ToArray()

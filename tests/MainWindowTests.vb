@@ -18,7 +18,7 @@ Public Class MainWindowTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
+    Friend Shared Function OpenMainForm(ByVal path As String) As MainForm
         GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
         Dim form As New MainForm()
         form.Show()

@@ -14,13 +14,6 @@ Public Class ProjectJobTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Dim form As New MainForm()
-        form.Show()
-        Return form
-    End Function
-
     ''' <summary>Runs drive on the first open dialog of type T once it shows, while click blocks.</summary>
     Friend Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
         Dim failure As Exception = Nothing
@@ -78,7 +71,7 @@ Public Class ProjectJobTests
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Assert.True(SharedState._projectSettings.MaxForm)
                 WithDialog(Of frmProjectProperty)(
                     Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
@@ -96,7 +89,7 @@ Public Class ProjectJobTests
                 Assert.Equal(New Drawing.Size(640, 480), form.Size)
                 form.Close()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Assert.Equal(New Drawing.Size(640, 480), form.Size)
                 Assert.False(SharedState._projectSettings.MaxForm)
                 Assert.True(SharedState._projectSettings.MaximizeBox)
@@ -112,7 +105,7 @@ Public Class ProjectJobTests
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 WithDialog(Of frmLookAndFeelProperty)(
                     Sub() MainWindowTests.RibbonButton(form, "表格外观").PerformClick(),
                     Sub(f)
@@ -131,7 +124,7 @@ Public Class ProjectJobTests
                 Assert.Equal(DataGridViewCellBorderStyle.SingleHorizontal, form.Grid.CellBorderStyle)
                 form.Close()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Assert.Equal(Color.Yellow, form.Grid.DefaultCellStyle.BackColor)
                 Assert.Equal(DataGridViewCellBorderStyle.SingleHorizontal, form.Grid.CellBorderStyle)
             End Using
@@ -190,7 +183,7 @@ Public Class ProjectJobTests
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 WithDialog(Of frmUserFunctions)(
                     Sub() MainWindowTests.RibbonButton(form, "自定义函数").PerformClick(),
                     Sub(f)
@@ -210,7 +203,7 @@ Public Class ProjectJobTests
                     End Sub)
                 form.Close()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim rows = GlobalProperties.Functions.Table.Rows
                 Assert.Equal(1, rows.Count)
                 Assert.Equal("Double", rows(0)("Name"))
@@ -225,7 +218,7 @@ Public Class ProjectJobTests
     Public Sub ACodeSnippetIsSavedUnderItsCategoryAndATakenNameIsRefused()
         Dim folder = TempFolder()
         Try
-            Using form = OpenMainForm(WriteProject(folder))
+            Using form = MainWindowTests.OpenMainForm(WriteProject(folder))
                 For Each code In {"MessageBox.Show(1)", "MessageBox.Show(2)"}
                     WithDialog(Of frmCodeManager)(
                         Sub() MainWindowTests.RibbonButton(form, "代码片段").PerformClick(),
@@ -256,7 +249,7 @@ Public Class ProjectJobTests
         File.WriteAllText(IO.Path.Combine(folder, "readme.txt"), "y")
         Dim exe = IO.Path.Combine(folder, "out", "订单.exe")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 WithDialog(Of frmPublish)(
                     Sub() MainWindowTests.RibbonButton(form, "发布").PerformClick(),
                     Sub(f)
@@ -292,7 +285,7 @@ Public Class ProjectJobTests
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 WithDialog(Of frmUserStyleEditor)(
                     Sub() MainWindowTests.RibbonButton(form, "自定义样式").PerformClick(),
                     Sub(f)
@@ -311,7 +304,7 @@ Public Class ProjectJobTests
                     End Sub)
                 form.Close()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim rows = frmUserStyleEditor.Styles.Rows
                 Assert.Equal(1, rows.Count)
                 Assert.Equal({"样式1", True, Color.Red.ToArgb}, {rows(0)("Name"), rows(0)("FontBold"), rows(0)("BackColor")})
@@ -328,7 +321,7 @@ Public Class ProjectJobTests
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 WithDialog(Of frmNewFile)(
                     Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
                     Sub(f)
@@ -353,7 +346,7 @@ Public Class ProjectJobTests
     Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
         Dim folder = TempFolder()
         Try
-            Using form = OpenMainForm(WriteProject(folder))
+            Using form = MainWindowTests.OpenMainForm(WriteProject(folder))
                 WithDialog(Of frmNewFile)(
                     Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
                     Sub(f)

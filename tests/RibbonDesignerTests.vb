@@ -14,13 +14,6 @@ Public Class RibbonDesignerTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Dim form As New MainForm()
-        form.Show()
-        Return form
-    End Function
-
     ''' <summary>The property grid's context for one property of a sheet.</summary>
     Private Class Context
         Implements ITypeDescriptorContext
@@ -117,7 +110,7 @@ Public Class RibbonDesignerTests
     Public Sub ATabWithAGroupOfAButtonAMenuButtonAndACheckBoxIsDesignedAndShowsWhenTheProjectOpensAgain()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim menuItems As Integer
                 Steps(Function()
                                 If Designer() Is Nothing Then Return False
@@ -187,7 +180,7 @@ Public Class RibbonDesignerTests
                 Assert.NotNull(GlobalProperties.RibbonTabs("Tab1"))
                 ProjectFunction.SaveProject()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim tab = CType(GlobalProperties.RibbonTabs("Tab1"), C1.Win.C1Ribbon.RibbonTab)
                 Assert.Equal("Tab1", tab.Text)
                 Dim group = CType(tab.Groups("group1"), C1.Win.C1Ribbon.RibbonGroup)
@@ -208,7 +201,7 @@ Public Class RibbonDesignerTests
     Public Sub AContextMenuIsDesignedWithItsCommandsAndScriptsFindItByName()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Steps(Function()
                           If Designer() Is Nothing Then Return False
                           EditItems(SelectNode("ContextMenus"), "ContextMenus")
@@ -256,7 +249,7 @@ Public Class RibbonDesignerTests
                 MainWindowTests.RibbonButton(form, "功能区设计").PerformClick()
                 ProjectFunction.SaveProject()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim menu As RibbonMenu.ContextMenu = GlobalProperties.ContextMenus("contextmenu1")
                 Assert.Equal(1, GlobalProperties.ContextMenus.Count)
                 Assert.Equal("ContextCommand2", CType(menu("ContextCommandMenu1"), RibbonMenu.ContextCommandMenu)("contextcommand2").Text)
@@ -278,7 +271,7 @@ Public Class RibbonDesignerTests
     Public Sub ThePreviewShowsTheDesignAndTheChosenContextMenuAndCancelKeepsTheSavedRibbon()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim tabs As String() = Nothing, qat As String() = Nothing, shown As String() = Nothing
                 Steps(Function()
                           If Designer() Is Nothing Then Return False

@@ -83,13 +83,6 @@ Public Class UserJobTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Dim form As New MainForm()
-        form.Show()
-        Return form
-    End Function
-
     Private Shared Sub LogOn(ByVal d As Driver, ByVal user As String, ByVal password As String)
         d.On(Of frmLogon)(Sub(f)
                               f.lstUsers.Text = user
@@ -112,7 +105,7 @@ Public Class UserJobTests
     Public Sub UsersAndAGroupAddedEditedAndDeletedAreKeptInTheProjectFile()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim d As New Driver
                 Dim group As String = Nothing
                 d.On(Of frmUsers)(Sub(f)
@@ -192,7 +185,7 @@ Public Class UserJobTests
                               End Sub)
             LogOn(d, "tom", "Secret")
             Dim form As MainForm = Nothing
-            d.Run(Sub() form = OpenMainForm(path))
+            d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
             Using form
                 Assert.Equal("密码错误，请重新输入。", tip)
                 Assert.Equal(0, pages)
@@ -214,7 +207,7 @@ Public Class UserJobTests
             Dim d As New Driver
             d.On(Of frmLogon)(Sub(f) f.btnCancel.PerformClick())
             Dim form As MainForm = Nothing
-            d.Run(Sub() form = OpenMainForm(path))
+            d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
             Using form
                 Application.DoEvents()
                 Assert.False(form.Visible)
@@ -235,7 +228,7 @@ Public Class UserJobTests
             Dim d As New Driver
             LogOn(d, "tom", "a")
             Dim form As MainForm = Nothing
-            d.Run(Sub() form = OpenMainForm(path))
+            d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
             Using form
                 Assert.Equal("tom", GlobalProperties.User.Name)
                 d.On(Of frmNewFile)(Sub(f)
@@ -261,7 +254,7 @@ Public Class UserJobTests
             Dim d As New Driver
             LogOn(d, "tom", "a")
             Dim form As MainForm = Nothing
-            d.Run(Sub() form = OpenMainForm(path))
+            d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
             Using form
                 Dim info As String = Nothing
                 d.On(Of frmUsers)(Sub(f)
@@ -289,7 +282,7 @@ Public Class UserJobTests
             Dim d As New Driver
             LogOn(d, "tom", "a")
             Dim form As MainForm = Nothing
-            d.Run(Sub() form = OpenMainForm(path))
+            d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
             Using form
                 d.On(Of frmUsers)(Sub(f) f.btnAdd.PerformClick())
                 d.On(Of frmUserEditor)(Sub(f)
@@ -335,7 +328,7 @@ Public Class UserJobTests
             Dim d As New Driver
             LogOn(d, "tom", "a")
             Dim form As MainForm = Nothing
-            d.Run(Sub() form = OpenMainForm(path))
+            d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
             Using form
                 d.On(Of frmUsers)(Sub(f)
                                       f.Button2.PerformClick()
