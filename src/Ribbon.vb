@@ -719,6 +719,9 @@ Friend Class Ribbon
                     item = New C1.Win.C1Ribbon.RibbonButton
                 Case RibbonItemTypeEnum.SplitButton
                     item = New ToolStripSplitButton
+                Case RibbonItemTypeEnum.TableViewList, RibbonItemTypeEnum.SubtotalModeList, RibbonItemTypeEnum.GroupTableList, RibbonItemTypeEnum.CrossTableList
+                    item = New ToolStripDropDownButton
+                    AddHandler CType(item, ToolStripDropDownButton).DropDownOpening, AddressOf SettingList_DropDownOpening
                 Case Else
                     item = New ToolStripDropDownButton
             End Select
@@ -732,6 +735,33 @@ Friend Class Ribbon
             item.Tag = row
             If TypeOf item Is ToolStripDropDownItem Then AddItems(CType(item, ToolStripDropDownItem).DropDownItems, row, RibbonPaneEnum.Left)
             items.Add(item)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 视图、小计模式、分组表和交叉表列表：打开时列出当前表保存的该类设置，单击一项即用于当前表
+    ''' </summary>
+    Private Shared Sub SettingList_DropDownOpening(ByVal sender As Object, ByVal e As EventArgs)
+        Dim button As ToolStripDropDownButton = CType(sender, ToolStripDropDownButton)
+        Dim current As Table = GlobalProperties.CurrentTable
+        button.DropDownItems.Clear()
+        If current Is Nothing Then Exit Sub
+        Dim kind As RibbonItemTypeEnum = CType(CType(button.Tag, DataRow)("Type"), RibbonItemTypeEnum)
+        Dim rows As DataRow()
+        If kind = RibbonItemTypeEnum.TableViewList Then
+            rows = Table.ViewsTable.Select("Table = '" & current._displayName.Replace("'", "''") & "'")
+        Else
+            rows = Table.ExtendSettingsTable.Select(current.ExtendSettingFilter(If(kind = RibbonItemTypeEnum.SubtotalModeList, ExtendTablePropertyTypeEnum.SubtotalMode, If(kind = RibbonItemTypeEnum.GroupTableList, ExtendTablePropertyTypeEnum.GroupTable, ExtendTablePropertyTypeEnum.CrossTable))))
+        End If
+        For Each row As DataRow In rows
+            Dim setting As DataRow = row
+            button.DropDownItems.Add(CStr(row("Name")), Nothing, Sub()
+                                                                   Try
+                                                                       If kind = RibbonItemTypeEnum.TableViewList Then current.ApplyView(setting) Else current.ApplyExtendSetting(setting)
+                                                                   Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is DataException
+                                                                       MessageBox.Show(ex.Message)
+                                                                   End Try
+                                                               End Sub)
         Next
     End Sub
 

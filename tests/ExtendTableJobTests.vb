@@ -124,6 +124,45 @@ Public Class ExtendTableJobTests
     End Sub
 
     <Fact>
+    Public Sub TheDesignedRibbonsViewAndSubtotalListsOfferAndApplyTheCurrentTablesSettings()
+        Dim path = WriteProject()
+        Dim ds As New System.Data.DataSet
+        ds.ReadXml(path)
+        Dim ribbon = ds.Tables.Add("DYNA_Ribbon")
+        For Each c In {"Name", "Type", "Parent", "Pane", "Sort", "Text"}
+            ribbon.Columns.Add(c, If(c = "Type" OrElse c = "Pane" OrElse c = "Sort", GetType(Integer), GetType(String)))
+        Next
+        ribbon.Rows.Add("Ribbon", RibbonItemTypeEnum.Ribbon, Nothing, 0, 0)
+        ribbon.Rows.Add("Tab1", RibbonItemTypeEnum.Tab, "Ribbon", RibbonPaneEnum.Left, 0, "销售")
+        ribbon.Rows.Add("Group1", RibbonItemTypeEnum.Group, "Tab1", RibbonPaneEnum.Left, 0, "订单")
+        ribbon.Rows.Add("Views1", RibbonItemTypeEnum.TableViewList, "Group1", RibbonPaneEnum.Left, 0, "视图")
+        ribbon.Rows.Add("Subtotals1", RibbonItemTypeEnum.SubtotalModeList, "Group1", RibbonPaneEnum.Left, 1, "小计")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Try
+            Using form = Open(path)
+                For Each v In {({"订单", "大单", "数量 > 4"}), ({"产品", "贵", "单价 > 3"})}
+                    Dim view = Table.ViewsTable.NewRow()
+                    view("Table") = v(0) : view("Name") = v(1) : view("Filter") = v(2)
+                    Table.ViewsTable.Rows.Add(view)
+                Next
+                GlobalProperties.CurrentTable.SaveExtendSetting(ExtendTablePropertyTypeEnum.SubtotalMode, "产品小计", New SubtotalModeProperty With {.SubtotalGroups = "产品:数量"})
+                form.Ribbon.Ribbon.SelectedIndex = form.Ribbon.Ribbon.TabCount - 1
+                Dim list = CType(MainWindowTests.RibbonButton(form, "视图"), ToolStripDropDownButton)
+                list.ShowDropDown()
+                Assert.Equal({"大单"}, list.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray())
+                list.DropDownItems(0).PerformClick()
+                Assert.Equal({"PD02 5", "PD01 7"}, Shown(form.Grid, "产品", "数量"))
+                list = CType(MainWindowTests.RibbonButton(form, "小计"), ToolStripDropDownButton)
+                list.ShowDropDown()
+                list.DropDownItems(0).PerformClick()
+                Assert.Equal({"PD01 7", "PD01 小计 7", "PD02 5", "PD02 小计 5"}, Shown(form.Grid, "产品", "数量"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SettingsAreRenamedDeletedFollowTheirTableAndABadOrTakenOneIsReported()
         Dim path = WriteProject()
         Try
