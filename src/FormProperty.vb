@@ -16,6 +16,9 @@ Friend Class FormProperty
         AllowResize = True
         ControlBox = True
         StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        DockArea = DockAreaEnum.Document
+        BackgroundImageLayout = System.Windows.Forms.ImageLayout.Tile
+        ShowCloseButton = True
     End Sub
 
 #Region "属性定义"
@@ -285,6 +288,7 @@ Friend Class FormProperty
     <System.ComponentModel.DisplayName("允许关闭")> _
     <System.ComponentModel.Category("停靠")> _
     <PropertyOrder(6)> _
+    <System.ComponentModel.DefaultValue(True)> _
     Public Property ShowCloseButton() As Boolean
 
 

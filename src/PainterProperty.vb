@@ -25,14 +25,20 @@ Class PainterProperty
 
 
     ''' <summary>
-    ''' Auto-implemented: the size lives in a hidden backing field of this object and is not passed
-    ''' to the painter here.
+    ''' The painter's AutoScrollMinSize: with AutoScroll, scroll bars show when the painter is smaller.
     ''' </summary>
     <System.ComponentModel.Category("基本")> _
     <PropertyOrder(3.3)> _
     <System.ComponentModel.MergableProperty(True)> _
     <DisplayName("扩展尺寸")> _
     Public Property ExtendSize() As Size
+        Get
+            Return Me.painter.AutoScrollMinSize
+        End Get
+        Set(ByVal Value As Size)
+            Me.painter.AutoScrollMinSize = Value
+        End Set
+    End Property
 
     ''' <summary>
     ''' DefaultValue(None) makes the grid show any other border in bold, and lets Reset restore

@@ -12,11 +12,13 @@ Class WebBrowserProperty
     <PropertyOrder(2.1)> _
     <System.ComponentModel.Category("基本")> _
     <DisplayName("地址")> _
-    Public WriteOnly Property Address() As String
+    Public Property Address() As String
+        Get
+            Return Me.addressValue
+        End Get
         Set(ByVal Value As String)
-            ' Write-only: the address is kept in addressValue, and nothing in this class reads it
-            ' back.
             Me.addressValue = Value
+            Me.browser.Address = Value
         End Set
     End Property
 

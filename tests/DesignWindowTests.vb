@@ -538,6 +538,33 @@ Public Class DesignWindowTests
     End Sub
 
     <Fact>
+    Public Sub SheetValuesOfAWebBrowserPainterAndWindowAreKeptAndReachTheRunningControls()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.Equal(DockAreaEnum.Document, w.MyFormProperty.DockArea)
+                Assert.Equal(ImageLayout.Tile, w.MyFormProperty.BackgroundImageLayout)
+                Assert.True(w.MyFormProperty.ShowCloseButton)
+                Dim browser = CType(w.InsertControl(ControlTypeEnum.WebBrowser).ChildControl, CustomWebBrowser)
+                Assert.True(EditInGrid(w, "Address", "about:blank"))
+                Assert.Equal("about:blank", browser.Address)
+                Dim painter = w.InsertControl(ControlTypeEnum.Painter).ChildControl
+                Assert.True(EditInGrid(w, "ExtendSize", New Size(400, 300)))
+                Assert.Equal(New Size(400, 300), CType(painter, ScrollableControl).AutoScrollMinSize)
+                Dim name = w.Text
+                w.Close()
+                Dim run = GlobalProperties.Forms(name)
+                Assert.Equal("about:blank", CType(run.Controls("WebBrowser1"), CustomWebBrowser).Address)
+                Assert.Equal(New Size(400, 300), CType(run.Controls("Painter1"), ScrollableControl).AutoScrollMinSize)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ADesignStillOpenIsWrittenWhenTheProjectIsSaved()
         Dim path = WriteProject()
         Try

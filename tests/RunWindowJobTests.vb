@@ -100,7 +100,9 @@ Public Class RunWindowJobTests
                 Dim page = CType(form.tabControl1.TabPages(0), C1MainTablePage)
                 Assert.True(page.HasLeftDockArea)
                 Assert.True(page.LeftDockArea.Visible)
-                Assert.Same(page.LeftDockArea, w.Pane.Parent)
+                '允许关闭 is on by default: a caption bar with a close button stands above the pane
+                Assert.Same(page.LeftDockArea, w.Pane.Parent.Parent)
+                Assert.Single(w.Pane.Parent.Controls.Find("CloseButton", True))
                 Assert.Equal("PD01", w.Controls("TextBox1").Text)
                 w.Close()
                 Assert.False(page.LeftDockArea.Visible)
