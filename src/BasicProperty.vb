@@ -50,6 +50,7 @@ Friend Class RadioButtonProperty
         End Get
         Set(ByVal value As BooleanEnum)
             _readonly = value
+            SetReadOnly(value)
 
         End Set
     End Property
@@ -185,7 +186,10 @@ Friend Class RadioButtonProperty
     '-------------事件-----------
     '选中改变后执行
     <Category("事件"), Description("选中属性发生变化后执行。"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), PropertyOrderAttribute(0.1), IsEventProperty(True), HelpID("0781")> _
-    WriteOnly Property CheckedChanged() As EventString
+    Property CheckedChanged() As EventString
+        Get
+            Return _checkedchanged
+        End Get
         Set(ByVal value As EventString)
             _checkedchanged = value
 
@@ -348,7 +352,10 @@ Friend Class PanelProperty
 
     '滚动事件
     <Category("事件"), Description("滚动面板后执行"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), IsEventProperty(True), PropertyOrderAttribute(0), HelpID("2397")> _
-    WriteOnly Property AfterScroll() As EventString
+    Property AfterScroll() As EventString
+        Get
+            Return _scrollevent
+        End Get
         Set(ByVal value As EventString)
             _scrollevent = value
         End Set
@@ -834,7 +841,10 @@ Friend Class TrackBarProperty
 
     '最小值
     <Category("数据"), DisplayName("最小值"), MergableProperty(True), PropertyOrderAttribute(3)> _
-    Public WriteOnly Property Minimum() As Integer
+    Public Property Minimum() As Integer
+        Get
+            Return tb.Minimum
+        End Get
         Set(ByVal value As Integer)
             tb.Minimum = value
 
@@ -936,7 +946,10 @@ Friend Class TrackBarProperty
     '---------事件-----------
     '移动滑块后执行
     <Category("事件"), IsEventProperty(True), Description("移动滑块后执行。"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), PropertyOrderAttribute(0.1)> _
-    Public WriteOnly Property Scroll() As EventString
+    Public Property Scroll() As EventString
+        Get
+            Return _valuechanged
+        End Get
         Set(ByVal value As EventString)
             _valuechanged = value
 

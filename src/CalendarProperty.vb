@@ -237,10 +237,11 @@ Class CalendarProperty
     <Category("事件")> _
     <Description("用鼠标选定日期后执行")> _
     <PropertyOrder(0.2)> _
-    Public WriteOnly Property DateSelected() As EventString
+    Public Property DateSelected() As EventString
+        Get
+            Return dateSelectedValue
+        End Get
         Set(ByVal value As EventString)
-            ' The property has only a setter, so the grid and callers can assign the script but
-            ' cannot read it back through this property.
             dateSelectedValue = value
         End Set
     End Property

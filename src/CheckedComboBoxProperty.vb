@@ -57,6 +57,14 @@ Friend Class CheckedComboBoxProperty
 
     <DisplayName("只读"), Category("基本"), MergableProperty(True), Description("禁止用户修改。"), DefaultValue(0), PropertyOrder(2.3)> _
     Public Property [ReadOnly]() As BooleanEnum
+        Get
+            Return m_ReadOnly
+        End Get
+        Set(ByVal value As BooleanEnum)
+            m_ReadOnly = value
+            SetReadOnly(value)
+        End Set
+    End Property
 
 #End Region
 
@@ -173,7 +181,10 @@ Friend Class CheckedComboBoxProperty
     ''' read back through this property.
     ''' </summary>
     <IsEventProperty(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), HelpID("0938"), Description("格式化列表项目显示值的时候执行！"), PropertyOrder(0.4)> _
-    Public WriteOnly Property ListItemFormat() As EventString
+    Public Property ListItemFormat() As EventString
+        Get
+            Return m_ListItemFormat
+        End Get
         Set(ByVal value As EventString)
             m_ListItemFormat = value
         End Set

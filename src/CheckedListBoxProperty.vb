@@ -64,6 +64,7 @@ Friend Class CheckedListBoxProperty
         End Get
         Set(ByVal value As BooleanEnum)
             _ReadOnly = value
+            SetReadOnly(value)
         End Set
     End Property
     <PropertyOrderAttribute(1), DisplayName("自定义项目"), Category("列表项目"), MergableProperty(False), Editor(GetType(CombolistEditor), GetType(System.Drawing.Design.UITypeEditor))> _

@@ -78,11 +78,11 @@ Class ColorLabelProperty
      <PropertyOrder(2.3)> _
     Public Property [ReadOnly]() As BooleanEnum
         Get
-            ' The flag is only stored. The label itself is not locked here.
             Return readOnlyValue
         End Get
         Set(ByVal value As BooleanEnum)
             readOnlyValue = value
+            SetReadOnly(value)
         End Set
     End Property
 
@@ -138,9 +138,11 @@ Class ColorLabelProperty
         <IsEventProperty(True)> _
         <Description("值改变后执行")> _
   <PropertyOrder(0.2)> _
-     Public WriteOnly Property ValueChanged() As EventString
+     Public Property ValueChanged() As EventString
+         Get
+             Return valueChangedValue
+         End Get
         Set(ByVal value As EventString)
-            ' Like the calendar's DateSelected, this can be set but not read back.
             valueChangedValue = value
         End Set
     End Property

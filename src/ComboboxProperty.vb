@@ -114,6 +114,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As BooleanEnum)
             _ReadOnly = value
+            SetReadOnly(value)
         End Set
     End Property
     ''' <summary>
@@ -402,7 +403,10 @@ Friend Class ComboboxProperty
     ''' read back through it.
     ''' </summary>
     <PropertyOrderAttribute(0.4), Description("格式化列表项目显示值的时候执行！"), IsEventPropertyAttribute(True), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Category("事件"), HelpIDAttribute("0938")> _
-    Public WriteOnly Property ListItemFormat() As EventString
+    Public Property ListItemFormat() As EventString
+        Get
+            Return _ListItemFormat
+        End Get
         Set(ByVal value As EventString)
             _ListItemFormat = value
         End Set

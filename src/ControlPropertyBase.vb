@@ -844,12 +844,11 @@ Imports System.ComponentModel
          <Category("事件")> _
                <PropertyOrder(14)> _
                <Description("松开鼠标后执行")> _
-    Public WriteOnly Property MouseUp() As EventString
-
-
+    Public Property MouseUp() As EventString
+        Get
+            Return mouseUpValue
+        End Get
         Set(ByVal value As EventString)
-            ' This property has only a setter, so the MouseUp script cannot be read back through
-            ' it.
             mouseUpValue = value
 
         End Set
@@ -894,6 +893,14 @@ Imports System.ComponentModel
             Return GetWindow()
         End Get
     End Property
+
+    ''' <summary>
+    ''' 只读设置用于控件: 默认时随窗口的表
+    ''' </summary>
+    Friend Sub SetReadOnly(ByVal value As BooleanEnum)
+        If value = BooleanEnum.Default Then value = If(GetWindow().MainTable.ReadOnly, BooleanEnum.TrueString, BooleanEnum.FalseString)
+        If TypeOf Control Is SetReadOnlyInterFace Then CType(Control, SetReadOnlyInterFace).ReadOnly = value Else CreaterFunctions.SetReadOnly(CType(Control, System.Windows.Forms.Control), value)
+    End Sub
 
     ''' <summary>
     ''' 标记窗口的设计已改动

@@ -354,10 +354,11 @@ Friend Class TextBoxProperty
     ''' 文本框的值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("文本改变后执行"), IsEventProperty(True), HelpID("0768"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property TextChanged() As EventString
+    Public Property TextChanged() As EventString
+        Get
+            Return _TextChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' TextChanged is write-only, so the stored script cannot be read back through this
-            ' property.
             _TextChanged = Value
         End Set
     End Property
@@ -545,10 +546,11 @@ Friend Class TimeSpanBoxProperty
     ''' 文本框的值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("文本改变后执行"), IsEventProperty(True), HelpID("0768"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property TextChanged() As EventString
+    Public Property TextChanged() As EventString
+        Get
+            Return _TextChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' TextChanged is write-only, so the stored script cannot be read back through this
-            ' property.
             _TextChanged = Value
         End Set
     End Property
@@ -769,7 +771,10 @@ Friend Class DateTimePickerProperty
     ''' 值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("值改变后执行"), IsEventProperty(True), HelpID("0769"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property ValueChanged() As EventString
+    Public Property ValueChanged() As EventString
+        Get
+            Return _ValueChanged
+        End Get
         Set(ByVal Value As EventString)
             _ValueChanged = Value
         End Set
@@ -1004,7 +1009,10 @@ Friend Class NumericComboBoxProperty
     ''' 值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("值改变后执行"), IsEventProperty(True), HelpID("0769"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property ValueChanged() As EventString
+    Public Property ValueChanged() As EventString
+        Get
+            Return _ValueChanged
+        End Get
         Set(ByVal Value As EventString)
             _ValueChanged = Value
         End Set
@@ -1212,10 +1220,11 @@ Friend Class CheckBoxProperty
     ''' 选中属性发生变化后执行
     ''' </summary>
     <PropertyOrder(0.1), Description("选中属性发生变化后执行。"), IsEventProperty(True), HelpID("0781"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property CheckedChanged() As EventString
+    Public Property CheckedChanged() As EventString
+        Get
+            Return _CheckedChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' CheckedChanged is write-only, so the script stored in _CheckedChanged cannot be
-            ' read back through this property.
             _CheckedChanged = Value
         End Set
     End Property

@@ -56,6 +56,13 @@ Friend Class LabelProperty
     <System.ComponentModel.MergableProperty(True)> _
     <System.ComponentModel.DefaultValue(True)> _
     Public Shadows Property AutoSize() As Boolean
+        Get
+            Return _label1.AutoSize
+        End Get
+        Set(ByVal Value As Boolean)
+            _label1.AutoSize = Value
+        End Set
+    End Property
 
 
     ''' <summary>
@@ -67,6 +74,13 @@ Friend Class LabelProperty
     <System.ComponentModel.MergableProperty(True)> _
     <System.ComponentModel.DefaultValue(System.Windows.Forms.BorderStyle.None)> _
     Public Shadows Property BorderStyle() As System.Windows.Forms.BorderStyle
+        Get
+            Return _label1.BorderStyle
+        End Get
+        Set(ByVal Value As System.Windows.Forms.BorderStyle)
+            _label1.BorderStyle = Value
+        End Set
+    End Property
 
 
     ''' <summary>
@@ -78,5 +92,12 @@ Friend Class LabelProperty
     <System.ComponentModel.DefaultValue(System.Drawing.ContentAlignment.TopLeft)> _
     <System.ComponentModel.DisplayName("文本位置")> _
     Public Shadows Property TextAlign() As System.Drawing.ContentAlignment
+        Get
+            Return _label1.TextAlign
+        End Get
+        Set(ByVal Value As System.Drawing.ContentAlignment)
+            _label1.TextAlign = Value
+        End Set
+    End Property
 
 End Class

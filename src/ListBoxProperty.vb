@@ -129,6 +129,7 @@ Friend Class ListBoxProperty
         End Get
         Set(ByVal value As BooleanEnum)
             _ReadOnly = value
+            SetReadOnly(value)
         End Set
     End Property
     <Category("事件"), IsEventPropertyAttribute(True), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), PropertyOrderAttribute(0.1), Description("选择不同项目后执行。"), HelpIDAttribute("0962")> _
@@ -145,7 +146,10 @@ Friend Class ListBoxProperty
     ''' this property.
     ''' </summary>
     <IsEventPropertyAttribute(True), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("格式化列表项目显示值的时候执行！"), HelpIDAttribute("0963"), PropertyOrderAttribute(0.4), Category("事件")> _
-    Public WriteOnly Property ListItemFormat() As EventString
+    Public Property ListItemFormat() As EventString
+        Get
+            Return _ListItemFormat
+        End Get
         Set(ByVal value As EventString)
             _ListItemFormat = value
         End Set

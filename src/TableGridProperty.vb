@@ -946,7 +946,10 @@ Public Class TableGridProperty
     <IsEventProperty(True)> _
     <Category("N.杂项")> _
     <PropertyOrder(40)> _
-    Public WriteOnly Property AfterScroll() As EventString
+    Public Property AfterScroll() As EventString
+        Get
+            Return _afterScroll
+        End Get
         Set(ByVal value As EventString)
             _afterScroll = value
         End Set

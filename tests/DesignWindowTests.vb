@@ -538,7 +538,7 @@ Public Class DesignWindowTests
     End Sub
 
     <Fact>
-    Public Sub SheetValuesOfAWebBrowserPainterAndWindowAreKeptAndReachTheRunningControls()
+    Public Sub SheetValuesAreKeptWithTheDesignAndReachTheRunningControls()
         Dim path = WriteProject()
         Try
             Using form = OpenMainForm(path)
@@ -553,11 +553,22 @@ Public Class DesignWindowTests
                 Dim painter = w.InsertControl(ControlTypeEnum.Painter).ChildControl
                 Assert.True(EditInGrid(w, "ExtendSize", New Size(400, 300)))
                 Assert.Equal(New Size(400, 300), CType(painter, ScrollableControl).AutoScrollMinSize)
+                w.InsertControl(ControlTypeEnum.ComboBox)
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
+                w.InsertControl(ControlTypeEnum.Label)
+                Assert.True(EditInGrid(w, "BorderStyle", BorderStyle.FixedSingle))
+                w.InsertControl(ControlTypeEnum.TrackBar)
+                Assert.True(EditInGrid(w, "Minimum", -5))
+                Assert.True(EditInGrid(w, "MouseUp", New EventString("Vars(""x"") = 1")))
                 Dim name = w.Text
                 w.Close()
                 Dim run = GlobalProperties.Forms(name)
                 Assert.Equal("about:blank", CType(run.Controls("WebBrowser1"), CustomWebBrowser).Address)
                 Assert.Equal(New Size(400, 300), CType(run.Controls("Painter1"), ScrollableControl).AutoScrollMinSize)
+                Assert.Equal(BooleanEnum.TrueString, CType(run.Controls("ComboBox1"), CustomComboBox).ReadOnly)
+                Assert.Equal(BorderStyle.FixedSingle, CType(run.Controls("Label1"), Label).BorderStyle)
+                Assert.Equal(-5, CType(run.Controls("TrackBar1"), TrackBar).Minimum)
+                Assert.Contains("MouseUp", EventCode.FormEventNames(name, "TrackBar1"))
             End Using
         Finally
             File.Delete(path)
