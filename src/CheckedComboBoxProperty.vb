@@ -51,6 +51,14 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("初始值"), Category("基本"), PropertyOrder(2.2), MergableProperty(True)> _
     Public Property Value() As String
+        Get
+            Return m_Value
+        End Get
+        Set(ByVal value As String)
+            m_Value = value
+            _Extender.Value = value
+        End Set
+    End Property
 
     <DisplayName("绑定到"), Category("基本"), Editor(GetType(BindingFieldPropertyEditor), GetType(System.Drawing.Design.UITypeEditor)), MergableProperty(False), PropertyOrder(2.1)> _
     Public Property BindingField() As String
@@ -72,9 +80,23 @@ Friend Class CheckedComboBoxProperty
 
     <DisplayName("文本位置"), Category("外观"), MergableProperty(True), DefaultValue(0), PropertyOrder(0.1)> _
     Public Property TextAlign() As HorizontalAlignment
+        Get
+            Return _Extender.TextAlign
+        End Get
+        Set(ByVal value As HorizontalAlignment)
+            _Extender.TextAlign = value
+        End Set
+    End Property
 
     <DisplayName("边框"), Category("外观"), DefaultValue(2), PropertyOrder(0.4), MergableProperty(True)> _
     Public Property BorderStyle() As BorderStyle
+        Get
+            Return _Extender.BorderStyle
+        End Get
+        Set(ByVal value As BorderStyle)
+            _Extender.BorderStyle = value
+        End Set
+    End Property
 
 #End Region
 
@@ -105,6 +127,13 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("分隔符"), Category("列表项目"), MergableProperty(True), DefaultValue(","c), Description("用于分隔值的符号"), PropertyOrder(6)> _
     Public Property Separator() As Char
+        Get
+            Return CType(_Extender, CustomCheckedComboBox).Separator
+        End Get
+        Set(ByVal value As Char)
+            CType(_Extender, CustomCheckedComboBox).Separator = value
+        End Set
+    End Property
 
     <DisplayName("多列显示"), Category("列表项目"), MergableProperty(True), DefaultValue(False), Description("是否分多列显示项目。"), PropertyOrder(7)> _
     Public Property MultiColumn() As Boolean
@@ -114,9 +143,25 @@ Friend Class CheckedComboBoxProperty
 
     <DisplayName("下拉宽度"), Category("列表项目"), MergableProperty(True), Description("指定下拉列表的宽度，设为0使用默认宽度，最小宽度为130"), DefaultValue(0), PropertyOrder(9)> _
     Public Property DropDownWidth() As Integer
+        Get
+            Return m_DropDownWidth
+        End Get
+        Set(ByVal value As Integer)
+            m_DropDownWidth = value
+            CType(_Extender, CustomCheckedComboBox).DropDownWidth = value
+        End Set
+    End Property
 
     <DisplayName("下拉高度"), Category("列表项目"), MergableProperty(True), Description("指定下拉列表的高度，设为0使用默认高度，最小高度为52，仅在多列显示的时候有效"), DefaultValue(0), PropertyOrder(10)> _
     Public Property DropDownHeight() As Integer
+        Get
+            Return m_DropDownHeight
+        End Get
+        Set(ByVal value As Integer)
+            m_DropDownHeight = value
+            CType(_Extender, CustomCheckedComboBox).DropDownHeight = value
+        End Set
+    End Property
 
     <DisplayName("最多显示项目数"), Category("列表项目"), MergableProperty(True), Description("每次最多显示的下拉项目数，超出范围的项目需要滚动才能显示，仅在单列显示的时候有效"), DefaultValue(11), PropertyOrder(11)> _
     Public Property MaxDropDownItems() As Integer

@@ -93,6 +93,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As String)
             _Value = value
+            _Combobox.Value = value
         End Set
     End Property
     ''' <summary>
@@ -213,10 +214,6 @@ Friend Class ComboboxProperty
             _DataFilter = value
         End Set
     End Property
-    ''' <summary>
-    ''' MultiColumn and ColumnWidth are stored only in fields here and never reach _Combobox, unlike
-    ''' in the list-box classes.
-    ''' </summary>
     <PropertyOrderAttribute(7), DisplayName("多列显示"), DefaultValue(False), Description("是否分多列显示项目。"), Category("列表项目"), MergableProperty(True)> _
     Public Property MultiColumn() As Boolean
         Get
@@ -224,6 +221,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Boolean)
             _MultiColumn = value
+            CType(_Combobox, CustomComboBox).MultiColumn = value
         End Set
     End Property
     <DefaultValue(0), MergableProperty(True), PropertyOrderAttribute(8), Category("列表项目"), Description("设置多列显示时，各列的宽度。"), DisplayName("每列宽度")> _
@@ -233,6 +231,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Integer)
             _ColumnWidth = value
+            CType(_Combobox, CustomComboBox).ColumnWidth = value
         End Set
     End Property
     ''' <summary>
@@ -246,6 +245,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Integer)
             _DropDownWidth = value
+            CType(_Combobox, CustomComboBox).DropDownWidth = value
         End Set
     End Property
     ''' <summary>
@@ -259,6 +259,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Integer)
             _DropDownHeight = value
+            CType(_Combobox, CustomComboBox).DropDownHeight = value
         End Set
     End Property
     ''' <summary>

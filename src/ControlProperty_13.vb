@@ -50,12 +50,11 @@ Friend Class TextBoxProperty
     <PropertyOrder(6), DisplayName("多行文本"), Category("输入控制"), MergableProperty(True)> _
     Public Property MultiLine() As Boolean
         Get
-            ' The value lives only in _MultiLine. This setter neither changes the live text
-            ' box nor calls SetProperty.
             Return _MultiLine
         End Get
         Set(ByVal Value As Boolean)
             _MultiLine = Value
+            _TextBox.Multiline = Value
         End Set
     End Property
     Private _MultiLine As Boolean
@@ -70,6 +69,7 @@ Friend Class TextBoxProperty
         End Get
         Set(ByVal Value As String)
             _Value = Value
+            _TextBox.Value = Value
         End Set
     End Property
     Private _Value As String
@@ -414,6 +414,7 @@ Friend Class TimeSpanBoxProperty
         End Get
         Set(ByVal Value As String)
             _Value = Value
+            _TextBox.Value = Value
         End Set
     End Property
     Private _Value As String
@@ -606,6 +607,7 @@ Friend Class DateTimePickerProperty
         End Get
         Set(ByVal Value As Date)
             _Value = Value
+            _DateTimePicker.Value = If(Value = Date.MinValue, CObj(DBNull.Value), Value)
         End Set
     End Property
     Private _Value As Date
@@ -831,6 +833,7 @@ Friend Class NumericComboBoxProperty
                 Throw New ArgumentException("只能是数字")
             End If
             _Value = Value
+            _NumericComboBox.Value = Value
         End Set
     End Property
     Private _Value As String

@@ -557,6 +557,8 @@ Public Class DesignWindowTests
                 Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
                 w.InsertControl(ControlTypeEnum.Label)
                 Assert.True(EditInGrid(w, "BorderStyle", BorderStyle.FixedSingle))
+                w.InsertControl(ControlTypeEnum.TextBox)
+                Assert.True(EditInGrid(w, "Value", "PD09"))
                 w.InsertControl(ControlTypeEnum.TrackBar)
                 Assert.True(EditInGrid(w, "Minimum", -5))
                 Assert.True(EditInGrid(w, "MouseUp", New EventString("Vars(""x"") = 1")))
@@ -568,6 +570,7 @@ Public Class DesignWindowTests
                 Assert.Equal(BooleanEnum.TrueString, CType(run.Controls("ComboBox1"), CustomComboBox).ReadOnly)
                 Assert.Equal(BorderStyle.FixedSingle, CType(run.Controls("Label1"), Label).BorderStyle)
                 Assert.Equal(-5, CType(run.Controls("TrackBar1"), TrackBar).Minimum)
+                Assert.Equal("PD09", run.Controls("TextBox1").Text)
                 Assert.Contains("MouseUp", EventCode.FormEventNames(name, "TrackBar1"))
             End Using
         Finally

@@ -125,8 +125,11 @@ Public Class PropertySheetJobTests
     <Fact>
     Public Sub NumericAndFormatInputsRejectWhatTheControlCannotShow()
         Dim sheet As New NumericComboBoxProperty
+        Dim box As New CustomNumericComboBox
+        sheet.Bind(New ControlHolder(ControlTypeEnum.NumericComboBox, box, Nothing))
         sheet.Value = "-12.5"
         Assert.Equal("-12.5", sheet.Value)
+        Assert.Equal("-12.5", box.Text)
         Assert.Equal("只能是数字", Assert.Throws(Of ArgumentException)(Sub() sheet.Value = "abc").Message)
         Assert.Equal("-12.5", sheet.Value)
         sheet.Value = ""
