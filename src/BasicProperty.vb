@@ -117,15 +117,14 @@ Friend Class RadioButtonProperty
             If MyBase.ImageFile IsNot Nothing Then
                 Dim temp As String = MyBase.ImageFile
                 ' Drops the first seven characters, which is the length of "Images\". For
-                ' example, "Images\ok.png" shows as "ok.png". A stored value shorter than
-                ' seven characters makes Substring throw.
+                ' example, "Images\ok.png" shows as "ok.png".
                 Return temp.Substring(7)
             End If
         End Get
         Set(ByVal value As String)
-            ' The value is stored as given, but the getter strips seven characters, so a value
-            ' written here reads back seven characters shorter.
-            MyBase.ImageFile = value
+            ' Kept with the "Images\" prefix (added to a bare file name), which the getter drops.
+            MyBase.ImageFile = If(String.IsNullOrEmpty(value), Nothing, If(value.StartsWith("Images\"), value, "Images\" & value))
+            CType(MyBase.Control, RadioButton).Image = If(String.IsNullOrEmpty(value), Nothing, Globals.Images(MyBase.ImageFile.Substring(7)))
         End Set
     End Property
 
@@ -424,12 +423,14 @@ Friend Class PictureBoxProperty
                 pb.Image = Nothing
             Else
                 ' StartsWith is the .NET method and is not affected by Option Compare, so the
-                ' prefix match is case-sensitive. A path without the prefix is still stored
-                ' and still marks the document changed, but pb.Image is left as it was.
+                ' prefix match is case-sensitive. A name without the prefix (as ImageSelector
+                ' gives it) is looked up as it is.
                 If value.StartsWith("Images\") Then
                     ' The key is the name after the seven-character prefix. For example,
                     ' "Images\logo.png" looks up "logo.png".
                     pb.Image = Globals.Images(value.Substring(7))
+                Else
+                    pb.Image = Globals.Images(value)
                 End If
             End If
             ' This runs for every value that got past the equality check, including clearing

@@ -57,11 +57,11 @@ Friend Class ButtonProperty
        <Editor(GetType(ImageSelector), GetType(System.Drawing.Design.UITypeEditor))> _
    Public Property ImageFile() As String
         Get
-            ' Only the image file name chosen with ImageSelector is held here. No image is loaded.
             Return imageFileValue
         End Get
         Set(ByVal value As String)
             imageFileValue = value
+            Button.Image = If(String.IsNullOrEmpty(value), Nothing, Globals.Images(If(value.StartsWith("Images\"), value.Substring(7), value)))
         End Set
     End Property
     Private imageFileValue As String

@@ -876,10 +876,9 @@ Imports System.ComponentModel
     End Property
 
     ''' <summary>
-    ''' 图标文件, 带 "Images\" 前缀
+    ''' 图标文件, 带 "Images\" 前缀 (Friend: 表单自己的图标行不被它遮住)
     ''' </summary>
-    <Browsable(False)> _
-    Public Property ImageFile() As String
+    Friend Property ImageFile() As String
 
     ''' <summary>
     ''' 控件所在的设计窗口

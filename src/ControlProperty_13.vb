@@ -1210,6 +1210,7 @@ Friend Class CheckBoxProperty
         Set(ByVal Value As String)
             _ImageFile = Value
             SetProperty("ImageFile", Value)
+            _CheckBox.Image = If(String.IsNullOrEmpty(Value), Nothing, Globals.Images(If(Value.StartsWith("Images\"), Value.Substring(7), Value)))
 
         End Set
     End Property

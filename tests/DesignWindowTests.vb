@@ -562,6 +562,10 @@ Public Class DesignWindowTests
                 w.InsertControl(ControlTypeEnum.TrackBar)
                 Assert.True(EditInGrid(w, "Minimum", -5))
                 Assert.True(EditInGrid(w, "MouseUp", New EventString("Vars(""x"") = 1")))
+                w.InsertControl(ControlTypeEnum.RadioButton)
+                Assert.True(EditInGrid(w, "ImageFile", "ok.png"))
+                w.InsertControl(ControlTypeEnum.BarCode)
+                Assert.True(EditInGrid(w, "BindingField", "产品"))
                 Dim name = w.Text
                 w.Close()
                 Dim run = GlobalProperties.Forms(name)
@@ -572,6 +576,13 @@ Public Class DesignWindowTests
                 Assert.Equal(-5, CType(run.Controls("TrackBar1"), TrackBar).Minimum)
                 Assert.Equal("PD09", run.Controls("TextBox1").Text)
                 Assert.Contains("MouseUp", EventCode.FormEventNames(name, "TrackBar1"))
+                run.Show()
+                Assert.Equal("PD01", CType(run.Controls("BarCode1"), CustomBarCode).Code)
+                run.Close()
+                MainWindowTests.RibbonButton(form, name).PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.Equal("ok.png", CType(w.SheetOf(w.ListContols.Single(Function(h) h.Name = "RadioButton1")), RadioButtonProperty).ImageFile)
+                w.Close()
             End Using
         Finally
             File.Delete(path)

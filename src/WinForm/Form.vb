@@ -351,6 +351,9 @@ Namespace WinForm
                     CType(item.Key, CustomPictureBox).ImageFile = If(files.Count = 0, Nothing, GlobalProperties.Tables(_tableName).AttachFilePath(item.Value, files(0)))
                 ElseIf TypeOf item.Key Is C1.Win.C1Input.C1TextBox Then
                     CType(item.Key, C1.Win.C1Input.C1TextBox).Value = value
+                ElseIf TypeOf item.Key Is CustomBarCode Then
+                    '条码控件绑定的是条码内容
+                    CType(item.Key, CustomBarCode).Code = Convert.ToString(value)
                 Else
                     item.Key.Text = Convert.ToString(value)
                 End If
