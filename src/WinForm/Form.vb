@@ -47,6 +47,11 @@ Namespace WinForm
                 _timerInterval = If(sheet.TimerEnabled, sheet.TimerInterval, 0)
                 If sheet.TimerTick IsNot Nothing Then _timerCode = sheet.TimerTick.ToString
                 _page = sheet.Page
+                '窗口板的背景颜色、背景图片及其布局、扩展尺寸
+                Pane.BackColor = sheet.BackColor
+                If Not String.IsNullOrEmpty(sheet.BackGroundImageFile) Then Pane.BackgroundImage = Globals.Images(sheet.BackGroundImageFile)
+                Pane.BackgroundImageLayout = sheet.BackgroundImageLayout
+                Pane.AutoScrollMinSize = sheet.ExtendSize
                 For Each h As ControlHolder In design.ListContols.ToArray
                     Dim container As Control = If(h.Parent Is design, Pane, h.Parent)
                     Dim index As Integer = container.Controls.GetChildIndex(h)
