@@ -137,9 +137,25 @@ Friend Class CheckedComboBoxProperty
 
     <DisplayName("多列显示"), Category("列表项目"), MergableProperty(True), DefaultValue(False), Description("是否分多列显示项目。"), PropertyOrder(7)> _
     Public Property MultiColumn() As Boolean
+        Get
+            Return m_MultiColumn
+        End Get
+        Set(ByVal value As Boolean)
+            m_MultiColumn = value
+            CType(_Extender, CustomCheckedComboBox).MultiColumn = value
+        End Set
+    End Property
 
     <DisplayName("每列宽度"), Category("列表项目"), MergableProperty(True), Description("设置多列显示时，各列的宽度。"), DefaultValue(0), PropertyOrder(8)> _
     Public Property ColumnWidth() As Integer
+        Get
+            Return m_ColumnWidth
+        End Get
+        Set(ByVal value As Integer)
+            m_ColumnWidth = value
+            CType(_Extender, CustomCheckedComboBox).ColumnWidth = value
+        End Set
+    End Property
 
     <DisplayName("下拉宽度"), Category("列表项目"), MergableProperty(True), Description("指定下拉列表的宽度，设为0使用默认宽度，最小宽度为130"), DefaultValue(0), PropertyOrder(9)> _
     Public Property DropDownWidth() As Integer
@@ -190,9 +206,23 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("最大长度"), Category("输入控制"), MergableProperty(True), DefaultValue(32767), Description("允许用户输入的最大字符数。"), PropertyOrder(5)> _
     Public Property MaxLength() As Integer
+        Get
+            Return _Extender.MaxLength
+        End Get
+        Set(ByVal value As Integer)
+            _Extender.MaxLength = value
+        End Set
+    End Property
 
     <DisplayName("删除前空格"), Category("输入控制"), MergableProperty(True), DefaultValue(False), PropertyOrder(8)> _
     Public Property TrimStart() As Boolean
+        Get
+            Return _Extender.TrimStart
+        End Get
+        Set(ByVal value As Boolean)
+            _Extender.TrimStart = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' TrimEnd defaults to True and TrimStart to False, so by default only trailing spaces are
@@ -200,12 +230,33 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("删除尾空格"), Category("输入控制"), MergableProperty(True), DefaultValue(True), PropertyOrder(9)> _
     Public Property TrimEnd() As Boolean
+        Get
+            Return _Extender.TrimEnd
+        End Get
+        Set(ByVal value As Boolean)
+            _Extender.TrimEnd = value
+        End Set
+    End Property
 
     <DisplayName("大小写转换"), Category("输入控制"), MergableProperty(True), DefaultValue(0), Description("否在字符键入时修改其大小写格式。"), PropertyOrder(10)> _
     Public Property [CharacterCasing]() As System.Windows.Forms.CharacterCasing
+        Get
+            Return _Extender.CharacterCasing
+        End Get
+        Set(ByVal value As System.Windows.Forms.CharacterCasing)
+            _Extender.CharacterCasing = value
+        End Set
+    End Property
 
     <DisplayName("初始光标位置"), Category("输入控制"), MergableProperty(True), DefaultValue(0), PropertyOrder(11)> _
     Public Property InitialSelection() As InitialSelectionEnum
+        Get
+            Return _Extender.InitialSelection
+        End Get
+        Set(ByVal value As InitialSelectionEnum)
+            _Extender.InitialSelection = value
+        End Set
+    End Property
 
 
 #End Region

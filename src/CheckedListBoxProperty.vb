@@ -18,7 +18,7 @@ Friend Class CheckedListBoxProperty
     ''' A single Char, so the separator is always exactly one character. A new instance holds Chr(0)
     ''' here; DefaultValue(","c) only affects the grid.
     ''' </summary>
-    Private _Separator As Char
+    Private _Separator As Char = ","c
 
     Private _DisplayMember As String
 
