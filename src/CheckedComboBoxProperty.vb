@@ -180,13 +180,13 @@ Friend Class CheckedComboBoxProperty
     End Property
 
     <DisplayName("最多显示项目数"), Category("列表项目"), MergableProperty(True), Description("每次最多显示的下拉项目数，超出范围的项目需要滚动才能显示，仅在单列显示的时候有效"), DefaultValue(11), PropertyOrder(11)> _
-    Public Property MaxDropDownItems() As Integer
+    Public Property MaxDropDownItems() As Integer = 11
 
     <DisplayName("允许直接输入"), Category("列表项目"), MergableProperty(True), Description("允许用户直接输入不在列表项目中的值"), DefaultValue(True), PropertyOrder(12)> _
-    Public Property AllowEditValue() As Boolean
+    Public Property AllowEditValue() As Boolean = True
 
     <DisplayName("自动选中"), Category("列表项目"), MergableProperty(True), Description("复选框是否在首次单击某项时切换。"), DefaultValue(True), PropertyOrder(13)> _
-    Public Property CheckOnClick() As Boolean
+    Public Property CheckOnClick() As Boolean = True
 
 #End Region
 

@@ -23,7 +23,7 @@ Friend Class ComboboxProperty
 
     Private _ReadOnly As BooleanEnum
 
-    Private _AllowEditValue As Boolean
+    Private _AllowEditValue As Boolean = True
 
     Private _AutoComplete As Boolean
 
@@ -47,7 +47,7 @@ Friend Class ComboboxProperty
 
     Private _DropDownHeight As Integer
 
-    Private _MaxDropDownItems As Integer
+    Private _MaxDropDownItems As Integer = 11
 
     Private _TextChanged As EventString
 
@@ -63,7 +63,7 @@ Friend Class ComboboxProperty
 
     Private _TrimStart As Boolean
 
-    Private _TrimEnd As Boolean
+    Private _TrimEnd As Boolean = True
 
     Private _ReservedEvent1 As EventString
 

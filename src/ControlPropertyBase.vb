@@ -13,7 +13,7 @@ Imports System.ComponentModel
     Private flag1 As Boolean
     Private topMostValue As Boolean
     Private backMostValue As Boolean
-    Private printableValue As Boolean
+    Private printableValue As Boolean = True
     Private newPageValue As Boolean
     Private flag2 As Boolean
     ''' <summary>
@@ -219,7 +219,7 @@ Imports System.ComponentModel
     ''' <remarks></remarks>
     <Browsable(False)> _
     <DefaultValue(CursorEnum.Arrow)> _
-    Public Property CursorType() As CursorEnum
+    Public Property CursorType() As CursorEnum = CursorEnum.Arrow
 
 
     ''' <summary>

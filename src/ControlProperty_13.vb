@@ -262,14 +262,13 @@ Friend Class TextBoxProperty
             Return _WordWrap
         End Get
         Set(ByVal Value As Boolean)
-            ' This is field-backed. The live text box's wrapping is not changed here, only
-            ' recorded.
             _WordWrap = Value
             SetProperty("WordWrap", Value)
+            _TextBox.WordWrap = Value
 
         End Set
     End Property
-    Private _WordWrap As Boolean
+    Private _WordWrap As Boolean = True
 
     ''' <summary>
     ''' 删除前空格
@@ -984,7 +983,7 @@ Friend Class NumericComboBoxProperty
             SetProperty("Increment", Value)
         End Set
     End Property
-    Private _Increment As Integer
+    Private _Increment As Integer = 1
 
 #End Region
 

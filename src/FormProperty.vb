@@ -19,6 +19,7 @@ Friend Class FormProperty
         DockArea = DockAreaEnum.Document
         BackgroundImageLayout = System.Windows.Forms.ImageLayout.Tile
         ShowCloseButton = True
+        TimerInterval = 1000
     End Sub
 
 #Region "属性定义"
