@@ -63,6 +63,11 @@ Namespace WinForm
                     Bind(c, design.SheetOf(h))
                     HookEvents(c)
                 Next
+                '最顶层、最底层的控件在其容器中最前、最后
+                For Each sheet2 As ControlPropertyBase In design.ListContols.Select(Function(h) design.SheetOf(h)).OfType(Of ControlPropertyBase)()
+                    If sheet2.TopMost Then sheet2.Control.BringToFront()
+                    If sheet2.BackMost Then sheet2.Control.SendToBack()
+                Next
                 Dim size As New Size(sheet.Width, sheet.Height)
                 For Each c As Control In Pane.Controls
                     If sheet.Width <= 0 Then size.Width = Math.Max(size.Width, c.Right + 10)
