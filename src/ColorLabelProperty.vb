@@ -139,9 +139,9 @@ Class ColorLabelProperty
         <Description("值改变后执行")> _
   <PropertyOrder(0.2)> _
      Public Property ValueChanged() As EventString
-         Get
-             Return valueChangedValue
-         End Get
+        Get
+            Return valueChangedValue
+        End Get
         Set(ByVal value As EventString)
             valueChangedValue = value
         End Set
