@@ -50,6 +50,7 @@ Friend Class RadioButtonProperty
         End Get
         Set(ByVal value As BooleanEnum)
             _readonly = value
+            SetReadOnly(value)
 
         End Set
     End Property
@@ -116,15 +117,14 @@ Friend Class RadioButtonProperty
             If MyBase.ImageFile IsNot Nothing Then
                 Dim temp As String = MyBase.ImageFile
                 ' Drops the first seven characters, which is the length of "Images\". For
-                ' example, "Images\ok.png" shows as "ok.png". A stored value shorter than
-                ' seven characters makes Substring throw.
+                ' example, "Images\ok.png" shows as "ok.png".
                 Return temp.Substring(7)
             End If
         End Get
         Set(ByVal value As String)
-            ' The value is stored as given, but the getter strips seven characters, so a value
-            ' written here reads back seven characters shorter.
-            MyBase.ImageFile = value
+            ' Kept with the "Images\" prefix (added to a bare file name), which the getter drops.
+            MyBase.ImageFile = If(String.IsNullOrEmpty(value), Nothing, If(value.StartsWith("Images\"), value, "Images\" & value))
+            CType(MyBase.Control, RadioButton).Image = If(String.IsNullOrEmpty(value), Nothing, Globals.Images(MyBase.ImageFile.Substring(7)))
         End Set
     End Property
 
@@ -185,7 +185,10 @@ Friend Class RadioButtonProperty
     '-------------事件-----------
     '选中改变后执行
     <Category("事件"), Description("选中属性发生变化后执行。"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), PropertyOrderAttribute(0.1), IsEventProperty(True), HelpID("0781")> _
-    WriteOnly Property CheckedChanged() As EventString
+    Property CheckedChanged() As EventString
+        Get
+            Return _checkedchanged
+        End Get
         Set(ByVal value As EventString)
             _checkedchanged = value
 
@@ -348,7 +351,10 @@ Friend Class PanelProperty
 
     '滚动事件
     <Category("事件"), Description("滚动面板后执行"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), IsEventProperty(True), PropertyOrderAttribute(0), HelpID("2397")> _
-    WriteOnly Property AfterScroll() As EventString
+    Property AfterScroll() As EventString
+        Get
+            Return _scrollevent
+        End Get
         Set(ByVal value As EventString)
             _scrollevent = value
         End Set
@@ -417,12 +423,14 @@ Friend Class PictureBoxProperty
                 pb.Image = Nothing
             Else
                 ' StartsWith is the .NET method and is not affected by Option Compare, so the
-                ' prefix match is case-sensitive. A path without the prefix is still stored
-                ' and still marks the document changed, but pb.Image is left as it was.
+                ' prefix match is case-sensitive. A name without the prefix (as ImageSelector
+                ' gives it) is looked up as it is.
                 If value.StartsWith("Images\") Then
                     ' The key is the name after the seven-character prefix. For example,
                     ' "Images\logo.png" looks up "logo.png".
                     pb.Image = Globals.Images(value.Substring(7))
+                Else
+                    pb.Image = Globals.Images(value)
                 End If
             End If
             ' This runs for every value that got past the equality check, including clearing
@@ -834,7 +842,10 @@ Friend Class TrackBarProperty
 
     '最小值
     <Category("数据"), DisplayName("最小值"), MergableProperty(True), PropertyOrderAttribute(3)> _
-    Public WriteOnly Property Minimum() As Integer
+    Public Property Minimum() As Integer
+        Get
+            Return tb.Minimum
+        End Get
         Set(ByVal value As Integer)
             tb.Minimum = value
 
@@ -936,7 +947,10 @@ Friend Class TrackBarProperty
     '---------事件-----------
     '移动滑块后执行
     <Category("事件"), IsEventProperty(True), Description("移动滑块后执行。"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), PropertyOrderAttribute(0.1)> _
-    Public WriteOnly Property Scroll() As EventString
+    Public Property Scroll() As EventString
+        Get
+            Return _valuechanged
+        End Get
         Set(ByVal value As EventString)
             _valuechanged = value
 

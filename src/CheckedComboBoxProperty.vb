@@ -51,12 +51,28 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("初始值"), Category("基本"), PropertyOrder(2.2), MergableProperty(True)> _
     Public Property Value() As String
+        Get
+            Return m_Value
+        End Get
+        Set(ByVal value As String)
+            m_Value = value
+            _Extender.Value = value
+        End Set
+    End Property
 
     <DisplayName("绑定到"), Category("基本"), Editor(GetType(BindingFieldPropertyEditor), GetType(System.Drawing.Design.UITypeEditor)), MergableProperty(False), PropertyOrder(2.1)> _
     Public Property BindingField() As String
 
     <DisplayName("只读"), Category("基本"), MergableProperty(True), Description("禁止用户修改。"), DefaultValue(0), PropertyOrder(2.3)> _
     Public Property [ReadOnly]() As BooleanEnum
+        Get
+            Return m_ReadOnly
+        End Get
+        Set(ByVal value As BooleanEnum)
+            m_ReadOnly = value
+            SetReadOnly(value)
+        End Set
+    End Property
 
 #End Region
 
@@ -64,9 +80,23 @@ Friend Class CheckedComboBoxProperty
 
     <DisplayName("文本位置"), Category("外观"), MergableProperty(True), DefaultValue(0), PropertyOrder(0.1)> _
     Public Property TextAlign() As HorizontalAlignment
+        Get
+            Return _Extender.TextAlign
+        End Get
+        Set(ByVal value As HorizontalAlignment)
+            _Extender.TextAlign = value
+        End Set
+    End Property
 
     <DisplayName("边框"), Category("外观"), DefaultValue(2), PropertyOrder(0.4), MergableProperty(True)> _
     Public Property BorderStyle() As BorderStyle
+        Get
+            Return _Extender.BorderStyle
+        End Get
+        Set(ByVal value As BorderStyle)
+            _Extender.BorderStyle = value
+        End Set
+    End Property
 
 #End Region
 
@@ -97,27 +127,66 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("分隔符"), Category("列表项目"), MergableProperty(True), DefaultValue(","c), Description("用于分隔值的符号"), PropertyOrder(6)> _
     Public Property Separator() As Char
+        Get
+            Return CType(_Extender, CustomCheckedComboBox).Separator
+        End Get
+        Set(ByVal value As Char)
+            CType(_Extender, CustomCheckedComboBox).Separator = value
+        End Set
+    End Property
 
     <DisplayName("多列显示"), Category("列表项目"), MergableProperty(True), DefaultValue(False), Description("是否分多列显示项目。"), PropertyOrder(7)> _
     Public Property MultiColumn() As Boolean
+        Get
+            Return m_MultiColumn
+        End Get
+        Set(ByVal value As Boolean)
+            m_MultiColumn = value
+            CType(_Extender, CustomCheckedComboBox).MultiColumn = value
+        End Set
+    End Property
 
     <DisplayName("每列宽度"), Category("列表项目"), MergableProperty(True), Description("设置多列显示时，各列的宽度。"), DefaultValue(0), PropertyOrder(8)> _
     Public Property ColumnWidth() As Integer
+        Get
+            Return m_ColumnWidth
+        End Get
+        Set(ByVal value As Integer)
+            m_ColumnWidth = value
+            CType(_Extender, CustomCheckedComboBox).ColumnWidth = value
+        End Set
+    End Property
 
     <DisplayName("下拉宽度"), Category("列表项目"), MergableProperty(True), Description("指定下拉列表的宽度，设为0使用默认宽度，最小宽度为130"), DefaultValue(0), PropertyOrder(9)> _
     Public Property DropDownWidth() As Integer
+        Get
+            Return m_DropDownWidth
+        End Get
+        Set(ByVal value As Integer)
+            m_DropDownWidth = value
+            CType(_Extender, CustomCheckedComboBox).DropDownWidth = value
+        End Set
+    End Property
 
     <DisplayName("下拉高度"), Category("列表项目"), MergableProperty(True), Description("指定下拉列表的高度，设为0使用默认高度，最小高度为52，仅在多列显示的时候有效"), DefaultValue(0), PropertyOrder(10)> _
     Public Property DropDownHeight() As Integer
+        Get
+            Return m_DropDownHeight
+        End Get
+        Set(ByVal value As Integer)
+            m_DropDownHeight = value
+            CType(_Extender, CustomCheckedComboBox).DropDownHeight = value
+        End Set
+    End Property
 
     <DisplayName("最多显示项目数"), Category("列表项目"), MergableProperty(True), Description("每次最多显示的下拉项目数，超出范围的项目需要滚动才能显示，仅在单列显示的时候有效"), DefaultValue(11), PropertyOrder(11)> _
-    Public Property MaxDropDownItems() As Integer
+    Public Property MaxDropDownItems() As Integer = 11
 
     <DisplayName("允许直接输入"), Category("列表项目"), MergableProperty(True), Description("允许用户直接输入不在列表项目中的值"), DefaultValue(True), PropertyOrder(12)> _
-    Public Property AllowEditValue() As Boolean
+    Public Property AllowEditValue() As Boolean = True
 
     <DisplayName("自动选中"), Category("列表项目"), MergableProperty(True), Description("复选框是否在首次单击某项时切换。"), DefaultValue(True), PropertyOrder(13)> _
-    Public Property CheckOnClick() As Boolean
+    Public Property CheckOnClick() As Boolean = True
 
 #End Region
 
@@ -137,9 +206,23 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("最大长度"), Category("输入控制"), MergableProperty(True), DefaultValue(32767), Description("允许用户输入的最大字符数。"), PropertyOrder(5)> _
     Public Property MaxLength() As Integer
+        Get
+            Return _Extender.MaxLength
+        End Get
+        Set(ByVal value As Integer)
+            _Extender.MaxLength = value
+        End Set
+    End Property
 
     <DisplayName("删除前空格"), Category("输入控制"), MergableProperty(True), DefaultValue(False), PropertyOrder(8)> _
     Public Property TrimStart() As Boolean
+        Get
+            Return _Extender.TrimStart
+        End Get
+        Set(ByVal value As Boolean)
+            _Extender.TrimStart = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' TrimEnd defaults to True and TrimStart to False, so by default only trailing spaces are
@@ -147,12 +230,33 @@ Friend Class CheckedComboBoxProperty
     ''' </summary>
     <DisplayName("删除尾空格"), Category("输入控制"), MergableProperty(True), DefaultValue(True), PropertyOrder(9)> _
     Public Property TrimEnd() As Boolean
+        Get
+            Return _Extender.TrimEnd
+        End Get
+        Set(ByVal value As Boolean)
+            _Extender.TrimEnd = value
+        End Set
+    End Property
 
     <DisplayName("大小写转换"), Category("输入控制"), MergableProperty(True), DefaultValue(0), Description("否在字符键入时修改其大小写格式。"), PropertyOrder(10)> _
     Public Property [CharacterCasing]() As System.Windows.Forms.CharacterCasing
+        Get
+            Return _Extender.CharacterCasing
+        End Get
+        Set(ByVal value As System.Windows.Forms.CharacterCasing)
+            _Extender.CharacterCasing = value
+        End Set
+    End Property
 
     <DisplayName("初始光标位置"), Category("输入控制"), MergableProperty(True), DefaultValue(0), PropertyOrder(11)> _
     Public Property InitialSelection() As InitialSelectionEnum
+        Get
+            Return _Extender.InitialSelection
+        End Get
+        Set(ByVal value As InitialSelectionEnum)
+            _Extender.InitialSelection = value
+        End Set
+    End Property
 
 
 #End Region
@@ -173,7 +277,10 @@ Friend Class CheckedComboBoxProperty
     ''' read back through this property.
     ''' </summary>
     <IsEventProperty(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), HelpID("0938"), Description("格式化列表项目显示值的时候执行！"), PropertyOrder(0.4)> _
-    Public WriteOnly Property ListItemFormat() As EventString
+    Public Property ListItemFormat() As EventString
+        Get
+            Return m_ListItemFormat
+        End Get
         Set(ByVal value As EventString)
             m_ListItemFormat = value
         End Set

@@ -18,7 +18,7 @@ Friend Class CheckedListBoxProperty
     ''' A single Char, so the separator is always exactly one character. A new instance holds Chr(0)
     ''' here; DefaultValue(","c) only affects the grid.
     ''' </summary>
-    Private _Separator As Char
+    Private _Separator As Char = ","c
 
     Private _DisplayMember As String
 
@@ -64,6 +64,7 @@ Friend Class CheckedListBoxProperty
         End Get
         Set(ByVal value As BooleanEnum)
             _ReadOnly = value
+            SetReadOnly(value)
         End Set
     End Property
     <PropertyOrderAttribute(1), DisplayName("自定义项目"), Category("列表项目"), MergableProperty(False), Editor(GetType(CombolistEditor), GetType(System.Drawing.Design.UITypeEditor))> _

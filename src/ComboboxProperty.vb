@@ -23,7 +23,7 @@ Friend Class ComboboxProperty
 
     Private _ReadOnly As BooleanEnum
 
-    Private _AllowEditValue As Boolean
+    Private _AllowEditValue As Boolean = True
 
     Private _AutoComplete As Boolean
 
@@ -47,7 +47,7 @@ Friend Class ComboboxProperty
 
     Private _DropDownHeight As Integer
 
-    Private _MaxDropDownItems As Integer
+    Private _MaxDropDownItems As Integer = 11
 
     Private _TextChanged As EventString
 
@@ -63,7 +63,7 @@ Friend Class ComboboxProperty
 
     Private _TrimStart As Boolean
 
-    Private _TrimEnd As Boolean
+    Private _TrimEnd As Boolean = True
 
     Private _ReservedEvent1 As EventString
 
@@ -93,6 +93,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As String)
             _Value = value
+            _Combobox.Value = value
         End Set
     End Property
     ''' <summary>
@@ -114,6 +115,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As BooleanEnum)
             _ReadOnly = value
+            SetReadOnly(value)
         End Set
     End Property
     ''' <summary>
@@ -212,10 +214,6 @@ Friend Class ComboboxProperty
             _DataFilter = value
         End Set
     End Property
-    ''' <summary>
-    ''' MultiColumn and ColumnWidth are stored only in fields here and never reach _Combobox, unlike
-    ''' in the list-box classes.
-    ''' </summary>
     <PropertyOrderAttribute(7), DisplayName("多列显示"), DefaultValue(False), Description("是否分多列显示项目。"), Category("列表项目"), MergableProperty(True)> _
     Public Property MultiColumn() As Boolean
         Get
@@ -223,6 +221,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Boolean)
             _MultiColumn = value
+            CType(_Combobox, CustomComboBox).MultiColumn = value
         End Set
     End Property
     <DefaultValue(0), MergableProperty(True), PropertyOrderAttribute(8), Category("列表项目"), Description("设置多列显示时，各列的宽度。"), DisplayName("每列宽度")> _
@@ -232,6 +231,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Integer)
             _ColumnWidth = value
+            CType(_Combobox, CustomComboBox).ColumnWidth = value
         End Set
     End Property
     ''' <summary>
@@ -245,6 +245,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Integer)
             _DropDownWidth = value
+            CType(_Combobox, CustomComboBox).DropDownWidth = value
         End Set
     End Property
     ''' <summary>
@@ -258,6 +259,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Integer)
             _DropDownHeight = value
+            CType(_Combobox, CustomComboBox).DropDownHeight = value
         End Set
     End Property
     ''' <summary>
@@ -402,7 +404,10 @@ Friend Class ComboboxProperty
     ''' read back through it.
     ''' </summary>
     <PropertyOrderAttribute(0.4), Description("格式化列表项目显示值的时候执行！"), IsEventPropertyAttribute(True), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Category("事件"), HelpIDAttribute("0938")> _
-    Public WriteOnly Property ListItemFormat() As EventString
+    Public Property ListItemFormat() As EventString
+        Get
+            Return _ListItemFormat
+        End Get
         Set(ByVal value As EventString)
             _ListItemFormat = value
         End Set

@@ -13,7 +13,7 @@ Imports System.ComponentModel
     Private flag1 As Boolean
     Private topMostValue As Boolean
     Private backMostValue As Boolean
-    Private printableValue As Boolean
+    Private printableValue As Boolean = True
     Private newPageValue As Boolean
     Private flag2 As Boolean
     ''' <summary>
@@ -219,7 +219,7 @@ Imports System.ComponentModel
     ''' <remarks></remarks>
     <Browsable(False)> _
     <DefaultValue(CursorEnum.Arrow)> _
-    Public Property CursorType() As CursorEnum
+    Public Property CursorType() As CursorEnum = CursorEnum.Arrow
 
 
     ''' <summary>
@@ -844,12 +844,11 @@ Imports System.ComponentModel
          <Category("事件")> _
                <PropertyOrder(14)> _
                <Description("松开鼠标后执行")> _
-    Public WriteOnly Property MouseUp() As EventString
-
-
+    Public Property MouseUp() As EventString
+        Get
+            Return mouseUpValue
+        End Get
         Set(ByVal value As EventString)
-            ' This property has only a setter, so the MouseUp script cannot be read back through
-            ' it.
             mouseUpValue = value
 
         End Set
@@ -877,10 +876,9 @@ Imports System.ComponentModel
     End Property
 
     ''' <summary>
-    ''' 图标文件, 带 "Images\" 前缀
+    ''' 图标文件, 带 "Images\" 前缀 (Friend: 表单自己的图标行不被它遮住)
     ''' </summary>
-    <Browsable(False)> _
-    Public Property ImageFile() As String
+    Friend Property ImageFile() As String
 
     ''' <summary>
     ''' 控件所在的设计窗口
@@ -894,6 +892,14 @@ Imports System.ComponentModel
             Return GetWindow()
         End Get
     End Property
+
+    ''' <summary>
+    ''' 只读设置用于控件: 默认时随窗口的表
+    ''' </summary>
+    Friend Sub SetReadOnly(ByVal value As BooleanEnum)
+        If value = BooleanEnum.Default Then value = If(GetWindow().MainTable.ReadOnly, BooleanEnum.TrueString, BooleanEnum.FalseString)
+        If TypeOf Control Is SetReadOnlyInterFace Then CType(Control, SetReadOnlyInterFace).ReadOnly = value Else CreaterFunctions.SetReadOnly(CType(Control, System.Windows.Forms.Control), value)
+    End Sub
 
     ''' <summary>
     ''' 标记窗口的设计已改动

@@ -50,12 +50,11 @@ Friend Class TextBoxProperty
     <PropertyOrder(6), DisplayName("多行文本"), Category("输入控制"), MergableProperty(True)> _
     Public Property MultiLine() As Boolean
         Get
-            ' The value lives only in _MultiLine. This setter neither changes the live text
-            ' box nor calls SetProperty.
             Return _MultiLine
         End Get
         Set(ByVal Value As Boolean)
             _MultiLine = Value
+            _TextBox.Multiline = Value
         End Set
     End Property
     Private _MultiLine As Boolean
@@ -70,6 +69,7 @@ Friend Class TextBoxProperty
         End Get
         Set(ByVal Value As String)
             _Value = Value
+            _TextBox.Value = Value
         End Set
     End Property
     Private _Value As String
@@ -262,14 +262,13 @@ Friend Class TextBoxProperty
             Return _WordWrap
         End Get
         Set(ByVal Value As Boolean)
-            ' This is field-backed. The live text box's wrapping is not changed here, only
-            ' recorded.
             _WordWrap = Value
             SetProperty("WordWrap", Value)
+            _TextBox.WordWrap = Value
 
         End Set
     End Property
-    Private _WordWrap As Boolean
+    Private _WordWrap As Boolean = True
 
     ''' <summary>
     ''' 删除前空格
@@ -354,10 +353,11 @@ Friend Class TextBoxProperty
     ''' 文本框的值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("文本改变后执行"), IsEventProperty(True), HelpID("0768"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property TextChanged() As EventString
+    Public Property TextChanged() As EventString
+        Get
+            Return _TextChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' TextChanged is write-only, so the stored script cannot be read back through this
-            ' property.
             _TextChanged = Value
         End Set
     End Property
@@ -413,6 +413,7 @@ Friend Class TimeSpanBoxProperty
         End Get
         Set(ByVal Value As String)
             _Value = Value
+            _TextBox.Value = Value
         End Set
     End Property
     Private _Value As String
@@ -545,10 +546,11 @@ Friend Class TimeSpanBoxProperty
     ''' 文本框的值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("文本改变后执行"), IsEventProperty(True), HelpID("0768"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property TextChanged() As EventString
+    Public Property TextChanged() As EventString
+        Get
+            Return _TextChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' TextChanged is write-only, so the stored script cannot be read back through this
-            ' property.
             _TextChanged = Value
         End Set
     End Property
@@ -604,6 +606,7 @@ Friend Class DateTimePickerProperty
         End Get
         Set(ByVal Value As Date)
             _Value = Value
+            _DateTimePicker.Value = If(Value = Date.MinValue, CObj(DBNull.Value), Value)
         End Set
     End Property
     Private _Value As Date
@@ -769,7 +772,10 @@ Friend Class DateTimePickerProperty
     ''' 值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("值改变后执行"), IsEventProperty(True), HelpID("0769"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property ValueChanged() As EventString
+    Public Property ValueChanged() As EventString
+        Get
+            Return _ValueChanged
+        End Get
         Set(ByVal Value As EventString)
             _ValueChanged = Value
         End Set
@@ -826,6 +832,7 @@ Friend Class NumericComboBoxProperty
                 Throw New ArgumentException("只能是数字")
             End If
             _Value = Value
+            _NumericComboBox.Value = Value
         End Set
     End Property
     Private _Value As String
@@ -976,7 +983,7 @@ Friend Class NumericComboBoxProperty
             SetProperty("Increment", Value)
         End Set
     End Property
-    Private _Increment As Integer
+    Private _Increment As Integer = 1
 
 #End Region
 
@@ -1004,7 +1011,10 @@ Friend Class NumericComboBoxProperty
     ''' 值改变后执行
     ''' </summary>
     <PropertyOrder(0.2), Description("值改变后执行"), IsEventProperty(True), HelpID("0769"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property ValueChanged() As EventString
+    Public Property ValueChanged() As EventString
+        Get
+            Return _ValueChanged
+        End Get
         Set(ByVal Value As EventString)
             _ValueChanged = Value
         End Set
@@ -1199,6 +1209,7 @@ Friend Class CheckBoxProperty
         Set(ByVal Value As String)
             _ImageFile = Value
             SetProperty("ImageFile", Value)
+            _CheckBox.Image = If(String.IsNullOrEmpty(Value), Nothing, Globals.Images(If(Value.StartsWith("Images\"), Value.Substring(7), Value)))
 
         End Set
     End Property
@@ -1212,10 +1223,11 @@ Friend Class CheckBoxProperty
     ''' 选中属性发生变化后执行
     ''' </summary>
     <PropertyOrder(0.1), Description("选中属性发生变化后执行。"), IsEventProperty(True), HelpID("0781"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), Category("事件")> _
-    Public WriteOnly Property CheckedChanged() As EventString
+    Public Property CheckedChanged() As EventString
+        Get
+            Return _CheckedChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' CheckedChanged is write-only, so the script stored in _CheckedChanged cannot be
-            ' read back through this property.
             _CheckedChanged = Value
         End Set
     End Property

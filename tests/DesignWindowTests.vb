@@ -538,6 +538,65 @@ Public Class DesignWindowTests
     End Sub
 
     <Fact>
+    Public Sub SheetValuesAreKeptWithTheDesignAndReachTheRunningControls()
+        Dim path = WriteProject()
+        Try
+            Using form = OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.Equal(DockAreaEnum.Document, w.MyFormProperty.DockArea)
+                Assert.Equal(ImageLayout.Tile, w.MyFormProperty.BackgroundImageLayout)
+                Assert.True(w.MyFormProperty.ShowCloseButton)
+                Assert.Equal(1000, w.MyFormProperty.TimerInterval)
+                Assert.True(EditInGrid(w, "BackColor", Color.Beige))
+                Dim browser = CType(w.InsertControl(ControlTypeEnum.WebBrowser).ChildControl, CustomWebBrowser)
+                Assert.True(EditInGrid(w, "Address", "about:blank"))
+                Assert.Equal("about:blank", browser.Address)
+                Dim painter = w.InsertControl(ControlTypeEnum.Painter).ChildControl
+                Assert.True(EditInGrid(w, "ExtendSize", New Size(400, 300)))
+                Assert.Equal(New Size(400, 300), CType(painter, ScrollableControl).AutoScrollMinSize)
+                w.InsertControl(ControlTypeEnum.ComboBox)
+                Assert.True(EditInGrid(w, "ReadOnly", BooleanEnum.TrueString))
+                Assert.True(EditInGrid(w, "TopMost", True))
+                w.InsertControl(ControlTypeEnum.Label)
+                Assert.True(EditInGrid(w, "BorderStyle", BorderStyle.FixedSingle))
+                w.InsertControl(ControlTypeEnum.TextBox)
+                Assert.True(EditInGrid(w, "Value", "PD09"))
+                w.InsertControl(ControlTypeEnum.TrackBar)
+                Assert.True(EditInGrid(w, "Minimum", -5))
+                Assert.True(EditInGrid(w, "MouseUp", New EventString("Vars(""x"") = 1")))
+                w.InsertControl(ControlTypeEnum.RadioButton)
+                Assert.True(EditInGrid(w, "ImageFile", "ok.png"))
+                w.InsertControl(ControlTypeEnum.BarCode)
+                Assert.True(EditInGrid(w, "BindingField", "产品"))
+                Dim name = w.Text
+                w.Close()
+                Dim run = GlobalProperties.Forms(name)
+                Assert.Equal("about:blank", CType(run.Controls("WebBrowser1"), CustomWebBrowser).Address)
+                Assert.Equal(New Size(400, 300), CType(run.Controls("Painter1"), ScrollableControl).AutoScrollMinSize)
+                Assert.Equal(BooleanEnum.TrueString, CType(run.Controls("ComboBox1"), CustomComboBox).ReadOnly)
+                Assert.True(CType(run.Controls("ComboBox1"), CustomComboBox).TrimEnd)
+                Assert.Equal(0, run.Pane.Controls.GetChildIndex(run.Controls("ComboBox1")))
+                Assert.Equal(BorderStyle.FixedSingle, CType(run.Controls("Label1"), Label).BorderStyle)
+                Assert.Equal(-5, CType(run.Controls("TrackBar1"), TrackBar).Minimum)
+                Assert.Equal("PD09", run.Controls("TextBox1").Text)
+                Assert.Equal(Color.Beige.ToArgb, run.Pane.BackColor.ToArgb)
+                Assert.Equal(ImageLayout.Tile, run.Pane.BackgroundImageLayout)
+                Assert.Contains("MouseUp", EventCode.FormEventNames(name, "TrackBar1"))
+                run.Show()
+                Assert.Equal("PD01", CType(run.Controls("BarCode1"), CustomBarCode).Code)
+                run.Close()
+                MainWindowTests.RibbonButton(form, name).PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.Equal("ok.png", CType(w.SheetOf(w.ListContols.Single(Function(h) h.Name = "RadioButton1")), RadioButtonProperty).ImageFile)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ADesignStillOpenIsWrittenWhenTheProjectIsSaved()
         Dim path = WriteProject()
         Try

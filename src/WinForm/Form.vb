@@ -47,6 +47,11 @@ Namespace WinForm
                 _timerInterval = If(sheet.TimerEnabled, sheet.TimerInterval, 0)
                 If sheet.TimerTick IsNot Nothing Then _timerCode = sheet.TimerTick.ToString
                 _page = sheet.Page
+                '窗口板的背景颜色、背景图片及其布局、扩展尺寸
+                Pane.BackColor = sheet.BackColor
+                If Not String.IsNullOrEmpty(sheet.BackGroundImageFile) Then Pane.BackgroundImage = Globals.Images(sheet.BackGroundImageFile)
+                Pane.BackgroundImageLayout = sheet.BackgroundImageLayout
+                Pane.AutoScrollMinSize = sheet.ExtendSize
                 For Each h As ControlHolder In design.ListContols.ToArray
                     Dim container As Control = If(h.Parent Is design, Pane, h.Parent)
                     Dim index As Integer = container.Controls.GetChildIndex(h)
@@ -57,6 +62,11 @@ Namespace WinForm
                     If container Is Pane Then c.BringToFront() Else container.Controls.SetChildIndex(c, index)
                     Bind(c, design.SheetOf(h))
                     HookEvents(c)
+                Next
+                '最顶层、最底层的控件在其容器中最前、最后
+                For Each sheet2 As ControlPropertyBase In design.ListContols.Select(Function(h) design.SheetOf(h)).OfType(Of ControlPropertyBase)()
+                    If sheet2.TopMost Then sheet2.Control.BringToFront()
+                    If sheet2.BackMost Then sheet2.Control.SendToBack()
                 Next
                 Dim size As New Size(sheet.Width, sheet.Height)
                 For Each c As Control In Pane.Controls
@@ -351,6 +361,9 @@ Namespace WinForm
                     CType(item.Key, CustomPictureBox).ImageFile = If(files.Count = 0, Nothing, GlobalProperties.Tables(_tableName).AttachFilePath(item.Value, files(0)))
                 ElseIf TypeOf item.Key Is C1.Win.C1Input.C1TextBox Then
                     CType(item.Key, C1.Win.C1Input.C1TextBox).Value = value
+                ElseIf TypeOf item.Key Is CustomBarCode Then
+                    '条码控件绑定的是条码内容
+                    CType(item.Key, CustomBarCode).Code = Convert.ToString(value)
                 Else
                     item.Key.Text = Convert.ToString(value)
                 End If
