@@ -23,13 +23,6 @@ Public Class DesignWindowTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Dim form As New MainForm()
-        form.Show()
-        Return form
-    End Function
-
     ''' <summary>
     ''' Raises a protected On* method of a control, as Windows Forms does on input.
     ''' </summary>
@@ -92,7 +85,7 @@ Public Class DesignWindowTests
         Dim path = WriteProject()
         Try
             Dim saved As String
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Assert.Same(w.MyFormProperty, w.PropertyGrid1.SelectedObject)
@@ -161,7 +154,7 @@ Public Class DesignWindowTests
                 w.Close()
                 form.Close()
             End Using
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Assert.Equal(saved, Describe(w))
@@ -180,7 +173,7 @@ Public Class DesignWindowTests
     Public Sub EachKindOfTheInsertMenuShowsItsSheetAndContainersKeepTheirChildren()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Dim containers As New List(Of ControlHolder)
@@ -289,7 +282,7 @@ Public Class DesignWindowTests
     Public Sub PageSetupIsKeptWithTheDesignAndRefusesABadMargin()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Dim refused, tried As Boolean
@@ -341,7 +334,7 @@ Public Class DesignWindowTests
     Public Sub TreeNodesAreEditedUndoneAndKeptWithTheDesign()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Dim tree = CType(w.InsertControl(ControlTypeEnum.TreeView).ChildControl, TreeView)
@@ -411,7 +404,7 @@ Public Class DesignWindowTests
     Public Sub TabPagesAreAddedMovedDeletedUndoneAndKeptWithTheDesign()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Dim holder = w.InsertControl(ControlTypeEnum.TabControl)
@@ -456,7 +449,7 @@ Public Class DesignWindowTests
     Public Sub APageClickedInADesignShowsThePagesSheetAndATableGridIsInsertedWithItsSheet()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Dim tabHolder = w.InsertControl(ControlTypeEnum.TabControl)
@@ -510,7 +503,7 @@ Public Class DesignWindowTests
     Public Sub ReadOnlyFollowsTheSheetOrTheWindowsTableAndEventScriptsAreKept()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 InsertColumn(w, "产品", Sub(d) d.rdoTextBox.Checked = True)
@@ -541,7 +534,7 @@ Public Class DesignWindowTests
     Public Sub SheetValuesAreKeptWithTheDesignAndReachTheRunningControls()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 Assert.Equal(DockAreaEnum.Document, w.MyFormProperty.DockArea)
@@ -600,7 +593,7 @@ Public Class DesignWindowTests
     Public Sub ADesignStillOpenIsWrittenWhenTheProjectIsSaved()
         Dim path = WriteProject()
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 w.InsertControl(ControlTypeEnum.Label)

@@ -40,13 +40,6 @@ Public Class RunWindowJobTests
         Return path
     End Function
 
-    Private Shared Function OpenMainForm(ByVal path As String) As MainForm
-        GlobalProperties.Initialize(New ObjectModel.ReadOnlyCollection(Of String)({path}))
-        Dim form As New MainForm()
-        form.Show()
-        Return form
-    End Function
-
     ''' <summary>
     ''' The button of the 设计 tab's 运行 group with this caption.
     ''' </summary>
@@ -60,7 +53,7 @@ Public Class RunWindowJobTests
     Public Sub ARunWindowShowsTheCurrentRowFollowsTheGridAndWritesEditsIntoTheTable()
         Dim path = WriteProject("订单窗口", "")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Assert.Null(GlobalProperties.Forms("没有的窗口"))
                 Assert.Equal({"订单窗口"}, GlobalProperties.Forms.Select(Function(f) f.Name).ToArray())
                 RunButton(form, "订单窗口").PerformClick()
@@ -94,7 +87,7 @@ Public Class RunWindowJobTests
     Public Sub ADockedWindowShowsInItsDockAreaAndAModalOneAsADialog()
         Dim path = WriteProject("停靠窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Left" & vbLf)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("停靠窗口")
                 w.Show()
                 Dim page = CType(form.tabControl1.TabPages(0), C1MainTablePage)
@@ -112,7 +105,7 @@ Public Class RunWindowJobTests
         End Try
         path = WriteProject("对话框", "FormStyle=" & Uri.EscapeDataString("模式") & vbLf & "Text=" & Uri.EscapeDataString("订单") & vbLf)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim shown As String = Nothing
                 Using closer As New Timer With {.Interval = 100}
                     AddHandler closer.Tick, Sub()
@@ -159,7 +152,7 @@ Public Class RunWindowJobTests
     Public Sub TheComboBoxesDropDownTheirListsAndTheChoiceReachesTheRow()
         Dim path = WriteProject("订单窗口", "")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 RunButton(form, "订单窗口").PerformClick()
                 Dim w = GlobalProperties.Forms("订单窗口")
                 Dim combo = CType(w.Controls("ComboBox1"), CustomComboBox)
@@ -209,7 +202,7 @@ Public Class RunWindowJobTests
     Public Sub AWindowDesignedInTheDesignerRunsWithItsNestedAndCheckedControlsBound()
         Dim path = WriteProject("订单窗口", "")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim orders = GlobalProperties.Tables("订单").BaseTable
                 orders.Columns.Add("已付", GetType(Boolean))
                 orders.Rows(0)("已付") = True
@@ -247,7 +240,7 @@ Public Class RunWindowJobTests
         Dim path = WriteProject("订单窗口", "PageSetting=" & Uri.EscapeDataString(page.Setting) & vbLf)
         Dim png = IO.Path.ChangeExtension(path, ".png")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("订单窗口")
                 w.Show()
                 w.Controls("TextBox1").BackColor = Color.Red
@@ -277,7 +270,7 @@ Public Class RunWindowJobTests
     Public Sub TheDateBoxTakesADateFromItsCalendarAndCommitsTypedTextWhenTheCalendarCloses()
         Dim path = WriteProject("订单窗口", "")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("订单窗口")
                 w.Show()
                 Dim d = CType(w.Controls("DateTimePicker1"), CustomDateTimePicker)
@@ -330,7 +323,7 @@ Public Class RunWindowJobTests
     Public Sub GridCellsOfAComboListColumnSuggestItsItemsAndABuiltInDateColumnDropsDownACalendar()
         Dim path = WriteProject("订单窗口", "")
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim columns = GlobalProperties.DataTables("订单").DataCols
                 columns("类别").Settings.ComboList = "食品|饮料|日用"
                 columns("日期").Settings.UsetBuildInEditor = True
@@ -390,7 +383,7 @@ Public Class RunWindowJobTests
                                                ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "Table1", "", CInt(ControlTypeEnum.Table).ToString, "150,220,300,100", "RelationTable=" & Uri.EscapeDataString("明细") & vbLf)
                                            End Sub)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 GlobalProperties.DataTables("订单").DataCols("标签").Settings.ShowInRecordGrid = BooleanEnum.FalseString
                 Dim w = GlobalProperties.Forms("订单窗口")
                 w.Show()
@@ -418,7 +411,7 @@ Public Class RunWindowJobTests
         For Each settings In {"", "ControlBox=False" & vbLf & "AllowResize=False" & vbLf}
             Dim path = WriteProject("订单窗口", settings)
             Try
-                Using form = OpenMainForm(path)
+                Using form = MainWindowTests.OpenMainForm(path)
                     Dim w = GlobalProperties.Forms("订单窗口")
                     w.Show()
                     Dim host = w.Pane.FindForm()
@@ -437,7 +430,7 @@ Public Class RunWindowJobTests
     Public Sub AWindowDockedInTheDocumentAreaTakesAPageBesideItsTableInPlaceOfTheGrid()
         Dim path = WriteProject("文档窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Document" & vbLf)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("文档窗口")
                 w.Show()
                 Dim document = CType(form.tabControl1.TabPages(1), C1PanelPage)
@@ -486,7 +479,7 @@ Public Class RunWindowJobTests
                                                ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "PictureBox1", "", CInt(ControlTypeEnum.PictureBox).ToString, "150,10,100,100", "BindingField=" & Uri.EscapeDataString("图片") & vbLf)
                                            End Sub)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("订单窗口")
                 w.Show()
                 Dim picture = CType(w.Controls("PictureBox1"), CustomPictureBox)
@@ -515,7 +508,7 @@ Public Class RunWindowJobTests
     Public Sub ADockedWindowShowsItsCaptionBarClosesFromItAndHidesItsAreaWhenTheMouseIsAway()
         Dim path = WriteProject("停靠窗口", "FormStyle=" & Uri.EscapeDataString("停靠") & vbLf & "DockArea=Left" & vbLf & "ShowDockCaption=True" & vbLf & "ShowCloseButton=True" & vbLf & "AutoHide=True" & vbLf)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("停靠窗口")
                 w.Show()
                 Dim area = CType(form.tabControl1.TabPages(0), C1MainTablePage).LeftDockArea
@@ -552,7 +545,7 @@ Public Class RunWindowJobTests
                                                Next
                                            End Sub)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("订单窗口")
                 w.Show()
                 Dim radio = CType(w.Controls("RadioButton1"), RadioButton)
@@ -584,7 +577,7 @@ Public Class RunWindowJobTests
                                                controls.Rows.Add("订单窗口", "CheckedListBox1", "", CInt(ControlTypeEnum.CheckedListBox).ToString, "150,80,100,60", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
                                            End Sub)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("订单窗口")
                 w.Show()
                 Dim list = CType(w.Controls("ListBox1"), ListBox)
@@ -613,7 +606,7 @@ Public Class RunWindowJobTests
                                                ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "DropDownBox1", "", CInt(ControlTypeEnum.DropDownBox).ToString, "150,10,100,21", "DropFormName=" & Uri.EscapeDataString("下拉") & vbLf)
                                            End Sub)
         Try
-            Using form = OpenMainForm(path)
+            Using form = MainWindowTests.OpenMainForm(path)
                 Dim w = GlobalProperties.Forms("订单窗口")
                 w.Show()
                 Dim box = CType(w.Controls("DropDownBox1"), CustomDropDownBox)
