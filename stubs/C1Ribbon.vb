@@ -83,6 +83,14 @@ Namespace C1.Win.C1Ribbon
                 Return _items
             End Get
         End Property
+
+        ''' <summary>
+        ''' A group is at least as wide as its caption, also while it has no items.
+        ''' </summary>
+        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            MinimumSize = New Size(TextRenderer.MeasureText(Text, Font).Width + 16, 0)
+            MyBase.OnTextChanged(e)
+        End Sub
     End Class
 
     ''' <summary>
