@@ -193,8 +193,8 @@ Friend Class ComboboxProperty
         End Set
     End Property
     ''' <summary>
-    ''' A table name, not a data object. DataTableSelector supplies the choices, and nothing here
-    ''' binds the table to the control.
+    ''' A table name, not a data object. DataTableSelector supplies the choices; the running window
+    ''' takes the list's items from the table's DisplayMember values.
     ''' </summary>
     <Category("列表项目"), MergableProperty(False), DisplayName("数据表"), PropertyOrderAttribute(3), TypeConverterAttribute(GetType(DataTableSelector)), Description("候选项目来源表")> _
     Public Property DataSource() As String

@@ -570,10 +570,15 @@ Public Class RunWindowJobTests
         End Try
     End Sub
     <Fact>
-    Public Sub ABoundListBoxSelectsAndACheckedListBoxChecksTheValueOfTheCurrentRowAndWriteTheChoice()
+    Public Sub ABoundListBoxOfATablesValuesSelectsAndACheckedListBoxChecksTheValueOfTheCurrentRowAndWriteTheChoice()
         Dim path = WriteProject("订单窗口", "", Sub(ds)
                                                Dim controls = ds.Tables("DYNA_FormControls")
-                                               controls.Rows.Add("订单窗口", "ListBox1", "", CInt(ControlTypeEnum.ListBox).ToString, "150,10,100,60", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "ComboList=" & Uri.EscapeDataString("食品|饮料|日用") & vbLf)
+                                               Dim kinds = ds.Tables.Add("类别表")
+                                               kinds.Columns.Add("名称", GetType(String))
+                                               For Each k In {"食品", "停用", "饮料", "日用", "食品"}
+                                                   kinds.Rows.Add(k)
+                                               Next
+                                               controls.Rows.Add("订单窗口", "ListBox1", "", CInt(ControlTypeEnum.ListBox).ToString, "150,10,100,60", "BindingField=" & Uri.EscapeDataString("类别") & vbLf & "DataSource=" & Uri.EscapeDataString("类别表") & vbLf & "DisplayMember=" & Uri.EscapeDataString("名称") & vbLf & "DataFilter=" & Uri.EscapeDataString("名称 <> '停用'") & vbLf)
                                                controls.Rows.Add("订单窗口", "CheckedListBox1", "", CInt(ControlTypeEnum.CheckedListBox).ToString, "150,80,100,60", "BindingField=" & Uri.EscapeDataString("标签") & vbLf & "ComboList=" & Uri.EscapeDataString("甲|乙|丙") & vbLf)
                                            End Sub)
         Try
@@ -587,7 +592,8 @@ Public Class RunWindowJobTests
                 form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
                 Assert.Equal("饮料", list.SelectedItem)
                 Assert.Equal({"乙", "丙"}, checks.CheckedItems.Cast(Of String).ToArray())
-                list.SelectedIndex = 2
+                Assert.Equal({"日用", "食品", "饮料"}, list.Items.Cast(Of String).ToArray())
+                list.SelectedItem = "日用"
                 checks.SetItemChecked(0, True)
                 Wait(100)
                 Dim row = GlobalProperties.Tables("订单").BaseTable.Rows(1)

@@ -81,13 +81,23 @@ Namespace WinForm
         ''' 控件绑定到表单中设置的列: 控件的值改变或验证后写入当前行
         ''' </summary>
         Private Sub Bind(ByVal c As Control, ByVal sheet As PropertyBase)
-            '自定义项目, 以 | 分隔
+            '自定义项目, 以 | 分隔; 设了数据表时再加上该表(按过滤条件)各行显示列的值
             Dim list As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("ComboList")
             Dim items As String = If(list Is Nothing, Nothing, TryCast(list.GetValue(sheet), String))
-            If Not String.IsNullOrEmpty(items) Then
-                If TypeOf c Is CustomComboBox Then CType(c, CustomComboBox).Items.AddRange(items.Split("|"c))
-                If TypeOf c Is CustomCheckedComboBox Then CType(c, CustomCheckedComboBox).Items.AddRange(items.Split("|"c))
-                If TypeOf c Is ListBox Then CType(c, ListBox).Items.AddRange(items.Split("|"c))
+            Dim values As New List(Of String)
+            If Not String.IsNullOrEmpty(items) Then values.AddRange(items.Split("|"c))
+            Dim source As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("DataSource")
+            Dim sourceTable As String = If(list Is Nothing OrElse source Is Nothing, Nothing, TryCast(source.GetValue(sheet), String))
+            If Not String.IsNullOrEmpty(sourceTable) AndAlso FriendProperties.DbDataset.Tables.Contains(sourceTable) Then
+                Dim member As String = CStr(TypeDescriptor.GetProperties(sheet)("DisplayMember").GetValue(sheet))
+                If String.IsNullOrEmpty(member) Then member = CStr(TypeDescriptor.GetProperties(sheet)("ValueMember").GetValue(sheet))
+                Dim rows As DataRow() = FriendProperties.DbDataset.Tables(sourceTable).Select(CStr(TypeDescriptor.GetProperties(sheet)("DataFilter").GetValue(sheet)))
+                If Not String.IsNullOrEmpty(member) Then values.AddRange(rows.Select(Function(r) Convert.ToString(r(member))).Distinct())
+            End If
+            If values.Count > 0 Then
+                If TypeOf c Is CustomComboBox Then CType(c, CustomComboBox).Items.AddRange(values.ToArray)
+                If TypeOf c Is CustomCheckedComboBox Then CType(c, CustomCheckedComboBox).Items.AddRange(values.ToArray)
+                If TypeOf c Is ListBox Then CType(c, ListBox).Items.AddRange(values.ToArray)
             End If
             '记录表格显示窗口的表的记录, 表格显示其绑定表的记录
             If TypeOf c Is CustomRecordGrid Then CType(c, CustomRecordGrid).Table = _tableName
