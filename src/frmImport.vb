@@ -1,8 +1,9 @@
 Friend Class frmImport
-    Private _Connection As New System.Data.OleDb.OleDbConnection
+    Private _Connection As System.Data.OleDb.OleDbConnection
 
     Friend WriteOnly Property ConnectionString() As String
         Set(ByVal value As String)
+            If _Connection Is Nothing Then _Connection = New System.Data.OleDb.OleDbConnection
             _Connection.ConnectionString = value
         End Set
     End Property
@@ -11,7 +12,7 @@ Friend Class frmImport
     ''' 已有连接字符串时列出其中的表
     ''' </summary>
     Private Sub frmImport_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        If _Connection.ConnectionString <> "" Then ShowTables()
+        If _Connection IsNot Nothing Then ShowTables()
     End Sub
 
     ''' <summary>
@@ -33,11 +34,11 @@ Friend Class frmImport
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         Dim row As DataRow = ProjectFunction.OuterDataSources().NewRow()
-        row("ConnectionString") = _Connection.ConnectionString
+        row("ConnectionString") = If(_Connection Is Nothing, "", _Connection.ConnectionString)
         Using f As New frmOutDataSourceEditor(row)
             If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         End Using
-        _Connection.Close()
+        _Connection?.Close()
         ConnectionString = CStr(row("ConnectionString"))
         ShowTables()
     End Sub
@@ -90,7 +91,7 @@ Friend Class frmImport
     End Sub
 
     Private Sub frmImport_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        _Connection.Close()
+        _Connection?.Close()
     End Sub
 
 End Class

@@ -385,4 +385,12 @@ Public Class ImportExportJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ImportFromAnOuterSourceOpensWithNoConnectionYet()
+        Using form = OpenProject()
+            Dim messages = Drive(form, "从外部数据源导入", Nothing, Sub(f) CType(f, frmImport).Button3.PerformClick())
+            Assert.Contains("请选择要导入的表", Assert.Single(messages))
+        End Using
+    End Sub
+
 End Class
