@@ -72,7 +72,7 @@ Partial Public Module Filter
         If table Is Nothing OrElse table.View Is Nothing OrElse table.CurrentColName Is Nothing Then Exit Sub
         Dim colName As String = table.CurrentColName
         Dim counts As New Dictionary(Of String, Integer)
-        For Each drv As DataRowView In table.View
+        For Each drv As DataRow In table.BaseTable.Select()
             If Not IsDBNull(drv(colName)) Then
                 Dim key As String = drv(colName).ToString()
                 If counts.ContainsKey(key) Then counts(key) += 1 Else counts.Add(key, 1)
