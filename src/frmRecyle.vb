@@ -20,7 +20,7 @@ Public Class frmRecyle
     End Sub
 
     ''' <summary>
-    ''' 把选定的行（没有选定时为当前行）加回表中，并从回收站中去掉
+    ''' 把选定的行（没有选定时为当前行）加回表中，并从回收站中去掉，然后关闭
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         Dim rows As New List(Of DataRow)
@@ -36,6 +36,7 @@ Public Class frmRecyle
             _Table.BaseTable.Rows.Add(restored)
             RecycleTable.Rows.Remove(row)
         Next
+        DialogResult = DialogResult.OK
     End Sub
 
 End Class

@@ -437,7 +437,7 @@ Public Class DataCommandJobTests
                                                  f.C1FlexGrid1.Rows(0).Selected = True
                                                  f.Button1.PerformClick()
                                                  Assert.Equal(0, f.C1FlexGrid1.Rows.Count)
-                                                 f.Close()
+                                                 Assert.Equal(DialogResult.OK, f.DialogResult)
                                              End Sub)
                     Click(form, "回收站")
                 End Using
