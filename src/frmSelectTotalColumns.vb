@@ -81,6 +81,7 @@ Friend Class frmSelectTotalColumns
                 column.HeaderText &= vbCrLf & TotalCaption(AggregateType) & "：" & Convert.ToString(Total(CurrentTable, column.DataPropertyName, AggregateType))
             End If
         Next
+        CurrentTable.Grid.ColumnHeadersHeight = If(names.Count = 0, 1, 2) * CurrentTable.Grid.RowTemplate.Height
         DialogResult = DialogResult.OK
     End Sub
 

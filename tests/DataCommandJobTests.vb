@@ -462,6 +462,7 @@ Public Class DataCommandJobTests
                     Click(form, "求和")
                 End Using
                 Assert.Equal("数量" & vbCrLf & "求和：13", form.Grid.Columns("数量").HeaderText)
+                Assert.True(form.Grid.ColumnHeadersHeight > TextRenderer.MeasureText("数量" & vbCrLf & "求和：13", form.Grid.ColumnHeadersDefaultCellStyle.Font).Height)
                 Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
                                                             Assert.Equal({"产品", "数量", "日期", "附件"}, f.CList.Items.Cast(Of String).ToArray())
                                                             Assert.Equal({"数量"}, f.CList.CheckedItems.Cast(Of String).ToArray())
