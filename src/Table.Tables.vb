@@ -66,6 +66,9 @@ Partial Public Class Table
             Dim dc As DataCol = DataTable.DataCols(c.DataPropertyName)
             If dc Is Nothing Then Continue For
             c.HeaderText = dc.BaseColumn.Caption
+            c.ReadOnly = dc.BaseColumn.ReadOnly
+            c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
+            c.DefaultCellStyle.Format = ""
             If Not dc.HasSettings Then Continue For
             Dim cs As ColumnProperties = dc.Settings
             c.ReadOnly = Not cs.AllowEdit OrElse dc.BaseColumn.ReadOnly
@@ -81,6 +84,7 @@ Partial Public Class Table
                     If cs.DateTimeFormat <> DateTimeFormatEnum.Default Then c.DefaultCellStyle.Format = {"", "d", "g", "G", "t", "T"}(cs.DateTimeFormat)
             End Select
         Next
+        _grid.Invalidate()
         ShowSubtotals()
     End Sub
 End Class

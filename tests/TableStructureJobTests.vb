@@ -359,14 +359,17 @@ Public Class TableStructureJobTests
                                                   End Sub)
                 Click(form, "表属性")
                 Assert.Equal({False, True}, whileOpen)
+                SelectColumn(form, "产品")
                 OnDialog(Of frmDataTableProperty)(Sub(f)
                                                       EditSetting(f.PropertyGrid1, "AllowEdit", False)
+                                                      EditSetting(f.PropertyGrid2, "TextAlign", TextAlignEnum.Center)
                                                       whileOpen = {form.Grid.ReadOnly}
                                                       f.btnCancel.PerformClick()
                                                   End Sub)
                 Click(form, "表属性")
                 Assert.Equal({True}, whileOpen)
                 Assert.False(form.Grid.ReadOnly)
+                Assert.Equal(DataGridViewContentAlignment.NotSet, form.Grid.Columns("产品").DefaultCellStyle.Alignment)
                 Click(form, "保存")
             End Using
             Using form = Open(path)
