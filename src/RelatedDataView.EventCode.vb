@@ -23,6 +23,7 @@ Partial Friend Class RelatedDataView
         Set(ByVal value As String)
             Dim t As Table = EventTable()
             EventCode.RaiseTable("BeforeFilter", t, New TableEventArgs(t))
+            If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
             MyBase.Filter = value
             EventCode.RaiseTable("AfterFilter", t, New TableEventArgs(t))
         End Set

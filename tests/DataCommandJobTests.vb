@@ -70,6 +70,7 @@ Public Class DataCommandJobTests
                     Click(form, "开头是")
                 End Using
                 Assert.Equal({"PD01", "PD02"}, Shown(form, "产品"))
+                form.Grid.BeginEdit(True)
                 Using OnDialog(Of frmFilterString)(Sub(f) f.Button1.PerformClick())
                     Click(form, "不包含")
                 End Using
