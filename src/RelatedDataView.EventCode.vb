@@ -14,7 +14,7 @@ Partial Friend Class RelatedDataView
     End Function
 
     ''' <summary>
-    ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter
+    ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter，表格先结束单元格的编辑
     ''' </summary>
     Public Shadows Property Filter() As String
         Get
@@ -39,6 +39,7 @@ Partial Friend Class RelatedDataView
         Set(ByVal value As String)
             Dim t As Table = EventTable()
             EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
+            If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
             MyBase.Sort = value
             EventCode.RaiseTable("AfterSort", t, New TableEventArgs(t))
         End Set
@@ -50,6 +51,7 @@ Partial Friend Class RelatedDataView
     Public Overrides Sub ApplySort(ByVal [property] As ComponentModel.PropertyDescriptor, ByVal sort As ComponentModel.ListSortDirection)
         Dim t As Table = EventTable()
         EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
+        If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
         MyBase.ApplySort([property], sort)
         EventCode.RaiseTable("AfterSort", t, New TableEventArgs(t))
     End Sub

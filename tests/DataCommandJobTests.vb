@@ -87,6 +87,10 @@ Public Class DataCommandJobTests
                 SelectCell(form, "产品", 0)
                 Click(form, "升序")
                 Assert.Equal({"PD01", "PD02", "XB*1"}, Shown(form, "产品"))
+                SelectCell(form, "日期", 0)
+                form.Grid.BeginEdit(True)
+                Click(form, "升序")
+                Assert.Equal({"XB*1", "PD01", "PD02"}, Shown(form, "产品"))
             End Using
         Finally
             Cleanup(path)
