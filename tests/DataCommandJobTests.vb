@@ -70,6 +70,7 @@ Public Class DataCommandJobTests
                     Click(form, "开头是")
                 End Using
                 Assert.Equal({"PD01", "PD02"}, Shown(form, "产品"))
+                form.Grid.BeginEdit(True)
                 Using OnDialog(Of frmFilterString)(Sub(f) f.Button1.PerformClick())
                     Click(form, "不包含")
                 End Using
@@ -77,12 +78,19 @@ Public Class DataCommandJobTests
                 SelectCell(form, "数量", 0)
                 Click(form, "重复值")
                 Assert.Equal({"PD02", "XB*1"}, Shown(form, "产品"))
+                SelectCell(form, "数量", 0)
+                Click(form, "唯一值")
+                Assert.Equal({"PD01"}, Shown(form, "产品"))
                 Click(form, "空值")
                 Assert.Equal({""}, Shown(form, "产品"))
                 Click(form, "非空值")
                 SelectCell(form, "产品", 0)
                 Click(form, "升序")
                 Assert.Equal({"PD01", "PD02", "XB*1"}, Shown(form, "产品"))
+                SelectCell(form, "日期", 0)
+                form.Grid.BeginEdit(True)
+                Click(form, "升序")
+                Assert.Equal({"XB*1", "PD01", "PD02"}, Shown(form, "产品"))
             End Using
         Finally
             Cleanup(path)
@@ -434,7 +442,7 @@ Public Class DataCommandJobTests
                                                  f.C1FlexGrid1.Rows(0).Selected = True
                                                  f.Button1.PerformClick()
                                                  Assert.Equal(0, f.C1FlexGrid1.Rows.Count)
-                                                 f.Close()
+                                                 Assert.Equal(DialogResult.OK, f.DialogResult)
                                              End Sub)
                     Click(form, "回收站")
                 End Using
@@ -459,6 +467,7 @@ Public Class DataCommandJobTests
                     Click(form, "求和")
                 End Using
                 Assert.Equal("数量" & vbCrLf & "求和：13", form.Grid.Columns("数量").HeaderText)
+                Assert.True(form.Grid.ColumnHeadersHeight > TextRenderer.MeasureText("数量" & vbCrLf & "求和：13", form.Grid.ColumnHeadersDefaultCellStyle.Font).Height)
                 Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
                                                             Assert.Equal({"产品", "数量", "日期", "附件"}, f.CList.Items.Cast(Of String).ToArray())
                                                             Assert.Equal({"数量"}, f.CList.CheckedItems.Cast(Of String).ToArray())
