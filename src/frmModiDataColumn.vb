@@ -68,6 +68,12 @@ Friend Class frmModiDataColumn
                 column = nc
             End If
             column.ColumnName = ColName
+            If ColName <> OldColName Then
+                '本表用到原列名的表达式改用新列名（否则保存的项目再打开时找不到原列）
+                For Each c As DataColumn In table.Columns
+                    If c.Expression <> "" Then c.Expression = System.Text.RegularExpressions.Regex.Replace(c.Expression, "(?<![\w.\]'])\[?" & System.Text.RegularExpressions.Regex.Escape(OldColName) & "\]?(?![\w'])", "[" & ColName & "]")
+                Next
+            End If
             column.Caption = If(ColCaption = "", ColName, ColCaption)
             If column.DataType Is GetType(String) Then column.MaxLength = MaxLength
         Catch ex As Exception

@@ -115,6 +115,12 @@ Public Class TableStructureJobTests
                                                     End Sub)
                 Click(form, "增加表达式列")
                 Assert.Equal(10.0, orders.BaseTable.Rows(1)("双倍"))
+                SelectColumn(form, "件数")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.txtName.Text = "数目"
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+                Click(form, "修改列")
 
                 SelectColumn(form, "单价")
                 Click(form, "删除列")
@@ -125,8 +131,8 @@ Public Class TableStructureJobTests
             End Using
             Using form = Open(path)
                 Dim cols = GlobalProperties.DataTables("订单").BaseTable.Columns
-                Assert.Equal({"产品", "件数", "双倍"}, cols.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
-                Assert.Equal("[件数] * 2", cols("双倍").Expression)
+                Assert.Equal({"产品", "数目", "双倍"}, cols.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
+                Assert.Equal("[数目] * 2", cols("双倍").Expression)
             End Using
         Finally
             File.Delete(path)
