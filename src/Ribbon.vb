@@ -749,7 +749,7 @@ Friend Class Ribbon
         Dim kind As RibbonItemTypeEnum = CType(CType(button.Tag, DataRow)("Type"), RibbonItemTypeEnum)
         Dim rows As DataRow()
         If kind = RibbonItemTypeEnum.TableViewList Then
-            rows = Table.ViewsTable.Select("Table = '" & current._displayName.Replace("'", "''") & "'")
+            rows = Table.ViewsTable.Select(current.ViewFilter)
         Else
             rows = Table.ExtendSettingsTable.Select(current.ExtendSettingFilter(If(kind = RibbonItemTypeEnum.SubtotalModeList, ExtendTablePropertyTypeEnum.SubtotalMode, If(kind = RibbonItemTypeEnum.GroupTableList, ExtendTablePropertyTypeEnum.GroupTable, ExtendTablePropertyTypeEnum.CrossTable))))
         End If

@@ -503,34 +503,27 @@ Public Class RibbonCreateor
         Using f As New frmMoveDataBase : f.ShowDialog(MainForm.Instance) : End Using
     End Sub
 
-    ''' <summary>
-    ''' 选择当前表筛选树的各级列，并在表格左边打开筛选树
-    ''' </summary>
     Private Sub btnFilterTree_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim t As Table = GlobalProperties.CurrentTable
-        If t Is Nothing Then Exit Sub
-        Using f As New frmSelectField(t.BaseTable)
-            f.Fields = t.FilterTreeColumns
-            If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
-            t.FilterTreeColumns = f.Fields
-        End Using
-        ProjectFunction.SaveSheet(t, t._displayName & ProjectFunction.DockSettingsSuffix)
-        MainForm.Instance.ShowTrees(t, True, False)
+        ChooseTreeColumns(False)
+    End Sub
+
+    Private Sub btnLoadTree_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ChooseTreeColumns(True)
     End Sub
 
     ''' <summary>
-    ''' 选择当前表加载树的各级列，并在表格左边打开加载树
+    ''' 选择当前表筛选树（load 为 True 时加载树）的各级列，并在表格左边打开该树
     ''' </summary>
-    Private Sub btnLoadTree_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ChooseTreeColumns(ByVal load As Boolean)
         Dim t As Table = GlobalProperties.CurrentTable
         If t Is Nothing Then Exit Sub
         Using f As New frmSelectField(t.BaseTable)
-            f.Fields = t.LoadTreeColumns
+            f.Fields = If(load, t.LoadTreeColumns, t.FilterTreeColumns)
             If f.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
-            t.LoadTreeColumns = f.Fields
+            If load Then t.LoadTreeColumns = f.Fields Else t.FilterTreeColumns = f.Fields
         End Using
         ProjectFunction.SaveSheet(t, t._displayName & ProjectFunction.DockSettingsSuffix)
-        MainForm.Instance.ShowTrees(t, False, True)
+        MainForm.Instance.ShowTrees(t, Not load, load)
     End Sub
 
     Private Sub btnInitialize_Click(ByVal sender As Object, ByVal e As EventArgs)

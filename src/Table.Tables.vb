@@ -141,6 +141,13 @@ Partial Public Class Table
     End Sub
 
     ''' <summary>
+    ''' 本表视图行的筛选条件
+    ''' </summary>
+    Friend Function ViewFilter() As String
+        Return "Table = '" & _displayName.Replace("'", "''") & "'"
+    End Function
+
+    ''' <summary>
     ''' 按视图恢复所保存的各项
     ''' </summary>
     Friend Sub ApplyView(ByVal row As DataRow)

@@ -19,7 +19,7 @@ Friend Class frmTableViewList
     Private Sub frmTableViewList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ViewTable = Table.ViewsTable
         ViewData = New DataView(ViewTable)
-        ViewData.RowFilter = "Table = '" & CurrentTable._displayName.Replace("'", "''") & "'"
+        ViewData.RowFilter = CurrentTable.ViewFilter
         ListBox1.DisplayMember = "Name"
         ListBox1.DataSource = ViewData
         Manager = CType(BindingContext(ViewData), CurrencyManager)

@@ -81,17 +81,18 @@ Namespace WinForm
         ''' 控件绑定到表单中设置的列: 控件的值改变或验证后写入当前行
         ''' </summary>
         Private Sub Bind(ByVal c As Control, ByVal sheet As PropertyBase)
+            Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(sheet)
             '自定义项目, 以 | 分隔; 设了数据表时再加上该表(按过滤条件)各行显示列的值
-            Dim list As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("ComboList")
+            Dim list As PropertyDescriptor = props("ComboList")
             Dim items As String = If(list Is Nothing, Nothing, TryCast(list.GetValue(sheet), String))
             Dim values As New List(Of String)
             If Not String.IsNullOrEmpty(items) Then values.AddRange(items.Split("|"c))
-            Dim source As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("DataSource")
+            Dim source As PropertyDescriptor = props("DataSource")
             Dim sourceTable As String = If(list Is Nothing OrElse source Is Nothing, Nothing, TryCast(source.GetValue(sheet), String))
             If Not String.IsNullOrEmpty(sourceTable) AndAlso FriendProperties.DbDataset.Tables.Contains(sourceTable) Then
-                Dim member As String = CStr(TypeDescriptor.GetProperties(sheet)("DisplayMember").GetValue(sheet))
-                If String.IsNullOrEmpty(member) Then member = CStr(TypeDescriptor.GetProperties(sheet)("ValueMember").GetValue(sheet))
-                Dim rows As DataRow() = FriendProperties.DbDataset.Tables(sourceTable).Select(CStr(TypeDescriptor.GetProperties(sheet)("DataFilter").GetValue(sheet)))
+                Dim member As String = CStr(props("DisplayMember").GetValue(sheet))
+                If String.IsNullOrEmpty(member) Then member = CStr(props("ValueMember").GetValue(sheet))
+                Dim rows As DataRow() = FriendProperties.DbDataset.Tables(sourceTable).Select(CStr(props("DataFilter").GetValue(sheet)))
                 If Not String.IsNullOrEmpty(member) Then values.AddRange(rows.Select(Function(r) Convert.ToString(r(member))).Distinct())
             End If
             If values.Count > 0 Then
@@ -101,11 +102,11 @@ Namespace WinForm
             End If
             '记录表格显示窗口的表的记录, 表格显示其绑定表的记录
             If TypeOf c Is CustomRecordGrid Then CType(c, CustomRecordGrid).Table = _tableName
-            Dim dropForm As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("DropFormName")
+            Dim dropForm As PropertyDescriptor = props("DropFormName")
             If TypeOf c Is CustomDropDownBox AndAlso dropForm IsNot Nothing Then CType(c, CustomDropDownBox).DropFormName = TryCast(dropForm.GetValue(sheet), String)
-            Dim bound As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("RelationTable")
+            Dim bound As PropertyDescriptor = props("RelationTable")
             If TypeOf c Is CustomTable AndAlso bound IsNot Nothing Then CType(c, CustomTable).Table = TryCast(bound.GetValue(sheet), String)
-            Dim pd As PropertyDescriptor = TypeDescriptor.GetProperties(sheet)("BindingField")
+            Dim pd As PropertyDescriptor = props("BindingField")
             Dim field As String = If(pd Is Nothing, Nothing, TryCast(pd.GetValue(sheet), String))
             If String.IsNullOrEmpty(field) Then Exit Sub
             _bindingMap(c) = field
