@@ -101,6 +101,7 @@ Public Class DataCommandJobTests
     ''' Picks a file in the running file dialog: its file name box, then Open.
     ''' </summary>
     Friend Shared Function PickFile(ByVal file As String) As Timer
+        ScreenWatchdog.Awaited = "the file dialog for " & file
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible)

@@ -27,6 +27,7 @@ Public Class FtpJobTests
     ''' <summary>Gives the file dialog that click opens the path and accepts it.</summary>
     Friend Shared Sub PickFile(ByVal path As String, ByVal click As Action)
         Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
+        ScreenWatchdog.Awaited = "the file dialog for " & path
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
                                        Dim box = Application.OpenForms(Application.OpenForms.Count - 1)

@@ -17,6 +17,7 @@ Public Class ProjectJobTests
     ''' <summary>Runs drive on the first open dialog of type T once it shows, while click blocks.</summary>
     Friend Shared Sub WithDialog(Of T As Form)(ByVal click As Action, ByVal drive As Action(Of T))
         Dim failure As Exception = Nothing
+        ScreenWatchdog.Awaited = GetType(T).Name
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
                                        Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault

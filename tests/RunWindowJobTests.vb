@@ -131,6 +131,7 @@ Public Class RunWindowJobTests
     ''' </summary>
     Private Shared Sub DropDown(ByVal box As C1.Win.C1Input.C1DropDownControl, ByVal choose As Action(Of Form))
         Dim done = False
+        ScreenWatchdog.Awaited = box.Name & "'s drop-down"
         Using chooser As New Timer With {.Interval = 50}
             AddHandler chooser.Tick, Sub()
                                          Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso (TypeOf x Is frmListBox OrElse TypeOf x Is frmMultiValueEditor))
