@@ -15,6 +15,7 @@ Imports System.ComponentModel
     Private backMostValue As Boolean
     Private printableValue As Boolean = True
     Private newPageValue As Boolean
+    Private visibleValue As Boolean = True
     Private flag2 As Boolean
     ''' <summary>
     ''' Nothing in this class writes this field. ControlType only exposes it.
@@ -337,12 +338,13 @@ Imports System.ComponentModel
     <PropertyOrder(2)> _
     Public Property Visible() As Boolean
         Get
-            ' Control.Visible also returns False while any parent is hidden, so this can read
-            ' False right after True was written.
-            Return Me.ParentControl.Control.Visible
+            ' Control.Visible also returns False while any parent is hidden (a page not shown), so
+            ' the value set is kept here.
+            Return visibleValue
 
         End Get
         Set(ByVal value As Boolean)
+            visibleValue = value
             Me.ParentControl.Control.Visible = value
 
         End Set

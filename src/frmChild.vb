@@ -244,7 +244,7 @@ Public Class frmChild
         Dim child As Control = FormFunctions.CreateControl(type)
         If name = "" Then
             Dim n As Integer = 1
-            Do While ListContols.Exists(Function(x) x.Name = type.ToString & n)
+            Do While ListContols.Exists(Function(x) x.Name = type.ToString & n) OrElse ListConrolProperty.ContainsKey(type.ToString & n)
                 n += 1
             Loop
             name = type.ToString & n
@@ -688,9 +688,25 @@ Public Class frmChild
     End Sub
 
     ''' <summary>
-    ''' 属性表中的改动: 记下撤销步骤, 宿主跟随控件的位置和大小
+    ''' 换了表单时属性表选中默认的一行 (Mono 不为它引发 SelectedGridItemChanged): 记下它的值
+    ''' </summary>
+    Private Sub PropertyGrid1_SelectedObjectsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles PropertyGrid1.SelectedObjectsChanged
+        PropertyGrid1_SelectedGridItemChanged(sender, New SelectedGridItemChangedEventArgs(Nothing, PropertyGrid1.SelectedGridItem))
+    End Sub
+
+    ''' <summary>
+    ''' 属性表中的改动: 记下撤销步骤, 宿主跟随控件的位置和大小; 窗口中已有的控件名称不接受
     ''' </summary>
     Private Sub PropertyGrid1_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged
+        Dim sheet As PropertyBase = TryCast(PropertyGrid1.SelectedObject, PropertyBase)
+        If e.ChangedItem.PropertyDescriptor.Name = "Name" AndAlso sheet IsNot Nothing AndAlso ListContols.Exists(Function(x) x IsNot sheet._Holder AndAlso x.Name = sheet.Name) Then
+            '另一个控件已有的名称不接受: 恢复选择这一行时记下的名称 (Mono 的 e.OldValue 是新值)
+            Dim taken As String = sheet.Name
+            _pending.Undo()
+            PropertyGrid1.Refresh()
+            MessageBox.Show(Me, "窗口中已有名为 " & taken & " 的控件。", Me.Text)
+            Return
+        End If
         If _pending IsNot Nothing Then AddUndo(_pending)
         PropertyGrid1_SelectedGridItemChanged(s, New SelectedGridItemChangedEventArgs(Nothing, e.ChangedItem))
         If TypeOf PropertyGrid1.SelectedObject Is PropertyBase Then

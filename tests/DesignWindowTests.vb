@@ -18,6 +18,7 @@ Public Class DesignWindowTests
         orders.Columns.Add("数量", GetType(Integer))
         orders.Columns.Add("已付", GetType(Boolean))
         orders.Rows.Add("PD01", #1/2/2026#, 3, True)
+        orders.Rows.Add("PD02", #1/3/2026#, 5, False)
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Return path
@@ -603,6 +604,145 @@ Public Class DesignWindowTests
             Dim ds As New System.Data.DataSet
             ds.ReadXml(path)
             Assert.Equal("Label1", ds.Tables("DYNA_FormControls").Rows(0)("Name"))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs a window from the 设计 tab's 运行 group.
+    ''' </summary>
+    Private Shared Function RunWindow(ByVal form As MainForm, ByVal name As String) As WinForm.Form
+        Dim tab = form.Ribbon.Ribbon.Tabs.Cast(Of C1.Win.C1Ribbon.RibbonTab).First(Function(t) t.Text = "设计")
+        tab.Groups.Cast(Of C1.Win.C1Ribbon.RibbonGroup).First(Function(g) g.Text = "运行").Items.Cast(Of ToolStripItem).First(Function(i) i.Text = name).PerformClick()
+        Return GlobalProperties.Forms(name)
+    End Function
+
+    <Fact>
+    Public Sub ANameAnotherControlHasIsRefusedAndEachControlKeepsItsSheet()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.Label)
+                Dim button = w.InsertControl(ControlTypeEnum.Button)
+                Dim message As String = Nothing
+                Dim timer As New Timer With {.Interval = 50}
+                AddHandler timer.Tick, Sub()
+                                           Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not TypeOf f Is MainForm AndAlso Not TypeOf f Is frmChild)
+                                           If box Is Nothing Then Return
+                                           timer.Stop()
+                                           message = MainWindowTests.MessageText(box)
+                                           box.Close()
+                                       End Sub
+                timer.Start()
+                EditInGrid(w, "Name", "Label1")
+                timer.Dispose()
+                Assert.Contains("Label1", message)
+                Assert.Equal("Button1", button.Name)
+                Assert.True(EditInGrid(w, "Name", "OK"))
+                w.InsertControl(ControlTypeEnum.Button)
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.All(w.ListContols, Sub(h) Assert.Same(h, w.SheetOf(h)._Holder))
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AControlOnAPageNotShownKeepsItsVisibilityOverReopenSaveRestartAndRun()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.TabControl)
+                w.btnAddPage.PerformClick()
+                w.InsertControl(ControlTypeEnum.CheckBox)
+                w.Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.True(EditInGrid(w, "Text", "订单窗口"))
+                w.Close()
+                form.Close()
+            End Using
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim check = w.ListContols.Single(Function(h) h.HolderType = ControlTypeEnum.CheckBox)
+                CType(check.ParentHolder.ChildControl, TabControl).SelectedIndex = 1
+                Assert.True(check.ChildControl.Visible)
+                w.Close()
+                Dim run = RunWindow(form, "窗口1")
+                CType(run.Controls("TabControl1"), TabControl).SelectedIndex = 1
+                Assert.True(run.Controls("CheckBox1").Visible)
+                run.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AfterADockedOrANormalWindowWithARecordGridIsClosedTheMainGridWorksAndTheWindowRunsAgain()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.RecordGrid)
+                w.SelectOnly(Nothing)
+                Assert.True(EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
+                Assert.True(EditInGrid(w, "DockArea", DockAreaEnum.Right))
+                w.Close()
+                For i = 1 To 3
+                    Dim run = RunWindow(form, "窗口1")
+                    Dim records = CType(run.Controls("RecordGrid1"), CustomRecordGrid)
+                    Assert.Equal("PD01", records.Grid.Rows(0).Cells("产品").Value)
+                    If i = 3 Then
+                        run.Close()
+                    Else
+                        CType(run.Pane.Parent.Controls.Find("CloseButton", True).Single(), Button).PerformClick()
+                    End If
+                    form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells(0)
+                    form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                    Assert.Equal(1, form.Grid.CurrentCell.RowIndex)
+                    If i = 2 Then
+                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                        w = Application.OpenForms.OfType(Of frmChild).Single()
+                        Assert.True(EditInGrid(w, "FormStyle", FormStyleEnum.并列))
+                        w.Close()
+                    End If
+                Next
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ABoundBarCodeOnlyShowsItsColumn()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.BarCode)
+                Assert.True(EditInGrid(w, "BindingField", "产品"))
+                Assert.True(EditInGrid(w, "Text", "QR"))
+                w.Close()
+                Dim run = RunWindow(form, "窗口1")
+                Dim code = CType(run.Controls("BarCode1"), CustomBarCode)
+                Assert.Equal("PD01", code.Code)
+                Raise(code, "OnValidated", EventArgs.Empty)
+                run.Close()
+                Assert.Equal("PD01", GlobalProperties.Tables("订单").BaseTable.Rows(0)("产品"))
+            End Using
         Finally
             File.Delete(path)
         End Try

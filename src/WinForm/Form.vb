@@ -168,6 +168,9 @@ Namespace WinForm
             End If
             Dim table As Table = GlobalProperties.Tables(_tableName)
             _view = table.View
+            For Each g As Global.Evvivia.RecordGrid In RecordGrids(Pane)
+                g.ShowTable(g.Table)
+            Next
             LoadDataRow()
             RaiseFormEvent("AfterLoad", EventArgs.Empty)
             If _timerInterval > 0 Then
@@ -270,17 +273,27 @@ Namespace WinForm
         End Sub
 
         ''' <summary>
-        ''' 关闭后: 停止计时, 不再跟随表的当前行
+        ''' 关闭后: 停止计时, 不再跟随表的当前行 (记录表格不再绑定表的视图, 打开时再绑定)
         ''' </summary>
         Private Sub Closed()
             If Timer IsNot Nothing Then
                 Timer.Dispose()
                 Timer = Nothing
             End If
+            For Each g As Global.Evvivia.RecordGrid In RecordGrids(Pane)
+                g.DataSource = Nothing
+            Next
             _view = Nothing
             _dataRow = Nothing
             RaiseFormEvent("AfterClose", EventArgs.Empty)
         End Sub
+
+        ''' <summary>
+        ''' 控件中的记录表格, 连同子表页面中的
+        ''' </summary>
+        Private Shared Function RecordGrids(ByVal parent As Control) As IEnumerable(Of Global.Evvivia.RecordGrid)
+            Return parent.Controls.OfType(Of Global.Evvivia.RecordGrid)().Concat(parent.Controls.Cast(Of Control).SelectMany(Function(c) RecordGrids(c))).ToArray
+        End Function
 
         ''' <summary>
         ''' 打印窗口: 按窗口的页面设置（纸张、方向、边距）把窗口板画在一页上（大于页面时缩小）, 送往默认打印机;
@@ -401,7 +414,7 @@ Namespace WinForm
                 value = CType(c, RadioButton).Checked
             ElseIf TypeOf c Is TrackBar Then
                 value = CType(c, TrackBar).Value
-            ElseIf TypeOf c Is ProgressBar Then
+            ElseIf TypeOf c Is ProgressBar OrElse TypeOf c Is CustomBarCode Then
                 Exit Sub
             ElseIf TypeOf c Is CheckedListBox Then
                 Dim list As CheckedListBox = CType(c, CheckedListBox)
