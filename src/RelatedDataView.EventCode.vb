@@ -45,14 +45,29 @@ Partial Friend Class RelatedDataView
         End Set
     End Property
 
+    '正在经Sort排序（Mono的BindingSource.Sort再调用ApplySort）
+    Private _sorting As Boolean
+
     ''' <summary>
-    ''' 按列排序（排序命令和单击表格的列标题），先后执行BeforeSort和AfterSort
+    ''' 按列排序（排序命令和单击表格的列标题），先后执行BeforeSort和AfterSort；排序记入Sort（视图保存的是Sort）
     ''' </summary>
     Public Overrides Sub ApplySort(ByVal [property] As ComponentModel.PropertyDescriptor, ByVal sort As ComponentModel.ListSortDirection)
+        If _sorting Then
+            MyBase.ApplySort([property], sort)
+            Exit Sub
+        End If
         Dim t As Table = EventTable()
         EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
         If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
-        MyBase.ApplySort([property], sort)
+        _sorting = True
+        Try
+            MyBase.Sort = [property].Name & If(sort = ComponentModel.ListSortDirection.Descending, " DESC", "")
+        Catch ex As ArgumentException
+            '含空格等Mono的Sort不能解析的列名：只排序
+            MyBase.ApplySort([property], sort)
+        Finally
+            _sorting = False
+        End Try
         EventCode.RaiseTable("AfterSort", t, New TableEventArgs(t))
     End Sub
 

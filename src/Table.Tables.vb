@@ -78,8 +78,10 @@ Partial Public Class Table
                 Case TextAlignEnum.Right : c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End Select
             Select Case Type.GetTypeCode(dc.BaseColumn.DataType)
-                Case TypeCode.Single, TypeCode.Double, TypeCode.Decimal
-                    c.DefaultCellStyle.Format = If(cs.PercentStyle, "P", If(cs.ThousandSeparator, "N", "F")) & cs.Decimals
+                Case TypeCode.Byte, TypeCode.Int16, TypeCode.Int32, TypeCode.Int64, TypeCode.Single, TypeCode.Double, TypeCode.Decimal
+                    '数值格式：货币符号、千位分隔符、固定整数位数、最多（或固定）Decimals位小数、百分比
+                    c.DefaultCellStyle.Format = If(cs.ShowCurrencySymbol, "'" & If(String.IsNullOrEmpty(cs.CurrencySymbol), "¥", cs.CurrencySymbol) & "'", "") & If(cs.ThousandSeparator, "#,#", "") & New String("0"c, Math.Max(cs.FixedDigits, 1)) &
+                        If(cs.Decimals > 0, "." & New String(If(cs.FixedDecimals, "0"c, "#"c), cs.Decimals), "") & If(cs.PercentStyle, "%", "")
                 Case TypeCode.DateTime
                     If cs.DateTimeFormat <> DateTimeFormatEnum.Default Then c.DefaultCellStyle.Format = {"", "d", "g", "G", "t", "T"}(cs.DateTimeFormat)
             End Select

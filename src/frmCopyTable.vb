@@ -38,10 +38,10 @@ Public Class frmCopyTable
             End If
         Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is DataException
             MessageBox.Show(Me, ex.Message, Text)
-            Me.DialogResult = DialogResult.None
             Exit Sub
         End Try
         copy.ExtendedProperties("Caption") = txtCaption.Text
         MainForm.Instance.AddTable(copy).DataTable.Caption = txtCaption.Text
+        Me.DialogResult = DialogResult.OK
     End Sub
 End Class

@@ -60,7 +60,6 @@ Partial Class frmImportFromXML
         'Button3
         '
         Me.Button3.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
-        Me.Button3.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Button3.Location = New System.Drawing.Point(352, 350)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(75, 23)

@@ -34,9 +34,9 @@ Friend Class frmImportFromXML
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
         If DataSet Is Nothing OrElse lstTables.SelectedIndex < 0 Then
             MessageBox.Show(Me, "请先选择要导入的XML文件和表。", Text)
-            DialogResult = DialogResult.None
         Else
             ProjectFunction.AddTable(DataSet.Tables(lstTables.Text)).Show()
+            DialogResult = DialogResult.OK
         End If
     End Sub
 

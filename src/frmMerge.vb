@@ -45,12 +45,11 @@ Friend Class frmMerge
         Else
             Try
                 GlobalProperties.DataTables(GlobalProperties.CurrentTable.BaseTable.TableName).Merge(ReadTable(), UpdateExistRow.Checked, IgnorePrimaryKey.Checked)
-                Exit Sub
+                DialogResult = DialogResult.OK
             Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is DataException
                 MessageBox.Show(Me, "无法合并：" & ex.Message, Text)
             End Try
         End If
-        DialogResult = DialogResult.None
     End Sub
 
     Private Sub frmMerge_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed

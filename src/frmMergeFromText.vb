@@ -56,12 +56,11 @@ Friend Class frmMergeFromText
         Else
             Try
                 GlobalProperties.DataTables(GlobalProperties.CurrentTable.BaseTable.TableName).Merge(frmImportFromText.ReadText(FileName, Separator(), True), UpdateExistRow.Checked, IgnorePrimaryKey.Checked)
-                Exit Sub
+                DialogResult = DialogResult.OK
             Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is DataException
                 MessageBox.Show(Me, "无法合并：" & ex.Message, Text)
             End Try
         End If
-        DialogResult = DialogResult.None
     End Sub
 
 End Class

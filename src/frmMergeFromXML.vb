@@ -38,12 +38,11 @@ Friend Class frmMergeFromXML
         Else
             Try
                 GlobalProperties.DataTables(GlobalProperties.CurrentTable.BaseTable.TableName).Merge(DataSet.Tables(lstTables.Text), UpdateExistRow.Checked, IgnorePrimaryKey.Checked)
-                Exit Sub
+                DialogResult = DialogResult.OK
             Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is DataException
                 MessageBox.Show(Me, "无法合并：" & ex.Message, Text)
             End Try
         End If
-        DialogResult = DialogResult.None
     End Sub
 
 End Class

@@ -45,11 +45,12 @@ Friend Class frmUsers
     End Sub
 
     ''' <summary>
-    ''' 当前行，没有时为 Nothing。
+    ''' 选定的行（单击行标题选定的，Mono不一定把它设为CurrentRow），否则当前行；没有时为 Nothing。
     ''' </summary>
     Private Function CurrentRow() As DataRow
-        If lstUsers.CurrentRow Is Nothing Then Return Nothing
-        Return CType(lstUsers.CurrentRow.DataBoundItem, DataRowView).Row
+        Dim row As DataGridViewRow = If(lstUsers.SelectedRows.Count > 0, lstUsers.SelectedRows(0), lstUsers.CurrentRow)
+        If row Is Nothing Then Return Nothing
+        Return CType(row.DataBoundItem, DataRowView).Row
     End Function
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click

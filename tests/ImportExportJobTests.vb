@@ -177,6 +177,25 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
+    Public Sub AMergeOfAValueThatDoesNotConvertIsRefusedAndTheScreenStays()
+        Dim badFile = WriteFile("坏.csv", "产品,数量", "Screw,abc")
+        Using form = OpenProject()
+            Dim stayed = False
+            Dim messages = Drive(form, "从文本文件合并", badFile, Sub(f)
+                                                             Dim d = CType(f, frmMergeFromText)
+                                                             Dim closed = False
+                                                             AddHandler d.FormClosed, Sub() closed = True
+                                                             d.Comma.Checked = True
+                                                             d.Button1.PerformClick()
+                                                             stayed = Not closed AndAlso d.Comma.Checked
+                                                         End Sub)
+            Assert.True(stayed)
+            Assert.Contains("无法合并", messages.Single())
+            Assert.Equal(2, GlobalProperties.Tables("订单").BaseTable.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub QuickExportWritesTheCheckedColumnsIntoAFileThatQuickImportBringsBackAsATable()
         Dim quick = IO.Path.Combine(_dir, "快速.xml")
         Using form = OpenProject()

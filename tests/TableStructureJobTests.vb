@@ -56,7 +56,7 @@ Public Class TableStructureJobTests
                                                                                     Awaited.Remove(match)
                                                                                 End Sub))
                                        ElseIf Not TypeOf f Is MainForm AndAlso Not Awaited.Any(Function(m) m(f)) Then
-                                           If messages IsNot Nothing Then messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                           If messages IsNot Nothing Then messages.Add(MainWindowTests.MessageText(f))
                                            f.Close()
                                        End If
                                    Next
@@ -650,6 +650,144 @@ Public Class TableStructureJobTests
                 Assert.Equal(GetType(Integer), orders.Columns("产品").DataType)
                 Assert.True(orders.Rows(0).IsNull("产品"))
                 Assert.Equal(12, orders.Rows(1)("产品"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AViewKeepsAHeaderClickOrAscendingSortThroughASave()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                form.Grid.Sort(form.Grid.Columns("数量"), ComponentModel.ListSortDirection.Descending)
+                For Each name In {"大数", "按产品"}
+                    If name = "按产品" Then
+                        SelectColumn(form, "产品")
+                        Click(form, "升序")
+                    End If
+                    OnDialog(Of frmSaveTableView)(Sub(f)
+                                                      f.ComboBox1.Text = name
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                    Click(form, "保存视图")
+                Next
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim shown As New List(Of String)
+                For Each i In {0, 1}
+                    OnDialog(Of frmTableViewList)(Sub(f)
+                                                      f.ListBox1.SelectedIndex = i
+                                                      f.btnOk.PerformClick()
+                                                  End Sub)
+                    Click(form, "视图列表")
+                    shown.Add(String.Join(" ", GlobalProperties.Tables("订单").View.Cast(Of System.Data.DataRowView).Select(Function(r) r(If(i = 0, "数量", "产品")).ToString())))
+                Next
+                Assert.Equal({"7 5 3", "PD01 PD01 PD02"}, shown)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AColumnNameTakenInAnotherCaseIsRefusedAsATakenName()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim messages As New List(Of String)
+                For Each name In {"Qty", "Qty", "qty"}
+                    OnDialog(Of frmAddDataColumn)(Sub(f)
+                                                      f.txtName.Text = name
+                                                      f.btnOK.PerformClick()
+                                                      If f.Visible Then f.Close()
+                                                  End Sub, messages)
+                    Click(form, "增加列")
+                Next
+                SelectColumn(form, "产品")
+                OnDialog(Of frmModiDataColumn)(Sub(f)
+                                                   f.txtName.Text = "QTY"
+                                                   f.Button1.PerformClick()
+                                                   f.Close()
+                                               End Sub, messages)
+                Click(form, "修改列")
+                Dim columns = GlobalProperties.DataTables("订单").BaseTable.Columns
+                Dim exact = Assert.Throws(Of System.Data.DuplicateNameException)(Sub() columns.Add("Qty")).Message
+                Assert.Equal(3, messages.Count)
+                Assert.All(messages, Sub(m) Assert.Contains(exact, m))
+                Assert.Equal({"产品", "数量", "Qty"}, columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EachNumberFormatSettingShowsInTheGridForIntegerAndDecimalColumns()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim orders = GlobalProperties.DataTables("订单").BaseTable
+                orders.Columns.Add("单价", GetType(Double))
+                orders.Rows(0)("单价") = 2.5
+                orders.Rows(1)("单价") = 1234.5
+                GlobalProperties.CurrentTable.ColumnsChanged()
+                Dim shown As New List(Of String)
+                Dim cell = Sub(col As String, row As Integer) shown.Add(CStr(form.Grid(form.Grid.Columns(col).Index, row).FormattedValue))
+                SelectColumn(form, "单价")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "TextAlign", TextAlignEnum.Right)
+                                                      cell("单价", 0)
+                                                      EditSetting(f.PropertyGrid2, "Decimals", 2)
+                                                      EditSetting(f.PropertyGrid2, "FixedDecimals", True)
+                                                      cell("单价", 0)
+                                                      EditSetting(f.PropertyGrid2, "ThousandSeparator", True)
+                                                      EditSetting(f.PropertyGrid2, "ShowCurrencySymbol", True)
+                                                      cell("单价", 1)
+                                                      EditSetting(f.PropertyGrid2, "CurrencySymbol", "$")
+                                                      EditSetting(f.PropertyGrid2, "PercentStyle", True)
+                                                      cell("单价", 0)
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                SelectColumn(form, "数量")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "FixedDigits", 3)
+                                                      cell("数量", 0)
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                Assert.Equal({"2.5", "2.50", "¥1,234.50", "$250.00%", "003"}, shown)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CopyTableWithATakenNameStaysOpenWithWhatWasTyped()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                Dim stayed = False
+                OnDialog(Of frmCopyTable)(Sub(f)
+                                              Dim closed = False
+                                              AddHandler f.FormClosed, Sub() closed = True
+                                              f.txtName.Text = "产品"
+                                              f.btnOK.PerformClick()
+                                              stayed = Not closed AndAlso f.txtName.Text = "产品"
+                                              f.Close()
+                                          End Sub, messages)
+                Click(form, "复制表")
+                Assert.True(stayed)
+                Assert.Contains("已经存在", messages.Single())
             End Using
         Finally
             File.Delete(path)

@@ -97,6 +97,15 @@ Public Class UserJobTests
         Next
     End Sub
 
+    ''' <summary>A click on the row header of row index, as the mouse gives it.</summary>
+    Private Shared Sub ClickRowHeader(ByVal f As frmUsers, ByVal index As Integer)
+        Dim r = f.lstUsers.GetCellDisplayRectangle(-1, index, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + r.Height \ 2, 0)
+        For Each m In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lstUsers, {e})
+        Next
+    End Sub
+
     Private Shared Function Users() As System.Data.DataTable
         Return FriendProperties.DbDataset.Tables("DYNA_Users")
     End Function
@@ -355,6 +364,38 @@ Public Class UserJobTests
                 Assert.Equal({"录入,复核", "复核"}, Users().Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("角色").ToString()).ToArray())
                 Assert.Equal({"", "销售"}, Users().Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("分组").ToString()).ToArray())
                 Assert.Equal("销售", GlobalProperties.Users("ANN").Group)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditAndDeleteActOnARowChosenByItsHeader()
+        Dim path = WriteProject({"tom", "a", "财务", "录入"}, {"ann", "b", "销售", "审核"}, {"bob", "c", "销售", "审核"})
+        Try
+            Dim d As New Driver
+            LogOn(d, "tom", "a")
+            Dim form As MainForm = Nothing
+            d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
+            Using form
+                Dim edited As String = Nothing
+                d.On(Of frmUsers)(Sub(f)
+                                      ClickRowHeader(f, 1)
+                                      f.btnEdit.PerformClick()
+                                  End Sub)
+                d.On(Of frmUserEditor)(Sub(f)
+                                           edited = f.txtName.Text
+                                           f.btnCancel.PerformClick()
+                                       End Sub)
+                d.On(Of frmUsers)(Sub(f)
+                                      ClickRowHeader(f, 2)
+                                      f.btnDelete.PerformClick()
+                                      f.Button4.PerformClick()
+                                  End Sub)
+                d.Run(Sub() MainWindowTests.RibbonButton(form, "用户管理").PerformClick())
+                Assert.Equal("ann", edited)
+                Assert.Equal({"tom", "ann"}, Users().Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("用户名"))).ToArray())
             End Using
         Finally
             File.Delete(path)
