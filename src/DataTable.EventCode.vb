@@ -14,13 +14,13 @@ Partial Public Class DataTable
     End Function
 
     ''' <summary>
-    ''' 以行row和列column执行项目的代码m，再执行本表表属性中事件eventName的代码（都是有的话），返回事件参数
+    ''' 以行row、列column和列的新值newValue执行项目的代码m，再执行本表表属性中事件eventName的代码（都是有的话），返回事件参数
     ''' </summary>
-    Private Function RunRowCol(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal row As DataRow, ByVal column As DataColumn) As RowColEventArgs
+    Private Function RunRowCol(ByVal m As Reflection.MethodInfo, ByVal eventName As String, ByVal row As DataRow, ByVal column As DataColumn, Optional ByVal newValue As Object = Nothing) As RowColEventArgs
         Dim tm As Reflection.MethodInfo = EventCode.TableMethod(_DataTable.TableName, eventName)
         If m Is Nothing AndAlso tm Is Nothing Then Return Nothing
         Dim t As Table = EventTable()
-        Dim e As New RowColEventArgs(t, New Row(t, row), If(column Is Nothing, Nothing, New Col(t, column)))
+        Dim e As New RowColEventArgs(t, New Row(t, row), If(column Is Nothing, Nothing, New Col(t, column))) With {.NewValue = newValue}
         EventCode.Run(m, e)
         EventCode.Run(tm, e)
         Return e
@@ -30,7 +30,7 @@ Partial Public Class DataTable
     Private _lockingRow As DataRow
 
     ''' <summary>
-    ''' DataColChanging：代码取消时列保持原值。锁定列（SysLockKey）改变时执行BeforeLockDataRow或BeforeUnlockDataRow和表的DataRowLockedChanging，代码取消时行的锁定不变
+    ''' DataColChanging：e.NewValue为列的新值，代码取消时列保持原值。锁定列（SysLockKey）改变时执行BeforeLockDataRow或BeforeUnlockDataRow和表的DataRowLockedChanging，代码取消时行的锁定不变
     ''' </summary>
     Private Sub _DataTable_ColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanging
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
@@ -43,7 +43,7 @@ Partial Public Class DataTable
             End With
             Exit Sub
         End If
-        Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangingMethod, "DataColChanging", e.Row, e.Column)
+        Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangingMethod, "DataColChanging", e.Row, e.Column, e.ProposedValue)
         If args IsNot Nothing AndAlso args.Cancel Then e.ProposedValue = e.Row(e.Column)
     End Sub
 

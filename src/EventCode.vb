@@ -42,6 +42,8 @@ Friend Module EventCode
     Private _itemMethods As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
     '执行出错后已报告过的代码，每次编译后重新报告
     Private _reported As New HashSet(Of MethodInfo)
+    '编译好的各段代码的名称（如Button1.Click），执行出错时报告
+    Private _names As New Dictionary(Of MethodInfo, String)
 
     ''' <summary>
     ''' 最近一次编译的错误，每条为“位置 第N行：错误信息”
@@ -56,6 +58,7 @@ Friend Module EventCode
     Friend Sub Compile()
         Errors.Clear()
         _reported.Clear()
+        _names.Clear()
         _methods.Clear()
         _functions.Clear()
         _tableMethods.Clear()
@@ -85,6 +88,7 @@ Friend Module EventCode
         If FriendProperties.CurrentProjectAssembly IsNot Nothing Then
             For Each s As CodeSlot In slots
                 Dim m As MethodInfo = asm.GetType(s.ClassName).GetMethod(s.MethodName)
+                _names(m) = s.Name
                 If s.ClassName = ProjectClassName Then
                     _methods(s.MethodName) = m
                 ElseIf s.TableName IsNot Nothing Then
@@ -480,7 +484,7 @@ Friend Module EventCode
             m.Invoke(Nothing, New Object() {e})
         Catch ex As Exception
             If TypeOf ex Is TargetInvocationException Then ex = ex.InnerException
-            If _reported.Add(m) Then ReportError(m.Name & "：" & ex.Message, True)
+            If _reported.Add(m) Then ReportError(If(_names.ContainsKey(m), _names(m), m.Name) & "：" & ex.Message, True)
         End Try
     End Sub
 

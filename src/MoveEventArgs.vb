@@ -57,6 +57,7 @@ Public Class RowColEventArgs
     ''' </summary>
     Private _RecordGrid As Evvivia.WinForm.RecordGrid
     Private _Style As DataGridViewCellStyle
+    Private _NewValue As Object
 
     Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal col As Col, Optional ByVal style As DataGridViewCellStyle = Nothing, Optional ByVal recordGrid As Evvivia.WinForm.RecordGrid = Nothing)
         _Table = table
@@ -120,6 +121,18 @@ Public Class RowColEventArgs
         End Get
         Set(ByVal value As Boolean)
             _Cancel = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 列将要变成的新值，只在DataColChanging中有值
+    ''' </summary>
+    Public Property NewValue() As Object
+        Get
+            Return _NewValue
+        End Get
+        Friend Set(ByVal value As Object)
+            _NewValue = value
         End Set
     End Property
 End Class

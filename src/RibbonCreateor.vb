@@ -779,6 +779,7 @@ Public Class RibbonCreateor
         Using f As New frmUserFunctions
             f.ShowDialog(MainForm.Instance)
         End Using
+        EventCode.Compile()
     End Sub
 
     Private Sub btnCodeManager_Click(ByVal sender As Object, ByVal e As EventArgs)

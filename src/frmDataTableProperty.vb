@@ -80,7 +80,7 @@ Friend Class frmDataTableProperty
         Dim d As System.ComponentModel.PropertyDescriptor = If(e.NewSelection Is Nothing, Nothing, e.NewSelection.PropertyDescriptor)
         If d IsNot Nothing AndAlso d.PropertyType Is GetType(EventString) Then
             txtCode.Tag = d
-            txtCode.Text = d.GetValue(m_TableProperty) & ""
+            txtCode.Text = If(d.GetValue(m_TableProperty), "").ToString
         Else
             txtCode.Tag = Nothing
             SetCodeModel()

@@ -86,11 +86,10 @@ Public Class frmRibbonCollectionEditor
     ''' 两个属性表显示所选项目的属性和事件
     ''' </summary>
     Private Sub ShowItem()
-        txtCode.Clear()
-        txtCode.Enabled = False
         _sheet = If(CurrentRow Is Nothing, Nothing, Ribbon.Sheet(CurrentRow))
         PropertyGrid1.SelectedObject = _sheet
         PropertyGrid2.SelectedObject = _sheet
+        ShowCode()
     End Sub
 
     ''' <summary>
@@ -99,7 +98,7 @@ Public Class frmRibbonCollectionEditor
     Private Sub PropertyGrid_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged, PropertyGrid2.PropertyValueChanged
         If e.ChangedItem.PropertyDescriptor.Name = "Name" AndAlso Not Ribbon.Rename(_sheet.DataRow, _sheet.Name) Then
             MessageBox.Show(Me, "名称不能为空，也不能与其他项目相同。", Text)
-            _sheet.Name = CStr(e.OldValue)
+            _sheet.Name = CStr(_sheet.DataRow("Name"))
             PropertyGrid1.Refresh()
         End If
         Ribbon.WriteSheet(_sheet, _sheet.DataRow)
@@ -109,9 +108,16 @@ Public Class frmRibbonCollectionEditor
     ''' 选中事件属性时，txtCode 显示并编辑它的代码
     ''' </summary>
     Private Sub PropertyGrid2_SelectedGridItemChanged(ByVal sender As Object, ByVal e As SelectedGridItemChangedEventArgs) Handles PropertyGrid2.SelectedGridItemChanged
+        ShowCode()
+    End Sub
+
+    ''' <summary>
+    ''' txtCode 显示事件属性表中选中的事件的代码；选中的不是事件时清空并禁用
+    ''' </summary>
+    Private Sub ShowCode()
         _showingCode = True
         txtCode.Enabled = CodeItem() IsNot Nothing
-        txtCode.Text = If(txtCode.Enabled AndAlso e.NewSelection.Value IsNot Nothing, e.NewSelection.Value.ToString, "")
+        txtCode.Text = If(txtCode.Enabled AndAlso PropertyGrid2.SelectedGridItem.Value IsNot Nothing, PropertyGrid2.SelectedGridItem.Value.ToString, "")
         _showingCode = False
     End Sub
 

@@ -67,10 +67,9 @@ Friend Class frmRibbonDesigner
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeView1.AfterSelect
-        txtCode.Clear()
-        txtCode.Enabled = False
         PropertyGrid1.SelectedObject = e.Node.Tag
         PropertyGrid2.SelectedObject = e.Node.Tag
+        ShowCode()
     End Sub
 
     ''' <summary>
@@ -104,7 +103,7 @@ Friend Class frmRibbonDesigner
         End If
         If e.ChangedItem.PropertyDescriptor.Name = "Name" AndAlso Not Ribbon.Rename(item.DataRow, item.Name) Then
             MessageBox.Show(Me, "名称不能为空，也不能与其他项目相同。", Text)
-            item.Name = CStr(e.OldValue)
+            item.Name = CStr(item.DataRow("Name"))
             PropertyGrid1.Refresh()
         End If
         Ribbon.WriteSheet(item, item.DataRow)
@@ -116,9 +115,16 @@ Friend Class frmRibbonDesigner
     ''' 选中事件属性时，txtCode 显示并编辑它的代码
     ''' </summary>
     Private Sub PropertyGrid2_SelectedGridItemChanged(ByVal sender As Object, ByVal e As SelectedGridItemChangedEventArgs) Handles PropertyGrid2.SelectedGridItemChanged
+        ShowCode()
+    End Sub
+
+    ''' <summary>
+    ''' txtCode 显示事件属性表中选中的事件的代码；选中的不是事件时清空并禁用
+    ''' </summary>
+    Private Sub ShowCode()
         _showingCode = True
         txtCode.Enabled = CodeItem() IsNot Nothing
-        txtCode.Text = If(txtCode.Enabled AndAlso e.NewSelection.Value IsNot Nothing, e.NewSelection.Value.ToString, "")
+        txtCode.Text = If(txtCode.Enabled AndAlso PropertyGrid2.SelectedGridItem.Value IsNot Nothing, PropertyGrid2.SelectedGridItem.Value.ToString, "")
         _showingCode = False
     End Sub
 

@@ -178,9 +178,9 @@ Public Class EventCodeJobTests
     End Sub
 
     ''' <summary>
-    ''' Sets a property through the property grid, as the grid's editor does.
+    ''' The item of the property grid showing the property of that name.
     ''' </summary>
-    Private Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+    Friend Shared Function FindItem(ByVal grid As PropertyGrid, ByVal name As String) As GridItem
         Dim root = grid.SelectedGridItem
         Do While root.Parent IsNot Nothing
             root = root.Parent
@@ -193,6 +193,14 @@ Public Class EventCodeJobTests
                                                Next
                                            End Sub
         walk(root)
+        Return found
+    End Function
+
+    ''' <summary>
+    ''' Sets a property through the property grid, as the grid's editor does.
+    ''' </summary>
+    Private Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+        Dim found = FindItem(grid, name)
         Dim old = found.PropertyDescriptor.GetValue(grid.SelectedObject)
         found.PropertyDescriptor.SetValue(grid.SelectedObject, value)
         grid.SelectedGridItem = found
@@ -276,6 +284,75 @@ Public Class EventCodeJobTests
                 Assert.Equal(11, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
             End Using
             Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TablePropertiesShowAndEditATableEventsCodeKeptBefore()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String), Nothing, New Dictionary(Of String, String) From {
+            {"DataColChanged", "If e.Col.Name = ""数量"" Then e.Row(""金额"") = 5"}})
+        Dim shown As New List(Of String)
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                For Each code In {"If e.Col.Name = ""数量"" Then e.Row(""金额"") = 7", Nothing}
+                    ProjectJobTests.WithDialog(Of frmDataTableProperty)(
+                        Sub() MainWindowTests.RibbonButton(form, "表属性").PerformClick(),
+                        Sub(f)
+                            f.PropertyGrid1.SelectedGridItem = FindItem(f.PropertyGrid1, "DataColChanged")
+                            shown.Add(f.txtCode.Text)
+                            If code IsNot Nothing Then f.txtCode.Text = code
+                            f.btnOK.PerformClick()
+                        End Sub)
+                Next
+                EditCell(form, 0, "数量", "4")
+                Assert.Equal(7, GlobalProperties.DataTables("订单").BaseTable.Rows(0)("金额"))
+            End Using
+            Assert.Equal({"If e.Col.Name = ""数量"" Then e.Row(""金额"") = 5", "If e.Col.Name = ""数量"" Then e.Row(""金额"") = 7"}, shown)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DataColChangingReadsTheNewValueAndCancelKeepsTheOldOne()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String) From {
+            {"DataColChanging", "If e.Col.Name = ""数量"" AndAlso e.NewValue < 0 Then e.Cancel = True"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(path, messages)
+                Dim rows = GlobalProperties.DataTables("订单").BaseTable.Rows
+                EditCell(form, 0, "数量", "-5")
+                Assert.Equal(3, rows(0)("数量"))
+                EditCell(form, 0, "数量", "9")
+                Assert.Equal(9, rows(0)("数量"))
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFunctionAddedOrChangedInUserFunctionsCanBeCalledOnceTheScreenCloses()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String), New Dictionary(Of String, String) From {{"One", "Return 1"}})
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                ProjectJobTests.WithDialog(Of frmUserFunctions)(
+                    Sub() MainWindowTests.RibbonButton(form, "自定义函数").PerformClick(),
+                    Sub(f)
+                        f.btnEdit.PerformClick()
+                        f.RichTextBox1.Text = "Return 2"
+                        ProjectJobTests.Answer("Dbl", Sub() f.btnAdd.PerformClick())
+                        f.RichTextBox1.Text = "Return Args(0) * 2"
+                    End Sub)
+                Assert.Equal(2, GlobalProperties.Functions.Execute("One"))
+                Assert.Equal(42, GlobalProperties.Functions.Execute("Dbl", 21))
+            End Using
         Finally
             Directory.Delete(folder, True)
         End Try

@@ -64,22 +64,32 @@ Public Class RibbonDesignerTests
     ''' <summary>
     ''' Runs the steps in order, each from its own timer (a timer does not tick again while its handler runs). A step that
     ''' finds its dialog not open yet returns False at once and runs again; a step may open a modal dialog, which the next
-    ''' steps drive.
+    ''' steps drive. A step that throws, or waits over 10 s for its window, is kept in Failure and the dialogs are closed.
     ''' </summary>
     Private Shared Sub Steps(ByVal ParamArray actions As Func(Of Boolean)())
-        RunFrom(actions, 0)
+        Failure = Nothing
+        RunFrom(actions, 0, Date.Now)
     End Sub
 
-    Private Shared Function RunFrom(ByVal actions As Func(Of Boolean)(), ByVal k As Integer) As Timer
-        If k >= actions.Length Then Return Nothing
+    Private Shared Failure As Exception
+
+    Private Shared Function RunFrom(ByVal actions As Func(Of Boolean)(), ByVal k As Integer, ByVal since As Date) As Timer
+        If k >= actions.Length OrElse Failure IsNot Nothing Then Return Nothing
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    timer.Stop()
-                                   Dim following = RunFrom(actions, k + 1)
-                                   If Not actions(k)() Then
-                                       If following IsNot Nothing Then following.Stop()
-                                       RunFrom(actions, k)
-                                   End If
+                                   Dim following = RunFrom(actions, k + 1, Date.Now)
+                                   Try
+                                       If actions(k)() Then Return
+                                       If Date.Now > since.AddSeconds(10) Then Throw New TimeoutException("step " & k & ": its window did not open")
+                                   Catch ex As Exception
+                                       Failure = If(Failure, ex)
+                                       For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) Not TypeOf x Is MainForm).Reverse.ToList
+                                           f.Close()
+                                       Next
+                                   End Try
+                                   If following IsNot Nothing Then following.Stop()
+                                   RunFrom(actions, k, since)
                                End Sub
         timer.Start()
         Return timer
@@ -87,15 +97,30 @@ Public Class RibbonDesignerTests
 
     ''' <summary>Selects the event in the events grid and types its code in txtCode.</summary>
     Private Shared Sub TypeCode(ByVal grid As PropertyGrid, ByVal code As TextBoxBase, ByVal name As String, ByVal text As String)
-        Dim root = grid.SelectedGridItem
-        Do While root.Parent IsNot Nothing
-            root = root.Parent
-        Loop
-        Dim find As Func(Of GridItem, GridItem) = Function(item) If(item.PropertyDescriptor IsNot Nothing AndAlso item.PropertyDescriptor.Name = name, item,
-                                                                   item.GridItems.Cast(Of GridItem).Select(Function(c) find(c)).FirstOrDefault(Function(c) c IsNot Nothing))
-        grid.SelectedGridItem = find(root)
+        grid.SelectedGridItem = EventCodeJobTests.FindItem(grid, name)
         code.Text = text
     End Sub
+
+    ''' <summary>Sets the property as the grid's text box does when the user types a value and presses Return.</summary>
+    Private Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+        Dim item = EventCodeJobTests.FindItem(grid, name)
+        item.GetType.GetMethod("SetValue").Invoke(item, {value, Nothing})
+    End Sub
+
+    ''' <summary>Clicks into the code box and presses Return: the key must go to the box, not to the form's AcceptButton.</summary>
+    Private Shared Sub PressReturn(ByVal code As RichTextBox)
+        Assert.True(code.Focus(), "the code box takes no input")
+        Dim key = Message.Create(code.Handle, &H100, New IntPtr(Keys.Return), IntPtr.Zero)
+        Assert.False(code.PreProcessMessage(key))
+    End Sub
+
+    ''' <summary>Closes the open message box; False while there is none.</summary>
+    Private Shared Function CloseMessage() As Boolean
+        Dim box = Top(Of Form)()
+        If box.GetType.Namespace <> "System.Windows.Forms" Then Return False
+        box.Close()
+        Return True
+    End Function
 
     Private Shared Function Designer() As frmRibbonDesigner
         Return frmRibbonDesigner.Designer
@@ -407,6 +432,122 @@ Public Class RibbonDesignerTests
             End Using
         Finally
             IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARefusedNameLeavesTheEarlierNameInTheCollectionEditorAndInTheDesignersGrid()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim listed As String() = Nothing, nodes As String() = Nothing
+                Steps(Function()
+                          If Designer() Is Nothing Then Return False
+                          EditItems(SelectNode("Tabs"), "Tabs")
+                          Return True
+                      End Function,
+                      Function()
+                          Dim tabs = Top(Of frmRibbonCollectionEditor)()
+                          If tabs Is Nothing Then Return False
+                          Add(tabs, RibbonItemTypeEnum.Tab)
+                          Add(tabs, RibbonItemTypeEnum.Tab)
+                          SetInGrid(tabs.PropertyGrid1, "Name", "Tab1")
+                          listed = tabs.ItemList.Items.Cast(Of System.Data.DataRowView).Select(Function(r) CStr(r("Name"))).ToArray()
+                          tabs.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      AddressOf CloseMessage,
+                      Function()
+                          If Top(Of frmRibbonCollectionEditor)() IsNot Nothing Then Return False
+                          SelectNode("Tab2")
+                          SetInGrid(Designer.PropertyGrid1, "Name", "Tab1")
+                          nodes = Designer.TreeView1.Nodes.Find("Tabs", True)(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Name).ToArray()
+                          Designer.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      AddressOf CloseMessage)
+                MainWindowTests.RibbonButton(form, "功能区设计").PerformClick()
+                Assert.Null(Failure)
+                Assert.Equal({"Tab1", "Tab2"}, listed)
+                Assert.Equal({"Tab1", "Tab2"}, nodes)
+                Assert.Equal({"Tab1", "Tab2"}, Names(ProjectFunction.SystemTable("Ribbon").Select("Type = " & CInt(RibbonItemTypeEnum.Tab), "Sort")))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EventCodeStaysWhenAnotherItemOfAnyKindIsChosenReturnStartsANewLineAndTheCodeRunsAfterOK()
+        Dim path = WriteProject()
+        Dim code1 = "Vars(""a"") = 1" & vbLf & "Vars(""b"") = 2", code2 = "Vars(""c"") = 3"
+        Dim shown As New List(Of String)
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Steps(Function()
+                          If Designer() Is Nothing Then Return False
+                          EditItems(SelectNode("Tabs"), "Tabs")
+                          Return True
+                      End Function,
+                      Function()
+                          Dim tabs = Top(Of frmRibbonCollectionEditor)()
+                          If tabs Is Nothing Then Return False
+                          Add(tabs, RibbonItemTypeEnum.Tab)
+                          EditItems(tabs.PropertyGrid1.SelectedObject, "Items")
+                          tabs.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      Function()
+                          Dim groups = Top(Of frmRibbonCollectionEditor)()
+                          If Not groups.Text.StartsWith("Tab1") Then Return False
+                          Add(groups, RibbonItemTypeEnum.Group)
+                          EditItems(groups.PropertyGrid1.SelectedObject, "Items")
+                          groups.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      Function()
+                          Dim items = Top(Of frmRibbonCollectionEditor)()
+                          If Not items.Text.StartsWith("Group1") Then Return False
+                          Add(items, RibbonItemTypeEnum.Button)
+                          Add(items, RibbonItemTypeEnum.Button)
+                          Add(items, RibbonItemTypeEnum.CheckBox)
+                          items.C1DockingTab1.SelectedIndex = 1
+                          items.ItemList.SelectedIndex = 0
+                          TypeCode(items.PropertyGrid2, items.txtCode, "Click", code1)
+                          items.ItemList.SelectedIndex = 2
+                          items.ItemList.SelectedIndex = 1
+                          PressReturn(items.txtCode)
+                          items.ItemList.SelectedIndex = 0
+                          items.PropertyGrid2.SelectedGridItem = EventCodeJobTests.FindItem(items.PropertyGrid2, "Click")
+                          shown.Add(items.txtCode.Text)
+                          items.btnOK.PerformClick()
+                          Return True
+                      End Function,
+                      Function()
+                          If Top(Of frmRibbonCollectionEditor)() IsNot Nothing Then Return False
+                          Designer.C1DockingTab1.SelectedIndex = 1
+                          SelectNode("Button2")
+                          TypeCode(Designer.PropertyGrid2, Designer.txtCode, "Click", code2)
+                          SelectNode("QAT")
+                          SelectNode("Button1")
+                          Designer.PropertyGrid2.SelectedGridItem = EventCodeJobTests.FindItem(Designer.PropertyGrid2, "Click")
+                          shown.Add(Designer.txtCode.Text)
+                          SelectNode("Button2")
+                          PressReturn(Designer.txtCode)
+                          Designer.PropertyGrid2.SelectedGridItem = EventCodeJobTests.FindItem(Designer.PropertyGrid2, "Click")
+                          shown.Add(Designer.txtCode.Text)
+                          Designer.btnOK.PerformClick()
+                          Return True
+                      End Function)
+                MainWindowTests.RibbonButton(form, "功能区设计").PerformClick()
+                Assert.Null(Failure)
+                Assert.Equal({code1, code1, code2}, shown)
+                MainWindowTests.RibbonButton(form, "Button1").PerformClick()
+                MainWindowTests.RibbonButton(form, "Button2").PerformClick()
+                Assert.Equal({1, 2, 3}, {"a", "b", "c"}.Select(Function(v) GlobalProperties.Vars(v)))
+            End Using
+        Finally
+            File.Delete(path)
         End Try
     End Sub
 End Class
