@@ -14,7 +14,7 @@ Partial Friend Class RelatedDataView
     End Function
 
     ''' <summary>
-    ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter，表格先结束单元格的编辑
+    ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter，表格先结束单元格的编辑，并取消在新行中开始而未输入的行（Mono 重置列表后按位置取消，会删去真的行）
     ''' </summary>
     Public Shadows Property Filter() As String
         Get
@@ -24,6 +24,7 @@ Partial Friend Class RelatedDataView
             Dim t As Table = EventTable()
             EventCode.RaiseTable("BeforeFilter", t, New TableEventArgs(t))
             If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
+            If t IsNot Nothing AndAlso t.Grid IsNot Nothing AndAlso TypeOf Current Is DataRowView AndAlso CType(Current, DataRowView).IsNew Then CancelEdit()
             MyBase.Filter = value
             EventCode.RaiseTable("AfterFilter", t, New TableEventArgs(t))
         End Set

@@ -54,8 +54,8 @@ Namespace C1.Win.C1FlexGrid
         Private Const ColumnsTag As String = "Columns:"
         Private _columnInfoHead As String = ""
         Private WithEvents _editor As Control
-        ' Mono's new row: the current cell is leaving it; a row is being added to it
-        Private _leavingNewRow, _addingRow As Boolean
+        ' Mono's new row: the current cell is leaving it; a row is being added to it; chosen rows are being deleted
+        Private _leavingNewRow, _addingRow, _deletingRows As Boolean
 
         ''' <summary>Raised when a cell is about to be edited.</summary>
         Public Event BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
@@ -128,10 +128,11 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>
         ''' Mono begins the row with the current cell in the new row, which it removes: the current cell first steps to
-        ''' the row above. No row is begun while the current cell leaves the new row or while one is being begun.
+        ''' the row above. No row is begun while the current cell leaves the new row, while one is being begun or chosen rows are deleted,
+        ''' nor when the list's position leads into a new row that stands where the list already has rows (the list changed, the grid not yet).
         ''' </summary>
         Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
-            If _leavingNewRow OrElse _addingRow Then Exit Sub
+            If _leavingNewRow OrElse _addingRow OrElse _deletingRows OrElse (DataSource IsNot Nothing AndAlso NewRowIndex < BindingContext(DataSource, DataMember).Count) Then Exit Sub
             _addingRow = True
             Try
                 If NewRowIndex > 0 Then MyBase.SetCurrentCellAddressCore(CurrentCellAddress.X, NewRowIndex - 1, True, False, False) Else MyBase.SetCurrentCellAddressCore(-1, -1, True, False, False)
@@ -176,6 +177,30 @@ Namespace C1.Win.C1FlexGrid
             ElseIf Not back Then
                 CurrentCell = Rows(NewRowIndex).Cells(Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
             End If
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' Delete with rows chosen: Mono deletes them one by one from its selection, which a move of the current cell clears, and a row
+        ''' begun in the new row is kept by the move. That row is cancelled first, the chosen rows are deleted one at a time with no row
+        ''' begun meanwhile, and a current cell left in the new row begins its row after.
+        ''' </summary>
+        Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+            If e.KeyCode <> Keys.Delete OrElse Not AllowUserToDeleteRows OrElse SelectedRows.Count = 0 Then Return MyBase.ProcessDataGridViewKey(e)
+            Dim chosen As List(Of DataGridViewRow) = SelectedRows.Cast(Of DataGridViewRow).OrderByDescending(Function(r) r.Index).ToList()
+            If CurrentCellAddress.Y = NewRowIndex Then SetCurrentCellAddressCore(-1, -1, True, False, False)
+            _deletingRows = True
+            Try
+                For Each row As DataGridViewRow In chosen
+                    If row.Index < 0 Then Continue For
+                    ClearSelection()
+                    row.Selected = True
+                    MyBase.ProcessDataGridViewKey(e)
+                Next
+            Finally
+                _deletingRows = False
+            End Try
+            If CurrentCell IsNot Nothing AndAlso CurrentCell.RowIndex = NewRowIndex Then OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
             Return True
         End Function
 

@@ -617,4 +617,87 @@ Public Class DataCommandJobTests
         Assert.Equal({"axb"}, names(frmFilterNumericBetween.BuildFilter("数", 2D, DBNull.Value, False)))
         Assert.Empty(names(frmFilterSelect.BuildFilter("名称", New String() {})))
     End Sub
+
+    <Fact>
+    Public Sub AFilterLeavingNoRowsLosesNoRowAndClearingItShowsAllRows()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                SelectCell(form, "产品", 0)
+                Using OnDialog(Of frmFilterString)(Sub(f)
+                                                      f.TextBox1.Text = ""
+                                                      f.Button1.PerformClick()
+                                                  End Sub)
+                    Click(form, "开头不是")
+                End Using
+                Assert.Empty(Shown(form, "产品"))
+                SelectCell(form, "产品", form.Grid.NewRowIndex)
+                Using OnDialog(Of frmFilterString)(Sub(f)
+                                                      f.TextBox1.Text = ""
+                                                      f.Button1.PerformClick()
+                                                  End Sub)
+                    Click(form, "开头是")
+                End Using
+                Assert.Equal({"PD01", "PD02", "XB*1", ""}, Shown(form, "产品"))
+                Assert.Equal(4, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+                Using OnDialog(Of frmFilterString)(Sub(f)
+                                                      f.TextBox1.Text = ""
+                                                      f.Button1.PerformClick()
+                                                  End Sub)
+                    Click(form, "开头不是")
+                End Using
+                Using OnDialog(Of frmFilterExpression)(Sub(f)
+                                                          f.Button23.PerformClick()
+                                                          f.Button1.PerformClick()
+                                                      End Sub)
+                    Click(form, "表达式筛选")
+                End Using
+                Assert.Equal({"PD01", "PD02", "XB*1", ""}, Shown(form, "产品"))
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RowsJustTypedAndChosenByTheirHeadersAreDeletedIntoTheRecycleBin()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                For Each name In {"Alpha", "Beta"}
+                    SelectCell(form, "产品", grid.NewRowIndex)
+                    grid.BeginEdit(True)
+                    grid.EditingControl.Text = name
+                    GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {Keys.Enter})
+                Next
+                grid.Rows(4).Selected = True
+                grid.Rows(5).Selected = True
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New System.Windows.Forms.KeyEventArgs(Keys.Delete)})
+                Assert.Equal({"PD01", "PD02", "XB*1", ""}, Shown(form, "产品"))
+                Assert.Equal(4, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+                Assert.Equal({"Alpha", "Beta"}, GlobalProperties.Tables("订单").RecycleTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("产品"))).OrderBy(Function(n) n).ToArray())
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AverageOfAnIntegerColumnIsItsExactMean()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
+                                                            f.CList.SetItemChecked(0, True)
+                                                            f.Button3.PerformClick()
+                                                        End Sub)
+                    Click(form, "平均值")
+                End Using
+                Assert.Equal("数量" & vbCrLf & "平均值：" & Convert.ToString(13 / 3), form.Grid.Columns("数量").HeaderText)
+            End Using
+        Finally
+            Cleanup(path)
+        End Try
+    End Sub
 End Class
