@@ -46,12 +46,17 @@ Friend Class frmSelectTotalColumns
     End Function
 
     ''' <summary>
-    ''' 表格中显示的行在列 colName 上按 aggregateType 的统计值，没有值时为空值
+    ''' 表格中显示的行在列 colName 上按 aggregateType 的统计值，没有值时为空值；整数列的平均值为和除以个数（Avg 保留整数类型）
     ''' </summary>
     Friend Shared Function Total(ByVal table As Table, ByVal colName As String, ByVal aggregateType As AggregateEnum) As Object
         Dim functionName As String = aggregateType.ToString()
         If aggregateType = AggregateEnum.Average Then functionName = "Avg"
-        Return table.BaseTable.Compute(functionName & "(" & Syscmd.Filter.ColumnReference(colName) & ")", table.View.Filter)
+        Dim column As String = "(" & Syscmd.Filter.ColumnReference(colName) & ")"
+        If aggregateType = AggregateEnum.Average AndAlso table.Columns(colName).DataType = ColumnDataType.Integer Then
+            Dim count As Integer = CInt(table.BaseTable.Compute("Count" & column, table.View.Filter))
+            If count > 0 Then Return Convert.ToDouble(table.BaseTable.Compute("Sum" & column, table.View.Filter)) / count
+        End If
+        Return table.BaseTable.Compute(functionName & column, table.View.Filter)
     End Function
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
