@@ -34,8 +34,12 @@ Partial Public Class MainForm
             WindowState = FormWindowState.Normal
             If settings.FormWidth > 0 AndAlso settings.FormHeight > 0 Then Size = New Size(settings.FormWidth, settings.FormHeight)
         End If
-        _UpdatePath = settings.UpdatePath
         _RemoteUpdate = settings.RemoteUpdate
+        '通过互联网升级时经 GlobalProperties.UpdatePath 设置：http 的 zip 路径随即检查新版本，连不上时不检查
+        Try
+            If _RemoteUpdate Then GlobalProperties.UpdatePath = settings.UpdatePath Else _UpdatePath = settings.UpdatePath
+        Catch ex As Exception When TypeOf ex Is Net.WebException OrElse TypeOf ex.InnerException Is Net.WebException
+        End Try
         Grid.lf = ProjectFunction.LoadLookAndFeel()
     End Sub
 
