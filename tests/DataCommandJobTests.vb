@@ -30,6 +30,7 @@ Public Class DataCommandJobTests
     ''' Runs action on the first open form of type T once it shows (the ribbon handler's modal dialog).
     ''' </summary>
     Private Shared Function OnDialog(Of T As Form)(ByVal action As Action(Of T)) As Timer
+        ScreenWatchdog.Awaited = GetType(T).Name
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault()

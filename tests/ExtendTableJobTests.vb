@@ -38,6 +38,7 @@ Public Class ExtendTableJobTests
     ''' message boxes are closed, their text kept.
     ''' </summary>
     Private Shared Sub ClickWith(Of T As Form)(ByVal form As MainForm, ByVal caption As String, ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing, Optional ByVal answer As String = Nothing)
+        ScreenWatchdog.Awaited = GetType(T).Name
         Dim timer As New Timer With {.Interval = 100}
         Dim done = False
         AddHandler timer.Tick, Sub()

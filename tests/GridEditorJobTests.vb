@@ -58,6 +58,7 @@ Public Class GridEditorJobTests
     ''' Returns whether it showed.
     ''' </summary>
     Private Shared Function Edit(Of T As Form)(ByVal form As MainForm, ByVal col As String, ByVal act As Action(Of T)) As Boolean
+        ScreenWatchdog.Awaited = GetType(T).Name
         Dim shown = False
         Using timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick, Sub()

@@ -48,6 +48,7 @@ Public Class ImportExportJobTests
     ''' screen on top that was already acted on.
     ''' </summary>
     Private Shared Function Drive(ByVal form As MainForm, ByVal caption As String, ByVal fileName As String, ByVal ParamArray acts As Action(Of Form)()) As List(Of String)
+        ScreenWatchdog.Awaited = caption & "'s screen"
         Dim messages As New List(Of String)
         Dim acted As New List(Of Form)
         Dim failure As Exception = Nothing

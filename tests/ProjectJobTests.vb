@@ -136,6 +136,7 @@ Public Class ProjectJobTests
 
     ''' <summary>Answers the input box that click opens with text, and closes a message shown after it.</summary>
     Friend Shared Function Answer(ByVal text As String, ByVal click As Action) As Boolean
+        ScreenWatchdog.Awaited = "the input box"
         Dim owner = Application.OpenForms(Application.OpenForms.Count - 1)
         Dim answered = False
         Dim messaged = False

@@ -47,6 +47,7 @@ Public Class ReportJobTests
     ''' Clicks a ribbon button whose screen is modal, and drives the screen from a timer.
     ''' </summary>
     Private Shared Sub ClickModal(ByVal main As MainForm, ByVal caption As String, ByVal drive As Action(Of Form))
+        ScreenWatchdog.Awaited = caption & "'s dialog"
         Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()

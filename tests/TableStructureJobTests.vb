@@ -39,6 +39,7 @@ Public Class TableStructureJobTests
     ''' that opens it). Other forms (message boxes) are closed and their text collected into messages.
     ''' </summary>
     Private Shared Sub OnDialog(Of T As Form)(ByVal act As Action(Of T), Optional ByVal messages As List(Of String) = Nothing, Optional ByVal match As Func(Of Form, Boolean) = Nothing)
+        ScreenWatchdog.Awaited = GetType(T).Name
         If match Is Nothing Then match = Function(f) TypeOf f Is T
         Dim timer As New Timer With {.Interval = 100}
         Dim done = False
