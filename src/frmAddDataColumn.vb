@@ -52,9 +52,9 @@ Friend Class frmAddDataColumn
             Return False
         End If
         Try
-            '程序查找列不分大小写：只在大小写上不同的列名也已有，Add同样提示
-            Dim taken As DataColumn = t.BaseTable.Columns.Cast(Of DataColumn).FirstOrDefault(Function(c) String.Equals(c.ColumnName, column.ColumnName, StringComparison.OrdinalIgnoreCase))
-            If taken IsNot Nothing Then column.ColumnName = taken.ColumnName
+            '程序查找列不分大小写（DataCols）：只在大小写上不同的列名也已有，Add同样提示
+            Dim taken As DataCol = t.DataTable.DataCols(column.ColumnName)
+            If taken IsNot Nothing Then column.ColumnName = taken.Name
             t.BaseTable.Columns.Add(column)
         Catch ex As Exception
             MessageBox.Show(owner, ex.Message, owner.Text)

@@ -53,8 +53,8 @@ Friend Class frmModiDataColumn
         Try
             If ColName = "" Then Throw New ArgumentException("请输入列名称！")
             '别的列已有此名（不分大小写）：设为该列的名称即引发同名时的DuplicateNameException，什么都不改
-            Dim taken As DataColumn = table.Columns.Cast(Of DataColumn).FirstOrDefault(Function(c) c IsNot column AndAlso String.Equals(c.ColumnName, ColName, StringComparison.OrdinalIgnoreCase))
-            If taken IsNot Nothing Then column.ColumnName = taken.ColumnName
+            Dim taken As DataCol = dt.DataCols(ColName)
+            If taken IsNot Nothing AndAlso taken IsNot col Then column.ColumnName = taken.Name
             If AdoxType <> OldAdoxType Then
                 If Not table.Columns.CanRemove(column) Then Throw New ArgumentException("列 " & OldColName & " 用于关系、约束或表达式，不能改变类型。")
                 Dim nc As New DataColumn(Guid.NewGuid.ToString("N"), frmAddDataColumn.GetSystemType(AdoxType))
