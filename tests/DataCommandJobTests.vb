@@ -29,7 +29,7 @@ Public Class DataCommandJobTests
     ''' <summary>
     ''' Runs action on the first open form of type T once it shows (the ribbon handler's modal dialog).
     ''' </summary>
-    Private Shared Function OnDialog(Of T As Form)(ByVal action As Action(Of T)) As Timer
+    Friend Shared Function OnDialog(Of T As Form)(ByVal action As Action(Of T)) As Timer
         ScreenWatchdog.Awaited = GetType(T).Name
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
@@ -126,7 +126,7 @@ Public Class DataCommandJobTests
     <Fact>
     Public Sub InsertFileCopiesTheChosenFileIntoTheAttachmentsOfAFileColumn()
         Dim path = WriteProject()
-        Dim source = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        Dim source = IO.Path.Combine(EventCodeJobTests.NewFolder(), "合同.txt")
         File.WriteAllText(source, "合同")
         Try
             Using form = MainWindowTests.OpenMainForm(path)
@@ -145,7 +145,7 @@ Public Class DataCommandJobTests
                 Assert.Equal(source, form.Grid.Rows(1).Cells("产品").Value)
             End Using
         Finally
-            File.Delete(source)
+            Cleanup(source)
             Cleanup(path)
         End Try
     End Sub
@@ -507,7 +507,7 @@ Public Class DataCommandJobTests
     <Fact>
     Public Sub AMemoIsEditedAndPicturesAreAddedShownAndDeletedWithTheirFiles()
         Dim path = WriteProject()
-        Dim picture = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Dim picture = IO.Path.Combine(EventCodeJobTests.NewFolder(), "图片.png")
         Using bmp As New Drawing.Bitmap(4, 3)
             bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
         End Using
@@ -557,7 +557,7 @@ Public Class DataCommandJobTests
                 Assert.False(File.Exists(copied))
             End Using
         Finally
-            File.Delete(picture)
+            Cleanup(picture)
             Cleanup(path)
         End Try
     End Sub
@@ -565,7 +565,7 @@ Public Class DataCommandJobTests
     <Fact>
     Public Sub AFileColumnListsItsFilesInTheFileManagerAndKeepsThemWhenAutoDeleteIsOff()
         Dim path = WriteProject()
-        Dim source = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        Dim source = IO.Path.Combine(EventCodeJobTests.NewFolder(), "合同.txt")
         File.WriteAllText(source, "清单")
         Try
             Using form = MainWindowTests.OpenMainForm(path)
@@ -592,7 +592,7 @@ Public Class DataCommandJobTests
                 Assert.Equal(DBNull.Value, GlobalProperties.DataTables("订单").BaseTable.Rows(2)("附件"))
             End Using
         Finally
-            File.Delete(source)
+            Cleanup(source)
             Cleanup(path)
         End Try
     End Sub

@@ -19,6 +19,16 @@ Public NotInheritable Class ScreenWatchdog
     Private Shared _timer As Timer
     Private Shared _fired As Boolean
 
+    ''' <summary>The tests' own home folder (tests/Evvivia.runsettings).</summary>
+    Private Const TestsHome As String = "/tmp/evvivia-tests-home"
+
+    ''' <summary>
+    ''' Empties the tests' home as the run starts, so Mono's file dialog begins with no last folder or recent names from an earlier run.
+    ''' </summary>
+    Shared Sub New()
+        If Environment.GetEnvironmentVariable("HOME") = TestsHome AndAlso IO.Directory.Exists(TestsHome) Then IO.Directory.Delete(TestsHome, True)
+    End Sub
+
     Public Overrides Sub Before(ByVal methodUnderTest As MethodInfo)
         Awaited = Nothing
         _fired = False
