@@ -41,7 +41,12 @@ Partial Friend Class RelatedDataView
             Dim t As Table = EventTable()
             EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
             If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
-            MyBase.Sort = value
+            _sorting = True
+            Try
+                MyBase.Sort = value
+            Finally
+                _sorting = False
+            End Try
             EventCode.RaiseTable("AfterSort", t, New TableEventArgs(t))
         End Set
     End Property

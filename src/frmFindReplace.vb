@@ -154,6 +154,7 @@ Friend Class frmFindReplace
     End Sub
 
     Private Sub cmdReplaceAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdReplaceAll.Click
+        If tbl.Grid IsNot Nothing Then tbl.Grid.EndEdit()
         Dim cols As List(Of String) = SearchColumns()
         Dim rows As New List(Of DataRowView)
         For Each drv As DataRowView In tbl.View

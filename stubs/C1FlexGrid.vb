@@ -56,6 +56,10 @@ Namespace C1.Win.C1FlexGrid
         Private WithEvents _editor As Control
         ' Mono's new row: the current cell is leaving it; a row is being added to it; chosen rows are being deleted
         Private _leavingNewRow, _addingRow, _deletingRows As Boolean
+        ' The row committed last from the new row
+        Private _committed As Object
+        ' The list does not announce the value being pushed into a row
+        Private _hushed As Boolean
 
         ''' <summary>Raised when a cell is about to be edited.</summary>
         Public Event BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
@@ -102,6 +106,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+            Unhush()
             CommitNewRow(e.RowIndex)
             MyBase.OnCellEndEdit(e)
             RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex, e.ColumnIndex))
@@ -111,7 +116,8 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>
         ''' Mono keeps the row begun in the new row pending and, going on to the next new row, cancels it and fails:
-        ''' an edit ended in the new row adds its row to the list, unannounced, as Mono counts the row as there.
+        ''' an edit ended in the new row adds its row to the list, unannounced, as Mono counts the row as there. A row that the list's
+        ''' filter then hides leaves the grid: its rows are read anew.
         ''' </summary>
         Private Sub CommitNewRow(ByVal rowIndex As Integer)
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
@@ -124,15 +130,18 @@ Namespace C1.Win.C1FlexGrid
             Finally
                 list.RaiseListChangedEvents = True
             End Try
+            _committed = drv
+            If list.IndexOf(drv) < 0 Then list.ResetBindings(False)
         End Sub
 
         ''' <summary>
         ''' Mono begins the row with the current cell in the new row, which it removes: the current cell first steps to
         ''' the row above. No row is begun while the current cell leaves the new row, while one is being begun or chosen rows are deleted,
-        ''' nor when the list's position leads into a new row that stands where the list already has rows (the list changed, the grid not yet).
+        ''' nor when the new row does not stand right after the list's rows (the list changed, the grid not yet, as when another grid
+        ''' bound to the list cancels the row it began).
         ''' </summary>
         Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
-            If _leavingNewRow OrElse _addingRow OrElse _deletingRows OrElse (DataSource IsNot Nothing AndAlso NewRowIndex < BindingContext(DataSource, DataMember).Count) Then Exit Sub
+            If _leavingNewRow OrElse _addingRow OrElse _deletingRows OrElse (DataSource IsNot Nothing AndAlso NewRowIndex <> BindingContext(DataSource, DataMember).Count) Then Exit Sub
             _addingRow = True
             Try
                 If NewRowIndex > 0 Then MyBase.SetCurrentCellAddressCore(CurrentCellAddress.X, NewRowIndex - 1, True, False, False) Else MyBase.SetCurrentCellAddressCore(-1, -1, True, False, False)
@@ -140,6 +149,35 @@ Namespace C1.Win.C1FlexGrid
             Finally
                 _addingRow = False
             End Try
+        End Sub
+
+        ''' <summary>
+        ''' A value pushed into a row of a sorted or filtered list moves the row while Mono goes on by the row indexes it had: the list
+        ''' does not announce the push (the grid's rows read the list by index), and the grid is drawn anew after.
+        ''' </summary>
+        Protected Overrides Sub OnCellValidated(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellValidated(e)
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If list Is Nothing OrElse e.RowIndex < 0 OrElse e.RowIndex = NewRowIndex Then Exit Sub
+            _hushed = True
+            list.RaiseListChangedEvents = False
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+            Unhush()
+            MyBase.OnCellValueChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnDataError(ByVal displayErrorDialogIfNoHandler As Boolean, ByVal e As DataGridViewDataErrorEventArgs)
+            Unhush()
+            MyBase.OnDataError(displayErrorDialogIfNoHandler, e)
+        End Sub
+
+        Private Sub Unhush()
+            If Not _hushed Then Exit Sub
+            CType(DataSource, BindingSource).RaiseListChangedEvents = True
+            _hushed = False
+            Invalidate()
         End Sub
 
         ''' <summary>
@@ -163,7 +201,8 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>
         ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the edit ends and the next cell of its row,
-        ''' after its last cell the first cell of the next new row, is current.
+        ''' after its last cell the first cell of the next new row, is current. Its row is where the list now holds it, the new row
+        ''' when the list no longer shows it.
         ''' </summary>
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
             If (keyData And Keys.KeyCode) <> Keys.Tab OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
@@ -171,7 +210,12 @@ Namespace C1.Win.C1FlexGrid
             Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
             Dim order As Integer = Columns(cell.X).DisplayIndex
             Dim nextColumn As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso If(back, c.DisplayIndex < order, c.DisplayIndex > order)).OrderBy(Function(c) If(back, -c.DisplayIndex, c.DisplayIndex)).FirstOrDefault()
+            _committed = Nothing
             If Not EndEdit() Then Return True
+            If _committed IsNot Nothing Then
+                Dim i As Integer = CType(DataSource, BindingSource).IndexOf(_committed)
+                cell.Y = If(i >= 0, i, NewRowIndex)
+            End If
             If nextColumn IsNot Nothing Then
                 CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
             ElseIf Not back Then

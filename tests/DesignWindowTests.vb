@@ -66,7 +66,7 @@ Public Class DesignWindowTests
     ''' <summary>
     ''' Edits a row of the design window's property grid as a user does.
     ''' </summary>
-    Private Shared Function EditInGrid(ByVal w As frmChild, ByVal name As String, ByVal value As Object) As Boolean
+    Friend Shared Function EditInGrid(ByVal w As frmChild, ByVal name As String, ByVal value As Object) As Boolean
         Dim item = w.PropertyGrid1.SelectedGridItem
         Do While item.Parent IsNot Nothing
             item = item.Parent
@@ -612,7 +612,7 @@ Public Class DesignWindowTests
     ''' <summary>
     ''' Runs a window from the 设计 tab's 运行 group.
     ''' </summary>
-    Private Shared Function RunWindow(ByVal form As MainForm, ByVal name As String) As WinForm.Form
+    Friend Shared Function RunWindow(ByVal form As MainForm, ByVal name As String) As WinForm.Form
         Dim tab = form.Ribbon.Ribbon.Tabs.Cast(Of C1.Win.C1Ribbon.RibbonTab).First(Function(t) t.Text = "设计")
         tab.Groups.Cast(Of C1.Win.C1Ribbon.RibbonGroup).First(Function(g) g.Text = "运行").Items.Cast(Of ToolStripItem).First(Function(i) i.Text = name).PerformClick()
         Return GlobalProperties.Forms(name)

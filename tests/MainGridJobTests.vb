@@ -65,4 +65,191 @@ Public Class MainGridJobTests
             Assert.True(served.Wait(5000), "the update file was not asked for on each opening")
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Writes a project whose table Orders holds four rows.
+    ''' </summary>
+    Private Shared Function WriteOrders() As String
+        Dim ds As New System.Data.DataSet("Project")
+        Dim orders = ds.Tables.Add("Orders")
+        orders.Columns.Add("Product", GetType(String))
+        orders.Columns.Add("Customer", GetType(String))
+        orders.Columns.Add("Qty", GetType(Integer))
+        orders.Columns.Add("Price", GetType(Double))
+        orders.Rows.Add("Widget", "Ann", 3, 2.5)
+        orders.Rows.Add("Gadget", "Bob", 7, 10)
+        orders.Rows.Add("Widget", "Cid", 1, 2.5)
+        orders.Rows.Add("Sprocket", "Ann", 12, 0.75)
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Types text into the cell's editor, then presses key there as the keyboard does (Keys.None: no key).
+    ''' </summary>
+    Private Shared Sub TypeInto(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String, ByVal text As String, ByVal key As Keys)
+        grid.CurrentCell = grid.Rows(row).Cells(col)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+        If key = Keys.None Then Return
+        Dim m = Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(CInt(key)), IntPtr.Zero)
+        Assert.True(grid.EditingControl.PreProcessMessage(m))
+    End Sub
+
+    ''' <summary>
+    ''' Presses and releases the left mouse button over the cell.
+    ''' </summary>
+    Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
+        Dim r = grid.GetCellDisplayRectangle(grid.Columns(col).Index, row, False)
+        Dim args As New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)
+        For Each name In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {args})
+        Next
+    End Sub
+
+    Private Shared Function Shown(ByVal grid As DataGridView, ByVal col As String) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(col).Value)).ToArray()
+    End Function
+
+    Private Shared Function Saved(ByVal path As String) As String()
+        Dim ds As New System.Data.DataSet()
+        ds.ReadXml(path)
+        Return ds.Tables("Orders").Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("Product").ToString() & "/" & r("Customer").ToString() & "/" & r("Price").ToString()).ToArray()
+    End Function
+
+    Private Shared Sub Save(ByVal form As MainForm)
+        form.Ribbon.Ribbon.ApplicationMenu.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "保存").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ARowTypedUnderAFilterThatHidesItIsAddedAndTheGridKeepsTheFiltersRows()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                grid.CurrentCell = grid.Rows(0).Cells("Customer")
+                Using DataCommandJobTests.OnDialog(Of frmFilterString)(Sub(f) f.Button1.PerformClick())
+                    MainWindowTests.RibbonButton(form, "等于").PerformClick()
+                End Using
+                TypeInto(grid, grid.NewRowIndex, "Product", "Pin", Keys.Tab)
+                Assert.Equal({"Ann", "Ann"}, Shown(grid, "Customer"))
+                TypeInto(grid, grid.NewRowIndex, "Customer", "Zed", Keys.None)
+                Using DataCommandJobTests.OnDialog(Of frmFilterExpression)(Sub(f)
+                                                                              f.Button23.PerformClick()
+                                                                              f.Button1.PerformClick()
+                                                                          End Sub)
+                    MainWindowTests.RibbonButton(form, "表达式筛选").PerformClick()
+                End Using
+                Assert.Equal({"Widget", "Gadget", "Widget", "Sprocket", "Pin", ""}, Shown(grid, "Product"))
+                Save(form)
+            End Using
+            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Pin//", "/Zed/"}, Saved(path))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnEditedValueOfTheSortedColumnMovesItsRowAndChangesNoOther()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                grid.CurrentCell = grid.Rows(0).Cells("Price")
+                MainWindowTests.RibbonButton(form, "升序").PerformClick()
+                TypeInto(grid, 0, "Price", "99", Keys.Enter)
+                Assert.Equal({"Widget", "Widget", "Gadget", "Sprocket"}, Shown(grid, "Product"))
+                TypeInto(grid, 2, "Price", "1", Keys.None)
+                ClickCell(grid, 3, "Qty")
+                Assert.Equal({"1", "2.5", "2.5", "99"}, Shown(grid, "Price"))
+                Save(form)
+            End Using
+            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/1", "Widget/Cid/2.5", "Sprocket/Ann/99"}, Saved(path))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ANewRowTypedUnderASortGetsEachValueTypedWithTab()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                grid.CurrentCell = grid.Rows(0).Cells("Price")
+                MainWindowTests.RibbonButton(form, "升序").PerformClick()
+                TypeInto(grid, grid.NewRowIndex, "Product", "Washer", Keys.Tab)
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Dan", Keys.Tab)
+                Assert.Equal({"Washer", "Sprocket", "Widget", "Widget", "Gadget"}, Shown(grid, "Product"))
+                Assert.Equal({"Dan", "Ann", "Ann", "Cid", "Bob"}, Shown(grid, "Customer"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WithARunWindowsRecordGridOpenTheMainGridLeavesItsNewRowAndBothFollowTheRow()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.RecordGrid)
+                w.SelectOnly(Nothing)
+                Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
+                w.Close()
+                For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
+                    Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                    Dim records = CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                    form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
+                    ClickCell(form.Grid, 2, "Customer")
+                    Assert.Equal(2, records.CurrentCellAddress.Y)
+                    form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
+                    form.Grid.CurrentCell = form.Grid.Rows(1).Cells("Product")
+                    Assert.Equal(1, records.CurrentCellAddress.Y)
+                    Assert.Equal(4, GlobalProperties.DataTables("Orders").BaseTable.Rows.Count)
+                    run.Close()
+                    If style = FormStyleEnum.停靠 Then
+                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                        w = Application.OpenForms.OfType(Of frmChild).Single()
+                        Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.并列))
+                        w.Close()
+                    End If
+                Next
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SortEventsRunOnceAndReplaceAllReplacesInTheCellBeingEdited()
+        Dim folder = EventCodeJobTests.NewFolder()
+        Dim path = EventCodeJobTests.WriteProject(folder, New Dictionary(Of String, String) From {
+            {"BeforeSort", "Vars(""排序"") = Vars(""排序"") & ""前"""},
+            {"AfterSort", "Vars(""排序"") = Vars(""排序"") & ""后"""}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                GlobalProperties.Tables("订单").View.Sort = "数量"
+                Assert.Equal("前后", GlobalProperties.Vars("排序"))
+                form.Grid.CurrentCell = form.Grid.Rows(0).Cells("产品")
+                form.Grid.BeginEdit(True)
+                MainWindowTests.RibbonButton(form, "替换").PerformClick()
+                Dim replace = Application.OpenForms.OfType(Of frmFindReplace).Single()
+                replace.ColList.SelectedIndex = 0
+                replace.ContentFind.Text = "PD"
+                replace.ContentReplace.Text = "QQ"
+                replace.cmdReplaceAll.PerformClick()
+                replace.Close()
+                form.Grid.EndEdit()
+                Assert.Equal({"QQ02", "QQ01"}, GlobalProperties.DataTables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("产品"))).OrderByDescending(Function(n) n).ToArray())
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
 End Class
