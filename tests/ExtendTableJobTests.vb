@@ -71,7 +71,7 @@ Public Class ExtendTableJobTests
                                                                 End Sub, messages)
     End Sub
 
-    Private Shared Function Shown(ByVal grid As DataGridView, ByVal ParamArray columns() As String) As String()
+    Friend Shared Function Shown(ByVal grid As DataGridView, ByVal ParamArray columns() As String) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(" ", columns.Select(Function(c) Convert.ToString(r.Cells(c).Value)))).ToArray()
     End Function
 

@@ -108,10 +108,6 @@ Public Class MainGridJobTests
         Next
     End Sub
 
-    Private Shared Function Shown(ByVal grid As DataGridView, ByVal col As String) As String()
-        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(col).Value)).ToArray()
-    End Function
-
     Private Shared Function Saved(ByVal path As String) As String()
         Dim ds As New System.Data.DataSet()
         ds.ReadXml(path)
@@ -133,7 +129,7 @@ Public Class MainGridJobTests
                     MainWindowTests.RibbonButton(form, "等于").PerformClick()
                 End Using
                 TypeInto(grid, grid.NewRowIndex, "Product", "Pin", Keys.Tab)
-                Assert.Equal({"Ann", "Ann"}, Shown(grid, "Customer"))
+                Assert.Equal({"Ann", "Ann"}, ExtendTableJobTests.Shown(grid, "Customer"))
                 TypeInto(grid, grid.NewRowIndex, "Customer", "Zed", Keys.None)
                 Using DataCommandJobTests.OnDialog(Of frmFilterExpression)(Sub(f)
                                                                               f.Button23.PerformClick()
@@ -141,7 +137,7 @@ Public Class MainGridJobTests
                                                                           End Sub)
                     MainWindowTests.RibbonButton(form, "表达式筛选").PerformClick()
                 End Using
-                Assert.Equal({"Widget", "Gadget", "Widget", "Sprocket", "Pin", ""}, Shown(grid, "Product"))
+                Assert.Equal({"Widget", "Gadget", "Widget", "Sprocket", "Pin", ""}, ExtendTableJobTests.Shown(grid, "Product"))
                 Save(form)
             End Using
             Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Pin//", "/Zed/"}, Saved(path))
@@ -159,10 +155,10 @@ Public Class MainGridJobTests
                 grid.CurrentCell = grid.Rows(0).Cells("Price")
                 MainWindowTests.RibbonButton(form, "升序").PerformClick()
                 TypeInto(grid, 0, "Price", "99", Keys.Enter)
-                Assert.Equal({"Widget", "Widget", "Gadget", "Sprocket"}, Shown(grid, "Product"))
+                Assert.Equal({"Widget", "Widget", "Gadget", "Sprocket"}, ExtendTableJobTests.Shown(grid, "Product"))
                 TypeInto(grid, 2, "Price", "1", Keys.None)
                 ClickCell(grid, 3, "Qty")
-                Assert.Equal({"1", "2.5", "2.5", "99"}, Shown(grid, "Price"))
+                Assert.Equal({"1", "2.5", "2.5", "99"}, ExtendTableJobTests.Shown(grid, "Price"))
                 Save(form)
             End Using
             Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/1", "Widget/Cid/2.5", "Sprocket/Ann/99"}, Saved(path))
@@ -181,8 +177,8 @@ Public Class MainGridJobTests
                 MainWindowTests.RibbonButton(form, "升序").PerformClick()
                 TypeInto(grid, grid.NewRowIndex, "Product", "Washer", Keys.Tab)
                 TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Dan", Keys.Tab)
-                Assert.Equal({"Washer", "Sprocket", "Widget", "Widget", "Gadget"}, Shown(grid, "Product"))
-                Assert.Equal({"Dan", "Ann", "Ann", "Cid", "Bob"}, Shown(grid, "Customer"))
+                Assert.Equal({"Washer", "Sprocket", "Widget", "Widget", "Gadget"}, ExtendTableJobTests.Shown(grid, "Product"))
+                Assert.Equal({"Dan", "Ann", "Ann", "Cid", "Bob"}, ExtendTableJobTests.Shown(grid, "Customer"))
             End Using
         Finally
             File.Delete(path)
