@@ -56,10 +56,8 @@ Namespace C1.Win.C1FlexGrid
         Private WithEvents _editor As Control
         ' Mono's new row: the current cell is leaving it; a row is being added to it; chosen rows are being deleted
         Private _leavingNewRow, _addingRow, _deletingRows As Boolean
-        ' The row committed last from the new row
-        Private _committed As Object
-        ' The list does not announce the value being pushed into a row
-        Private _hushed As Boolean
+        ' The edit of the row the current cell leaves is being ended
+        Private _endingRowEdit As Boolean
 
         ''' <summary>Raised when a cell is about to be edited.</summary>
         Public Event BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
@@ -106,7 +104,6 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
-            Unhush()
             CommitNewRow(e.RowIndex)
             MyBase.OnCellEndEdit(e)
             RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex, e.ColumnIndex))
@@ -130,7 +127,6 @@ Namespace C1.Win.C1FlexGrid
             Finally
                 list.RaiseListChangedEvents = True
             End Try
-            _committed = drv
             If list.IndexOf(drv) < 0 Then list.ResetBindings(False)
         End Sub
 
@@ -152,32 +148,27 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>
-        ''' A value pushed into a row of a sorted or filtered list moves the row while Mono goes on by the row indexes it had: the list
-        ''' does not announce the push (the grid's rows read the list by index), and the grid is drawn anew after.
+        ''' A value pushed into a row of a sorted or filtered list would move the row while Mono goes on by the row indexes it had:
+        ''' the row is edited, and its edit ends when the current cell leaves it.
         ''' </summary>
         Protected Overrides Sub OnCellValidated(ByVal e As DataGridViewCellEventArgs)
             MyBase.OnCellValidated(e)
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
-            If list Is Nothing OrElse e.RowIndex < 0 OrElse e.RowIndex = NewRowIndex Then Exit Sub
-            _hushed = True
-            list.RaiseListChangedEvents = False
+            If list Is Nothing OrElse e.RowIndex < 0 OrElse e.RowIndex = NewRowIndex OrElse e.RowIndex >= list.Count Then Exit Sub
+            Dim drv As DataRowView = TryCast(list(e.RowIndex), DataRowView)
+            If drv IsNot Nothing AndAlso Not drv.IsNew Then drv.BeginEdit()
         End Sub
 
-        Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
-            Unhush()
-            MyBase.OnCellValueChanged(e)
-        End Sub
-
-        Protected Overrides Sub OnDataError(ByVal displayErrorDialogIfNoHandler As Boolean, ByVal e As DataGridViewDataErrorEventArgs)
-            Unhush()
-            MyBase.OnDataError(displayErrorDialogIfNoHandler, e)
-        End Sub
-
-        Private Sub Unhush()
-            If Not _hushed Then Exit Sub
-            CType(DataSource, BindingSource).RaiseListChangedEvents = True
-            _hushed = False
-            Invalidate()
+        ''' <summary>
+        ''' Mono shows the new row empty, also the row begun in it: that row shows its values.
+        ''' </summary>
+        Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If e.Value Is Nothing AndAlso e.RowIndex = NewRowIndex AndAlso list IsNot Nothing AndAlso list.Position = e.RowIndex AndAlso Columns(e.ColumnIndex).DataPropertyName <> "" Then
+                Dim drv As DataRowView = TryCast(list.Current, DataRowView)
+                If drv IsNot Nothing AndAlso drv.IsNew Then e.Value = drv(Columns(e.ColumnIndex).DataPropertyName)
+            End If
+            MyBase.OnCellFormatting(e)
         End Sub
 
         ''' <summary>
@@ -186,8 +177,35 @@ Namespace C1.Win.C1FlexGrid
         ''' </summary>
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             Dim current As Point = CurrentCellAddress
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If Not _endingRowEdit AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y <> NewRowIndex AndAlso rowIndex <> current.Y AndAlso list.Position = current.Y Then
+                If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
+                Dim target As Object = If(rowIndex >= 0 AndAlso rowIndex < list.Count, list(rowIndex), Nothing)
+                Dim toNewRow As Boolean = rowIndex >= 0 AndAlso rowIndex = NewRowIndex
+                _endingRowEdit = True
+                Try
+                    BindingContext(DataSource, DataMember).EndCurrentEdit()
+                Finally
+                    _endingRowEdit = False
+                End Try
+                If target IsNot Nothing Then rowIndex = list.IndexOf(target) Else If toNewRow Then rowIndex = NewRowIndex
+                current = CurrentCellAddress
+            End If
             If _leavingNewRow OrElse current.Y < 0 OrElse current.Y <> NewRowIndex OrElse (current.Y = rowIndex AndAlso current.X = columnIndex) Then
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+            End If
+            If rowIndex = current.Y AndAlso IsCurrentCellInEditMode AndAlso list IsNot Nothing AndAlso list.Position = current.Y Then
+                ' The row begun stays in the list, in view whatever the list's filter or sort, until it is left: Mono sees no new row while
+                ' the current cell moves in it, and the next cell is edited
+                list.RaiseListChangedEvents = False
+                list.AllowNew = False
+                Try
+                    If Not MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick) Then Return False
+                Finally
+                    list.AllowNew = True
+                    list.RaiseListChangedEvents = True
+                End Try
+                Return BeginEdit(True)
             End If
             _leavingNewRow = True
             Try
@@ -200,9 +218,8 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         ''' <summary>
-        ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the edit ends and the next cell of its row,
-        ''' after its last cell the first cell of the next new row, is current. Its row is where the list now holds it, the new row
-        ''' when the list no longer shows it.
+        ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the next cell of its row is current, after its
+        ''' last cell the row ends and the first cell of the next new row is current.
         ''' </summary>
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
             If (keyData And Keys.KeyCode) <> Keys.Tab OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
@@ -210,15 +227,9 @@ Namespace C1.Win.C1FlexGrid
             Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
             Dim order As Integer = Columns(cell.X).DisplayIndex
             Dim nextColumn As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso If(back, c.DisplayIndex < order, c.DisplayIndex > order)).OrderBy(Function(c) If(back, -c.DisplayIndex, c.DisplayIndex)).FirstOrDefault()
-            _committed = Nothing
-            If Not EndEdit() Then Return True
-            If _committed IsNot Nothing Then
-                Dim i As Integer = CType(DataSource, BindingSource).IndexOf(_committed)
-                cell.Y = If(i >= 0, i, NewRowIndex)
-            End If
             If nextColumn IsNot Nothing Then
                 CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
-            ElseIf Not back Then
+            ElseIf EndEdit() AndAlso Not back Then
                 CurrentCell = Rows(NewRowIndex).Cells(Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
             End If
             Return True
@@ -247,6 +258,15 @@ Namespace C1.Win.C1FlexGrid
             If CurrentCell IsNot Nothing AndAlso CurrentCell.RowIndex = NewRowIndex Then OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
             Return True
         End Function
+
+        ''' <summary>
+        ''' Mono clears the rows first and then leaves the current cell, which ends a row begun in the new row while they are cleared: the
+        ''' current cell is left before.
+        ''' </summary>
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing AndAlso Not IsDisposed Then CurrentCell = Nothing
+            MyBase.Dispose(disposing)
+        End Sub
 
 #End Region
 

@@ -118,29 +118,104 @@ Public Class MainGridJobTests
         form.Ribbon.Ribbon.ApplicationMenu.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "保存").PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' Filters the grid to the rows whose Customer is Ann (数据 > 等于 on Widget's Customer cell).
+    ''' </summary>
+    Private Shared Sub FilterAnn(ByVal form As MainForm)
+        form.Grid.CurrentCell = form.Grid.Rows(0).Cells("Customer")
+        Using DataCommandJobTests.OnDialog(Of frmFilterString)(Sub(f) f.Button1.PerformClick())
+            MainWindowTests.RibbonButton(form, "等于").PerformClick()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Clears the filter through 表达式筛选 > 清除.
+    ''' </summary>
+    Private Shared Sub ClearFilter(ByVal form As MainForm)
+        Using DataCommandJobTests.OnDialog(Of frmFilterExpression)(Sub(f)
+                                                                      f.Button23.PerformClick()
+                                                                      f.Button1.PerformClick()
+                                                                  End Sub)
+            MainWindowTests.RibbonButton(form, "表达式筛选").PerformClick()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Presses key in the editor of the current cell.
+    ''' </summary>
+    Private Shared Sub Press(ByVal grid As DataGridView, ByVal key As Keys)
+        Dim m = Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(CInt(key)), IntPtr.Zero)
+        Assert.True(grid.EditingControl.PreProcessMessage(m))
+    End Sub
+
     <Fact>
-    Public Sub ARowTypedUnderAFilterThatHidesItIsAddedAndTheGridKeepsTheFiltersRows()
+    Public Sub ARowEditedOutOfTheFilterLeavesTheGridByReturnTabOrAClickAndKeepsItsValue()
+        For Each leave In {Keys.Enter, Keys.Tab, Keys.None}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    FilterAnn(form)
+                    TypeInto(grid, 0, "Customer", "Zoe", leave)
+                    If leave <> Keys.Enter Then ClickCell(grid, 1, "Qty")
+                    Assert.Equal({"Sprocket Ann"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                    Assert.Equal(0, grid.CurrentCellAddress.Y)
+                    ClickCell(grid, 0, "Qty")
+                    TypeInto(grid, 0, "Qty", "13", Keys.Enter)
+                    ClearFilter(form)
+                    Save(form)
+                End Using
+                Assert.Equal({"Widget/Zoe/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}, Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ANewRowTypedUnderAFilterIsOneRowThatStaysInViewUntilItIsLeft()
         Dim path = WriteOrders()
         Try
             Using form = MainWindowTests.OpenMainForm(path)
                 Dim grid = form.Grid
-                grid.CurrentCell = grid.Rows(0).Cells("Customer")
-                Using DataCommandJobTests.OnDialog(Of frmFilterString)(Sub(f) f.Button1.PerformClick())
-                    MainWindowTests.RibbonButton(form, "等于").PerformClick()
-                End Using
+                FilterAnn(form)
+                TypeInto(grid, grid.NewRowIndex, "Product", "Zed", Keys.Tab)
+                Assert.Equal({"Zed", "Customer"}, {grid.CurrentRow.Cells("Product").FormattedValue, grid.CurrentCell.OwningColumn.Name})
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Zoe", Keys.Enter)
+                Assert.Equal({"Widget Ann", "Sprocket Ann"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                TypeInto(grid, grid.NewRowIndex, "Product", "Nut", Keys.Tab)
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Ann", Keys.Enter)
                 TypeInto(grid, grid.NewRowIndex, "Product", "Pin", Keys.Tab)
-                Assert.Equal({"Ann", "Ann"}, ExtendTableJobTests.Shown(grid, "Customer"))
-                TypeInto(grid, grid.NewRowIndex, "Customer", "Zed", Keys.None)
-                Using DataCommandJobTests.OnDialog(Of frmFilterExpression)(Sub(f)
-                                                                              f.Button23.PerformClick()
-                                                                              f.Button1.PerformClick()
-                                                                          End Sub)
-                    MainWindowTests.RibbonButton(form, "表达式筛选").PerformClick()
-                End Using
-                Assert.Equal({"Widget", "Gadget", "Widget", "Sprocket", "Pin", ""}, ExtendTableJobTests.Shown(grid, "Product"))
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Gus", Keys.None)
+                ClickCell(grid, 0, "Qty")
+                Assert.Equal({"Widget Ann", "Sprocket Ann", "Nut Ann"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                ClearFilter(form)
                 Save(form)
             End Using
-            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Pin//", "/Zed/"}, Saved(path))
+            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Zed/Zoe/", "Nut/Ann/", "Pin/Gus/"}, Saved(path))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TabAfterAnEditThatMovesItsRowUnderASortGoesOnInThatRow()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                grid.CurrentCell = grid.Rows(0).Cells("Qty")
+                MainWindowTests.RibbonButton(form, "升序").PerformClick()
+                TypeInto(grid, 2, "Qty", "0", Keys.Tab)
+                Assert.Equal({"Gadget", "Price"}, {grid.CurrentRow.Cells("Product").Value, grid.CurrentCell.OwningColumn.Name})
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Price", "9", Keys.Enter)
+                TypeInto(grid, grid.NewRowIndex, "Product", "Washer", Keys.Tab)
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Dan", Keys.Tab)
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", "20", Keys.Tab)
+                Assert.Equal({"Washer", "Price"}, {grid.CurrentRow.Cells("Product").FormattedValue, grid.CurrentCell.OwningColumn.Name})
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Price", "3", Keys.Enter)
+                Assert.Equal({"Gadget 0 9", "Widget 1 2.5", "Widget 3 2.5", "Sprocket 12 0.75", "Washer 20 3"}, ExtendTableJobTests.Shown(grid, "Product", "Qty", "Price"))
+            End Using
         Finally
             File.Delete(path)
         End Try
@@ -162,24 +237,6 @@ Public Class MainGridJobTests
                 Save(form)
             End Using
             Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/1", "Widget/Cid/2.5", "Sprocket/Ann/99"}, Saved(path))
-        Finally
-            File.Delete(path)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub ANewRowTypedUnderASortGetsEachValueTypedWithTab()
-        Dim path = WriteOrders()
-        Try
-            Using form = MainWindowTests.OpenMainForm(path)
-                Dim grid = form.Grid
-                grid.CurrentCell = grid.Rows(0).Cells("Price")
-                MainWindowTests.RibbonButton(form, "升序").PerformClick()
-                TypeInto(grid, grid.NewRowIndex, "Product", "Washer", Keys.Tab)
-                TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Dan", Keys.Tab)
-                Assert.Equal({"Washer", "Sprocket", "Widget", "Widget", "Gadget"}, ExtendTableJobTests.Shown(grid, "Product"))
-                Assert.Equal({"Dan", "Ann", "Ann", "Cid", "Bob"}, ExtendTableJobTests.Shown(grid, "Customer"))
-            End Using
         Finally
             File.Delete(path)
         End Try
