@@ -5,7 +5,7 @@ Partial Public Class DataTable
     ''' <summary>
     ''' 把另一个表的行合并到本表，按列名（或标题）对应列，值转换为本表列的类型。
     ''' 本表有主键时，主键值相同的已有行按 updateExistRow 更新或跳过；ignorePrimaryKey 为 True 时不比较主键，
-    ''' 每行都作为新行加入，自动编号的主键取新值。返回加入和更新的行数。
+    ''' 每行都作为新行加入，自动编号的主键取新值。有值不能转换时抛出异常，本表不作改动。返回加入和更新的行数。
     ''' </summary>
     Friend Function Merge(ByVal source As System.Data.DataTable, ByVal updateExistRow As Boolean, ByVal ignorePrimaryKey As Boolean) As Integer
         Dim target As System.Data.DataTable = BaseTable
@@ -20,6 +20,12 @@ Partial Public Class DataTable
         Next
         Dim key As DataColumn() = target.PrimaryKey
         Dim useKey As Boolean = Not ignorePrimaryKey AndAlso key.Length > 0 AndAlso key.All(Function(k) map.ContainsKey(k))
+        For Each sr As DataRow In source.Rows
+            If sr.RowState = DataRowState.Deleted Then Continue For
+            For Each pair As KeyValuePair(Of DataColumn, DataColumn) In map
+                ConvertValue(sr(pair.Value), pair.Key)
+            Next
+        Next
         Dim count As Integer = 0
         For Each sr As DataRow In source.Rows
             If sr.RowState = DataRowState.Deleted Then Continue For

@@ -178,22 +178,31 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
-    Public Sub AMergeOfAValueThatDoesNotConvertIsRefusedAndTheScreenStays()
-        Dim badFile = WriteFile("坏.csv", "产品,数量", "Screw,abc")
+    Public Sub AMergeOfAValueThatDoesNotConvertIsRefusedWithNoRowMergedAndMergesOnceWhenCorrected()
+        Dim badFile = WriteFile("坏.csv", "产品,数量", "PD01,8", "Gear,4", "Screw,abc")
         Using form = OpenProject()
             Dim stayed = False
+            Dim before As Object() = Nothing
             Dim messages = Drive(form, "从文本文件合并", badFile, Sub(f)
                                                              Dim d = CType(f, frmMergeFromText)
                                                              Dim closed = False
                                                              AddHandler d.FormClosed, Sub() closed = True
                                                              d.Comma.Checked = True
+                                                             d.UpdateExistRow.Checked = True
                                                              d.Button1.PerformClick()
                                                              stayed = Not closed AndAlso d.Comma.Checked
+                                                             before = GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray()
+                                                             File.WriteAllLines(badFile, {"产品,数量", "PD01,8", "Gear,4", "Screw,6"})
+                                                             d.Button1.PerformClick()
                                                          End Sub)
             Assert.True(stayed)
             Assert.Contains("无法合并", messages.Single())
-            Assert.Equal(2, GlobalProperties.Tables("订单").BaseTable.Rows.Count)
+            Assert.Equal({"PD01=3", "PD02=5"}, before)
+            ProjectFunction.SaveProject()
         End Using
+        Dim saved As New System.Data.DataSet
+        saved.ReadXml(IO.Path.Combine(_dir, "project.xml"), System.Data.XmlReadMode.ReadSchema)
+        Assert.Equal({"PD01=8", "PD02=5", "Gear=4", "Screw=6"}, saved.Tables("订单").Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray())
     End Sub
 
     <Fact>
