@@ -58,6 +58,8 @@ Namespace C1.Win.C1FlexGrid
         Private _leavingNewRow, _addingRow, _deletingRows As Boolean
         ' The edit of the row the current cell leaves is being ended
         Private _endingRowEdit As Boolean
+        ' The row begun last in a grid's new row, and its values then
+        Private Shared _begun As DataRowView, _begunValues As Object()
 
         ''' <summary>Raised when a cell is about to be edited.</summary>
         Public Event BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
@@ -145,6 +147,9 @@ Namespace C1.Win.C1FlexGrid
             Finally
                 _addingRow = False
             End Try
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            _begun = If(list Is Nothing, Nothing, TryCast(list.Current, DataRowView))
+            If _begun IsNot Nothing Then _begunValues = _begun.Row.ItemArray
         End Sub
 
         ''' <summary>
@@ -157,6 +162,15 @@ Namespace C1.Win.C1FlexGrid
             If list Is Nothing OrElse e.RowIndex < 0 OrElse e.RowIndex = NewRowIndex OrElse e.RowIndex >= list.Count Then Exit Sub
             Dim drv As DataRowView = TryCast(list(e.RowIndex), DataRowView)
             If drv IsNot Nothing AndAlso Not drv.IsNew Then drv.BeginEdit()
+        End Sub
+
+        ''' <summary>
+        ''' The list announces a value pushed into a row in edit, so other grids and windows on it show the value.
+        ''' </summary>
+        Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If list IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.RowIndex < list.Count Then list.ResetItem(e.RowIndex)
         End Sub
 
         ''' <summary>
@@ -178,16 +192,27 @@ Namespace C1.Win.C1FlexGrid
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             Dim current As Point = CurrentCellAddress
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            ' Mono moves a current cell whose row the list removed to the next row; when that is the new row of a grid that lags the list
+            ' (another grid on the list cancelled the row it began), the list's current row is current
+            If list IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso NewRowIndex <> list.Count AndAlso list.Position >= 0 Then rowIndex = list.Position
+            ' A row begun in another grid's new row and not typed into is not added when this grid moves the list's position
+            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso list.Position <> current.Y AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then list.CancelEdit()
             If Not _endingRowEdit AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y <> NewRowIndex AndAlso rowIndex <> current.Y AndAlso list.Position = current.Y Then
                 If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
                 Dim target As Object = If(rowIndex >= 0 AndAlso rowIndex < list.Count, list(rowIndex), Nothing)
                 Dim toNewRow As Boolean = rowIndex >= 0 AndAlso rowIndex = NewRowIndex
+                ' A row begun in another grid's new row is in the grids' rows already: the list does not announce it once more
+                Dim begun As DataRowView = TryCast(list.Current, DataRowView)
+                If begun IsNot Nothing AndAlso Not begun.IsNew Then begun = Nothing
                 _endingRowEdit = True
+                list.RaiseListChangedEvents = begun Is Nothing
                 Try
                     BindingContext(DataSource, DataMember).EndCurrentEdit()
                 Finally
+                    list.RaiseListChangedEvents = True
                     _endingRowEdit = False
                 End Try
+                If begun IsNot Nothing AndAlso list.IndexOf(begun) <> current.Y Then list.ResetBindings(False)
                 If target IsNot Nothing Then rowIndex = list.IndexOf(target) Else If toNewRow Then rowIndex = NewRowIndex
                 current = CurrentCellAddress
             End If

@@ -243,12 +243,17 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
-    Public Sub WithARunWindowsRecordGridOpenTheMainGridLeavesItsNewRowAndBothFollowTheRow()
+    Public Sub ARunWindowsRecordGridAndBoxesFollowTheMainGridsRowsAndEditsAndKeepTheirOwn()
         Dim path = WriteOrders()
         Try
             Using form = MainWindowTests.OpenMainForm(path)
+                Dim orders = GlobalProperties.DataTables("Orders").BaseTable
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertColumn(orders.Columns("Qty"), ControlTypeEnum.TextBox, False, False, False)
+                w.SelectOnly(Nothing)
+                w.InsertColumn(orders.Columns("Customer"), ControlTypeEnum.TextBox, False, False, False)
+                w.SelectOnly(Nothing)
                 w.InsertControl(ControlTypeEnum.RecordGrid)
                 w.SelectOnly(Nothing)
                 Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
@@ -257,12 +262,12 @@ Public Class MainGridJobTests
                     Dim run = DesignWindowTests.RunWindow(form, "窗口1")
                     Dim records = CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid
                     form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
-                    ClickCell(form.Grid, 2, "Customer")
-                    Assert.Equal(2, records.CurrentCellAddress.Y)
+                    ClickCell(form.Grid, 3, "Customer")
+                    Assert.Equal(3, records.CurrentCellAddress.Y)
                     form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
                     form.Grid.CurrentCell = form.Grid.Rows(1).Cells("Product")
                     Assert.Equal(1, records.CurrentCellAddress.Y)
-                    Assert.Equal(4, GlobalProperties.DataTables("Orders").BaseTable.Rows.Count)
+                    Assert.Equal(4, orders.Rows.Count)
                     run.Close()
                     If style = FormStyleEnum.停靠 Then
                         MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
@@ -271,7 +276,30 @@ Public Class MainGridJobTests
                         w.Close()
                     End If
                 Next
+                Dim window = DesignWindowTests.RunWindow(form, "窗口1")
+                Dim grid = CType(window.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                Dim boxes = window.Pane.Controls.OfType(Of CustomTextBox).ToList()
+                form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
+                TypeInto(grid, 4, "Product", "Pin", Keys.Tab)
+                TypeInto(grid, 4, "Customer", "Gus", Keys.Enter)
+                ClickCell(form.Grid, 0, "Qty")
+                Assert.Equal({"Widget Ann", "Gadget Bob", "Widget Cid", "Sprocket Ann", "Pin Gus"}, ExtendTableJobTests.Shown(form.Grid, "Product", "Customer"))
+                Assert.Equal({"Widget Ann", "Gadget Bob", "Widget Cid", "Sprocket Ann", "Pin Gus"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                Dim qty = boxes.Single(Function(b) b.Text = "3")
+                Dim customer = boxes.Single(Function(b) b.Text = "Ann")
+                TypeInto(form.Grid, 1, "Customer", "Bea", Keys.Tab)
+                Assert.Equal({"7", "Bea"}, {qty.Text, customer.Text})
+                form.Grid.CurrentCell = form.Grid.Rows(0).Cells("Qty")
+                MainWindowTests.RibbonButton(form, "升序").PerformClick()
+                TypeInto(form.Grid, 2, "Customer", "Amy", Keys.Tab)
+                Assert.Equal({"3", "Amy"}, {qty.Text, customer.Text})
+                qty.Text = "5"
+                ClickCell(form.Grid, 0, "Qty")
+                Assert.Equal({"Pin Gus", "Widget Cid", "Widget Amy", "Gadget Bea", "Sprocket Ann"}, ExtendTableJobTests.Shown(form.Grid, "Product", "Customer"))
+                window.Close()
+                Save(form)
             End Using
+            Assert.Equal({"Widget/Amy/2.5", "Gadget/Bea/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Pin/Gus/"}, Saved(path))
         Finally
             File.Delete(path)
         End Try

@@ -400,6 +400,14 @@ Namespace WinForm
         End Sub
 
         ''' <summary>
+        ''' 当前行的值在别处（主表格、记录表格）改变时控件重新显示它
+        ''' </summary>
+        Private Sub _view_ListChanged(ByVal sender As Object, ByVal e As ComponentModel.ListChangedEventArgs) Handles _view.ListChanged
+            If e.ListChangedType <> ComponentModel.ListChangedType.ItemChanged OrElse Not _isDataRowLoaded OrElse _dataRow Is Nothing OrElse e.NewIndex < 0 OrElse e.NewIndex >= _view.Count Then Exit Sub
+            If CType(_view(e.NewIndex), System.Data.DataRowView).Row Is _dataRow Then LoadDataRow()
+        End Sub
+
+        ''' <summary>
         ''' 控件的值写入当前行; 还不能转换为列的类型的文字（如输入到一半的日期）先不写入
         ''' </summary>
         Private Sub Control_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -426,10 +434,14 @@ Namespace WinForm
             End If
             If value Is Nothing OrElse (TypeOf value Is String AndAlso CStr(value) = "" AndAlso column.DataType IsNot GetType(String)) Then value = DBNull.Value
             If Object.Equals(_dataRow(column), value) Then Exit Sub
+            _isDataRowLoaded = False
             Try
                 _dataRow(column) = value
             Catch ex As ArgumentException
+            Finally
+                _isDataRowLoaded = True
             End Try
+            _view.ResetCurrentItem()
         End Sub
     End Class
 End Namespace
