@@ -8,6 +8,8 @@ Partial Public Class ControlHolder
     Friend Function ReleaseChild() As Control
         Dim child As Control = _ChildControl
         RemoveHandler child.Click, AddressOf ChildControlClickEventHandler
+        RemoveHandler child.MouseUp, AddressOf ChildControlClickEventHandler
+        HookInner(child, False)
         RemoveHandler child.GotFocus, AddressOf ControlHolder_GotFocus
         RemoveHandler child.DoubleClick, AddressOf Child_DoubleClick
         RemoveHandler child.MouseDown, AddressOf Child_MouseDown

@@ -292,10 +292,16 @@ Partial Public Class ControlHolder
         child.Location = Point.Empty
         Me.Controls.Add(child)
         child.BringToFront()
-        AddHandler child.Click, AddressOf ChildControlClickEventHandler
+        '月历和树的空白处在 Mono 中单击后不引发 Click, 它们在松开鼠标时选择宿主
+        If TypeOf child Is MonthCalendar OrElse TypeOf child Is TreeView Then
+            AddHandler child.MouseUp, AddressOf ChildControlClickEventHandler
+        Else
+            AddHandler child.Click, AddressOf ChildControlClickEventHandler
+        End If
         AddHandler child.GotFocus, AddressOf ControlHolder_GotFocus
         AddHandler child.DoubleClick, AddressOf Child_DoubleClick
         AddHandler child.MouseDown, AddressOf Child_MouseDown
+        HookInner(child, True)
         If TypeOf child Is TreeView Then
             CType(child, TreeView).LabelEdit = True
             AddHandler CType(child, TreeView).BeforeLabelEdit, AddressOf Tree_BeforeLabelEdit
@@ -311,6 +317,23 @@ Partial Public Class ControlHolder
             AddHandler CType(child, SplitContainer).SplitterMoving, AddressOf Split_SplitterMoving
             AddHandler CType(child, SplitContainer).SplitterMoved, AddressOf Split_SplitterMoved
         End If
+    End Sub
+
+    ''' <summary>
+    ''' 填满嵌套控件的内部控件 (表格、图表、浏览器、分区及其中的控件) 的单击和焦点也交给宿主; 页面和其中的宿主不在内
+    ''' </summary>
+    Private Sub HookInner(ByVal parent As Control, ByVal hook As Boolean)
+        For Each inner As Control In parent.Controls
+            If TypeOf inner Is ControlHolder OrElse TypeOf inner Is TabPage Then Continue For
+            If hook Then
+                AddHandler inner.Click, AddressOf ChildControlClickEventHandler
+                AddHandler inner.GotFocus, AddressOf ControlHolder_GotFocus
+            Else
+                RemoveHandler inner.Click, AddressOf ChildControlClickEventHandler
+                RemoveHandler inner.GotFocus, AddressOf ControlHolder_GotFocus
+            End If
+            HookInner(inner, hook)
+        Next
     End Sub
 
     ''' <summary>

@@ -748,4 +748,46 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Clicks a point of the design window as Mono's mouse does: the button goes down and up on the innermost shown control there.
+    ''' </summary>
+    Private Shared Sub ClickAt(ByVal w As frmChild, ByVal p As Point)
+        Dim screen = w.PointToScreen(p)
+        Dim c As Control = w
+        Do
+            Dim inner = c.GetChildAtPoint(c.PointToClient(screen), GetChildAtPointSkip.Invisible)
+            If inner Is Nothing Then Exit Do
+            c = inner
+        Loop
+        Dim at = c.PointToClient(screen)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each msg In {&H201, &H202}
+            wndProc.Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr(at.Y << 16 Or at.X))})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ControlsFilledByInnerControlsAreChosenAgainByAClick()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                For Each kind In {"RecordGrid", "Table", "Chart", "WebBrowser", "SplitContainer", "PictureViewer", "FileManager", "Calendar", "TreeView"}
+                    Pick(w.mnuInsertControl, kind)
+                    Dim h = w.ListContols.Last()
+                    ClickAt(w, New Point(4, w.ToolStrip1.Bottom + 4))
+                    Assert.Same(w.MyFormProperty, w.PropertyGrid1.SelectedObject)
+                    ClickAt(w, h.Location + New Size(h.Width \ 2, h.Height \ 2))
+                    Assert.True(w.SheetOf(h) Is w.PropertyGrid1.SelectedObject, kind)
+                    w.btnDelete.PerformClick()
+                    Assert.DoesNotContain(h, w.ListContols)
+                Next
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class
