@@ -17,11 +17,11 @@ Partial Friend Class CellUndo
     End Sub
 
     ''' <summary>
-    ''' 单元格的值是否已不同于记录的值
+    ''' 单元格的值是否已不同于记录的值（行已不在表中时为False）
     ''' </summary>
     Friend ReadOnly Property Changed() As Boolean
         Get
-            Return Not Object.Equals(_Row(_Col), _Value)
+            Return _Row.HasVersion(DataRowVersion.Default) AndAlso Not Object.Equals(_Row(_Col), _Value)
         End Get
     End Property
 

@@ -60,16 +60,25 @@ Partial Public Class DataTable
         RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangedMethod, "DataColChanged", e.Row, e.Column)
     End Sub
 
+    'DataRowAdding的代码取消了的新行，加入数据表时即撤销
+    Private _cancelledRow As DataRow
+
     ''' <summary>
-    ''' DataRowAdding：新行还未加入数据表
+    ''' DataRowAdding：新行还未加入数据表，代码取消时新行不加入（加入时即撤销，不执行DataRowAdded）
     ''' </summary>
     Private Sub _DataTable_TableNewRow(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs) Handles _DataTable.TableNewRow
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
-        RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddingMethod, "DataRowAdding", e.Row, Nothing)
+        Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddingMethod, "DataRowAdding", e.Row, Nothing)
+        _cancelledRow = If(args IsNot Nothing AndAlso args.Cancel, e.Row, Nothing)
     End Sub
 
     Private Sub _DataTable_RowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles _DataTable.RowChanged
         If FriendProperties.CurrentProjectProperty Is Nothing OrElse e.Action <> DataRowAction.Add Then Exit Sub
+        If e.Row Is _cancelledRow Then
+            _cancelledRow = Nothing
+            e.Row.RejectChanges()
+            Exit Sub
+        End If
         RunRowCol(FriendProperties.CurrentProjectProperty.DataRowAddedMethod, "DataRowAdded", e.Row, Nothing)
     End Sub
 

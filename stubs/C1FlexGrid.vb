@@ -182,13 +182,15 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>
         ''' Leaving the new row, Mono cancels the row begun in it and enters the new row again: no row is begun then.
-        ''' A move to another cell of the new row without an edit goes through the row above.
+        ''' A move to another cell of the new row without an edit goes through the row above. An edit of the new row ends before
+        ''' the current cell leaves for another row: the row it commits may leave the list, and Mono would move by the old rows.
         ''' </summary>
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             Dim current As Point = CurrentCellAddress
             If _leavingNewRow OrElse current.Y < 0 OrElse current.Y <> NewRowIndex OrElse (current.Y = rowIndex AndAlso current.X = columnIndex) Then
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
             End If
+            If rowIndex <> current.Y AndAlso IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
             _leavingNewRow = True
             Try
                 If rowIndex <> current.Y OrElse IsCurrentCellInEditMode Then Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)

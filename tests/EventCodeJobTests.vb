@@ -337,6 +337,36 @@ Public Class EventCodeJobTests
     End Sub
 
     <Fact>
+    Public Sub ARowBegunWhileDataRowAddingCancelsIsNotAddedAndOneItLetsThroughIs()
+        Dim folder = NewFolder()
+        Dim path = WriteProject(folder, New Dictionary(Of String, String) From {
+            {"DataRowAdded", "Vars(""加"") = Vars(""加"") & e.Row(""数量"")"}}, Nothing, New Dictionary(Of String, String) From {
+            {"DataRowAdding", "If Vars(""拒绝"") Then e.Cancel = True"}})
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(path, messages)
+                Dim grid = form.Grid
+                For Each refuse In {True, False}
+                    GlobalProperties.Vars("拒绝") = refuse
+                    For Each cell In {"数量", "金额"}
+                        grid.CurrentCell = grid.Rows(If(cell = "数量", grid.NewRowIndex, grid.CurrentCell.RowIndex)).Cells(cell)
+                        grid.BeginEdit(True)
+                        grid.EditingControl.Text = If(refuse, "2", "4")
+                        If cell = "数量" OrElse Not refuse Then Assert.True(grid.EditingControl.PreProcessMessage(Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(If(cell = "数量", Keys.Tab, Keys.Enter)), IntPtr.Zero)))
+                    Next
+                    If refuse Then grid.CurrentCell = grid.Rows(0).Cells("产品")
+                    Assert.Equal(If(refuse, {"3 0", "-5 0"}, {"3 0", "-5 0", "4 4"}), ExtendTableJobTests.Shown(grid, "数量", "金额"))
+                Next
+                Assert.Equal(3, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)
+                Assert.Equal("4", GlobalProperties.Vars("加"))
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AFunctionAddedOrChangedInUserFunctionsCanBeCalledOnceTheScreenCloses()
         Dim folder = NewFolder()
         Dim path = WriteProject(folder, New Dictionary(Of String, String), New Dictionary(Of String, String) From {{"One", "Return 1"}})
