@@ -29,12 +29,18 @@ End Class
 
 Partial Public Class Table
     ''' <summary>
-    ''' 作为关系的子表：视图随上级表视图的当前行，只显示其子行
+    ''' 作为关系的子表：视图随上级表视图的当前行，只显示其子行（显示本表的表格换列表时先脱开，Mono的表格会按旧的行号移动）
     ''' </summary>
     Friend Sub LinkParent(ByVal parent As Table, ByVal relationName As String)
+        Dim shown As Boolean = _grid IsNot Nothing AndAlso _grid.DataSource Is _View
+        If shown Then _grid.DataSource = Nothing
         _parentTable = parent
         _View.DataSource = parent.View
         _View.DataMember = relationName
+        If shown Then
+            _grid.DataSource = _View
+            ApplySettingsToGrid()
+        End If
     End Sub
 
     ''' <summary>

@@ -304,6 +304,22 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
+    Public Sub ARelationAddedWhileALowerChildRowIsCurrentShowsTheParentRowsChildren()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                form.Grid.CurrentCell = form.Grid(1, 2)
+                AddRelation(form, "名称", "产品", Nothing)
+                Assert.True(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
+                Assert.Equal({"PD01 3", "PD01 7"}, ExtendTableJobTests.Shown(form.Grid, "产品", "数量"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RelationColumnsMustExistPairUpAndMatchInType()
         Dim path = WriteProject()
         Try
