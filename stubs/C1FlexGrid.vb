@@ -189,6 +189,8 @@ Namespace C1.Win.C1FlexGrid
         ''' Leaving the new row, Mono cancels the row begun in it and enters the new row again: no row is begun then.
         ''' A move to another cell of the new row without an edit goes through the row above. An edit of the new row ends before
         ''' the current cell leaves for another row: the row it commits may leave the list, and Mono would move by the old rows.
+        ''' Leaving another row, its edit ends first, the list announcing the row's move, and the current cell goes to the row aimed at
+        ''' where the list now holds it.
         ''' </summary>
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             Dim current As Point = CurrentCellAddress
