@@ -58,6 +58,8 @@ Namespace C1.Win.C1FlexGrid
         Private _leavingNewRow, _addingRow, _deletingRows As Boolean
         ' The edit of the row the current cell leaves is being ended
         Private _endingRowEdit As Boolean
+        ' The cell a move aimed at, as Mono still selects it, and where that cell's row is after the row left was ended
+        Private _aimedAt, _landedAt As Point
         ' The row begun last in a grid's new row, and its values then
         Private Shared _begun As DataRowView, _begunValues As Object()
 
@@ -195,6 +197,7 @@ Namespace C1.Win.C1FlexGrid
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             Dim current As Point = CurrentCellAddress
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If Not _endingRowEdit Then _aimedAt = New Point(-1, -1)
             ' Mono moves a current cell whose row the list removed to the next row; when that is the new row of a grid that lags the list
             ' (another grid on the list cancelled the row it began), the list's current row is current
             If list IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso NewRowIndex <> list.Count AndAlso list.Position >= 0 Then rowIndex = list.Position
@@ -216,7 +219,9 @@ Namespace C1.Win.C1FlexGrid
                     _endingRowEdit = False
                 End Try
                 If begun IsNot Nothing AndAlso list.IndexOf(begun) <> current.Y Then list.ResetBindings(False)
+                _aimedAt = New Point(columnIndex, rowIndex)
                 If target IsNot Nothing Then rowIndex = list.IndexOf(target) Else If toNewRow Then rowIndex = NewRowIndex
+                _landedAt = New Point(columnIndex, rowIndex)
                 current = CurrentCellAddress
             End If
             If _leavingNewRow OrElse current.Y < 0 OrElse current.Y <> NewRowIndex OrElse (current.Y = rowIndex AndAlso current.X = columnIndex) Then
@@ -245,6 +250,18 @@ Namespace C1.Win.C1FlexGrid
             End Try
             Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
         End Function
+
+        ''' <summary>
+        ''' After a move whose row was found anew, Mono selects the cell by the index the move aimed at: the cell where the row now is.
+        ''' </summary>
+        Protected Overrides Sub SetSelectedCellCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal selected As Boolean)
+            If selected AndAlso _aimedAt = New Point(columnIndex, rowIndex) Then
+                _aimedAt = New Point(-1, -1)
+                If _landedAt.Y < 0 Then Exit Sub
+                rowIndex = _landedAt.Y
+            End If
+            MyBase.SetSelectedCellCore(columnIndex, rowIndex, selected)
+        End Sub
 
         ''' <summary>
         ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the next cell of its row is current, after its

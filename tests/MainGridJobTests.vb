@@ -160,6 +160,7 @@ Public Class MainGridJobTests
                     If leave <> Keys.Enter Then ClickCell(grid, 1, "Qty")
                     Assert.Equal({"Sprocket Ann"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
                     Assert.Equal(0, grid.CurrentCellAddress.Y)
+                    Assert.Equal({0}, grid.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex))
                     ClickCell(grid, 0, "Qty")
                     TypeInto(grid, 0, "Qty", "13", Keys.Enter)
                     ClearFilter(form)
