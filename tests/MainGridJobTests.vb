@@ -140,14 +140,6 @@ Public Class MainGridJobTests
         End Using
     End Sub
 
-    ''' <summary>
-    ''' Presses key in the editor of the current cell.
-    ''' </summary>
-    Private Shared Sub Press(ByVal grid As DataGridView, ByVal key As Keys)
-        Dim m = Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(CInt(key)), IntPtr.Zero)
-        Assert.True(grid.EditingControl.PreProcessMessage(m))
-    End Sub
-
     <Fact>
     Public Sub ARowEditedOutOfTheFilterLeavesTheGridByReturnTabOrAClickAndKeepsItsValue()
         For Each leave In {Keys.Enter, Keys.Tab, Keys.None}
