@@ -46,6 +46,18 @@ Namespace C1.Win.C1FlexGrid
     End Class
 
     ''' <summary>
+    ''' A text cell whose emptied editor leaves a cell of another type without a value, where Mono fails to convert the empty text.
+    ''' </summary>
+    Friend Class TextCell
+        Inherits DataGridViewTextBoxCell
+
+        Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal valueTypeConverter As System.ComponentModel.TypeConverter) As Object
+            If ValueType IsNot GetType(String) AndAlso Object.Equals(formattedValue, "") Then Return DBNull.Value
+            Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter)
+        End Function
+    End Class
+
+    ''' <summary>
     ''' Grid on DataGridView, raising its cell events from the DataGridView's own.
     ''' </summary>
     Public Class C1FlexGrid
@@ -60,6 +72,8 @@ Namespace C1.Win.C1FlexGrid
         Private _endingRowEdit As Boolean
         ' The cell a move aimed at, as Mono still selects it, and where that cell's row is after the row left was ended
         Private _aimedAt, _landedAt As Point
+        ' A click on another row made the cell it lands on current before Mono takes the click: Mono does not take it as a click on the current cell
+        Private _clickLanded As Boolean
         ' The row begun last in a grid's new row, and its values then
         Private Shared _begun As DataRowView, _begunValues As Object()
 
@@ -96,6 +110,11 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
+        Protected Overrides Sub OnColumnAdded(ByVal e As DataGridViewColumnEventArgs)
+            If e.Column.CellTemplate IsNot Nothing AndAlso e.Column.CellTemplate.GetType() Is GetType(DataGridViewTextBoxCell) Then e.Column.CellTemplate = New TextCell()
+            MyBase.OnColumnAdded(e)
+        End Sub
+
         Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
             MyBase.OnCellBeginEdit(e)
             RaiseEvent BeforeEdit(Me, New RowColEventArgs(e.RowIndex, e.ColumnIndex))
@@ -131,7 +150,7 @@ Namespace C1.Win.C1FlexGrid
             Finally
                 list.RaiseListChangedEvents = True
             End Try
-            If list.IndexOf(drv) < 0 Then list.ResetBindings(False)
+            If list.IndexOf(drv) <> rowIndex Then list.ResetBindings(False)
         End Sub
 
         ''' <summary>
@@ -198,6 +217,7 @@ Namespace C1.Win.C1FlexGrid
             Dim current As Point = CurrentCellAddress
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             If Not _endingRowEdit Then _aimedAt = New Point(-1, -1)
+            If _clickLanded Then throughMouseClick = False
             ' Mono moves a current cell whose row the list removed to the next row; when that is the new row of a grid that lags the list
             ' (another grid on the list cancelled the row it began), the list's current row is current
             If list IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso NewRowIndex <> list.Count AndAlso list.Position >= 0 Then rowIndex = list.Position
@@ -222,7 +242,13 @@ Namespace C1.Win.C1FlexGrid
                 _aimedAt = New Point(columnIndex, rowIndex)
                 If target IsNot Nothing Then rowIndex = list.IndexOf(target) Else If toNewRow Then rowIndex = NewRowIndex
                 _landedAt = New Point(columnIndex, rowIndex)
-                current = CurrentCellAddress
+                ' The moves Mono makes as the current cell lands there (beginning a row in the new row) keep the cell aimed at
+                _endingRowEdit = True
+                Try
+                    Return SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+                Finally
+                    _endingRowEdit = False
+                End Try
             End If
             If _leavingNewRow OrElse current.Y < 0 OrElse current.Y <> NewRowIndex OrElse (current.Y = rowIndex AndAlso current.X = columnIndex) Then
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
@@ -240,7 +266,10 @@ Namespace C1.Win.C1FlexGrid
                 End Try
                 Return BeginEdit(True)
             End If
+            ' The row the edit commits may move under the list's sort: the current cell goes to the row aimed at where the list now holds it
+            Dim aimedRow As Object = If(list IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex < current.Y AndAlso rowIndex < list.Count, list(rowIndex), Nothing)
             If rowIndex <> current.Y AndAlso IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
+            If aimedRow IsNot Nothing AndAlso list.IndexOf(aimedRow) >= 0 Then rowIndex = list.IndexOf(aimedRow)
             _leavingNewRow = True
             Try
                 If rowIndex <> current.Y OrElse IsCurrentCellInEditMode Then Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
@@ -264,6 +293,29 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>
+        ''' A click on a cell of another row: Mono goes on by the row index it hit before the row left was ended and moved or left the list.
+        ''' The current cell moves there first, and the click is taken where that cell now is.
+        ''' </summary>
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+            Dim current As Point = CurrentCellAddress
+            _clickLanded = hit.Type = DataGridViewHitTestType.Cell AndAlso TypeOf DataSource Is BindingSource AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
+            Try
+                If _clickLanded Then
+                    Dim aimed As Rectangle = GetCellDisplayRectangle(hit.ColumnIndex, hit.RowIndex, False)
+                    SetCurrentCellAddressCore(hit.ColumnIndex, hit.RowIndex, False, True, False)
+                    _aimedAt = New Point(-1, -1)
+                    If CurrentCellAddress.Y < 0 Then Exit Sub
+                    Dim landed As Rectangle = GetCellDisplayRectangle(CurrentCellAddress.X, CurrentCellAddress.Y, False)
+                    e = New MouseEventArgs(e.Button, e.Clicks, e.X - aimed.X + landed.X, e.Y - aimed.Y + landed.Y, e.Delta)
+                End If
+                MyBase.OnMouseDown(e)
+            Finally
+                _clickLanded = False
+            End Try
+        End Sub
+
+        ''' <summary>
         ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the next cell of its row is current, after its
         ''' last cell the row ends and the first cell of the next new row is current.
         ''' </summary>
@@ -272,11 +324,12 @@ Namespace C1.Win.C1FlexGrid
             Dim cell As Point = CurrentCellAddress
             Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
             Dim order As Integer = Columns(cell.X).DisplayIndex
-            Dim nextColumn As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso If(back, c.DisplayIndex < order, c.DisplayIndex > order)).OrderBy(Function(c) If(back, -c.DisplayIndex, c.DisplayIndex)).FirstOrDefault()
+            Dim shown As IEnumerable(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex)
+            Dim nextColumn As DataGridViewColumn = If(back, shown.LastOrDefault(Function(c) c.DisplayIndex < order), shown.FirstOrDefault(Function(c) c.DisplayIndex > order))
             If nextColumn IsNot Nothing Then
                 CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
             ElseIf EndEdit() AndAlso Not back Then
-                CurrentCell = Rows(NewRowIndex).Cells(Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
+                CurrentCell = Rows(NewRowIndex).Cells(shown.First().Index)
             End If
             Return True
         End Function

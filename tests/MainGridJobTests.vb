@@ -166,6 +166,85 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
+    Public Sub TheLastOrOnlyRowShownEditedOutOfTheFilterLeavesTheGridByReturnTabPastItsLastCellOrAClickOnTheNewRow()
+        For Each leave In {Keys.Enter, Keys.Tab, Keys.None}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    FilterAnn(form)
+                    For Each row In {1, 0}
+                        TypeInto(grid, row, "Customer", "Zoe", leave)
+                        If leave = Keys.Tab Then
+                            TypeInto(grid, row, "Qty", "5", Keys.Tab)
+                            TypeInto(grid, row, "Price", "1", Keys.Tab)
+                        ElseIf leave = Keys.None Then
+                            ClickCell(grid, grid.NewRowIndex, "Qty")
+                        End If
+                        Assert.Equal(row, grid.NewRowIndex)
+                        Assert.Equal(row, grid.CurrentCellAddress.Y)
+                    Next
+                    ClearFilter(form)
+                    Save(form)
+                End Using
+                Assert.Equal({"Widget/Zoe", "Gadget/Bob", "Widget/Cid", "Sprocket/Zoe"}, Saved(path).Select(Function(r) r.Substring(0, r.LastIndexOf("/"c))))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ANewRowTypedWithTabPastItsLastCellIsKeptOnceAndTheNextNewRowIsCurrent()
+        For Each button In {"", "等于", "升序"}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    If button = "等于" Then FilterAnn(form)
+                    If button = "升序" Then
+                        grid.CurrentCell = grid.Rows(0).Cells("Price")
+                        MainWindowTests.RibbonButton(form, button).PerformClick()
+                    End If
+                    grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("Product")
+                    For Each value In {"Bolt", "Dan", "4", "1.25"}
+                        TypeInto(grid, grid.CurrentCell.RowIndex, grid.CurrentCell.OwningColumn.Name, value, Keys.Tab)
+                    Next
+                    Assert.Equal(New Drawing.Point(0, grid.NewRowIndex), grid.CurrentCellAddress)
+                    Save(form)
+                End Using
+                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Bolt/Dan/1.25"}, Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ANewRowUnderASortLeftByAClickWithAnEmptyEditorOpenShowsTheTablesRows()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                grid.CurrentCell = grid.Rows(0).Cells("Price")
+                MainWindowTests.RibbonButton(form, "升序").PerformClick()
+                TypeInto(grid, grid.NewRowIndex, "Product", "Washer", Keys.Tab)
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Dan", Keys.Tab)
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", "5", Keys.Tab)
+                TypeInto(grid, grid.CurrentCell.RowIndex, "Price", "", Keys.None)
+                ClickCell(grid, 2, "Customer")
+                Assert.Equal({"Washer Dan", "Sprocket Ann", "Widget Ann", "Widget Cid", "Gadget Bob"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                Assert.Equal("Cid", grid.CurrentCell.Value)
+                Assert.Equal({grid.CurrentCellAddress.Y}, grid.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex))
+                TypeInto(grid, grid.CurrentCellAddress.Y, "Price", "7", Keys.Enter)
+                Assert.Equal({"Washer  5", "Sprocket 0.75 12", "Widget 2.5 3", "Widget 7 1", "Gadget 10 7"}, ExtendTableJobTests.Shown(grid, "Product", "Price", "Qty"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ANewRowTypedUnderAFilterIsOneRowThatStaysInViewUntilItIsLeft()
         Dim path = WriteOrders()
         Try
