@@ -57,25 +57,26 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 去掉关系及其约束，子表恢复显示全部行
+    ''' 去掉关系及其约束；子表随此关系时恢复显示全部行
     ''' </summary>
     Friend Sub RemoveRelation(ByVal rel As DataRelation)
         Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
-        If child IsNot Nothing AndAlso child.IsChildOf(GlobalProperties.Tables(rel.ParentTable.TableName)) Then child.UnlinkParent()
+        If child IsNot Nothing AndAlso child.View.DataMember = rel.RelationName Then child.UnlinkParent()
         FriendProperties.DbDataset.Relations.Remove(rel)
         If rel.ChildKeyConstraint IsNot Nothing Then rel.ChildTable.Constraints.Remove(rel.ChildKeyConstraint)
         If rel.ParentKeyConstraint IsNot Nothing AndAlso rel.ParentTable.Constraints.CanRemove(rel.ParentKeyConstraint) Then rel.ParentTable.Constraints.Remove(rel.ParentKeyConstraint)
     End Sub
 
     ''' <summary>
-    ''' 关系改名，定义行和子表的显示随之改名
+    ''' 关系改名，定义行随之改名；子表随此关系时其显示也随之改名
     ''' </summary>
     Friend Sub RenameRelation(ByVal rel As DataRelation, ByVal name As String)
+        Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
+        Dim followed As Boolean = child IsNot Nothing AndAlso child.View.DataMember = rel.RelationName
         rel.RelationName = name
         Dim fx As fxDataRelation = TryCast(rel, fxDataRelation)
         If fx IsNot Nothing Then fx.DataRow("Name") = name
-        Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
-        If child IsNot Nothing AndAlso child.IsChildOf(GlobalProperties.Tables(rel.ParentTable.TableName)) Then child.LinkParent(child._parentTable, name)
+        If followed Then child.LinkParent(child._parentTable, name)
     End Sub
 
     ''' <summary>

@@ -11,8 +11,9 @@ Public Class TableStructureJobTests
         Dim ds As New System.Data.DataSet("Project")
         Dim products = ds.Tables.Add("产品")
         products.Columns.Add("名称", GetType(String))
-        products.Rows.Add("PD01")
-        products.Rows.Add("PD02")
+        products.Columns.Add("替代品", GetType(String))
+        products.Rows.Add("PD01", "PD02")
+        products.Rows.Add("PD02", "PD01")
         Dim orders = ds.Tables.Add("订单")
         orders.Columns.Add("产品", GetType(String))
         orders.Columns.Add("数量", GetType(Integer))
@@ -237,15 +238,16 @@ Public Class TableStructureJobTests
     End Sub
 
     ''' <summary>
-    ''' Adds a relation through the list's 增加 button and the editor (parent 产品.名称, child 订单.产品).
+    ''' Adds a relation through the list's 增加 button and the editor (parent 产品, child 订单).
     ''' </summary>
-    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String))
+    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild)
         OnDialog(Of frmDataRelationList)(Sub(l)
                                              OnDialog(Of frmDataRelationEditor)(Sub(f)
                                                                                     f.cmbParentTable.SelectedItem = "产品"
                                                                                     f.cmbChildTable.SelectedItem = "订单"
                                                                                     f.grdCols.Rows.Add(parentCol, childCol)
                                                                                     f.CascateDelete.Checked = True
+                                                                                    f.cmRelationTable.SelectedIndex = CInt(path)
                                                                                     f.btnAccept.PerformClick()
                                                                                     If f.Visible Then f.Close()
                                                                                 End Sub, messages)
@@ -297,6 +299,42 @@ Public Class TableStructureJobTests
                 Assert.Equal(0, GlobalProperties.Relations.Count)
                 Assert.False(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
                 Assert.Equal(1, GlobalProperties.Tables("订单").View.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RenamingOrDeletingTheRelationTheChildPageDoesNotFollowLeavesItFollowingTheOther()
+        Dim path = WriteProject()
+        Dim quantities = Function() GlobalProperties.Tables("订单").View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray()
+        Try
+            Using form = Open(path)
+                AddRelation(form, "名称", "产品", Nothing)
+                AddRelation(form, "替代品", "产品", Nothing, RelationPathEnum.ChildToParent)
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedItem = "产品_订单2"
+                                                     OnDialog(Of Form)(Sub(box)
+                                                                           box.Controls.OfType(Of TextBox).Single().Text = "替代"
+                                                                           box.AcceptButton.PerformClick()
+                                                                       End Sub, Nothing, Function(f) f.Text = "重命名关系")
+                                                     l.btnRename.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal({"3", "7"}, quantities())
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedItem = "替代"
+                                                     l.btnDelete.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal({"3", "7"}, quantities())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal({"3", "7"}, quantities())
             End Using
         Finally
             File.Delete(path)
