@@ -5,7 +5,7 @@ Partial Public Class DataTable
     ''' <summary>
     ''' 把另一个表的行合并到本表，按列名（或标题）对应列，值转换为本表列的类型。
     ''' 本表有主键时，主键值相同的已有行按 updateExistRow 更新或跳过；ignorePrimaryKey 为 True 时不比较主键，
-    ''' 每行都作为新行加入，自动编号的主键取新值。有值不能转换时抛出异常，本表不作改动。返回加入和更新的行数。
+    ''' 每行都作为新行加入，自动编号的主键取新值。有值不能转换或违反本表的约束时抛出异常，本表不作改动。返回加入和更新的行数。
     ''' </summary>
     Friend Function Merge(ByVal source As System.Data.DataTable, ByVal updateExistRow As Boolean, ByVal ignorePrimaryKey As Boolean) As Integer
         Dim target As System.Data.DataTable = BaseTable
@@ -27,21 +27,40 @@ Partial Public Class DataTable
             Next
         Next
         Dim count As Integer = 0
-        For Each sr As DataRow In source.Rows
-            If sr.RowState = DataRowState.Deleted Then Continue For
-            Dim tr As DataRow = Nothing
-            If useKey Then
-                tr = target.Rows.Find(key.Select(Function(k) ConvertValue(sr(map(k)), k)).ToArray())
-                If tr IsNot Nothing AndAlso Not updateExistRow Then Continue For
-            End If
-            Dim isNew As Boolean = tr Is Nothing
-            If isNew Then tr = target.NewRow()
-            For Each pair As KeyValuePair(Of DataColumn, DataColumn) In map
-                If isNew OrElse Not key.Contains(pair.Key) Then tr(pair.Key) = ConvertValue(sr(pair.Value), pair.Key)
+        '加入的行（原值为Nothing）和改动的行及其原值，合并被拒绝时倒序撤销
+        Dim undo As New List(Of KeyValuePair(Of DataRow, Object()))
+        Try
+            For Each sr As DataRow In source.Rows
+                If sr.RowState = DataRowState.Deleted Then Continue For
+                Dim tr As DataRow = Nothing
+                If useKey Then
+                    tr = target.Rows.Find(key.Select(Function(k) ConvertValue(sr(map(k)), k)).ToArray())
+                    If tr IsNot Nothing AndAlso Not updateExistRow Then Continue For
+                End If
+                Dim isNew As Boolean = tr Is Nothing
+                If isNew Then tr = target.NewRow() Else undo.Add(New KeyValuePair(Of DataRow, Object())(tr, tr.ItemArray))
+                For Each pair As KeyValuePair(Of DataColumn, DataColumn) In map
+                    If isNew OrElse Not key.Contains(pair.Key) Then tr(pair.Key) = ConvertValue(sr(pair.Value), pair.Key)
+                Next
+                If isNew Then
+                    target.Rows.Add(tr)
+                    undo.Add(New KeyValuePair(Of DataRow, Object())(tr, Nothing))
+                End If
+                count += 1
             Next
-            If isNew Then target.Rows.Add(tr)
-            count += 1
-        Next
+        Catch
+            For i As Integer = undo.Count - 1 To 0 Step -1
+                Dim tr As DataRow = undo(i).Key
+                If undo(i).Value Is Nothing Then
+                    If tr.RowState = DataRowState.Added Then tr.RejectChanges()
+                    Continue For
+                End If
+                For Each tc As DataColumn In target.Columns
+                    If Not tc.ReadOnly AndAlso Not Equals(tr(tc), undo(i).Value(tc.Ordinal)) Then tr(tc) = undo(i).Value(tc.Ordinal)
+                Next
+            Next
+            Throw
+        End Try
         Return count
     End Function
 

@@ -48,7 +48,7 @@ Friend Class frmImportFromXML
         lstTables.Items.Clear()
         Try
             ds.ReadXml(fileName)
-        Catch ex As Exception When TypeOf ex Is Xml.XmlException OrElse TypeOf ex Is IO.IOException OrElse TypeOf ex Is DataException
+        Catch ex As Exception When TypeOf ex Is Xml.XmlException OrElse TypeOf ex Is IO.IOException OrElse TypeOf ex Is DataException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException OrElse TypeOf ex Is ArgumentException
             MessageBox.Show(owner, "无法读取文件 " & fileName & "：" & ex.Message, owner.Text)
             Return Nothing
         End Try

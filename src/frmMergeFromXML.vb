@@ -39,7 +39,7 @@ Friend Class frmMergeFromXML
             Try
                 GlobalProperties.DataTables(GlobalProperties.CurrentTable.BaseTable.TableName).Merge(DataSet.Tables(lstTables.Text), UpdateExistRow.Checked, IgnorePrimaryKey.Checked)
                 DialogResult = DialogResult.OK
-            Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is DataException
+            Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException OrElse TypeOf ex Is ArgumentException OrElse TypeOf ex Is DataException
                 MessageBox.Show(Me, "无法合并：" & ex.Message, Text)
             End Try
         End If

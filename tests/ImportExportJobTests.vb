@@ -206,6 +206,63 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
+    Public Sub AMergeRefusedForARepeatedValueLeavesTheTableAsItWasAndMergesOnceWhenCorrected()
+        Dim badFile = WriteFile("重复.csv", "产品,数量", "PD01,7", "PD03,8", "PD04,5")
+        Using form = OpenProject()
+            GlobalProperties.DataTables("订单").BaseTable.Columns("数量").Unique = True
+            Dim stayed = False
+            Dim before As Object() = Nothing
+            Dim messages = Drive(form, "从文本文件合并", badFile, Sub(f)
+                                                             Dim d = CType(f, frmMergeFromText)
+                                                             Dim closed = False
+                                                             AddHandler d.FormClosed, Sub() closed = True
+                                                             d.Comma.Checked = True
+                                                             d.UpdateExistRow.Checked = True
+                                                             d.Button1.PerformClick()
+                                                             stayed = Not closed
+                                                             before = GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray()
+                                                             File.WriteAllLines(badFile, {"产品,数量", "PD01,7", "PD03,8", "PD04,6"})
+                                                             d.Button1.PerformClick()
+                                                         End Sub)
+            Assert.True(stayed)
+            Assert.Contains("无法合并", messages.Single())
+            Assert.Equal({"PD01=3", "PD02=5"}, before)
+            Assert.Equal({"PD01=7", "PD02=5", "PD03=8", "PD04=6"}, GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnXmlFileWhoseTypedValueCannotBeReadIsReportedAndAnotherFileIsThenMergedOrImported()
+        Dim ds As New System.Data.DataSet
+        Dim restock = ds.Tables.Add("补货")
+        restock.Columns.Add("产品", GetType(String))
+        restock.Columns.Add("数量", GetType(Integer))
+        restock.Rows.Add("PD06", 2)
+        Dim xmlFile = IO.Path.Combine(_dir, "补货.xml")
+        ds.WriteXml(xmlFile, System.Data.XmlWriteMode.WriteSchema)
+        Dim good = File.ReadAllText(xmlFile)
+        File.WriteAllText(xmlFile, good.Replace("<数量>2</数量>", "<数量>x</数量>"))
+        Using form = OpenProject()
+            Dim stayed = False
+            Dim messages = Drive(form, "从XML文件合并", xmlFile, Sub(f) stayed = f.Visible AndAlso CType(f, frmMergeFromXML).DataSet Is Nothing)
+            Assert.True(stayed)
+            Assert.StartsWith("无法读取文件", messages.Single())
+            messages = Drive(form, "从XML文件导入", xmlFile, Sub(f)
+                                                         Dim d = CType(f, frmImportFromXML)
+                                                         d.Button1.PerformClick()
+                                                         File.WriteAllText(xmlFile, good)
+                                                         d.Button1.PerformClick()
+                                                         d.Button3.PerformClick()
+                                                     End Sub)
+            Assert.StartsWith("无法读取文件", messages.Single())
+            Assert.Equal(2, GlobalProperties.Tables("补货").BaseTable.Rows(0)("数量"))
+            form.tabControl1.SelectedIndex = 0
+            Drive(form, "从XML文件合并", xmlFile, Sub(f) CType(f, frmMergeFromXML).Button3.PerformClick())
+            Assert.Equal(2, GlobalProperties.Tables("订单").BaseTable.Rows.Find("PD06")("数量"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub QuickExportWritesTheCheckedColumnsIntoAFileThatQuickImportBringsBackAsATable()
         Dim quick = IO.Path.Combine(_dir, "快速.xml")
         Using form = OpenProject()
