@@ -14,7 +14,19 @@ Partial Friend Class RelatedDataView
     End Function
 
     ''' <summary>
-    ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter，表格先结束单元格的编辑，并取消在新行中开始而未输入的行（Mono 重置列表后按位置取消，会删去真的行）
+    ''' 表格结束单元格的编辑和当前行的编辑（当前单元格离开行时才结束），列表通告行的新值：排序、筛选和撤销用输入的值，
+    ''' 表格显示表中的行和值。在新行中开始的行不在此结束
+    ''' </summary>
+    Friend Sub EndGridEdit()
+        Dim t As Table = EventTable()
+        If t Is Nothing OrElse t.Grid Is Nothing Then Exit Sub
+        t.Grid.EndEdit()
+        Dim drv As DataRowView = TryCast(Current, DataRowView)
+        If drv IsNot Nothing AndAlso drv.IsEdit AndAlso Not drv.IsNew Then EndEdit()
+    End Sub
+
+    ''' <summary>
+    ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter，表格先结束单元格和当前行的编辑，并取消在新行中开始而未输入的行（Mono 重置列表后按位置取消，会删去真的行）
     ''' </summary>
     Public Shadows Property Filter() As String
         Get
@@ -23,7 +35,7 @@ Partial Friend Class RelatedDataView
         Set(ByVal value As String)
             Dim t As Table = EventTable()
             EventCode.RaiseTable("BeforeFilter", t, New TableEventArgs(t))
-            If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
+            EndGridEdit()
             If t IsNot Nothing AndAlso t.Grid IsNot Nothing AndAlso TypeOf Current Is DataRowView AndAlso CType(Current, DataRowView).IsNew Then CancelEdit()
             MyBase.Filter = value
             EventCode.RaiseTable("AfterFilter", t, New TableEventArgs(t))
@@ -40,7 +52,7 @@ Partial Friend Class RelatedDataView
         Set(ByVal value As String)
             Dim t As Table = EventTable()
             EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
-            If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
+            EndGridEdit()
             _sorting = True
             Try
                 MyBase.Sort = value
@@ -64,7 +76,7 @@ Partial Friend Class RelatedDataView
         End If
         Dim t As Table = EventTable()
         EventCode.RaiseTable("BeforeSort", t, New TableEventArgs(t))
-        If t IsNot Nothing AndAlso t.Grid IsNot Nothing Then t.Grid.EndEdit()
+        EndGridEdit()
         _sorting = True
         Try
             MyBase.Sort = [property].Name & If(sort = ComponentModel.ListSortDirection.Descending, " DESC", "")

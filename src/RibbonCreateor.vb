@@ -337,12 +337,13 @@ Public Class RibbonCreateor
 
     Private Sub btnUndo_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
-        GlobalProperties.CurrentTable.Grid.EndEdit()
+        GlobalProperties.CurrentTable.View.EndGridEdit()
         GlobalProperties.CurrentTable.UndoList.Undo()
     End Sub
 
     Private Sub btnRedo_Click(ByVal sender As Object, ByVal e As EventArgs)
         If GlobalProperties.CurrentTable Is Nothing Then Exit Sub
+        GlobalProperties.CurrentTable.View.EndGridEdit()
         GlobalProperties.CurrentTable.UndoList.Redo()
     End Sub
 

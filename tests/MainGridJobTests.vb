@@ -98,12 +98,12 @@ Public Class MainGridJobTests
     End Sub
 
     ''' <summary>
-    ''' Presses and releases the left mouse button over the cell.
+    ''' Clicks the left mouse button over the cell (row -1: the column's header).
     ''' </summary>
     Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
         Dim r = grid.GetCellDisplayRectangle(grid.Columns(col).Index, row, False)
         Dim args As New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)
-        For Each name In {"OnMouseDown", "OnMouseUp"}
+        For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
             GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {args})
         Next
     End Sub
@@ -324,6 +324,53 @@ Public Class MainGridJobTests
             Assert.Empty(messages)
         Finally
             Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AValueLeftWithTabInItsRowIsUsedByAHeaderClickAnAscendingSortAndAFilter()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                TypeInto(grid, 1, "Qty", "0", Keys.Tab)
+                ClickCell(grid, -1, "Qty")
+                Assert.Equal({"Gadget 0", "Widget 1", "Widget 3", "Sprocket 12"}, ExtendTableJobTests.Shown(grid, "Product", "Qty"))
+                Assert.InRange(grid.CurrentCellAddress.Y, 0, 3)
+                TypeInto(grid, 2, "Qty", "30", Keys.Tab)
+                grid.CurrentCell = grid.Rows(2).Cells("Qty")
+                MainWindowTests.RibbonButton(form, "升序").PerformClick()
+                Assert.Equal({"Gadget 0", "Widget 1", "Sprocket 12", "Widget 30"}, ExtendTableJobTests.Shown(grid, "Product", "Qty"))
+                Assert.InRange(grid.CurrentCellAddress.Y, 0, 3)
+                TypeInto(grid, 0, "Customer", "Ann", Keys.Tab)
+                FilterAnn(form)
+                Assert.Equal({"Gadget Ann", "Sprocket Ann", "Widget Ann"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                Assert.InRange(grid.CurrentCellAddress.Y, 0, 2)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UndoAndRedoOfAValueLeftWithTabInItsRowRedrawTheCell()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                Dim drawn As String = Nothing
+                AddHandler grid.CellPainting, Sub(sender, e) If e.RowIndex = 3 AndAlso e.ColumnIndex = grid.Columns("Qty").Index Then drawn = Convert.ToString(e.FormattedValue)
+                TypeInto(grid, 3, "Qty", "14", Keys.Tab)
+                For Each caption In {"撤销", "重做"}
+                    Application.DoEvents()
+                    drawn = Nothing
+                    MainWindowTests.RibbonButton(form, caption).PerformClick()
+                    Application.DoEvents()
+                    Assert.Equal(If(caption = "撤销", "12", "14"), drawn)
+                Next
+            End Using
+        Finally
+            File.Delete(path)
         End Try
     End Sub
 End Class
