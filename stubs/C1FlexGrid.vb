@@ -220,9 +220,13 @@ Namespace C1.Win.C1FlexGrid
             If _clickLanded Then throughMouseClick = False
             ' Mono moves a current cell whose row the list removed to the next row; when that is the new row of a grid that lags the list
             ' (another grid on the list cancelled the row it began), the list's current row is current
-            If list IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso NewRowIndex <> list.Count AndAlso list.Position >= 0 Then rowIndex = list.Position
-            ' A row begun in another grid's new row and not typed into is not added when this grid moves the list's position
-            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso list.Position <> current.Y AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then list.CancelEdit()
+            ' (selected there, as after a move whose row was found anew)
+            If list IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso NewRowIndex <> list.Count AndAlso list.Position >= 0 Then
+                If Not _endingRowEdit Then _aimedAt = New Point(columnIndex, rowIndex) : _landedAt = New Point(columnIndex, list.Position)
+                rowIndex = list.Position
+            End If
+            ' A row begun in another grid's new row and not typed into is not added when this grid moves the list's position, also from that row
+            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso Not IsCurrentCellInEditMode)) AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then list.CancelEdit()
             If Not _endingRowEdit AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y <> NewRowIndex AndAlso rowIndex <> current.Y AndAlso list.Position = current.Y Then
                 If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
                 Dim target As Object = If(rowIndex >= 0 AndAlso rowIndex < list.Count, list(rowIndex), Nothing)

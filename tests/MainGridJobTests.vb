@@ -336,6 +336,7 @@ Public Class MainGridJobTests
                     form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
                     ClickCell(form.Grid, 3, "Customer")
                     Assert.Equal(3, records.CurrentCellAddress.Y)
+                    Assert.Equal({3}, records.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex).Distinct())
                     form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
                     form.Grid.CurrentCell = form.Grid.Rows(1).Cells("Product")
                     Assert.Equal(1, records.CurrentCellAddress.Y)
@@ -367,11 +368,56 @@ Public Class MainGridJobTests
                 Assert.Equal({"3", "Amy"}, {qty.Text, customer.Text})
                 qty.Text = "5"
                 ClickCell(form.Grid, 0, "Qty")
+                Assert.Equal({form.Grid.CurrentCellAddress.Y}, form.Grid.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex))
                 Assert.Equal({"Pin Gus", "Widget Cid", "Widget Amy", "Gadget Bea", "Sprocket Ann"}, ExtendTableJobTests.Shown(form.Grid, "Product", "Customer"))
                 window.Close()
                 Save(form)
             End Using
             Assert.Equal({"Widget/Amy/2.5", "Gadget/Bea/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Pin/Gus/"}, Saved(path))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RowsTypedInARunWindowsRecordGridOrTableNewRowAddNoEmptyRowWhenTheMainGridIsClicked()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.RecordGrid)
+                w.SelectOnly(Nothing)
+                w.InsertControl(ControlTypeEnum.Table)
+                Assert.True(DesignWindowTests.EditInGrid(w, "RelationTable", "Orders"))
+                Assert.True(DesignWindowTests.EditInGrid(w, "AllowEdit", True))
+                w.SelectOnly(Nothing)
+                Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
+                w.Close()
+                For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
+                    Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                    For Each grid In {CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid, CType(run.Controls("Table1"), CustomTable).Grid}.Take(If(style = FormStyleEnum.停靠, 2, 1))
+                        TypeInto(grid, grid.NewRowIndex, "Product", "Nail", Keys.Tab)
+                        TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Eve", Keys.Enter)
+                        ClickCell(form.Grid, 1, "Qty")
+                        Assert.Equal(1, grid.CurrentCellAddress.Y)
+                        Assert.Equal({1}, grid.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex).Distinct())
+                        TypeInto(grid, grid.NewRowIndex, "Product", "Bolt", Keys.Tab)
+                        TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Dan", Keys.None)
+                        ClickCell(form.Grid, 0, "Qty")
+                    Next
+                    run.Close()
+                    If style = FormStyleEnum.停靠 Then
+                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                        w = Application.OpenForms.OfType(Of frmChild).Single()
+                        Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.并列))
+                        w.Close()
+                    End If
+                Next
+                Save(form)
+            End Using
+            Dim typed = {"Nail/Eve/", "Bolt/Dan/"}
+            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}.Concat(Enumerable.Repeat(typed, 3).SelectMany(Function(t) t)), Saved(path))
         Finally
             File.Delete(path)
         End Try
