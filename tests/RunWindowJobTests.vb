@@ -634,4 +634,42 @@ Public Class RunWindowJobTests
             File.Delete(path)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ARunWindowClosedWithItsRecordGridScrolledRightAndDownKeepsTheProgramRunningAndRunsAgainBound()
+        Dim path = WriteProject("订单窗口", "", Sub(ds)
+                                               For i = 3 To 20
+                                                   ds.Tables("订单").Rows.Add("PD" & i, #1/2/2026#, "食品", "甲")
+                                               Next
+                                           End Sub)
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim design = Application.OpenForms.OfType(Of frmChild).Single()
+                design.InsertControl(ControlTypeEnum.RecordGrid)
+                Dim name = design.Text
+                design.Close()
+                For Each style In {FormStyleEnum.并列, FormStyleEnum.停靠}
+                    If style = FormStyleEnum.停靠 Then
+                        MainWindowTests.RibbonButton(form, name).PerformClick()
+                        design = Application.OpenForms.OfType(Of frmChild).Single()
+                        Assert.True(DesignWindowTests.EditInGrid(design, "FormStyle", style))
+                        design.Close()
+                    End If
+                    Dim w = DesignWindowTests.RunWindow(form, name)
+                    Dim grid = CType(w.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                    grid.CurrentCell = grid.Rows(18).Cells("标签")
+                    w.Close()
+                    Application.DoEvents()
+                    Assert.True(form.Visible)
+                    form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
+                    w = DesignWindowTests.RunWindow(form, name)
+                    Assert.Equal(1, CType(w.Controls("RecordGrid1"), CustomRecordGrid).Grid.CurrentCellAddress.Y)
+                    w.Close()
+                Next
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class

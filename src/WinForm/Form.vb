@@ -281,6 +281,8 @@ Namespace WinForm
                 Timer = Nothing
             End If
             For Each g As Global.Evvivia.RecordGrid In RecordGrids(Pane)
+                '先回到第一列: Mono 去掉列时不收回向右的滚动, 重绘时找已去掉的列
+                If g.CurrentCell IsNot Nothing Then g.CurrentCell = g(g.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index, g.CurrentCell.RowIndex)
                 g.DataSource = Nothing
             Next
             _view = Nothing
