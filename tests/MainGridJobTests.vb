@@ -384,6 +384,7 @@ Public Class MainGridJobTests
         Dim path = WriteOrders()
         Try
             Using form = MainWindowTests.OpenMainForm(path)
+                form.Height += 200
                 MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
                 Dim w = Application.OpenForms.OfType(Of frmChild).Single()
                 w.InsertControl(ControlTypeEnum.RecordGrid)
@@ -396,7 +397,7 @@ Public Class MainGridJobTests
                 w.Close()
                 For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
                     Dim run = DesignWindowTests.RunWindow(form, "窗口1")
-                    For Each grid In {CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid, CType(run.Controls("Table1"), CustomTable).Grid}.Take(If(style = FormStyleEnum.停靠, 2, 1))
+                    For Each grid In {CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid, CType(run.Controls("Table1"), CustomTable).Grid}
                         TypeInto(grid, grid.NewRowIndex, "Product", "Nail", Keys.Tab)
                         TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Eve", Keys.Enter)
                         ClickCell(form.Grid, 1, "Qty")
@@ -417,7 +418,7 @@ Public Class MainGridJobTests
                 Save(form)
             End Using
             Dim typed = {"Nail/Eve/", "Bolt/Dan/"}
-            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}.Concat(Enumerable.Repeat(typed, 3).SelectMany(Function(t) t)), Saved(path))
+            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}.Concat(Enumerable.Repeat(typed, 4).SelectMany(Function(t) t)), Saved(path))
         Finally
             File.Delete(path)
         End Try
