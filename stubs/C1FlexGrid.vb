@@ -68,7 +68,7 @@ Namespace C1.Win.C1FlexGrid
         Private WithEvents _editor As Control
         ' Mono's new row: the current cell is leaving it; a row is being added to it; chosen rows are being deleted
         Private _leavingNewRow, _addingRow, _deletingRows As Boolean
-        ' The edit of the row the current cell leaves is being ended
+        ' The edit of the row the current cell leaves is being ended, and the current cell lands where that row's move puts the cell aimed at
         Private _endingRowEdit As Boolean
         ' The cell a move aimed at, as Mono still selects it, and where that cell's row is after the row left was ended
         Private _aimedAt, _landedAt As Point
@@ -137,7 +137,7 @@ Namespace C1.Win.C1FlexGrid
         ''' <summary>
         ''' Mono keeps the row begun in the new row pending and, going on to the next new row, cancels it and fails:
         ''' an edit ended in the new row adds its row to the list, unannounced, as Mono counts the row as there. A row that the list's
-        ''' filter then hides leaves the grid: its rows are read anew.
+        ''' filter then hides, or its sort moves, leaves its place in the grid: its rows are read anew.
         ''' </summary>
         Private Sub CommitNewRow(ByVal rowIndex As Integer)
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
