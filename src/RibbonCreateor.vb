@@ -692,7 +692,7 @@ Public Class RibbonCreateor
             If dlg.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
             Try
                 importer = New Importer(dlg.FileName)
-            Catch ex As Exception When TypeOf ex Is Xml.XmlException OrElse TypeOf ex Is IO.IOException OrElse TypeOf ex Is DataException
+            Catch ex As Exception When TypeOf ex Is Xml.XmlException OrElse TypeOf ex Is IO.IOException OrElse TypeOf ex Is DataException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException OrElse TypeOf ex Is ArgumentException
                 MessageBox.Show(MainForm.Instance, "无法读取文件 " & dlg.FileName & "：" & ex.Message, "快速导入")
                 Exit Sub
             End Try

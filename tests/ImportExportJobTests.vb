@@ -232,7 +232,7 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
-    Public Sub AnXmlFileWhoseTypedValueCannotBeReadIsReportedAndAnotherFileIsThenMergedOrImported()
+    Public Sub AnXmlFileWhoseTypedValueCannotBeReadIsReportedAndAnotherFileIsThenMergedOrImportedOrQuickImported()
         Dim ds As New System.Data.DataSet
         Dim restock = ds.Tables.Add("补货")
         restock.Columns.Add("产品", GetType(String))
@@ -259,6 +259,13 @@ Public Class ImportExportJobTests
             form.tabControl1.SelectedIndex = 0
             Drive(form, "从XML文件合并", xmlFile, Sub(f) CType(f, frmMergeFromXML).Button3.PerformClick())
             Assert.Equal(2, GlobalProperties.Tables("订单").BaseTable.Rows.Find("PD06")("数量"))
+            File.WriteAllText(xmlFile, good.Replace("<数量>2</数量>", "<数量>x</数量>"))
+            Dim tables = GlobalProperties.Tables.Count
+            Assert.StartsWith("无法读取文件", Drive(form, "快速导入", xmlFile).Single())
+            Assert.Equal(tables, GlobalProperties.Tables.Count)
+            File.WriteAllText(xmlFile, good)
+            Drive(form, "快速导入", xmlFile, Sub(f) CType(f, frmQuickImport).btnImport.PerformClick())
+            Assert.Equal(2, GlobalProperties.CurrentTable.BaseTable.Rows(0)("数量"))
         End Using
     End Sub
 
