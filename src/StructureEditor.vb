@@ -14,8 +14,8 @@ Public Class StructureEditor
             DataTable.Columns.Add("名称", GetType(String))
             DataTable.Columns.Add("类型", GetType(String)).DefaultValue = "字符型"
         End If
-        C1FlexGrid1.DataSource = DataTable
-        CurrencyManager1 = CType(Me.BindingContext(DataTable), CurrencyManager)
+        C1FlexGrid1.DataSource = New BindingSource(DataTable, "")
+        CurrencyManager1 = CType(Me.BindingContext(C1FlexGrid1.DataSource), CurrencyManager)
         RowColChange()
     End Sub
 

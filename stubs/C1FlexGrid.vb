@@ -298,12 +298,19 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>
         ''' A click on a cell of another row: Mono goes on by the row index it hit before the row left was ended and moved or left the list.
-        ''' The current cell moves there first, and the click is taken where that cell now is.
+        ''' The current cell moves there first, and the click is taken where that cell now is. A click in the row being typed in the
+        ''' new row moves in it as Tab does: Mono sees no new row meanwhile, and the row stays in view, unended, until it is left.
         ''' </summary>
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             Dim hit As HitTestInfo = HitTest(e.X, e.Y)
             Dim current As Point = CurrentCellAddress
-            _clickLanded = hit.Type = DataGridViewHitTestType.Cell AndAlso TypeOf DataSource Is BindingSource AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            _clickLanded = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
+            Dim inNewRow As Boolean = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso hit.RowIndex = current.Y AndAlso current.Y = NewRowIndex AndAlso list.Position = current.Y AndAlso IsCurrentCellInEditMode
+            If inNewRow Then
+                list.RaiseListChangedEvents = False
+                list.AllowNew = False
+            End If
             Try
                 If _clickLanded Then
                     Dim aimed As Rectangle = GetCellDisplayRectangle(hit.ColumnIndex, hit.RowIndex, False)
@@ -316,16 +323,25 @@ Namespace C1.Win.C1FlexGrid
                 MyBase.OnMouseDown(e)
             Finally
                 _clickLanded = False
+                If inNewRow Then
+                    list.AllowNew = True
+                    list.RaiseListChangedEvents = True
+                End If
             End Try
         End Sub
 
         ''' <summary>
         ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the next cell of its row is current, after its
-        ''' last cell the row ends and the first cell of the next new row is current.
+        ''' last cell the row ends and the first cell of the next new row is current. Return ends the row and the same cell of the next
+        ''' new row is current, also where the row's move under the list's sort makes Mono go on by the old row index.
         ''' </summary>
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
-            If (keyData And Keys.KeyCode) <> Keys.Tab OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
+            If ((keyData And Keys.KeyCode) <> Keys.Tab AndAlso keyData <> Keys.Enter) OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
             Dim cell As Point = CurrentCellAddress
+            If keyData = Keys.Enter Then
+                If EndEdit() Then CurrentCell = Rows(NewRowIndex).Cells(cell.X)
+                Return True
+            End If
             Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
             Dim order As Integer = Columns(cell.X).DisplayIndex
             Dim shown As IEnumerable(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex)

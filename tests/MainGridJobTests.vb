@@ -86,21 +86,24 @@ Public Class MainGridJobTests
     End Function
 
     ''' <summary>
-    ''' Types text into the cell's editor, then presses key there as the keyboard does (Keys.None: no key).
+    ''' Types text into the cell's editor, then presses key there as the keyboard does (Keys.None: no key; text Nothing: only the key,
+    ''' in the current cell as it is).
     ''' </summary>
-    Private Shared Sub TypeInto(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String, ByVal text As String, ByVal key As Keys)
-        grid.CurrentCell = grid.Rows(row).Cells(col)
-        grid.BeginEdit(True)
-        grid.EditingControl.Text = text
+    Friend Shared Sub TypeInto(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String, ByVal text As String, ByVal key As Keys)
+        If text IsNot Nothing Then
+            grid.CurrentCell = grid.Rows(row).Cells(col)
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = text
+        End If
         If key = Keys.None Then Return
-        Dim m = Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(CInt(key)), IntPtr.Zero)
-        Assert.True(grid.EditingControl.PreProcessMessage(m))
+        Dim target As Control = If(grid.EditingControl, grid)
+        Assert.True(target.PreProcessMessage(Message.Create(target.Handle, &H100, New IntPtr(CInt(key)), IntPtr.Zero)))
     End Sub
 
     ''' <summary>
     ''' Clicks the left mouse button over the cell (row -1: the column's header).
     ''' </summary>
-    Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
+    Friend Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
         Dim r = grid.GetCellDisplayRectangle(grid.Columns(col).Index, row, False)
         Dim args As New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)
         For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
@@ -242,6 +245,31 @@ Public Class MainGridJobTests
         Finally
             File.Delete(path)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub AClickOnAnotherCellOfTheNewRowBeingTypedSendsWhatIsTypedNextIntoThatRowAlsoUnderASort()
+        For Each button In {"", "升序"}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    grid.CurrentCell = grid.Rows(0).Cells("Qty")
+                    If button <> "" Then MainWindowTests.RibbonButton(form, button).PerformClick()
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Axle", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Kim", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", "4", Keys.None)
+                    ClickCell(grid, grid.CurrentCell.RowIndex, "Price")
+                    Assert.Equal({"Axle", "Price"}, {grid.CurrentRow.Cells("Product").FormattedValue, grid.CurrentCell.OwningColumn.Name})
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Price", "9", Keys.Enter)
+                    Assert.Equal(New Drawing.Point(grid.Columns("Price").Index, grid.NewRowIndex), grid.CurrentCellAddress)
+                    Save(form)
+                End Using
+                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Axle/Kim/9"}, Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
     End Sub
 
     <Fact>

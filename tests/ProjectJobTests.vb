@@ -345,6 +345,36 @@ Public Class ProjectJobTests
     End Sub
 
     <Fact>
+    Public Sub RowsTypedInTheNewProjectsStructureEditorWithTabOrLeftByAClickAreEachKept()
+        Dim folder = TempFolder()
+        Try
+            Using form = MainWindowTests.OpenMainForm(WriteProject(folder))
+                WithDialog(Of frmNewFile)(
+                    Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
+                    Sub(f)
+                        f.txtFolder.Text = folder
+                        f.txtName.Text = "库存"
+                        Dim grid = f.StructureEditor1.C1FlexGrid1
+                        For Each name In {"Code", "Amount", "Note"}
+                            MainGridJobTests.TypeInto(grid, grid.NewRowIndex, "名称", name, Keys.Tab)
+                            Assert.Equal("字符型", grid.CurrentCell.FormattedValue)
+                            MainGridJobTests.TypeInto(grid, 0, "", Nothing, Keys.Tab)
+                        Next
+                        MainGridJobTests.TypeInto(grid, grid.NewRowIndex, "名称", "Qty", Keys.Tab)
+                        MainGridJobTests.TypeInto(grid, grid.CurrentCell.RowIndex, "类型", "整数型", Keys.None)
+                        MainGridJobTests.ClickCell(grid, 0, "名称")
+                        f.btnOK.PerformClick()
+                    End Sub)
+                Dim table = GlobalProperties.DataTables("表A").BaseTable
+                Assert.Equal({"Code", "Amount", "Note", "Qty"}, table.Columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName))
+                Assert.Equal(GetType(Integer), table.Columns("Qty").DataType)
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ANewProjectWithTwoTablesIsCreatedAndOpensInTheMainWindow()
         Dim folder = TempFolder()
         Try
