@@ -425,6 +425,54 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
+    Public Sub AValueTypedIntoARunWindowsBoxThatMovesItsRowUnderASortKeepsBoxesAndGridsOnThatRow()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim orders = GlobalProperties.DataTables("Orders").BaseTable
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertColumn(orders.Columns("Qty"), ControlTypeEnum.TextBox, False, False, False)
+                w.SelectOnly(Nothing)
+                w.InsertColumn(orders.Columns("Customer"), ControlTypeEnum.TextBox, False, False, False)
+                w.SelectOnly(Nothing)
+                w.InsertControl(ControlTypeEnum.RecordGrid)
+                w.SelectOnly(Nothing)
+                Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
+                w.Close()
+                ClickCell(form.Grid, -1, "Qty")
+                For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
+                    Dim typed = If(style = FormStyleEnum.停靠, {"1", "13", "Cal"}, {"3", "20", "Amy"})
+                    Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                    Dim records = CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                    ClickCell(form.Grid, 0, "Customer")
+                    Dim boxes = run.Pane.Controls.OfType(Of CustomTextBox).ToList()
+                    Dim qty = boxes.Single(Function(b) b.Text = typed(0))
+                    Dim customer = boxes.Single(Function(b) b IsNot qty)
+                    qty.Text = typed(1)
+                    customer.Text = typed(2)
+                    For Each grid As DataGridView In {form.Grid, records}
+                        Assert.Equal({typed(1), typed(2)}, {grid.CurrentRow.Cells("Qty").FormattedValue, grid.CurrentRow.Cells("Customer").Value})
+                        Assert.Equal({3}, grid.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex).Distinct())
+                    Next
+                    Assert.Equal({typed(1), typed(2)}, {qty.Text, customer.Text})
+                    run.Close()
+                    If style = FormStyleEnum.停靠 Then
+                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                        w = Application.OpenForms.OfType(Of frmChild).Single()
+                        Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.并列))
+                        w.Close()
+                    End If
+                Next
+                Save(form)
+            End Using
+            Assert.Equal({"Widget/Amy/2.5", "Gadget/Bob/10", "Widget/Cal/2.5", "Sprocket/Ann/0.75"}, Saved(path))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SortEventsRunOnceAndReplaceAllReplacesInTheCellBeingEdited()
         Dim folder = EventCodeJobTests.NewFolder()
         Dim path = EventCodeJobTests.WriteProject(folder, New Dictionary(Of String, String) From {

@@ -410,7 +410,7 @@ Namespace WinForm
         End Sub
 
         ''' <summary>
-        ''' 控件的值写入当前行; 还不能转换为列的类型的文字（如输入到一半的日期）先不写入
+        ''' 控件的值写入当前行（行在排序中移动时仍是当前行）; 还不能转换为列的类型的文字（如输入到一半的日期）先不写入
         ''' </summary>
         Private Sub Control_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
             If Not _isDataRowLoaded OrElse _dataRow Is Nothing Then Exit Sub
@@ -443,7 +443,9 @@ Namespace WinForm
             Finally
                 _isDataRowLoaded = True
             End Try
-            _view.ResetCurrentItem()
+            '值使行在排序中移动时, 当前行随它到新的位置
+            Dim index As Integer = _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is _dataRow)
+            If index >= 0 AndAlso index <> _view.Position Then _view.Position = index Else _view.ResetCurrentItem()
         End Sub
     End Class
 End Namespace
