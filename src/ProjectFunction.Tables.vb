@@ -22,9 +22,9 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 按定义行建立关系并加入项目数据；选了级联时建立约束，父表的值须唯一。关联方向为父表到子表时，子表只显示父表当前行的子行
+    ''' 按定义行建立关系并加入项目数据；选了级联时建立约束，父表的值须唯一；建不成时项目数据不变。关联方向为父表到子表时，子表只显示父表当前行的子行（link 为 False 时不变）
     ''' </summary>
-    Friend Function CreateRelation(ByVal row As DataRow) As fxDataRelation
+    Friend Function CreateRelation(ByVal row As DataRow, Optional ByVal link As Boolean = True) As fxDataRelation
         Dim ds As DataSet = FriendProperties.DbDataset
         Dim parent As System.Data.DataTable = ds.Tables(CStr(row("ParentTable")))
         Dim child As System.Data.DataTable = ds.Tables(CStr(row("ChildTable")))
@@ -39,12 +39,22 @@ Partial Module ProjectFunction
         rel.CascadeUpdate = cascadeUpdate
         rel.CascadeDelete = cascadeDelete
         rel.RelationPath = CType(If(row("RelationPath") Is DBNull.Value, 0, row("RelationPath")), RelationPathEnum)
-        ds.Relations.Add(rel)
+        Dim constraints As Constraint() = parent.Constraints.Cast(Of Constraint).ToArray
+        Try
+            ds.Relations.Add(rel)
+        Catch When ds.Relations.IndexOf(rel) >= 0
+            '约束建不成时，关系和父表的唯一约束已经加入
+            ds.Relations.Remove(rel)
+            For Each c As Constraint In parent.Constraints.Cast(Of Constraint).Except(constraints).ToList
+                parent.Constraints.Remove(c)
+            Next
+            Throw
+        End Try
         If rel.ChildKeyConstraint IsNot Nothing Then
             rel.ChildKeyConstraint.UpdateRule = If(cascadeUpdate, Rule.Cascade, Rule.None)
             rel.ChildKeyConstraint.DeleteRule = If(cascadeDelete, Rule.Cascade, Rule.None)
         End If
-        If rel.Path = RelationPathEnum.ParentToChild Then GlobalProperties.Tables(child.TableName).LinkParent(GlobalProperties.Tables(parent.TableName), rel.RelationName)
+        If link AndAlso rel.Path = RelationPathEnum.ParentToChild Then GlobalProperties.Tables(child.TableName).LinkParent(GlobalProperties.Tables(parent.TableName), rel.RelationName)
         Return rel
     End Function
 
@@ -57,14 +67,18 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 去掉关系及其约束；子表随此关系时恢复显示全部行
+    ''' 去掉关系及其约束；子表随此关系时改随余下的最后一个父表到子表的关系（与打开项目时相同），没有则显示全部行
     ''' </summary>
     Friend Sub RemoveRelation(ByVal rel As DataRelation)
         Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
-        If child IsNot Nothing AndAlso child.View.DataMember = rel.RelationName Then child.UnlinkParent()
+        Dim followed As Boolean = child IsNot Nothing AndAlso child.View.DataMember = rel.RelationName
+        If followed Then child.UnlinkParent()
         FriendProperties.DbDataset.Relations.Remove(rel)
         If rel.ChildKeyConstraint IsNot Nothing Then rel.ChildTable.Constraints.Remove(rel.ChildKeyConstraint)
         If rel.ParentKeyConstraint IsNot Nothing AndAlso rel.ParentTable.Constraints.CanRemove(rel.ParentKeyConstraint) Then rel.ParentTable.Constraints.Remove(rel.ParentKeyConstraint)
+        If Not followed Then Exit Sub
+        Dim other As fxDataRelation = FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).LastOrDefault(Function(r) r.ChildTable Is rel.ChildTable AndAlso r.Path = RelationPathEnum.ParentToChild)
+        If other IsNot Nothing Then child.LinkParent(GlobalProperties.Tables(other.ParentTable.TableName), other.RelationName)
     End Sub
 
     ''' <summary>

@@ -50,9 +50,11 @@ Friend Class frmDataRelationEditor
         r("CascadeDelete") = CascateDelete.Checked
         r("RelationPath") = cmRelationTable.SelectedIndex
         Dim old As DataRelation = Nothing
+        Dim followed As Boolean
         If Row IsNot Nothing Then
             r("Name") = Row("Name")
             old = GlobalProperties.Relations(CStr(Row("Name")))
+            followed = old IsNot Nothing AndAlso GlobalProperties.Tables(old.ChildTable.TableName).View.DataMember = old.RelationName
             If old IsNot Nothing Then ProjectFunction.RemoveRelation(old)
         Else
             Dim name As String = r("ParentTable") & "_" & r("ChildTable")
@@ -68,7 +70,7 @@ Friend Class frmDataRelationEditor
             ProjectFunction.CreateRelation(r)
         Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is DataException
             relations.Rows.Remove(r)
-            If old IsNot Nothing Then ProjectFunction.CreateRelation(Row)
+            If old IsNot Nothing Then ProjectFunction.CreateRelation(Row, followed)
             MessageBox.Show(Me, ex.Message, Text)
             Exit Sub
         End Try

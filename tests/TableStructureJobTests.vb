@@ -342,6 +342,74 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
+    Public Sub ARelationRefusedForItsValuesIsNeitherListedNorSaved()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                Dim listed As String() = Nothing
+                AddRelation(form, "名称", "产品", Nothing)
+                GlobalProperties.DataTables("产品").BaseTable.Rows.Add("PD03", "PD01")
+                AddRelation(form, "替代品", "产品", messages)
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     listed = l.lstRelations.Items.Cast(Of String).ToArray()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal(1, messages.Count)
+                Assert.Equal({"产品_订单"}, listed)
+                Assert.Equal("产品_订单", GlobalProperties.Tables("订单").View.DataMember)
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal(1, GlobalProperties.Relations.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARefusedEditLeavesTheChildPageAsItWasAndDeletingTheFollowedRelationFollowsTheOtherAsOpeningDoes()
+        Dim path = WriteProject()
+        Dim quantities = Function() GlobalProperties.Tables("订单").View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                AddRelation(form, "名称", "产品", Nothing)
+                AddRelation(form, "替代品", "产品", Nothing)
+                Assert.Equal({"5"}, quantities())
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedItem = "产品_订单"
+                                                     OnDialog(Of frmDataRelationEditor)(Sub(f)
+                                                                                            f.grdCols(1, 0).Value = "Nope"
+                                                                                            f.btnAccept.PerformClick()
+                                                                                            f.Close()
+                                                                                        End Sub, messages)
+                                                     l.btnEdit.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub, messages)
+                Click(form, "表间关系")
+                Assert.Equal(1, messages.Count)
+                Assert.Equal({"5"}, quantities())
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedItem = "产品_订单2"
+                                                     l.btnDelete.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal({"3", "7"}, quantities())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal({"3", "7"}, quantities())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ARelationAddedWhileALowerChildRowIsCurrentShowsTheParentRowsChildren()
         Dim path = WriteProject()
         Try
