@@ -52,6 +52,13 @@ Partial Public Class C1FlexDataGrid
     End Sub
 
 
+    ''' <summary>
+    ''' 表的规则拒绝输入的值（如禁止重复的列中已有的值）：说明原因，单元格留在编辑中，表中的值不变
+    ''' </summary>
+    Private Sub C1FlexDataGrid_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles Me.DataError
+        If TypeOf e.Exception Is DataException Then MessageBox.Show(FindForm(), e.Exception.Message, "禁止重复")
+    End Sub
+
     Private Sub C1FlexDataGrid_EditMouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EditMouseUp
         Me.SetColWidth0(False)
     End Sub

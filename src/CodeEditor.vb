@@ -165,10 +165,17 @@ Partial Public Class DataCol
     End Property
 
     ''' <summary>
-    ''' 禁止重复
+    ''' 禁止重复：设置改变时成为所包装DataColumn的唯一约束；列中已有重复的值（或是主键列）时说明不能设置
     ''' </summary>
     Public WriteOnly Property Unique() As Boolean
         Set(ByVal value As Boolean)
+            If value <> _unique Then
+                Try
+                    _baseColumn.Unique = value
+                Catch ex As Exception When TypeOf ex Is DataException OrElse TypeOf ex Is ArgumentException
+                    MessageBox.Show("不能设置“" & _baseColumn.ColumnName & "”列的禁止重复：" & ex.Message, "禁止重复")
+                End Try
+            End If
             _unique = value
         End Set
     End Property

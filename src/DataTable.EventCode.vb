@@ -33,6 +33,7 @@ Partial Public Class DataTable
     ''' DataColChanging：e.NewValue为列的新值，代码取消时列保持原值。锁定列（SysLockKey）改变时执行BeforeLockDataRow或BeforeUnlockDataRow和表的DataRowLockedChanging，代码取消时行的锁定不变
     ''' </summary>
     Private Sub _DataTable_ColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanging
+        If e.Column.Unique AndAlso IsRepeated(e.Row, e.Column, e.ProposedValue) Then Throw New ConstraintException("“" & e.Column.ColumnName & "”列禁止重复，已有值“" & Convert.ToString(e.ProposedValue) & "”。")
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
         If e.Column.ColumnName = SysLockKey Then
             Dim locking As Boolean = Not IsDBNull(e.ProposedValue) AndAlso CBool(e.ProposedValue)
@@ -46,6 +47,19 @@ Partial Public Class DataTable
         Dim args As RowColEventArgs = RunRowCol(FriendProperties.CurrentProjectProperty.DataColChangingMethod, "DataColChanging", e.Row, e.Column, e.ProposedValue)
         If args IsNot Nothing AndAlso args.Cancel Then e.ProposedValue = e.Row(e.Column)
     End Sub
+
+    ''' <summary>
+    ''' 本表另一行的列column是否已有值value，比较同表的唯一约束（空值也算，文字按表的CaseSensitive）：
+    ''' 编辑中的行到结束编辑才检查唯一约束，禁止重复的列在值写入时即拒绝重复的值
+    ''' </summary>
+    Private Shared Function IsRepeated(ByVal row As DataRow, ByVal column As DataColumn, ByVal value As Object) As Boolean
+        Dim text As String = If(value Is Nothing OrElse IsDBNull(value), Nothing, Convert.ToString(value, Globalization.CultureInfo.InvariantCulture))
+        For Each r As DataRow In column.Table.Rows
+            If r Is row OrElse r.RowState = DataRowState.Deleted Then Continue For
+            If String.Compare(If(IsDBNull(r(column)), Nothing, Convert.ToString(r(column), Globalization.CultureInfo.InvariantCulture)), text, Not column.Table.CaseSensitive) = 0 Then Return True
+        Next
+        Return False
+    End Function
 
     Private Sub _DataTable_ColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanged
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub

@@ -206,10 +206,16 @@ Public Class ImportExportJobTests
     End Sub
 
     <Fact>
-    Public Sub AMergeRefusedForARepeatedValueLeavesTheTableAsItWasAndMergesOnceWhenCorrected()
+    Public Sub AMergeRefusedForARepeatedValueOfANoRepeatsColumnLeavesTheTableAsItWasAndMergesOnceWhenCorrected()
         Dim badFile = WriteFile("重复.csv", "产品,数量", "PD01,7", "PD03,8", "PD04,5")
         Using form = OpenProject()
-            GlobalProperties.DataTables("订单").BaseTable.Columns("数量").Unique = True
+            form.Grid.CurrentCell = form.Grid.Rows(0).Cells("数量")
+            Using DataCommandJobTests.OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                                          TableStructureJobTests.EditSetting(f.PropertyGrid2, "Unique", True)
+                                                                          f.btnOK.PerformClick()
+                                                                      End Sub)
+                MainWindowTests.RibbonButton(form, "表属性").PerformClick()
+            End Using
             Dim stayed = False
             Dim before As Object() = Nothing
             Dim messages = Drive(form, "从文本文件合并", badFile, Sub(f)

@@ -88,7 +88,7 @@ Public Class MainGridJobTests
     ''' <summary>
     ''' Types text into the cell's editor, then presses key there as the keyboard does (Keys.None: no key).
     ''' </summary>
-    Private Shared Sub TypeInto(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String, ByVal text As String, ByVal key As Keys)
+    Friend Shared Sub TypeInto(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String, ByVal text As String, ByVal key As Keys)
         grid.CurrentCell = grid.Rows(row).Cells(col)
         grid.BeginEdit(True)
         grid.EditingControl.Text = text

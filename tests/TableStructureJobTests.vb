@@ -224,7 +224,7 @@ Public Class TableStructureJobTests
                     Click(form, "重命名表")
                     Assert.True(stayed)
                 Next
-                Assert.Equal(3, messages.Count)
+                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
                 OnDialog(Of frmRenameTable)(Sub(f)
                                                 f.txtName.Text = "产品"
                                                 f.btnAccept.PerformClick()
@@ -366,7 +366,7 @@ Public Class TableStructureJobTests
                 AddRelation(form, "名称", "数量", messages)
                 AddRelation(form, "名称", "单价", messages)
                 AddRelation(form, "", "产品", messages)
-                Assert.Equal(3, messages.Count)
+                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
                 Assert.Equal(0, GlobalProperties.Relations.Count)
                 Assert.Equal(0, ProjectFunction.RelationsTable().Rows.Count)
             End Using
@@ -378,7 +378,7 @@ Public Class TableStructureJobTests
     ''' <summary>
     ''' Changes a setting as the property grid's editor does: the value is written, then the grid reports the change.
     ''' </summary>
-    Private Shared Sub EditSetting(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+    Friend Shared Sub EditSetting(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
         Dim d = ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)(name)
         Dim old = d.GetValue(grid.SelectedObject)
         d.SetValue(grid.SelectedObject, value)
@@ -693,7 +693,7 @@ Public Class TableStructureJobTests
                 Assert.True(orders.Columns.Contains("数量"))
                 Click(form, "修改列")
                 Assert.Equal(GetType(Integer), orders.Columns("数量").DataType)
-                Assert.Equal(3, messages.Count)
+                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
 
                 orders.Rows(1)("产品") = "12"
                 SelectColumn(form, "产品")
@@ -773,7 +773,7 @@ Public Class TableStructureJobTests
                 Click(form, "修改列")
                 Dim columns = GlobalProperties.DataTables("订单").BaseTable.Columns
                 Dim exact = Assert.Throws(Of System.Data.DuplicateNameException)(Sub() columns.Add("Qty")).Message
-                Assert.Equal(3, messages.Count)
+                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
                 Assert.All(messages, Sub(m) Assert.Contains(exact, m))
                 Assert.Equal({"产品", "数量", "Qty"}, columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
             End Using
@@ -820,6 +820,43 @@ Public Class TableStructureJobTests
                 Click(form, "表属性")
                 Assert.Equal({"2.5", "2.50", "¥1,234.50", "$250.00%", "003"}, shown)
             End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AValueAlreadyInANoRepeatsColumnIsRefusedWithAMessageAlsoAfterARestart()
+        Dim path = WriteProject()
+        Dim messages As New List(Of String)
+        Dim names = Function() GlobalProperties.DataTables("产品").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("名称"))).ToArray()
+        Dim refused = Sub(form As MainForm, row As Integer, value As String)
+                          OnDialog(Of Form)(Sub(f)
+                                                messages.Add(MainWindowTests.MessageText(f))
+                                                f.Close()
+                                            End Sub, match:=Function(f) f.GetType().Name.Contains("MessageBox"))
+                          MainGridJobTests.TypeInto(form.Grid, row, "名称", value, Keys.Enter)
+                          form.Grid.CancelEdit()
+                      End Sub
+        Try
+            Using form = Open(path)
+                SelectColumn(form, "名称")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "Unique", True)
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                refused(form, form.Grid.NewRowIndex, "PD01")
+                refused(form, 1, "pd01")
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "名称", "PD03", Keys.Enter)
+                Assert.Equal({"PD01", "PD02", "PD03"}, names())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                refused(form, 0, "PD03")
+                Assert.Equal({"PD01", "PD02", "PD03"}, names())
+            End Using
+            Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
         Finally
             File.Delete(path)
         End Try

@@ -440,6 +440,9 @@ Namespace WinForm
             Try
                 _dataRow(column) = value
             Catch ex As ArgumentException
+            Catch ex As DataException
+                '表的规则拒绝的值（如禁止重复的列中已有的值）不写入，说明原因，控件重新显示行中的值
+                MessageBox.Show(ex.Message, "禁止重复")
             Finally
                 _isDataRowLoaded = True
             End Try
