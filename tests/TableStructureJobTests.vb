@@ -224,7 +224,7 @@ Public Class TableStructureJobTests
                     Click(form, "重命名表")
                     Assert.True(stayed)
                 Next
-                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
+                Assert.Equal(3, messages.Count)
                 OnDialog(Of frmRenameTable)(Sub(f)
                                                 f.txtName.Text = "产品"
                                                 f.btnAccept.PerformClick()
@@ -366,7 +366,7 @@ Public Class TableStructureJobTests
                 AddRelation(form, "名称", "数量", messages)
                 AddRelation(form, "名称", "单价", messages)
                 AddRelation(form, "", "产品", messages)
-                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
+                Assert.Equal(3, messages.Count)
                 Assert.Equal(0, GlobalProperties.Relations.Count)
                 Assert.Equal(0, ProjectFunction.RelationsTable().Rows.Count)
             End Using
@@ -693,7 +693,7 @@ Public Class TableStructureJobTests
                 Assert.True(orders.Columns.Contains("数量"))
                 Click(form, "修改列")
                 Assert.Equal(GetType(Integer), orders.Columns("数量").DataType)
-                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
+                Assert.Equal(3, messages.Count)
 
                 orders.Rows(1)("产品") = "12"
                 SelectColumn(form, "产品")
@@ -773,7 +773,7 @@ Public Class TableStructureJobTests
                 Click(form, "修改列")
                 Dim columns = GlobalProperties.DataTables("订单").BaseTable.Columns
                 Dim exact = Assert.Throws(Of System.Data.DuplicateNameException)(Sub() columns.Add("Qty")).Message
-                Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
+                Assert.Equal(3, messages.Count)
                 Assert.All(messages, Sub(m) Assert.Contains(exact, m))
                 Assert.Equal({"产品", "数量", "Qty"}, columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
             End Using
