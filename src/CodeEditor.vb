@@ -173,7 +173,7 @@ Partial Public Class DataCol
                 Try
                     _baseColumn.Unique = value
                 Catch ex As Exception When TypeOf ex Is DataException OrElse TypeOf ex Is ArgumentException
-                    MessageBox.Show("不能设置“" & _baseColumn.ColumnName & "”列的禁止重复：" & ex.Message, "禁止重复")
+                    MessageBox.Show("不能设置列" & _baseColumn.ColumnName & "的禁止重复：" & ex.Message, "禁止重复")
                 End Try
             End If
             _unique = value

@@ -33,7 +33,7 @@ Partial Public Class DataTable
     ''' DataColChanging：e.NewValue为列的新值，代码取消时列保持原值。锁定列（SysLockKey）改变时执行BeforeLockDataRow或BeforeUnlockDataRow和表的DataRowLockedChanging，代码取消时行的锁定不变
     ''' </summary>
     Private Sub _DataTable_ColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanging
-        If e.Column.Unique AndAlso IsRepeated(e.Row, e.Column, e.ProposedValue) Then Throw New ConstraintException("“" & e.Column.ColumnName & "”列禁止重复，已有值“" & Convert.ToString(e.ProposedValue) & "”。")
+        If e.Column.Unique AndAlso IsRepeated(e.Row, e.Column, e.ProposedValue) Then Throw New ConstraintException("列" & e.Column.ColumnName & "禁止重复，已经有值" & Convert.ToString(e.ProposedValue) & "。")
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
         If e.Column.ColumnName = SysLockKey Then
             Dim locking As Boolean = Not IsDBNull(e.ProposedValue) AndAlso CBool(e.ProposedValue)
