@@ -446,7 +446,7 @@ Public Class TableStructureJobTests
     ''' <summary>
     ''' Changes a setting as the property grid's editor does: the value is written, then the grid reports the change.
     ''' </summary>
-    Private Shared Sub EditSetting(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+    Friend Shared Sub EditSetting(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
         Dim d = ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)(name)
         Dim old = d.GetValue(grid.SelectedObject)
         d.SetValue(grid.SelectedObject, value)
@@ -888,6 +888,43 @@ Public Class TableStructureJobTests
                 Click(form, "表属性")
                 Assert.Equal({"2.5", "2.50", "¥1,234.50", "$250.00%", "003"}, shown)
             End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AValueAlreadyInANoRepeatsColumnIsRefusedWithAMessageAlsoAfterARestart()
+        Dim path = WriteProject()
+        Dim messages As New List(Of String)
+        Dim names = Function() GlobalProperties.DataTables("产品").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("名称"))).ToArray()
+        Dim refused = Sub(form As MainForm, row As Integer, value As String)
+                          OnDialog(Of Form)(Sub(f)
+                                                messages.Add(MainWindowTests.MessageText(f))
+                                                f.Close()
+                                            End Sub, match:=Function(f) f.GetType().Name.Contains("MessageBox"))
+                          MainGridJobTests.TypeInto(form.Grid, row, "名称", value, Keys.Enter)
+                          form.Grid.CancelEdit()
+                      End Sub
+        Try
+            Using form = Open(path)
+                SelectColumn(form, "名称")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "Unique", True)
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                refused(form, form.Grid.NewRowIndex, "PD01")
+                refused(form, 1, "pd01")
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "名称", "PD03", Keys.Enter)
+                Assert.Equal({"PD01", "PD02", "PD03"}, names())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                refused(form, 0, "PD03")
+                Assert.Equal({"PD01", "PD02", "PD03"}, names())
+            End Using
+            Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
         Finally
             File.Delete(path)
         End Try
