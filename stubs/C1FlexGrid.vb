@@ -74,8 +74,6 @@ Namespace C1.Win.C1FlexGrid
         Private _aimedAt, _landedAt As Point
         ' A click on another row made the cell it lands on current before Mono takes the click: Mono does not take it as a click on the current cell
         Private _clickLanded As Boolean
-        ' The row begun in the new row that Mono added though a value typed in it was refused
-        Private _refusedNewRow As DataRow
         ' The row begun last in a grid's new row, and its values then
         Private Shared _begun As DataRowView, _begunValues As Object()
 
@@ -129,7 +127,6 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
-            _refusedNewRow = Nothing
             CommitNewRow(e.RowIndex)
             MyBase.OnCellEndEdit(e)
             RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex, e.ColumnIndex))
@@ -195,17 +192,6 @@ Namespace C1.Win.C1FlexGrid
             MyBase.OnCellValueChanged(e)
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             If list IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.RowIndex < list.Count Then list.ResetItem(e.RowIndex)
-        End Sub
-
-        ''' <summary>
-        ''' A value refused in the row begun in the new row: Mono then adds the row to the list all the same, and Esc there takes it out
-        ''' again, as Esc in the new row cancels its row.
-        ''' </summary>
-        Protected Overrides Sub OnDataError(ByVal displayErrorDialogIfNoHandler As Boolean, ByVal e As DataGridViewDataErrorEventArgs)
-            Dim list As BindingSource = TryCast(DataSource, BindingSource)
-            Dim drv As DataRowView = If(list IsNot Nothing AndAlso list.Position >= 0 AndAlso list.Position = e.RowIndex, TryCast(list.Current, DataRowView), Nothing)
-            If drv IsNot Nothing AndAlso drv.IsNew Then _refusedNewRow = drv.Row
-            MyBase.OnDataError(displayErrorDialogIfNoHandler, e)
         End Sub
 
         ''' <summary>
@@ -374,16 +360,6 @@ Namespace C1.Win.C1FlexGrid
         ''' begun meanwhile, and a current cell left in the new row begins its row after.
         ''' </summary>
         Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
-            Dim list As BindingSource = TryCast(DataSource, BindingSource)
-            If e.KeyData = Keys.Escape AndAlso _refusedNewRow IsNot Nothing AndAlso list IsNot Nothing AndAlso list.Position >= 0 AndAlso list.Position = CurrentCellAddress.Y AndAlso TypeOf list.Current Is DataRowView AndAlso CType(list.Current, DataRowView).Row Is _refusedNewRow Then
-                MyBase.ProcessDataGridViewKey(e)
-                _refusedNewRow = Nothing
-                list.RemoveCurrent()
-                ' Mono still counts the row as begun in its new row, and begins no other row there
-                Dim editing As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                If editing IsNot Nothing Then editing.SetValue(Me, False)
-                Return True
-            End If
             If e.KeyCode <> Keys.Delete OrElse Not AllowUserToDeleteRows OrElse SelectedRows.Count = 0 Then Return MyBase.ProcessDataGridViewKey(e)
             Dim chosen As List(Of DataGridViewRow) = SelectedRows.Cast(Of DataGridViewRow).OrderByDescending(Function(r) r.Index).ToList()
             If CurrentCellAddress.Y = NewRowIndex Then SetCurrentCellAddressCore(-1, -1, True, False, False)

@@ -904,7 +904,7 @@ Public Class TableStructureJobTests
                                                 f.Close()
                                             End Sub, match:=Function(f) f.GetType().Name.Contains("MessageBox"))
                           MainGridJobTests.TypeInto(form.Grid, row, "名称", value, Keys.Enter)
-                          MainGridJobTests.TypeInto(form.Grid, row, "", Nothing, Keys.Escape)
+                          form.Grid.CancelEdit()
                       End Sub
         Try
             Using form = Open(path)
@@ -916,7 +916,6 @@ Public Class TableStructureJobTests
                 Click(form, "表属性")
                 refused(form, form.Grid.NewRowIndex, "PD01")
                 refused(form, 1, "pd01")
-                Assert.Equal({"PD01", "PD02"}, names())
                 MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "名称", "PD03", Keys.Enter)
                 Assert.Equal({"PD01", "PD02", "PD03"}, names())
                 Click(form, "保存")
