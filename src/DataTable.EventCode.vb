@@ -33,7 +33,7 @@ Partial Public Class DataTable
     ''' DataColChanging：e.NewValue为列的新值，代码取消时列保持原值。锁定列（SysLockKey）改变时执行BeforeLockDataRow或BeforeUnlockDataRow和表的DataRowLockedChanging，代码取消时行的锁定不变
     ''' </summary>
     Private Sub _DataTable_ColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) Handles _DataTable.ColumnChanging
-        If e.Column.Unique AndAlso IsRepeated(e.Row, e.Column, e.ProposedValue) Then Throw New ConstraintException("列" & e.Column.ColumnName & "禁止重复，已经有值" & Convert.ToString(e.ProposedValue) & "。")
+        If e.Column.Unique AndAlso e.Row.RowState <> DataRowState.Detached AndAlso IsRepeated(e.Row, e.Column, e.ProposedValue) Then Throw New ConstraintException("列" & e.Column.ColumnName & "禁止重复，已经有值" & Convert.ToString(e.ProposedValue) & "。")
         If FriendProperties.CurrentProjectProperty Is Nothing Then Exit Sub
         If e.Column.ColumnName = SysLockKey Then
             Dim locking As Boolean = Not IsDBNull(e.ProposedValue) AndAlso CBool(e.ProposedValue)
@@ -50,7 +50,7 @@ Partial Public Class DataTable
 
     ''' <summary>
     ''' 本表另一行的列column是否已有值value，比较同表的唯一约束（空值也算，文字按表的CaseSensitive）：
-    ''' 编辑中的行到结束编辑才检查唯一约束，禁止重复的列在值写入时即拒绝重复的值
+    ''' 编辑中的行到结束编辑才检查唯一约束，禁止重复的列在值写入时即拒绝重复的值；还未加入表的新行在加入时由唯一约束拒绝
     ''' </summary>
     Private Shared Function IsRepeated(ByVal row As DataRow, ByVal column As DataColumn, ByVal value As Object) As Boolean
         Dim text As String = If(value Is Nothing OrElse IsDBNull(value), Nothing, Convert.ToString(value, Globalization.CultureInfo.InvariantCulture))

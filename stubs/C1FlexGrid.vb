@@ -147,6 +147,12 @@ Namespace C1.Win.C1FlexGrid
             list.RaiseListChangedEvents = False
             Try
                 BindingContext(DataSource, DataMember).EndCurrentEdit()
+            Catch ex As DataException
+                ' A rule of the table refuses the row (a value repeated in a unique column): the row is not added, and the grid says why
+                list.RaiseListChangedEvents = True
+                list.CancelEdit()
+                OnDataError(False, New DataGridViewDataErrorEventArgs(ex, CurrentCellAddress.X, rowIndex, DataGridViewDataErrorContexts.Commit))
+                Exit Sub
             Finally
                 list.RaiseListChangedEvents = True
             End Try

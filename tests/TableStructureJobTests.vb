@@ -916,6 +916,7 @@ Public Class TableStructureJobTests
                 Click(form, "表属性")
                 refused(form, form.Grid.NewRowIndex, "PD01")
                 refused(form, 1, "pd01")
+                Assert.Equal({"PD01", "PD02"}, names())
                 MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "名称", "PD03", Keys.Enter)
                 Assert.Equal({"PD01", "PD02", "PD03"}, names())
                 Click(form, "保存")
@@ -924,7 +925,7 @@ Public Class TableStructureJobTests
                 refused(form, 0, "PD03")
                 Assert.Equal({"PD01", "PD02", "PD03"}, names())
             End Using
-            Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复")).Count())
+            Assert.Equal(3, messages.Where(Function(m) m.Contains("禁止重复") OrElse m.Contains("unique")).Count())
         Finally
             File.Delete(path)
         End Try
