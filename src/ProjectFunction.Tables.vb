@@ -67,19 +67,20 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 去掉关系及其约束；子表随此关系时改随余下的最后一个父表到子表的关系（与打开项目时相同），没有则显示全部行
+    ''' 去掉关系及其约束；子表随此关系时改随余下的最后一个父表到子表的关系（与打开项目时相同），没有则显示全部行。返回子表是否随此关系
     ''' </summary>
-    Friend Sub RemoveRelation(ByVal rel As DataRelation)
+    Friend Function RemoveRelation(ByVal rel As DataRelation) As Boolean
         Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
         Dim followed As Boolean = child IsNot Nothing AndAlso child.View.DataMember = rel.RelationName
         If followed Then child.UnlinkParent()
         FriendProperties.DbDataset.Relations.Remove(rel)
         If rel.ChildKeyConstraint IsNot Nothing Then rel.ChildTable.Constraints.Remove(rel.ChildKeyConstraint)
         If rel.ParentKeyConstraint IsNot Nothing AndAlso rel.ParentTable.Constraints.CanRemove(rel.ParentKeyConstraint) Then rel.ParentTable.Constraints.Remove(rel.ParentKeyConstraint)
-        If Not followed Then Exit Sub
+        If Not followed Then Return False
         Dim other As fxDataRelation = FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).LastOrDefault(Function(r) r.ChildTable Is rel.ChildTable AndAlso r.Path = RelationPathEnum.ParentToChild)
         If other IsNot Nothing Then child.LinkParent(GlobalProperties.Tables(other.ParentTable.TableName), other.RelationName)
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' 关系改名，定义行随之改名；子表随此关系时其显示也随之改名

@@ -54,8 +54,7 @@ Friend Class frmDataRelationEditor
         If Row IsNot Nothing Then
             r("Name") = Row("Name")
             old = GlobalProperties.Relations(CStr(Row("Name")))
-            followed = old IsNot Nothing AndAlso GlobalProperties.Tables(old.ChildTable.TableName).View.DataMember = old.RelationName
-            If old IsNot Nothing Then ProjectFunction.RemoveRelation(old)
+            If old IsNot Nothing Then followed = ProjectFunction.RemoveRelation(old)
         Else
             Dim name As String = r("ParentTable") & "_" & r("ChildTable")
             Dim i As Integer = 1

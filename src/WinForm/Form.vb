@@ -447,7 +447,8 @@ Namespace WinForm
                 _isDataRowLoaded = True
             End Try
             '值使行在排序中移动时, 当前行随它到新的位置
-            Dim index As Integer = _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is _dataRow)
+            Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
+            Dim index As Integer = If(current IsNot Nothing AndAlso current.Row Is _dataRow, _view.Position, _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is _dataRow))
             If index >= 0 AndAlso index <> _view.Position Then _view.Position = index Else _view.ResetCurrentItem()
         End Sub
     End Class
