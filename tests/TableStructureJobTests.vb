@@ -240,6 +240,18 @@ Public Class TableStructureJobTests
     ''' <summary>
     ''' Adds a relation through the list's 增加 button and the editor (parent 产品, child 订单).
     ''' </summary>
+    ''' <summary>
+    ''' Deletes the relation listed as item (a name, or a list index) through 表间关系's 删除.
+    ''' </summary>
+    Private Shared Sub DeleteRelation(ByVal form As MainForm, ByVal item As Object)
+        OnDialog(Of frmDataRelationList)(Sub(l)
+                                             If TypeOf item Is Integer Then l.lstRelations.SelectedIndex = CInt(item) Else l.lstRelations.SelectedItem = item
+                                             l.btnDelete.PerformClick()
+                                             l.btnClose.PerformClick()
+                                         End Sub)
+        Click(form, "表间关系")
+    End Sub
+
     Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild)
         OnDialog(Of frmDataRelationList)(Sub(l)
                                              OnDialog(Of frmDataRelationEditor)(Sub(f)
@@ -290,12 +302,7 @@ Public Class TableStructureJobTests
                 GlobalProperties.DataTables("产品").BaseTable.Rows(0).Delete()
                 Assert.Equal(1, GlobalProperties.DataTables("订单").BaseTable.Select().Length)
 
-                OnDialog(Of frmDataRelationList)(Sub(l)
-                                                     l.lstRelations.SelectedIndex = 0
-                                                     l.btnDelete.PerformClick()
-                                                     l.btnClose.PerformClick()
-                                                 End Sub)
-                Click(form, "表间关系")
+                DeleteRelation(form, 0)
                 Assert.Equal(0, GlobalProperties.Relations.Count)
                 Assert.False(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
                 Assert.Equal(1, GlobalProperties.Tables("订单").View.Count)
@@ -324,12 +331,7 @@ Public Class TableStructureJobTests
                                                  End Sub)
                 Click(form, "表间关系")
                 Assert.Equal({"3", "7"}, quantities())
-                OnDialog(Of frmDataRelationList)(Sub(l)
-                                                     l.lstRelations.SelectedItem = "替代"
-                                                     l.btnDelete.PerformClick()
-                                                     l.btnClose.PerformClick()
-                                                 End Sub)
-                Click(form, "表间关系")
+                DeleteRelation(form, "替代")
                 Assert.Equal({"3", "7"}, quantities())
                 Click(form, "保存")
             End Using
@@ -392,12 +394,7 @@ Public Class TableStructureJobTests
                 Click(form, "表间关系")
                 Assert.Equal(1, messages.Count)
                 Assert.Equal({"5"}, quantities())
-                OnDialog(Of frmDataRelationList)(Sub(l)
-                                                     l.lstRelations.SelectedItem = "产品_订单2"
-                                                     l.btnDelete.PerformClick()
-                                                     l.btnClose.PerformClick()
-                                                 End Sub)
-                Click(form, "表间关系")
+                DeleteRelation(form, "产品_订单2")
                 Assert.Equal({"3", "7"}, quantities())
                 Click(form, "保存")
             End Using
