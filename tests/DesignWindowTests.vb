@@ -618,6 +618,16 @@ Public Class DesignWindowTests
         Return GlobalProperties.Forms(name)
     End Function
 
+    ''' <summary>
+    ''' Opens the design of a window from its ribbon button, sets its FormStyle in the sheet and closes the design.
+    ''' </summary>
+    Friend Shared Sub SetFormStyle(ByVal form As MainForm, ByVal name As String, ByVal style As FormStyleEnum)
+        MainWindowTests.RibbonButton(form, name).PerformClick()
+        Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+        Assert.True(EditInGrid(w, "FormStyle", style))
+        w.Close()
+    End Sub
+
     <Fact>
     Public Sub ANameAnotherControlHasIsRefusedAndEachControlKeepsItsSheet()
         Dim path = WriteProject()
@@ -712,12 +722,7 @@ Public Class DesignWindowTests
                     form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells(0)
                     form.Grid.CurrentCell = form.Grid.Rows(1).Cells(0)
                     Assert.Equal(1, form.Grid.CurrentCell.RowIndex)
-                    If i = 2 Then
-                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
-                        w = Application.OpenForms.OfType(Of frmChild).Single()
-                        Assert.True(EditInGrid(w, "FormStyle", FormStyleEnum.并列))
-                        w.Close()
-                    End If
+                    If i = 2 Then SetFormStyle(form, "窗口1", FormStyleEnum.并列)
                 Next
             End Using
         Finally

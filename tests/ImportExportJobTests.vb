@@ -177,27 +177,35 @@ Public Class ImportExportJobTests
         Assert.Equal(1, back.Tables("订单").Columns.Count)
     End Sub
 
+    ''' <summary>
+    ''' 从文本文件合并 of a comma-separated file that updates existing rows: the merge is refused with 无法合并, the screen stays with
+    ''' its settings and the 订单 table as it was; the file is then written with the corrected lines and merged from the same screen.
+    ''' </summary>
+    Private Shared Sub MergeRefusedThenCorrected(ByVal form As MainForm, ByVal fileName As String, ByVal ParamArray corrected As String())
+        Dim stayed = False
+        Dim before As Object() = Nothing
+        Dim messages = Drive(form, "从文本文件合并", fileName, Sub(f)
+                                                           Dim d = CType(f, frmMergeFromText)
+                                                           Dim closed = False
+                                                           AddHandler d.FormClosed, Sub() closed = True
+                                                           d.Comma.Checked = True
+                                                           d.UpdateExistRow.Checked = True
+                                                           d.Button1.PerformClick()
+                                                           stayed = Not closed AndAlso d.Comma.Checked
+                                                           before = GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray()
+                                                           File.WriteAllLines(fileName, corrected)
+                                                           d.Button1.PerformClick()
+                                                       End Sub)
+        Assert.True(stayed)
+        Assert.Contains("无法合并", messages.Single())
+        Assert.Equal({"PD01=3", "PD02=5"}, before)
+    End Sub
+
     <Fact>
     Public Sub AMergeOfAValueThatDoesNotConvertIsRefusedWithNoRowMergedAndMergesOnceWhenCorrected()
         Dim badFile = WriteFile("坏.csv", "产品,数量", "PD01,8", "Gear,4", "Screw,abc")
         Using form = OpenProject()
-            Dim stayed = False
-            Dim before As Object() = Nothing
-            Dim messages = Drive(form, "从文本文件合并", badFile, Sub(f)
-                                                             Dim d = CType(f, frmMergeFromText)
-                                                             Dim closed = False
-                                                             AddHandler d.FormClosed, Sub() closed = True
-                                                             d.Comma.Checked = True
-                                                             d.UpdateExistRow.Checked = True
-                                                             d.Button1.PerformClick()
-                                                             stayed = Not closed AndAlso d.Comma.Checked
-                                                             before = GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray()
-                                                             File.WriteAllLines(badFile, {"产品,数量", "PD01,8", "Gear,4", "Screw,6"})
-                                                             d.Button1.PerformClick()
-                                                         End Sub)
-            Assert.True(stayed)
-            Assert.Contains("无法合并", messages.Single())
-            Assert.Equal({"PD01=3", "PD02=5"}, before)
+            MergeRefusedThenCorrected(form, badFile, "产品,数量", "PD01,8", "Gear,4", "Screw,6")
             ProjectFunction.SaveProject()
         End Using
         Dim saved As New System.Data.DataSet
@@ -216,23 +224,7 @@ Public Class ImportExportJobTests
                                                                       End Sub)
                 MainWindowTests.RibbonButton(form, "表属性").PerformClick()
             End Using
-            Dim stayed = False
-            Dim before As Object() = Nothing
-            Dim messages = Drive(form, "从文本文件合并", badFile, Sub(f)
-                                                             Dim d = CType(f, frmMergeFromText)
-                                                             Dim closed = False
-                                                             AddHandler d.FormClosed, Sub() closed = True
-                                                             d.Comma.Checked = True
-                                                             d.UpdateExistRow.Checked = True
-                                                             d.Button1.PerformClick()
-                                                             stayed = Not closed
-                                                             before = GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray()
-                                                             File.WriteAllLines(badFile, {"产品,数量", "PD01,7", "PD03,8", "PD04,6"})
-                                                             d.Button1.PerformClick()
-                                                         End Sub)
-            Assert.True(stayed)
-            Assert.Contains("无法合并", messages.Single())
-            Assert.Equal({"PD01=3", "PD02=5"}, before)
+            MergeRefusedThenCorrected(form, badFile, "产品,数量", "PD01,7", "PD03,8", "PD04,6")
             Assert.Equal({"PD01=7", "PD02=5", "PD03=8", "PD04=6"}, GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) r("产品") & "=" & r("数量")).ToArray())
         End Using
     End Sub

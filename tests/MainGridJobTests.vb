@@ -143,6 +143,23 @@ Public Class MainGridJobTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Designs 窗口1 with 设计 > 新建窗口: boxes for Qty and Customer and a record grid, docked.
+    ''' </summary>
+    Private Shared Sub DesignBoxesAndRecordGrid(ByVal form As MainForm)
+        Dim orders = GlobalProperties.DataTables("Orders").BaseTable
+        MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+        Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+        w.InsertColumn(orders.Columns("Qty"), ControlTypeEnum.TextBox, False, False, False)
+        w.SelectOnly(Nothing)
+        w.InsertColumn(orders.Columns("Customer"), ControlTypeEnum.TextBox, False, False, False)
+        w.SelectOnly(Nothing)
+        w.InsertControl(ControlTypeEnum.RecordGrid)
+        w.SelectOnly(Nothing)
+        Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
+        w.Close()
+    End Sub
+
     <Fact>
     Public Sub ARowEditedOutOfTheFilterLeavesTheGridByReturnTabOrAClickAndKeepsItsValue()
         For Each leave In {Keys.Enter, Keys.Tab, Keys.None}
@@ -347,17 +364,7 @@ Public Class MainGridJobTests
         Dim path = WriteOrders()
         Try
             Using form = MainWindowTests.OpenMainForm(path)
-                Dim orders = GlobalProperties.DataTables("Orders").BaseTable
-                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
-                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
-                w.InsertColumn(orders.Columns("Qty"), ControlTypeEnum.TextBox, False, False, False)
-                w.SelectOnly(Nothing)
-                w.InsertColumn(orders.Columns("Customer"), ControlTypeEnum.TextBox, False, False, False)
-                w.SelectOnly(Nothing)
-                w.InsertControl(ControlTypeEnum.RecordGrid)
-                w.SelectOnly(Nothing)
-                Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
-                w.Close()
+                DesignBoxesAndRecordGrid(form)
                 For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
                     Dim run = DesignWindowTests.RunWindow(form, "窗口1")
                     Dim records = CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid
@@ -368,14 +375,9 @@ Public Class MainGridJobTests
                     form.Grid.CurrentCell = form.Grid.Rows(form.Grid.NewRowIndex).Cells("Product")
                     form.Grid.CurrentCell = form.Grid.Rows(1).Cells("Product")
                     Assert.Equal(1, records.CurrentCellAddress.Y)
-                    Assert.Equal(4, orders.Rows.Count)
+                    Assert.Equal(4, GlobalProperties.DataTables("Orders").BaseTable.Rows.Count)
                     run.Close()
-                    If style = FormStyleEnum.停靠 Then
-                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
-                        w = Application.OpenForms.OfType(Of frmChild).Single()
-                        Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.并列))
-                        w.Close()
-                    End If
+                    If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
                 Next
                 Dim window = DesignWindowTests.RunWindow(form, "窗口1")
                 Dim grid = CType(window.Controls("RecordGrid1"), CustomRecordGrid).Grid
@@ -436,12 +438,7 @@ Public Class MainGridJobTests
                         ClickCell(form.Grid, 0, "Qty")
                     Next
                     run.Close()
-                    If style = FormStyleEnum.停靠 Then
-                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
-                        w = Application.OpenForms.OfType(Of frmChild).Single()
-                        Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.并列))
-                        w.Close()
-                    End If
+                    If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
                 Next
                 Save(form)
             End Using
@@ -457,17 +454,7 @@ Public Class MainGridJobTests
         Dim path = WriteOrders()
         Try
             Using form = MainWindowTests.OpenMainForm(path)
-                Dim orders = GlobalProperties.DataTables("Orders").BaseTable
-                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
-                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
-                w.InsertColumn(orders.Columns("Qty"), ControlTypeEnum.TextBox, False, False, False)
-                w.SelectOnly(Nothing)
-                w.InsertColumn(orders.Columns("Customer"), ControlTypeEnum.TextBox, False, False, False)
-                w.SelectOnly(Nothing)
-                w.InsertControl(ControlTypeEnum.RecordGrid)
-                w.SelectOnly(Nothing)
-                Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
-                w.Close()
+                DesignBoxesAndRecordGrid(form)
                 ClickCell(form.Grid, -1, "Qty")
                 For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
                     Dim typed = If(style = FormStyleEnum.停靠, {"1", "13", "Cal"}, {"3", "20", "Amy"})
@@ -485,12 +472,7 @@ Public Class MainGridJobTests
                     Next
                     Assert.Equal({typed(1), typed(2)}, {qty.Text, customer.Text})
                     run.Close()
-                    If style = FormStyleEnum.停靠 Then
-                        MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
-                        w = Application.OpenForms.OfType(Of frmChild).Single()
-                        Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.并列))
-                        w.Close()
-                    End If
+                    If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
                 Next
                 Save(form)
             End Using

@@ -650,12 +650,7 @@ Public Class RunWindowJobTests
                 Dim name = design.Text
                 design.Close()
                 For Each style In {FormStyleEnum.并列, FormStyleEnum.停靠}
-                    If style = FormStyleEnum.停靠 Then
-                        MainWindowTests.RibbonButton(form, name).PerformClick()
-                        design = Application.OpenForms.OfType(Of frmChild).Single()
-                        Assert.True(DesignWindowTests.EditInGrid(design, "FormStyle", style))
-                        design.Close()
-                    End If
+                    If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, name, style)
                     Dim w = DesignWindowTests.RunWindow(form, name)
                     Dim grid = CType(w.Controls("RecordGrid1"), CustomRecordGrid).Grid
                     grid.CurrentCell = grid.Rows(18).Cells("标签")

@@ -145,6 +145,13 @@ Public Class TableStructureJobTests
         Return form.tabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text).ToArray()
     End Function
 
+    ''' <summary>
+    ''' The quantities the 订单 page shows, which tell the relation it follows.
+    ''' </summary>
+    Private Shared Function Quantities() As String()
+        Return GlobalProperties.Tables("订单").View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray()
+    End Function
+
     <Fact>
     Public Sub TablesAreCreatedRenamedCopiedAndDeletedEachWithItsPageAndKeptBySave()
         Dim path = WriteProject()
@@ -315,7 +322,6 @@ Public Class TableStructureJobTests
     <Fact>
     Public Sub RenamingOrDeletingTheRelationTheChildPageDoesNotFollowLeavesItFollowingTheOther()
         Dim path = WriteProject()
-        Dim quantities = Function() GlobalProperties.Tables("订单").View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray()
         Try
             Using form = Open(path)
                 AddRelation(form, "名称", "产品", Nothing)
@@ -330,13 +336,13 @@ Public Class TableStructureJobTests
                                                      l.btnClose.PerformClick()
                                                  End Sub)
                 Click(form, "表间关系")
-                Assert.Equal({"3", "7"}, quantities())
+                Assert.Equal({"3", "7"}, Quantities())
                 DeleteRelation(form, "替代")
-                Assert.Equal({"3", "7"}, quantities())
+                Assert.Equal({"3", "7"}, Quantities())
                 Click(form, "保存")
             End Using
             Using form = Open(path)
-                Assert.Equal({"3", "7"}, quantities())
+                Assert.Equal({"3", "7"}, Quantities())
             End Using
         Finally
             File.Delete(path)
@@ -374,13 +380,12 @@ Public Class TableStructureJobTests
     <Fact>
     Public Sub ARefusedEditLeavesTheChildPageAsItWasAndDeletingTheFollowedRelationFollowsTheOtherAsOpeningDoes()
         Dim path = WriteProject()
-        Dim quantities = Function() GlobalProperties.Tables("订单").View.Cast(Of System.Data.DataRowView).Select(Function(r) r("数量").ToString()).ToArray()
         Try
             Using form = Open(path)
                 Dim messages As New List(Of String)
                 AddRelation(form, "名称", "产品", Nothing)
                 AddRelation(form, "替代品", "产品", Nothing)
-                Assert.Equal({"5"}, quantities())
+                Assert.Equal({"5"}, Quantities())
                 OnDialog(Of frmDataRelationList)(Sub(l)
                                                      l.lstRelations.SelectedItem = "产品_订单"
                                                      OnDialog(Of frmDataRelationEditor)(Sub(f)
@@ -393,13 +398,13 @@ Public Class TableStructureJobTests
                                                  End Sub, messages)
                 Click(form, "表间关系")
                 Assert.Equal(1, messages.Count)
-                Assert.Equal({"5"}, quantities())
+                Assert.Equal({"5"}, Quantities())
                 DeleteRelation(form, "产品_订单2")
-                Assert.Equal({"3", "7"}, quantities())
+                Assert.Equal({"3", "7"}, Quantities())
                 Click(form, "保存")
             End Using
             Using form = Open(path)
-                Assert.Equal({"3", "7"}, quantities())
+                Assert.Equal({"3", "7"}, Quantities())
             End Using
         Finally
             File.Delete(path)
