@@ -263,6 +263,8 @@ Namespace C1.Win.C1FlexGrid
             If _leavingNewRow OrElse current.Y < 0 OrElse current.Y <> NewRowIndex OrElse (current.Y = rowIndex AndAlso current.X = columnIndex) Then
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
             End If
+            ' A value that does not fit its column is refused as in other rows: Mono, failing to commit it, would end the row's edit
+            If IsCurrentCellInEditMode AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return False
             If rowIndex = current.Y AndAlso IsCurrentCellInEditMode AndAlso list IsNot Nothing AndAlso list.Position = current.Y Then
                 ' The row begun stays in the list, in view whatever the list's filter or sort, until it is left: Mono sees no new row while
                 ' the current cell moves in it, and the next cell is edited
@@ -313,6 +315,7 @@ Namespace C1.Win.C1FlexGrid
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             _clickLanded = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
             Dim inNewRow As Boolean = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso hit.RowIndex = current.Y AndAlso current.Y = NewRowIndex AndAlso list.Position = current.Y AndAlso IsCurrentCellInEditMode
+            If inNewRow AndAlso hit.ColumnIndex <> current.X AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Exit Sub
             If inNewRow Then
                 list.RaiseListChangedEvents = False
                 list.AllowNew = False
@@ -342,8 +345,17 @@ Namespace C1.Win.C1FlexGrid
         ''' new row is current, also where the row's move under the list's sort makes Mono go on by the old row index.
         ''' </summary>
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
-            If ((keyData And Keys.KeyCode) <> Keys.Tab AndAlso keyData <> Keys.Enter) OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
+            If ((keyData And Keys.KeyCode) <> Keys.Tab AndAlso keyData <> Keys.Enter AndAlso keyData <> Keys.Escape) OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
             Dim cell As Point = CurrentCellAddress
+            If keyData = Keys.Escape Then
+                Dim list As BindingSource = TryCast(DataSource, BindingSource)
+                Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
+                If list Is Nothing OrElse list.Position <> cell.Y OrElse editor Is Nothing OrElse Not editor.EditingControlValueChanged Then Return MyBase.ProcessDialogKey(keyData)
+                editor.EditingControlFormattedValue = CurrentCell.FormattedValue
+                editor.EditingControlValueChanged = False
+                Return True
+            End If
+            If Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return True
             If keyData = Keys.Enter Then
                 If EndEdit() Then CurrentCell = Rows(NewRowIndex).Cells(cell.X)
                 Return True

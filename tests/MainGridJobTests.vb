@@ -290,6 +290,31 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
+    Public Sub AValueThatDoesNotFitItsColumnInTheNewRowIsRefusedByReturnTabOrAClickAndTheRowsTypedAfterAreKeptOnce()
+        For Each leave In {Keys.Enter, Keys.Tab, Keys.None}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Kit", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", "x", leave)
+                    If leave = Keys.None Then ClickCell(grid, grid.CurrentCell.RowIndex, "Price")
+                    Assert.Equal({"Qty", "x", "4"}, {grid.CurrentCell.OwningColumn.Name, grid.EditingControl.Text, GlobalProperties.DataTables("Orders").BaseTable.Rows.Count.ToString()})
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", Nothing, Keys.Escape)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Price", "9", Keys.Enter)
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Lox", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Rue", Keys.Enter)
+                    Assert.Equal(New Drawing.Point(grid.Columns("Customer").Index, grid.NewRowIndex), grid.CurrentCellAddress)
+                    Save(form)
+                End Using
+                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Kit//9", "Lox/Rue/"}, Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ANewRowTypedUnderAFilterIsOneRowThatStaysInViewUntilItIsLeft()
         Dim path = WriteOrders()
         Try
