@@ -342,7 +342,9 @@ Namespace C1.Win.C1FlexGrid
         ''' <summary>
         ''' Tab in an edit of the new row: Mono would go on from the next new row; instead the next cell of its row is current, after its
         ''' last cell the row ends and the first cell of the next new row is current. Return ends the row and the same cell of the next
-        ''' new row is current, also where the row's move under the list's sort makes Mono go on by the old row index.
+        ''' new row is current, also where the row's move under the list's sort makes Mono go on by the old row index. A value that does
+        ''' not fit its column is refused first, as in other rows; Esc takes back what was typed into the cell and the row stays being
+        ''' typed (with nothing typed into the cell, Mono cancels the row).
         ''' </summary>
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
             If ((keyData And Keys.KeyCode) <> Keys.Tab AndAlso keyData <> Keys.Enter AndAlso keyData <> Keys.Escape) OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
