@@ -507,6 +507,78 @@ Public Class MainGridJobTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Chooses all of the box's text, types text over it key by key as the keyboard does, and leaves the box with Tab.
+    ''' </summary>
+    Private Shared Sub TypeIntoBox(ByVal box As TextBox, ByVal text As String)
+        box.SelectAll()
+        For Each ch In text
+            GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)})
+        Next
+        Assert.Equal(text, box.Text)
+        Assert.True(box.PreProcessMessage(Message.Create(box.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero)))
+    End Sub
+
+    <Fact>
+    Public Sub TextTypedIntoARunWindowsBoxIsWrittenWhenLeftAndAWrongValueOrARepeatIsRefusedOnce()
+        Dim path = WriteOrders()
+        Dim messages As New List(Of String)
+        Try
+            Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                DesignBoxesAndRecordGrid(form)
+                Dim orders = GlobalProperties.DataTables("Orders").BaseTable
+                orders.Columns("Qty").Unique = True
+                Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                Dim boxes = run.Pane.Controls.OfType(Of CustomTextBox).ToList()
+                Dim qty = boxes.Single(Function(b) b.Text = "3")
+                Dim customer = boxes.Single(Function(b) b IsNot qty)
+                For Each typed In {"4x7", "12", "15"}
+                    qty.Focus()
+                    TypeIntoBox(qty, typed)
+                    Assert.Equal(If(typed = "15", "15", "3"), qty.Text)
+                Next
+                customer.Focus()
+                TypeIntoBox(customer, "Annie")
+                Assert.Equal({"15", "Annie"}, {qty.Text, customer.Text})
+                Assert.Equal({"15", "Annie"}, {orders.Rows(0)("Qty").ToString(), orders.Rows(0)("Customer").ToString()})
+                Assert.Equal(1, messages.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnEditInTheMainGridThatMovesItsRowUnderASortLeavesARunWindowsBoxesOnTheRowTheGridsShow()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                DesignBoxesAndRecordGrid(form)
+                ClickCell(form.Grid, -1, "Qty")
+                For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
+                    Dim typed = If(style = FormStyleEnum.停靠, {"30", "Zed"}, {"40", "Yan"})
+                    Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                    Dim records = CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                    ClickCell(form.Grid, 2, "Qty")
+                    Dim customer = run.Pane.Controls.OfType(Of CustomTextBox).Single(Function(b) b.Text = CStr(form.Grid.CurrentRow.Cells("Customer").Value))
+                    Dim moved = CType(form.Grid.CurrentRow.DataBoundItem, System.Data.DataRowView).Row
+                    TypeInto(form.Grid, 2, "Qty", typed(0), Keys.Enter)
+                    Assert.Equal(form.Grid.CurrentRow.Cells("Customer").Value, customer.Text)
+                    customer.Focus()
+                    TypeIntoBox(customer, typed(1))
+                    For Each grid As DataGridView In {form.Grid, records}
+                        Assert.Equal(typed(1), grid.CurrentRow.Cells("Customer").Value)
+                    Next
+                    Assert.NotEqual(typed(1), moved("Customer"))
+                    run.Close()
+                    If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
+                Next
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SortEventsRunOnceAndReplaceAllReplacesInTheCellBeingEdited()
         Dim folder = EventCodeJobTests.NewFolder()

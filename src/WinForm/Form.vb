@@ -18,6 +18,8 @@ Namespace WinForm
         Private _mainPage As C1MainPage
         '作为下拉窗口打开时的下拉框
         Private _dropDownBox As Control
+        '正在键入的输入框: 键入的文字离开时才写入行
+        Private _typing As Control
 
         ''' <summary>
         ''' 按窗口设计建立窗口: 设计的控件放在窗口板中, 绑定了列的控件记在 _bindingMap 中
@@ -124,9 +126,11 @@ Namespace WinForm
             ElseIf TypeOf c Is ListBox Then
                 AddHandler CType(c, ListBox).SelectedIndexChanged, AddressOf Control_ValueChanged
             Else
-                AddHandler c.TextChanged, AddressOf Control_ValueChanged
+                AddHandler c.KeyDown, AddressOf Control_Typed
+                AddHandler c.KeyPress, AddressOf Control_Typed
+                AddHandler c.TextChanged, AddressOf Control_TextChanged
             End If
-            AddHandler c.Validated, AddressOf Control_ValueChanged
+            AddHandler c.Validated, AddressOf Control_Validated
         End Sub
 
         ''' <summary>
@@ -405,12 +409,37 @@ Namespace WinForm
         ''' 当前行的值在别处（主表格、记录表格）改变时控件重新显示它
         ''' </summary>
         Private Sub _view_ListChanged(ByVal sender As Object, ByVal e As ComponentModel.ListChangedEventArgs) Handles _view.ListChanged
+            '行在排序中移动而列表的位置不变时, 当前行是另一行
+            Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
+            If e.ListChangedType = ComponentModel.ListChangedType.ItemMoved AndAlso _isDataRowLoaded AndAlso (current Is Nothing OrElse current.Row IsNot _dataRow) Then LoadDataRow()
             If e.ListChangedType <> ComponentModel.ListChangedType.ItemChanged OrElse Not _isDataRowLoaded OrElse _dataRow Is Nothing OrElse e.NewIndex < 0 OrElse e.NewIndex >= _view.Count Then Exit Sub
             If CType(_view(e.NewIndex), System.Data.DataRowView).Row Is _dataRow Then LoadDataRow()
         End Sub
 
         ''' <summary>
-        ''' 控件的值写入当前行（行在排序中移动时仍是当前行）; 还不能转换为列的类型的文字（如输入到一半的日期）先不写入
+        ''' 键入输入框: 其文字离开时才写入
+        ''' </summary>
+        Private Sub Control_Typed(ByVal sender As Object, ByVal e As EventArgs)
+            _typing = CType(sender, Control)
+        End Sub
+
+        ''' <summary>
+        ''' 输入框的文字改变时写入行; 键入中的文字（如输入到一半的数或日期）不写入
+        ''' </summary>
+        Private Sub Control_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If sender IsNot _typing Then Control_ValueChanged(sender, e)
+        End Sub
+
+        ''' <summary>
+        ''' 离开控件时写入其值（键入的文字）
+        ''' </summary>
+        Private Sub Control_Validated(ByVal sender As Object, ByVal e As EventArgs)
+            If sender Is _typing Then _typing = Nothing
+            Control_ValueChanged(sender, e)
+        End Sub
+
+        ''' <summary>
+        ''' 控件的值写入当前行（行在排序中移动时仍是当前行）; 不能转换为列的类型或表的规则拒绝的值不写入, 控件重新显示行中的值
         ''' </summary>
         Private Sub Control_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
             If Not _isDataRowLoaded OrElse _dataRow Is Nothing Then Exit Sub
