@@ -359,6 +359,9 @@ Namespace WinForm
         ''' 控件显示表的当前行
         ''' </summary>
         Private Sub LoadDataRow()
+            '离开到另一窗口时输入框没有 Validated: 键入的文字先写入它显示的行
+            If _typing IsNot Nothing AndAlso _isDataRowLoaded AndAlso _dataRow IsNot Nothing AndAlso _dataRow.RowState <> DataRowState.Deleted AndAlso _dataRow.RowState <> DataRowState.Detached Then WriteValue(_typing)
+            _typing = Nothing
             Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
             _dataRow = If(current Is Nothing, Nothing, current.Row)
             _isDataRowLoaded = False
@@ -442,10 +445,19 @@ Namespace WinForm
         ''' 控件的值写入当前行（行在排序中移动时仍是当前行）; 不能转换为列的类型或表的规则拒绝的值不写入, 控件重新显示行中的值
         ''' </summary>
         Private Sub Control_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If Not _isDataRowLoaded OrElse _dataRow Is Nothing Then Exit Sub
-            Dim c As Control = CType(sender, Control)
+            If Not _isDataRowLoaded OrElse _dataRow Is Nothing OrElse Not WriteValue(CType(sender, Control)) Then Exit Sub
+            '值使行在排序中移动时, 当前行随它到新的位置
+            Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
+            Dim index As Integer = If(current IsNot Nothing AndAlso current.Row Is _dataRow, _view.Position, _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is _dataRow))
+            If index >= 0 AndAlso index <> _view.Position Then _view.Position = index Else _view.ResetCurrentItem()
+        End Sub
+
+        ''' <summary>
+        ''' 控件的值写入控件显示的行; 返回是否试着写入（值与行中的不同）
+        ''' </summary>
+        Private Function WriteValue(ByVal c As Control) As Boolean
             Dim column As System.Data.DataColumn = _dataRow.Table.Columns(_bindingMap(c))
-            If column Is Nothing Then Exit Sub
+            If column Is Nothing Then Return False
             Dim value As Object
             If TypeOf c Is CheckBox Then
                 value = CType(c, CheckBox).Checked
@@ -454,7 +466,7 @@ Namespace WinForm
             ElseIf TypeOf c Is TrackBar Then
                 value = CType(c, TrackBar).Value
             ElseIf TypeOf c Is ProgressBar OrElse TypeOf c Is CustomBarCode Then
-                Exit Sub
+                Return False
             ElseIf TypeOf c Is CheckedListBox Then
                 Dim list As CheckedListBox = CType(c, CheckedListBox)
                 value = String.Join(",", list.CheckedItems.Cast(Of Object).Select(Function(x) list.GetItemText(x)))
@@ -464,7 +476,7 @@ Namespace WinForm
                 value = c.Text
             End If
             If value Is Nothing OrElse (TypeOf value Is String AndAlso CStr(value) = "" AndAlso column.DataType IsNot GetType(String)) Then value = DBNull.Value
-            If Object.Equals(_dataRow(column), value) Then Exit Sub
+            If Object.Equals(_dataRow(column), value) Then Return False
             _isDataRowLoaded = False
             Try
                 _dataRow(column) = value
@@ -475,10 +487,7 @@ Namespace WinForm
             Finally
                 _isDataRowLoaded = True
             End Try
-            '值使行在排序中移动时, 当前行随它到新的位置
-            Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
-            Dim index As Integer = If(current IsNot Nothing AndAlso current.Row Is _dataRow, _view.Position, _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is _dataRow))
-            If index >= 0 AndAlso index <> _view.Position Then _view.Position = index Else _view.ResetCurrentItem()
-        End Sub
+            Return True
+        End Function
     End Class
 End Namespace
