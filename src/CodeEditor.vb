@@ -165,7 +165,7 @@ Partial Public Class DataCol
     End Property
 
     ''' <summary>
-    ''' 禁止重复：设置改变时成为所包装DataColumn的唯一约束；列中已有重复的值（或是主键列）时说明不能设置
+    ''' 禁止重复：设置改变时成为所包装DataColumn的唯一约束；列中已有重复的值（或是主键列）时说明不能设置，本列和它的设置表仍是原来的值
     ''' </summary>
     Public WriteOnly Property Unique() As Boolean
         Set(ByVal value As Boolean)
@@ -174,6 +174,8 @@ Partial Public Class DataCol
                     _baseColumn.Unique = value
                 Catch ex As Exception When TypeOf ex Is DataException OrElse TypeOf ex Is ArgumentException
                     MessageBox.Show("不能设置列" & _baseColumn.ColumnName & "的禁止重复：" & ex.Message, "禁止重复")
+                    If _setting IsNot Nothing Then _setting.Unique = _unique
+                    Exit Property
                 End Try
             End If
             _unique = value

@@ -67,7 +67,7 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 去掉关系及其约束；子表随此关系时改随余下的最后一个父表到子表的关系（与打开项目时相同），没有则显示全部行。返回子表是否随此关系
+    ''' 去掉关系及其约束；子表随此关系时改随余下的、在定义表中最后的父表到子表的关系（与打开项目时相同），没有则显示全部行。返回子表是否随此关系
     ''' </summary>
     Friend Function RemoveRelation(ByVal rel As DataRelation) As Boolean
         Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
@@ -77,7 +77,8 @@ Partial Module ProjectFunction
         If rel.ChildKeyConstraint IsNot Nothing Then rel.ChildTable.Constraints.Remove(rel.ChildKeyConstraint)
         If rel.ParentKeyConstraint IsNot Nothing AndAlso rel.ParentTable.Constraints.CanRemove(rel.ParentKeyConstraint) Then rel.ParentTable.Constraints.Remove(rel.ParentKeyConstraint)
         If Not followed Then Return False
-        Dim other As fxDataRelation = FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).LastOrDefault(Function(r) r.ChildTable Is rel.ChildTable AndAlso r.Path = RelationPathEnum.ParentToChild)
+        Dim rows As DataRowCollection = RelationsTable().Rows
+        Dim other As fxDataRelation = FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).Where(Function(r) r.ChildTable Is rel.ChildTable AndAlso r.Path = RelationPathEnum.ParentToChild).OrderBy(Function(r) rows.IndexOf(r.DataRow)).LastOrDefault()
         If other IsNot Nothing Then child.LinkParent(GlobalProperties.Tables(other.ParentTable.TableName), other.RelationName)
         Return True
     End Function

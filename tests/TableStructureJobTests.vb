@@ -7,7 +7,7 @@ Imports Evvivia
 <Collection("GlobalProperties")>
 Public Class TableStructureJobTests
 
-    Private Shared Function WriteProject() As String
+    Private Shared Function WriteProject(Optional ByVal more As Action(Of System.Data.DataSet) = Nothing) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim products = ds.Tables.Add("产品")
         products.Columns.Add("名称", GetType(String))
@@ -20,6 +20,7 @@ Public Class TableStructureJobTests
         orders.Rows.Add("PD01", 3)
         orders.Rows.Add("PD02", 5)
         orders.Rows.Add("PD01", 7)
+        If more IsNot Nothing Then more(ds)
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Return path
@@ -378,14 +379,15 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
-    Public Sub ARefusedEditLeavesTheChildPageAsItWasAndDeletingTheFollowedRelationFollowsTheOtherAsOpeningDoes()
-        Dim path = WriteProject()
+    Public Sub ARefusedEditLeavesTheChildPageAsItWasAndDeletingTheFollowedRelationFollowsTheLastOtherAsOpeningDoes()
+        Dim path = WriteProject(Sub(ds) ds.Tables("订单").Columns.Add("备注", GetType(String)))
         Try
             Using form = Open(path)
                 Dim messages As New List(Of String)
                 AddRelation(form, "名称", "产品", Nothing)
                 AddRelation(form, "替代品", "产品", Nothing)
-                Assert.Equal({"5"}, Quantities())
+                AddRelation(form, "名称", "备注", Nothing)
+                Assert.Empty(Quantities())
                 OnDialog(Of frmDataRelationList)(Sub(l)
                                                      l.lstRelations.SelectedItem = "产品_订单"
                                                      OnDialog(Of frmDataRelationEditor)(Sub(f)
@@ -398,13 +400,13 @@ Public Class TableStructureJobTests
                                                  End Sub, messages)
                 Click(form, "表间关系")
                 Assert.Equal(1, messages.Count)
+                Assert.Empty(Quantities())
+                DeleteRelation(form, "产品_订单3")
                 Assert.Equal({"5"}, Quantities())
-                DeleteRelation(form, "产品_订单2")
-                Assert.Equal({"3", "7"}, Quantities())
                 Click(form, "保存")
             End Using
             Using form = Open(path)
-                Assert.Equal({"3", "7"}, Quantities())
+                Assert.Equal({"5"}, Quantities())
             End Using
         Finally
             File.Delete(path)
@@ -890,6 +892,38 @@ Public Class TableStructureJobTests
                 Click(form, "表属性")
                 Assert.Equal({"2.5", "2.50", "¥1,234.50", "$250.00%", "003"}, shown)
             End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NoRepeatsRefusedOnAColumnThatHoldsRepeatsStaysOffInTheSheetTheFileAndAfterARestart()
+        Dim path = WriteProject()
+        Dim messages As New List(Of String)
+        Dim orders = Function() GlobalProperties.DataTables("订单")
+        Dim shown = True
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                SelectColumn(form, "产品")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "Unique", True)
+                                                      shown = CType(f.PropertyGrid2.SelectedObject, ColumnProperties).Unique
+                                                      f.btnOK.PerformClick()
+                                                  End Sub, messages)
+                Click(form, "表属性")
+                Assert.False(shown)
+                Assert.Contains("不能设置列产品的禁止重复", Assert.Single(messages))
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Assert.False(orders().DataCols("产品").Settings.Unique)
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "产品", "PD02", Keys.Enter)
+                Assert.Equal(4, orders().BaseTable.Rows.Count)
+            End Using
+            Assert.Single(messages)
         Finally
             File.Delete(path)
         End Try
