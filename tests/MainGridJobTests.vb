@@ -512,8 +512,9 @@ Public Class MainGridJobTests
     ''' </summary>
     Private Shared Sub TypeIntoBox(ByVal box As TextBox, ByVal text As String)
         box.SelectAll()
+        Dim wndProc = GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each ch In text
-            GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)})
+            wndProc.Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)})
         Next
         Assert.Equal(text, box.Text)
         Assert.True(box.PreProcessMessage(Message.Create(box.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero)))
