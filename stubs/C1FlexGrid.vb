@@ -307,15 +307,21 @@ Namespace C1.Win.C1FlexGrid
         ''' <summary>
         ''' A click on a cell of another row: Mono goes on by the row index it hit before the row left was ended and moved or left the list.
         ''' The current cell moves there first, and the click is taken where that cell now is. A click in the row being typed in the
-        ''' new row moves in it as Tab does: Mono sees no new row meanwhile, and the row stays in view, unended, until it is left.
+        ''' new row moves in it as Tab does: Mono sees no new row meanwhile, and the row stays in view, unended, until it is left. A value
+        ''' typed there that does not fit its column is refused first by a click anywhere but its own cell, as on Return: its editor
+        ''' keeps the keys, which the click gave to the grid.
         ''' </summary>
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             Dim hit As HitTestInfo = HitTest(e.X, e.Y)
             Dim current As Point = CurrentCellAddress
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             _clickLanded = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
-            Dim inNewRow As Boolean = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso hit.RowIndex = current.Y AndAlso current.Y = NewRowIndex AndAlso list.Position = current.Y AndAlso IsCurrentCellInEditMode
-            If inNewRow AndAlso hit.ColumnIndex <> current.X AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Exit Sub
+            Dim editingNewRow As Boolean = list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y = NewRowIndex AndAlso list.Position = current.Y AndAlso IsCurrentCellInEditMode
+            Dim inNewRow As Boolean = editingNewRow AndAlso hit.Type = DataGridViewHitTestType.Cell AndAlso hit.RowIndex = current.Y
+            If editingNewRow AndAlso Not (inNewRow AndAlso hit.ColumnIndex = current.X) AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then
+                EditingControl.Focus()
+                Exit Sub
+            End If
             If inNewRow Then
                 list.RaiseListChangedEvents = False
                 list.AllowNew = False
@@ -337,6 +343,14 @@ Namespace C1.Win.C1FlexGrid
                     list.RaiseListChangedEvents = True
                 End If
             End Try
+        End Sub
+
+        ''' <summary>
+        ''' A click on a column's header sorts only once a value typed in the new row fits its column, as on Return.
+        ''' </summary>
+        Protected Overrides Sub OnColumnHeaderMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
+            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Exit Sub
+            MyBase.OnColumnHeaderMouseClick(e)
         End Sub
 
         ''' <summary>

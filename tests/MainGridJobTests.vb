@@ -101,11 +101,14 @@ Public Class MainGridJobTests
     End Sub
 
     ''' <summary>
-    ''' Clicks the left mouse button over the cell (row -1: the column's header).
+    ''' Clicks the left mouse button over the cell (row -1: the column's header; a row past the last: the empty area below the rows),
+    ''' which first gives the grid the focus.
     ''' </summary>
     Friend Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
-        Dim r = grid.GetCellDisplayRectangle(grid.Columns(col).Index, row, False)
+        Dim r = grid.GetCellDisplayRectangle(grid.Columns(col).Index, Math.Min(row, grid.RowCount - 1), False)
+        r.Offset(0, (row - Math.Min(row, grid.RowCount - 1)) * r.Height)
         Dim args As New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)
+        grid.Select()
         For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
             GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {args})
         Next
@@ -308,6 +311,35 @@ Public Class MainGridJobTests
                     Save(form)
                 End Using
                 Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Kit//9", "Lox/Rue/"}, Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AValueThatDoesNotFitItsColumnInTheNewRowIsRefusedByAClickOutsideItsCellsAlsoUnderASort()
+        For Each sorted In {False, True}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    If sorted Then ClickCell(grid, -1, "Qty")
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Tar", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Uma", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", "x", Keys.None)
+                    ' Under the sort a click on the Price header, else on the empty area below the rows
+                    ClickCell(grid, If(sorted, -1, grid.NewRowIndex + 2), "Price")
+                    Assert.Equal({"Qty", "x", "True", "4", "5"}, {grid.CurrentCell.OwningColumn.Name, grid.EditingControl.Text, grid.EditingControl.Focused.ToString(), GlobalProperties.DataTables("Orders").BaseTable.Rows.Count.ToString(), grid.Rows.Count.ToString()})
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", Nothing, Keys.Escape)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", "5", Keys.Enter)
+                    Assert.Equal(New Drawing.Point(grid.Columns("Qty").Index, grid.NewRowIndex), grid.CurrentCellAddress)
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Lox", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Rue", Keys.Enter)
+                    Assert.Equal(7, grid.Rows.Count)
+                    Save(form)
+                End Using
+                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar/Uma/", "Lox/Rue/"}, Saved(path))
             Finally
                 File.Delete(path)
             End Try
