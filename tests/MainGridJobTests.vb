@@ -542,14 +542,14 @@ Public Class MainGridJobTests
     ''' <summary>
     ''' Chooses all of the box's text, types text over it key by key as the keyboard does, and leaves the box with Tab.
     ''' </summary>
-    Private Shared Sub TypeIntoBox(ByVal box As TextBox, ByVal text As String)
+    Private Shared Sub TypeIntoBox(ByVal box As TextBox, ByVal text As String, Optional ByVal leave As Boolean = True)
         box.SelectAll()
         Dim wndProc = GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each ch In text
             wndProc.Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)})
         Next
         Assert.Equal(text, box.Text)
-        Assert.True(box.PreProcessMessage(Message.Create(box.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero)))
+        If leave Then Assert.True(box.PreProcessMessage(Message.Create(box.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero)))
     End Sub
 
     <Fact>
@@ -605,6 +605,45 @@ Public Class MainGridJobTests
                     Assert.NotEqual(typed(1), moved("Customer"))
                     run.Close()
                     If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
+                Next
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TextTypedIntoARunWindowsBoxThatMovesItsRowUnderASortGoesIntoThatRowWhenAMainGridRowIsClicked()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                DesignBoxesAndRecordGrid(form)
+                DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
+                ClickCell(form.Grid, -1, "Qty")
+                Dim orders = GlobalProperties.DataTables("Orders").BaseTable
+                ' Widget/Ann 3 → 20 above Widget/Cid, then Gadget/Bob 7 → 55 below Sprocket/Ann
+                For Each typed In {New With {.Row = 1, .Qty = "20", .Click = 0, .Then = "Cy"}, New With {.Row = 2, .Qty = "55", .Click = 3, .Then = "Al"}}
+                    ClickCell(form.Grid, typed.Row, "Qty")
+                    Dim typedInto = CType(form.Grid.CurrentRow.DataBoundItem, System.Data.DataRowView).Row
+                    Dim clicked = CType(form.Grid.Rows(typed.Click).DataBoundItem, System.Data.DataRowView).Row
+                    Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                    Dim records = CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                    Dim boxes = run.Pane.Controls.OfType(Of CustomTextBox).ToList()
+                    Dim qty = boxes.Single(Function(b) b.Text = typedInto("Qty").ToString())
+                    qty.Focus()
+                    TypeIntoBox(qty, typed.Qty, False)
+                    ClickCell(form.Grid, typed.Click, "Qty")
+                    Application.DoEvents()
+                    Assert.Equal(typed.Qty, typedInto("Qty").ToString())
+                    For Each grid As DataGridView In {form.Grid, records}
+                        Assert.Same(clicked, CType(grid.CurrentRow.DataBoundItem, System.Data.DataRowView).Row)
+                    Next
+                    Dim customer = boxes.Single(Function(b) b IsNot qty)
+                    Assert.Equal({clicked("Qty").ToString(), clicked("Customer").ToString()}, {qty.Text, customer.Text})
+                    customer.Focus()
+                    TypeIntoBox(customer, typed.Then)
+                    Assert.Equal(typed.Then, clicked("Customer"))
+                    run.Close()
                 Next
             End Using
         Finally

@@ -359,8 +359,11 @@ Namespace WinForm
         ''' 控件显示表的当前行
         ''' </summary>
         Private Sub LoadDataRow()
-            '离开到另一窗口时输入框没有 Validated: 键入的文字先写入它显示的行
-            If _typing IsNot Nothing AndAlso _isDataRowLoaded AndAlso _dataRow IsNot Nothing AndAlso _dataRow.RowState <> DataRowState.Deleted AndAlso _dataRow.RowState <> DataRowState.Detached Then WriteValue(_typing)
+            '离开到另一窗口时输入框没有 Validated: 键入的文字在表格移到另一行之后才写入它显示的行, 控件到那时仍显示这一行
+            If _typing IsNot Nothing AndAlso _isDataRowLoaded AndAlso _dataRow IsNot Nothing AndAlso _dataRow.RowState <> DataRowState.Deleted AndAlso _dataRow.RowState <> DataRowState.Detached Then
+                If Pane.IsHandleCreated Then Pane.BeginInvoke(New MethodInvoker(AddressOf WriteTyped))
+                Exit Sub
+            End If
             _typing = Nothing
             Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
             _dataRow = If(current Is Nothing, Nothing, current.Row)
@@ -402,6 +405,18 @@ Namespace WinForm
                 End If
             Next
             _isDataRowLoaded = True
+        End Sub
+
+        ''' <summary>
+        ''' 键入的文字写入控件显示的行, 再显示当前行; 行在排序中移动时, 当前行仍是表格所在的行
+        ''' </summary>
+        Private Sub WriteTyped()
+            If _typing Is Nothing OrElse _view Is Nothing Then Exit Sub
+            Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
+            If _dataRow.RowState <> DataRowState.Deleted AndAlso _dataRow.RowState <> DataRowState.Detached Then WriteValue(_typing)
+            _typing = Nothing
+            Dim index As Integer = If(current Is Nothing, -1, _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is current.Row))
+            If index >= 0 AndAlso index <> _view.Position Then _view.Position = index Else LoadDataRow()
         End Sub
 
         Private Sub _view_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _view.CurrentChanged
