@@ -40,6 +40,7 @@ Partial Module ProjectFunction
         rel.CascadeDelete = cascadeDelete
         rel.RelationPath = CType(If(row("RelationPath") Is DBNull.Value, 0, row("RelationPath")), RelationPathEnum)
         Dim constraints As Constraint() = parent.Constraints.Cast(Of Constraint).ToArray
+        EndNewRows(parent, child)
         Try
             ds.Relations.Add(rel)
         Catch When ds.Relations.IndexOf(rel) >= 0
@@ -72,16 +73,30 @@ Partial Module ProjectFunction
     Friend Function RemoveRelation(ByVal rel As DataRelation) As Boolean
         Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
         Dim followed As Boolean = child IsNot Nothing AndAlso child.View.DataMember = rel.RelationName
+        EndNewRows(rel.ParentTable, rel.ChildTable)
         If followed Then child.UnlinkParent()
+        '关系去掉后（Mono 中）其约束仍在表中, 而关系不再指向它们; 父表列的禁止重复不去掉
+        Dim childKey As ForeignKeyConstraint = rel.ChildKeyConstraint
+        Dim parentKey As UniqueConstraint = rel.ParentKeyConstraint
         FriendProperties.DbDataset.Relations.Remove(rel)
-        If rel.ChildKeyConstraint IsNot Nothing Then rel.ChildTable.Constraints.Remove(rel.ChildKeyConstraint)
-        If rel.ParentKeyConstraint IsNot Nothing AndAlso rel.ParentTable.Constraints.CanRemove(rel.ParentKeyConstraint) Then rel.ParentTable.Constraints.Remove(rel.ParentKeyConstraint)
+        If childKey IsNot Nothing AndAlso rel.ChildTable.Constraints.Contains(childKey.ConstraintName) Then rel.ChildTable.Constraints.Remove(childKey)
+        Dim kept As Boolean = parentKey IsNot Nothing AndAlso parentKey.Columns.Length = 1 AndAlso GlobalProperties.DataTables(rel.ParentTable.TableName).DataCols(parentKey.Columns(0).ColumnName).Settings.Unique
+        If parentKey IsNot Nothing AndAlso Not kept AndAlso rel.ParentTable.Constraints.Contains(parentKey.ConstraintName) AndAlso rel.ParentTable.Constraints.CanRemove(parentKey) Then rel.ParentTable.Constraints.Remove(parentKey)
         If Not followed Then Return False
         Dim rows As DataRowCollection = RelationsTable().Rows
         Dim other As fxDataRelation = FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).Where(Function(r) r.ChildTable Is rel.ChildTable AndAlso r.Path = RelationPathEnum.ParentToChild).OrderBy(Function(r) rows.IndexOf(r.DataRow)).LastOrDefault()
         If other IsNot Nothing Then child.LinkParent(GlobalProperties.Tables(other.ParentTable.TableName), other.RelationName)
         Return True
     End Function
+
+    ''' <summary>
+    ''' 关系加入或去掉时父表和子表的视图重置：显示它们的表格先结束编辑，在新行中开始的行取消
+    ''' </summary>
+    Private Sub EndNewRows(ByVal ParamArray tables() As System.Data.DataTable)
+        For Each dt As System.Data.DataTable In tables
+            If GlobalProperties.Tables(dt.TableName) IsNot Nothing Then GlobalProperties.Tables(dt.TableName).View.EndGridEditAndNewRow()
+        Next
+    End Sub
 
     ''' <summary>
     ''' 关系改名，定义行随之改名；子表随此关系时其显示也随之改名

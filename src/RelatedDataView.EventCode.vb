@@ -26,6 +26,15 @@ Partial Friend Class RelatedDataView
     End Sub
 
     ''' <summary>
+    ''' 表格结束编辑，并取消在新行中开始的行：Mono 重置列表后按位置取消，会删去真的行，或取消了它而位置仍指向它
+    ''' </summary>
+    Friend Sub EndGridEditAndNewRow()
+        EndGridEdit()
+        Dim t As Table = EventTable()
+        If t IsNot Nothing AndAlso t.Grid IsNot Nothing AndAlso TypeOf Current Is DataRowView AndAlso CType(Current, DataRowView).IsNew Then CancelEdit()
+    End Sub
+
+    ''' <summary>
     ''' 筛选条件，设置时先后执行BeforeFilter和AfterFilter，表格先结束单元格和当前行的编辑，并取消在新行中开始而未输入的行（Mono 重置列表后按位置取消，会删去真的行）
     ''' </summary>
     Public Shadows Property Filter() As String
@@ -35,8 +44,7 @@ Partial Friend Class RelatedDataView
         Set(ByVal value As String)
             Dim t As Table = EventTable()
             EventCode.RaiseTable("BeforeFilter", t, New TableEventArgs(t))
-            EndGridEdit()
-            If t IsNot Nothing AndAlso t.Grid IsNot Nothing AndAlso TypeOf Current Is DataRowView AndAlso CType(Current, DataRowView).IsNew Then CancelEdit()
+            EndGridEditAndNewRow()
             MyBase.Filter = value
             EventCode.RaiseTable("AfterFilter", t, New TableEventArgs(t))
         End Set

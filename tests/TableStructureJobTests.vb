@@ -414,6 +414,69 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
+    Public Sub DeletingARelationRemovesItsConstraintsAlsoFromTheFileAndKeepsNoRepeatsSetOnItsParentColumn()
+        Dim path = WriteProject()
+        Dim products = Function() GlobalProperties.DataTables("产品").BaseTable
+        Dim orders = Function() GlobalProperties.DataTables("订单").BaseTable
+        Try
+            Using form = Open(path)
+                SelectColumn(form, "替代品")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "Unique", True)
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                AddRelation(form, "名称", "产品", Nothing)
+                AddRelation(form, "替代品", "产品", Nothing)
+                DeleteRelation(form, "产品_订单")
+                DeleteRelation(form, "产品_订单2")
+                Click(form, "保存")
+            End Using
+            For Each restarted In {False, True}
+                Using form = Open(path)
+                    orders().Rows.Add("PD09", 1)
+                    products().Rows.Add("PD01", "PD03")
+                    Assert.Throws(Of System.Data.ConstraintException)(Sub() products().Rows.Add("PD04", "PD03"))
+                End Using
+            Next
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RelationsAddedEditedAndDeletedWhileTheChildsGridStandsInItsNewRowLeaveItOnTheFollowedRelationsRows()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                AddRelation(form, "名称", "产品", Nothing)
+                form.tabControl1.SelectedIndex = 1
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "产品", "PD02", Keys.Tab)
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.CurrentCell.RowIndex, "数量", "9", Keys.Enter)
+                AddRelation(form, "替代品", "产品", Nothing)
+                Assert.Equal({"5", "9"}, Quantities())
+                form.Grid.CurrentCell = form.Grid(0, form.Grid.NewRowIndex)
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedItem = "产品_订单"
+                                                     OnDialog(Of frmDataRelationEditor)(Sub(f) f.btnAccept.PerformClick())
+                                                     l.btnEdit.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal(2, ProjectFunction.RelationsTable().Rows.Count)
+                form.Grid.CurrentCell = form.Grid(0, form.Grid.NewRowIndex)
+                DeleteRelation(form, "产品_订单2")
+                Assert.Equal({"3", "7"}, Quantities())
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "数量", "4", Keys.Enter)
+                Dim rows = GlobalProperties.DataTables("订单").BaseTable.Rows
+                Assert.Equal({5, 4}, {rows.Count, CInt(rows(4)("数量"))})
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ARelationAddedWhileALowerChildRowIsCurrentShowsTheParentRowsChildren()
         Dim path = WriteProject()
         Try
