@@ -415,9 +415,16 @@ Namespace WinForm
             Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
             If _dataRow.RowState <> DataRowState.Deleted AndAlso _dataRow.RowState <> DataRowState.Detached Then WriteValue(_typing)
             _typing = Nothing
-            Dim index As Integer = If(current Is Nothing, -1, _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is current.Row))
+            Dim index As Integer = If(current Is Nothing, -1, IndexOfRow(current.Row))
             If index >= 0 AndAlso index <> _view.Position Then _view.Position = index Else LoadDataRow()
         End Sub
+
+        ''' <summary>
+        ''' 行在视图中的位置, 不在其中时为 -1
+        ''' </summary>
+        Private Function IndexOfRow(ByVal row As DataRow) As Integer
+            Return _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is row)
+        End Function
 
         Private Sub _view_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _view.CurrentChanged
             LoadDataRow()
@@ -463,7 +470,7 @@ Namespace WinForm
             If Not _isDataRowLoaded OrElse _dataRow Is Nothing OrElse Not WriteValue(CType(sender, Control)) Then Exit Sub
             '值使行在排序中移动时, 当前行随它到新的位置
             Dim current As System.Data.DataRowView = TryCast(_view.Current, System.Data.DataRowView)
-            Dim index As Integer = If(current IsNot Nothing AndAlso current.Row Is _dataRow, _view.Position, _view.Cast(Of System.Data.DataRowView).ToList().FindIndex(Function(v) v.Row Is _dataRow))
+            Dim index As Integer = If(current IsNot Nothing AndAlso current.Row Is _dataRow, _view.Position, IndexOfRow(_dataRow))
             If index >= 0 AndAlso index <> _view.Position Then _view.Position = index Else _view.ResetCurrentItem()
         End Sub
 
