@@ -76,6 +76,18 @@ Public Class TableStructureJobTests
         form.Grid.CurrentCell = form.Grid(form.Grid.Columns(name).Index, 0)
     End Sub
 
+    ''' <summary>
+    ''' Sets 禁止重复 on a column of the page shown through 表属性's sheet and 确定.
+    ''' </summary>
+    Private Shared Sub SetNoRepeats(ByVal form As MainForm, ByVal name As String)
+        SelectColumn(form, name)
+        OnDialog(Of frmDataTableProperty)(Sub(f)
+                                              EditSetting(f.PropertyGrid2, "Unique", True)
+                                              f.btnOK.PerformClick()
+                                          End Sub)
+        Click(form, "表属性")
+    End Sub
+
     <Fact>
     Public Sub ColumnsAreAddedPlainAndAsExpressionsChangedAndDeletedAndKeptBySave()
         Dim path = WriteProject()
@@ -420,12 +432,7 @@ Public Class TableStructureJobTests
         Dim orders = Function() GlobalProperties.DataTables("订单").BaseTable
         Try
             Using form = Open(path)
-                SelectColumn(form, "替代品")
-                OnDialog(Of frmDataTableProperty)(Sub(f)
-                                                      EditSetting(f.PropertyGrid2, "Unique", True)
-                                                      f.btnOK.PerformClick()
-                                                  End Sub)
-                Click(form, "表属性")
+                SetNoRepeats(form, "替代品")
                 AddRelation(form, "名称", "产品", Nothing)
                 AddRelation(form, "替代品", "产品", Nothing)
                 DeleteRelation(form, "产品_订单")
@@ -1007,12 +1014,7 @@ Public Class TableStructureJobTests
                       End Sub
         Try
             Using form = Open(path)
-                SelectColumn(form, "名称")
-                OnDialog(Of frmDataTableProperty)(Sub(f)
-                                                      EditSetting(f.PropertyGrid2, "Unique", True)
-                                                      f.btnOK.PerformClick()
-                                                  End Sub)
-                Click(form, "表属性")
+                SetNoRepeats(form, "名称")
                 refused(form, form.Grid.NewRowIndex, "PD01")
                 refused(form, 1, "pd01")
                 Assert.Equal({"PD01", "PD02"}, names())
