@@ -76,6 +76,8 @@ Namespace C1.Win.C1FlexGrid
         Private _clickLanded As Boolean
         ' The row begun last in a grid's new row, and its values then
         Private Shared _begun As DataRowView, _begunValues As Object()
+        ' Mono's mark of its new row in edit, which only its cancel and end of an edit take back
+        Private Shared ReadOnly NewRowEditing As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 
         ''' <summary>Raised when a cell is about to be edited.</summary>
         Public Event BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
@@ -156,7 +158,21 @@ Namespace C1.Win.C1FlexGrid
             Finally
                 list.RaiseListChangedEvents = True
             End Try
-            If list.IndexOf(drv) <> rowIndex Then list.ResetBindings(False)
+            If list.IndexOf(drv) = rowIndex Then Exit Sub
+            If list.Count > 0 Then list.ResetBindings(False) Else ReadAnew()
+        End Sub
+
+        ''' <summary>
+        ''' With no row left in the list, Mono would lose the current cell that the end of its edit goes on with: the rows are read anew
+        ''' once that has ended, and the current cell stays in the new row.
+        ''' </summary>
+        Private Sub ReadAnew()
+            If Not IsHandleCreated Then Exit Sub
+            BeginInvoke(New MethodInvoker(Sub()
+                                              Dim cell As Point = CurrentCellAddress
+                                              CType(DataSource, BindingSource).ResetBindings(False)
+                                              If cell.Y >= 0 AndAlso NewRowIndex >= 0 Then CurrentCell = Rows(NewRowIndex).Cells(cell.X)
+                                          End Sub))
         End Sub
 
         ''' <summary>
@@ -167,6 +183,7 @@ Namespace C1.Win.C1FlexGrid
         ''' </summary>
         Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
             If _leavingNewRow OrElse _addingRow OrElse _deletingRows OrElse (DataSource IsNot Nothing AndAlso NewRowIndex <> BindingContext(DataSource, DataMember).Count) Then Exit Sub
+            Dim column As Integer = CurrentCellAddress.X
             _addingRow = True
             Try
                 If NewRowIndex > 0 Then MyBase.SetCurrentCellAddressCore(CurrentCellAddress.X, NewRowIndex - 1, True, False, False) Else MyBase.SetCurrentCellAddressCore(-1, -1, True, False, False)
@@ -174,6 +191,8 @@ Namespace C1.Win.C1FlexGrid
             Finally
                 _addingRow = False
             End Try
+            ' With no row above, Mono comes back at the first cell: the cell aimed at is current
+            If CurrentCellAddress.Y = NewRowIndex AndAlso CurrentCellAddress.X <> column AndAlso column >= 0 Then SetCurrentCellAddressCore(column, NewRowIndex, True, False, False)
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             _begun = If(list Is Nothing, Nothing, TryCast(list.Current, DataRowView))
             If _begun IsNot Nothing Then _begunValues = _begun.Row.ItemArray
@@ -214,7 +233,7 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>
         ''' Leaving the new row, Mono cancels the row begun in it and enters the new row again: no row is begun then.
-        ''' A move to another cell of the new row without an edit goes through the row above. An edit of the new row ends before
+        ''' A move to another cell of the new row with no row begun there goes through the row above. An edit of the new row ends before
         ''' the current cell leaves for another row: the row it commits may leave the list, and Mono would move by the old rows.
         ''' Leaving another row, its edit ends first, the list announcing the row's move, and the current cell goes to the row aimed at
         ''' where the list now holds it.
@@ -224,6 +243,23 @@ Namespace C1.Win.C1FlexGrid
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             If Not _endingRowEdit Then _aimedAt = New Point(-1, -1)
             If _clickLanded Then throughMouseClick = False
+            ' Leaving the row begun in the new row with no other row for no cell (the grid is unbound or disposed, or the list removed
+            ' the row): Mono would cancel the row and lose the current cell with it. The cell is left with Mono seeing no new row, its
+            ' new row is no longer in edit, and the row is cancelled unless the list did
+            Dim onlyBegun As DataRowView = If(rowIndex < 0 AndAlso current.Y = 0 AndAlso NewRowIndex = 0 AndAlso RowCount = 1, TryCast(Rows.SharedRow(0).DataBoundItem, DataRowView), Nothing)
+            If onlyBegun IsNot Nothing AndAlso onlyBegun.Row.RowState = DataRowState.Detached AndAlso list IsNot Nothing Then
+                list.RaiseListChangedEvents = False
+                list.AllowNew = False
+                Try
+                    MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+                Finally
+                    list.AllowNew = True
+                    list.RaiseListChangedEvents = True
+                End Try
+                NewRowEditing.SetValue(Me, False)
+                If list.Count > 0 AndAlso list.Current Is onlyBegun Then list.CancelEdit()
+                Return True
+            End If
             ' Mono moves a current cell whose row the list removed to the next row; when that is the new row of a grid that lags the list
             ' (another grid on the list cancelled the row it began), the list's current row is current
             ' (selected there, as after a move whose row was found anew)
@@ -265,9 +301,10 @@ Namespace C1.Win.C1FlexGrid
             End If
             ' A value that does not fit its column is refused as in other rows: Mono, failing to commit it, would end the row's edit
             If IsCurrentCellInEditMode AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return False
-            If rowIndex = current.Y AndAlso IsCurrentCellInEditMode AndAlso list IsNot Nothing AndAlso list.Position = current.Y Then
+            If rowIndex = current.Y AndAlso list IsNot Nothing AndAlso list.Position = current.Y Then
                 ' The row begun stays in the list, in view whatever the list's filter or sort, until it is left: Mono sees no new row while
-                ' the current cell moves in it, and the next cell is edited
+                ' the current cell moves in it, and the next cell is edited when the cell left was
+                Dim editing As Boolean = IsCurrentCellInEditMode
                 list.RaiseListChangedEvents = False
                 list.AllowNew = False
                 Try
@@ -276,7 +313,7 @@ Namespace C1.Win.C1FlexGrid
                     list.AllowNew = True
                     list.RaiseListChangedEvents = True
                 End Try
-                Return BeginEdit(True)
+                Return Not editing OrElse BeginEdit(True)
             End If
             ' The row the edit commits may move under the list's sort: the current cell goes to the row aimed at where the list now holds it
             Dim aimedRow As Object = If(list IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex < current.Y AndAlso rowIndex < list.Count, list(rowIndex), Nothing)
@@ -358,7 +395,7 @@ Namespace C1.Win.C1FlexGrid
         ''' last cell the row ends and the first cell of the next new row is current. Return ends the row and the same cell of the next
         ''' new row is current, also where the row's move under the list's sort makes Mono go on by the old row index. A value that does
         ''' not fit its column is refused first, as in other rows; Esc takes back what was typed into the cell and the row stays being
-        ''' typed (with nothing typed into the cell, Mono cancels the row).
+        ''' typed (with nothing typed into the cell, Mono cancels the row, unless it is the grid's only row).
         ''' </summary>
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
             If ((keyData And Keys.KeyCode) <> Keys.Tab AndAlso keyData <> Keys.Enter AndAlso keyData <> Keys.Escape) OrElse Not IsCurrentCellInEditMode OrElse CurrentCellAddress.Y <> NewRowIndex Then Return MyBase.ProcessDialogKey(keyData)
@@ -366,7 +403,7 @@ Namespace C1.Win.C1FlexGrid
             If keyData = Keys.Escape Then
                 Dim list As BindingSource = TryCast(DataSource, BindingSource)
                 Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
-                If list Is Nothing OrElse list.Position <> cell.Y OrElse editor Is Nothing OrElse Not editor.EditingControlValueChanged Then Return MyBase.ProcessDialogKey(keyData)
+                If list Is Nothing OrElse list.Position <> cell.Y OrElse editor Is Nothing OrElse (Not editor.EditingControlValueChanged AndAlso cell.Y > 0) Then Return MyBase.ProcessDialogKey(keyData)
                 editor.EditingControlFormattedValue = CurrentCell.FormattedValue
                 editor.EditingControlValueChanged = False
                 Return True

@@ -67,9 +67,9 @@ Public Class MainGridJobTests
     End Sub
 
     ''' <summary>
-    ''' Writes a project whose table Orders holds four rows.
+    ''' Writes a project whose table Orders holds four rows (none: empty).
     ''' </summary>
-    Private Shared Function WriteOrders() As String
+    Private Shared Function WriteOrders(Optional ByVal none As Boolean = False) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim orders = ds.Tables.Add("Orders")
         orders.Columns.Add("Product", GetType(String))
@@ -80,6 +80,7 @@ Public Class MainGridJobTests
         orders.Rows.Add("Gadget", "Bob", 7, 10)
         orders.Rows.Add("Widget", "Cid", 1, 2.5)
         orders.Rows.Add("Sprocket", "Ann", 12, 0.75)
+        If none Then orders.Rows.Clear()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Return path
@@ -286,6 +287,41 @@ Public Class MainGridJobTests
                     Save(form)
                 End Using
                 Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Axle/Kim/9"}, Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TheFirstRowTypedIntoAGridShowingNoRowsGoesIntoTheCellsClickedAndIsKeptOnceAlsoWhenItLeavesTheList()
+        ' An empty table; four rows under 空值 on Customer, which shows none and not the rows typed
+        For Each none In {True, False}
+            Dim path = WriteOrders(none)
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    If Not none Then
+                        grid.CurrentCell = grid.Rows(0).Cells("Customer")
+                        MainWindowTests.RibbonButton(form, "空值").PerformClick()
+                    End If
+                    For Each value In {"Cog", "Dan"}
+                        ClickCell(grid, grid.NewRowIndex, "Qty")
+                        ClickCell(grid, grid.CurrentCellAddress.Y, "Qty")
+                        Assert.Equal("Qty", grid.CurrentCell.OwningColumn.Name)
+                        grid.BeginEdit(True)
+                        grid.EditingControl.Text = "7"
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", Nothing, Keys.Tab)
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Price", "2.5", Keys.None)
+                        ClickCell(grid, grid.CurrentCellAddress.Y, "Customer")
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", value, If(value = "Cog", Keys.Enter, Keys.None))
+                        If value = "Dan" Then ClickCell(grid, grid.NewRowIndex + 2, "Qty")
+                        Application.DoEvents()
+                        Assert.Equal(If(none, {"7 2.5", "7 2.5"}.Take(If(value = "Cog", 1, 2)), {}), ExtendTableJobTests.Shown(grid, "Qty", "Price"))
+                    Next
+                    Save(form)
+                End Using
+                Assert.Equal(If(none, {}, {"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}).Concat({"/Cog/2.5", "/Dan/2.5"}), Saved(path))
             Finally
                 File.Delete(path)
             End Try
