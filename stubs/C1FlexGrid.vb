@@ -267,8 +267,22 @@ Namespace C1.Win.C1FlexGrid
                 If Not _endingRowEdit Then _aimedAt = New Point(columnIndex, rowIndex) : _landedAt = New Point(columnIndex, list.Position)
                 rowIndex = list.Position
             End If
-            ' A row begun in another grid's new row and not typed into is not added when this grid moves the list's position, also from that row
-            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso Not IsCurrentCellInEditMode)) AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then list.CancelEdit()
+            ' A row begun in another grid's new row and not typed into is not added when this grid moves the list's position, also from that
+            ' row; the rows below it here, and the new row, move up
+            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso Not IsCurrentCellInEditMode)) AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then
+                Dim cancelled As Integer = list.Position, shown As Integer = RowCount
+                list.CancelEdit()
+                If rowIndex > cancelled AndAlso RowCount < shown AndAlso Not _endingRowEdit Then
+                    _aimedAt = New Point(columnIndex, rowIndex)
+                    _landedAt = New Point(columnIndex, rowIndex - 1)
+                    _endingRowEdit = True
+                    Try
+                        Return SetCurrentCellAddressCore(columnIndex, rowIndex - 1, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+                    Finally
+                        _endingRowEdit = False
+                    End Try
+                End If
+            End If
             If Not _endingRowEdit AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y <> NewRowIndex AndAlso rowIndex <> current.Y AndAlso list.Position = current.Y Then
                 If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
                 Dim target As Object = If(rowIndex >= 0 AndAlso rowIndex < list.Count, list(rowIndex), Nothing)

@@ -523,6 +523,9 @@ Public Class MainGridJobTests
                     For Each grid In {CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid, CType(run.Controls("Table1"), CustomTable).Grid}
                         TypeInto(grid, grid.NewRowIndex, "Product", "Nail", Keys.Tab)
                         TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Eve", Keys.Enter)
+                        ClickCell(form.Grid, form.Grid.NewRowIndex, "Product")
+                        Assert.Equal(form.Grid.NewRowIndex, form.Grid.CurrentCellAddress.Y)
+                        TypeInto(form.Grid, form.Grid.NewRowIndex, "Product", "Rod", Keys.Enter)
                         ClickCell(form.Grid, 1, "Qty")
                         Assert.Equal(1, grid.CurrentCellAddress.Y)
                         Assert.Equal({1}, grid.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex).Distinct())
@@ -535,7 +538,7 @@ Public Class MainGridJobTests
                 Next
                 Save(form)
             End Using
-            Dim typed = {"Nail/Eve/", "Bolt/Dan/"}
+            Dim typed = {"Nail/Eve/", "Rod//", "Bolt/Dan/"}
             Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}.Concat(Enumerable.Repeat(typed, 4).SelectMany(Function(t) t)), Saved(path))
         Finally
             File.Delete(path)
