@@ -356,6 +356,13 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>
+        ''' Reading the rows anew, Mono deselects its new row, which they no longer hold, by its index.
+        ''' </summary>
+        Protected Overrides Sub SetSelectedRowCore(ByVal rowIndex As Integer, ByVal selected As Boolean)
+            If selected OrElse (rowIndex >= 0 AndAlso rowIndex < RowCount) Then MyBase.SetSelectedRowCore(rowIndex, selected)
+        End Sub
+
+        ''' <summary>
         ''' A click on a cell of another row: Mono goes on by the row index it hit before the row left was ended and moved or left the list.
         ''' The current cell moves there first, and the click is taken where that cell now is. A click in the row being typed in the
         ''' new row moves in it as Tab does: Mono sees no new row meanwhile, and the row stays in view, unended, until it is left. A value
@@ -395,6 +402,15 @@ Namespace C1.Win.C1FlexGrid
                 End If
             End Try
         End Sub
+
+        ''' <summary>
+        ''' Ends the edit of the current cell. A value typed in the new row that does not fit its column is refused, as on Return: Mono
+        ''' would end the row's edit without it and add the row.
+        ''' </summary>
+        Public Shadows Function EndEdit() As Boolean
+            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return False
+            Return MyBase.EndEdit()
+        End Function
 
         ''' <summary>
         ''' A click on a column's header sorts only once a value typed in the new row fits its column, as on Return.
@@ -468,7 +484,12 @@ Namespace C1.Win.C1FlexGrid
         ''' current cell is left before.
         ''' </summary>
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-            If disposing AndAlso Not IsDisposed Then CurrentCell = Nothing
+            If disposing AndAlso Not IsDisposed Then
+                ' A value left in the new row that does not fit its column is taken back, so that the cell can be left
+                Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
+                If editor IsNot Nothing AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then editor.EditingControlFormattedValue = CurrentCell.FormattedValue
+                CurrentCell = Nothing
+            End If
             MyBase.Dispose(disposing)
         End Sub
 

@@ -102,11 +102,11 @@ Public Class MainGridJobTests
     End Sub
 
     ''' <summary>
-    ''' Clicks the left mouse button over the cell (row -1: the column's header; a row past the last: the empty area below the rows),
-    ''' which first gives the grid the focus.
+    ''' Clicks the left mouse button over the cell (row -1: the column's header; a row past the last: the empty area below the rows;
+    ''' col Nothing: the row's header), which first gives the grid the focus.
     ''' </summary>
     Friend Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
-        Dim r = grid.GetCellDisplayRectangle(grid.Columns(col).Index, Math.Min(row, grid.RowCount - 1), False)
+        Dim r = grid.GetCellDisplayRectangle(If(col Is Nothing, -1, grid.Columns(col).Index), Math.Min(row, grid.RowCount - 1), False)
         r.Offset(0, (row - Math.Min(row, grid.RowCount - 1)) * r.Height)
         Dim args As New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)
         grid.Select()
@@ -376,6 +376,59 @@ Public Class MainGridJobTests
                     Save(form)
                 End Using
                 Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar/Uma/", "Lox/Rue/"}, Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ANewRowTypedUnderASortAfterARowWasChosenByItsHeaderIsKeptInItsPlace()
+        For Each leave In {Keys.Enter, Keys.Tab, Keys.None}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    ' Widget/Ann's row header, after the sort (before it for a click)
+                    If leave = Keys.None Then ClickCell(grid, 0, Nothing)
+                    ClickCell(grid, -1, "Qty")
+                    If leave <> Keys.None Then ClickCell(grid, 1, Nothing)
+                    ClickCell(grid, grid.NewRowIndex, "Product")
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Ivy", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Jan", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "6", leave)
+                    If leave = Keys.Tab Then TypeInto(grid, grid.CurrentCellAddress.Y, "Price", "2", Keys.Tab)
+                    If leave = Keys.None Then ClickCell(grid, 0, "Qty")
+                    Assert.Equal({"Widget Cid", "Widget Ann", "Ivy Jan", "Gadget Bob", "Sprocket Ann"}, ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                End Using
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SavingOrClosingWithAValueThatDoesNotFitItsColumnLeftInTheNewRowAddsNoRowWithIt()
+        For Each sorted In {False, True}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    If sorted Then ClickCell(grid, -1, "Qty")
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Tar", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Uma", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "x", Keys.None)
+                    Save(form)
+                    Assert.Equal({"Qty", "x", "4", "5"}, {grid.CurrentCell.OwningColumn.Name, grid.EditingControl.Text, GlobalProperties.DataTables("Orders").BaseTable.Rows.Count.ToString(), grid.Rows.Count.ToString()})
+                    Assert.Equal(4, Saved(path).Length)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", Nothing, Keys.Escape)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "5", Keys.Enter)
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Lox", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Rue", Keys.Tab)
+                    TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "y", Keys.None)
+                    form.Close()
+                End Using
+                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar/Uma/"}, Saved(path))
             Finally
                 File.Delete(path)
             End Try
