@@ -74,6 +74,8 @@ Namespace C1.Win.C1FlexGrid
         Private _aimedAt, _landedAt As Point
         ' A click on another row made the cell it lands on current before Mono takes the click: Mono does not take it as a click on the current cell
         Private _clickLanded As Boolean
+        ' The row under a press of the mouse button, before the focus that the press moves writes a value that moves rows
+        Private _pressed As Object
         ' The row begun last in a grid's new row, and its values then
         Private Shared _begun As DataRowView, _begunValues As Object()
         ' Mono's mark of its new row in edit, which only its cancel and end of an edit take back
@@ -373,6 +375,12 @@ Namespace C1.Win.C1FlexGrid
             Dim hit As HitTestInfo = HitTest(e.X, e.Y)
             Dim current As Point = CurrentCellAddress
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            ' The row pressed moved under the list's sort as the press moved the focus: the press is taken where that row now is
+            Dim moved As Integer = If(_pressed Is Nothing OrElse list Is Nothing, -1, list.IndexOf(_pressed))
+            If hit.Type = DataGridViewHitTestType.Cell AndAlso moved >= 0 AndAlso moved <> hit.RowIndex AndAlso GetCellDisplayRectangle(hit.ColumnIndex, moved, False).Height > 0 Then
+                e = New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y - GetCellDisplayRectangle(hit.ColumnIndex, hit.RowIndex, False).Y + GetCellDisplayRectangle(hit.ColumnIndex, moved, False).Y, e.Delta)
+                hit = HitTest(e.X, e.Y)
+            End If
             _clickLanded = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
             Dim editingNewRow As Boolean = list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y = NewRowIndex AndAlso list.Position = current.Y AndAlso IsCurrentCellInEditMode
             Dim inNewRow As Boolean = editingNewRow AndAlso hit.Type = DataGridViewHitTestType.Cell AndAlso hit.RowIndex = current.Y
@@ -411,6 +419,24 @@ Namespace C1.Win.C1FlexGrid
             If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return False
             Return MyBase.EndEdit()
         End Function
+
+        ''' <summary>
+        ''' A press of the mouse button first moves the focus, and a value written as a box is left may move the rows under the list's
+        ''' sort before Mono takes the press: the row pressed is kept for it.
+        ''' </summary>
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg <> &H201 Then
+                MyBase.WndProc(m)
+                Exit Sub
+            End If
+            Dim hit As HitTestInfo = HitTest(CShort(m.LParam.ToInt32() And &HFFFF), CShort(m.LParam.ToInt32() >> 16))
+            _pressed = If(hit.Type = DataGridViewHitTestType.Cell AndAlso hit.RowIndex <> NewRowIndex, Rows.SharedRow(hit.RowIndex).DataBoundItem, Nothing)
+            Try
+                MyBase.WndProc(m)
+            Finally
+                _pressed = Nothing
+            End Try
+        End Sub
 
         ''' <summary>
         ''' A click on a column's header sorts only once a value typed in the new row fits its column, as on Return.

@@ -103,15 +103,14 @@ Public Class MainGridJobTests
 
     ''' <summary>
     ''' Clicks the left mouse button over the cell (row -1: the column's header; a row past the last: the empty area below the rows;
-    ''' col Nothing: the row's header), which first gives the grid the focus.
+    ''' col Nothing: the row's header) as the mouse does, which first gives the grid the focus.
     ''' </summary>
     Friend Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
         Dim r = grid.GetCellDisplayRectangle(If(col Is Nothing, -1, grid.Columns(col).Index), Math.Min(row, grid.RowCount - 1), False)
         r.Offset(0, (row - Math.Min(row, grid.RowCount - 1)) * r.Height)
-        Dim args As New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)
-        grid.Select()
-        For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
-            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {args})
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each msg In {&H201, &H202}
+            wndProc.Invoke(grid, {Message.Create(grid.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr((r.Y + 5) << 16 Or (r.X + 5)))})
         Next
     End Sub
 
@@ -705,7 +704,7 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
-    Public Sub TextTypedIntoARunWindowsBoxThatMovesItsRowUnderASortGoesIntoThatRowWhenAMainGridRowIsClicked()
+    Public Sub TextTypedIntoARunWindowsBoxThatMovesItsRowUnderASortGoesIntoThatRowWhenAMainGridOrRecordGridRowIsClicked()
         Dim path = WriteOrders()
         Try
             Using form = MainWindowTests.OpenMainForm(path)
@@ -713,8 +712,9 @@ Public Class MainGridJobTests
                 DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
                 ClickCell(form.Grid, -1, "Qty")
                 Dim orders = GlobalProperties.DataTables("Orders").BaseTable
-                ' Widget/Ann 3 → 20 above Widget/Cid, then Gadget/Bob 7 → 55 below Sprocket/Ann
-                For Each typed In {New With {.Row = 1, .Qty = "20", .Click = 0, .Then = "Cy"}, New With {.Row = 2, .Qty = "55", .Click = 3, .Then = "Al"}}
+                ' Widget/Ann 3 → 20 above Widget/Cid, then Gadget/Bob 7 → 55 below Sprocket/Ann; then a click in the window's own record grid,
+                ' on the row whose place Widget/Cy 1 → 30 takes
+                For Each typed In {New With {.Row = 1, .Qty = "20", .Click = 0, .Then = "Cy", .Records = False}, New With {.Row = 2, .Qty = "55", .Click = 3, .Then = "Al", .Records = False}, New With {.Row = 0, .Qty = "30", .Click = 2, .Then = "Bo", .Records = True}}
                     ClickCell(form.Grid, typed.Row, "Qty")
                     Dim typedInto = CType(form.Grid.CurrentRow.DataBoundItem, System.Data.DataRowView).Row
                     Dim clicked = CType(form.Grid.Rows(typed.Click).DataBoundItem, System.Data.DataRowView).Row
@@ -724,9 +724,10 @@ Public Class MainGridJobTests
                     Dim qty = boxes.Single(Function(b) b.Text = typedInto("Qty").ToString())
                     qty.Focus()
                     TypeIntoBox(qty, typed.Qty, False)
-                    ClickCell(form.Grid, typed.Click, "Qty")
+                    ClickCell(If(typed.Records, records, form.Grid), typed.Click, "Qty")
                     Application.DoEvents()
                     Assert.Equal(typed.Qty, typedInto("Qty").ToString())
+                    Assert.False(records.IsCurrentCellInEditMode)
                     For Each grid As DataGridView In {form.Grid, records}
                         Assert.Same(clicked, CType(grid.CurrentRow.DataBoundItem, System.Data.DataRowView).Row)
                     Next
