@@ -39,6 +39,7 @@ Partial Module ProjectFunction
         rel.CascadeUpdate = cascadeUpdate
         rel.CascadeDelete = cascadeDelete
         rel.RelationPath = CType(If(row("RelationPath") Is DBNull.Value, 0, row("RelationPath")), RelationPathEnum)
+        If link AndAlso rel.Path = RelationPathEnum.ParentToChild AndAlso GlobalProperties.Tables(parent.TableName).IsChildOf(GlobalProperties.Tables(child.TableName)) Then Throw New ArgumentException("父表 " & parent.TableName & " 已随子表 " & child.TableName & " 的行显示，关联方向不能是父表到子表！")
         Dim constraints As Constraint() = parent.Constraints.Cast(Of Constraint).ToArray
         EndNewRows(parent, child)
         Try

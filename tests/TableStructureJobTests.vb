@@ -272,13 +272,13 @@ Public Class TableStructureJobTests
         Click(form, "表间关系")
     End Sub
 
-    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild)
+    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild, Optional ByVal reverse As Boolean = False)
         OnDialog(Of frmDataRelationList)(Sub(l)
                                              OnDialog(Of frmDataRelationEditor)(Sub(f)
-                                                                                    f.cmbParentTable.SelectedItem = "产品"
-                                                                                    f.cmbChildTable.SelectedItem = "订单"
+                                                                                    f.cmbParentTable.SelectedItem = If(reverse, "订单", "产品")
+                                                                                    f.cmbChildTable.SelectedItem = If(reverse, "产品", "订单")
                                                                                     f.grdCols.Rows.Add(parentCol, childCol)
-                                                                                    f.CascateDelete.Checked = True
+                                                                                    f.CascateDelete.Checked = Not reverse
                                                                                     f.cmRelationTable.SelectedIndex = CInt(path)
                                                                                     f.btnAccept.PerformClick()
                                                                                     If f.Visible Then f.Close()
@@ -384,6 +384,28 @@ Public Class TableStructureJobTests
             End Using
             Using form = Open(path)
                 Assert.Equal(1, GlobalProperties.Relations.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARelationThatWouldMakeATableFollowItselfIsRefusedAndTheFirstKeepsWorking()
+        Dim path = WriteProject()
+        Try
+            Using form = Open(path)
+                Dim messages As New List(Of String)
+                AddRelation(form, "名称", "产品", Nothing)
+                Dim constraints = Function() GlobalProperties.DataTables("产品").BaseTable.Constraints.Count + GlobalProperties.DataTables("订单").BaseTable.Constraints.Count
+                Dim before = constraints()
+                AddRelation(form, "产品", "名称", messages, reverse:=True)
+                Assert.Equal(1, messages.Count)
+                Assert.Equal({"产品_订单"}, GlobalProperties.Relations.Cast(Of System.Data.DataRelation).Select(Function(r) r.RelationName))
+                Assert.Equal({1, before}, {ProjectFunction.RelationsTable().Rows.Count, constraints()})
+                Assert.Null(GlobalProperties.Tables("产品")._parentTable)
+                form.Grid.CurrentCell = form.Grid(0, 1)
+                Assert.Equal({"5"}, Quantities())
             End Using
         Finally
             File.Delete(path)
