@@ -269,10 +269,12 @@ Namespace C1.Win.C1FlexGrid
                 If Not _endingRowEdit Then _aimedAt = New Point(columnIndex, rowIndex) : _landedAt = New Point(columnIndex, list.Position)
                 rowIndex = list.Position
             End If
-            ' A row begun in another grid's new row and not typed into is not added when this grid moves the list's position, also from that
-            ' row; the rows below it here, and the new row, move up
-            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso Not IsCurrentCellInEditMode)) AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then
+            ' A row begun in another grid's new row and not typed into (an editor opened there holds nothing typed) is not added when this grid
+            ' moves the list's position, also from that row; the rows below it here, and the new row, move up
+            Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
+            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso (Not IsCurrentCellInEditMode OrElse (editor IsNot Nothing AndAlso Not editor.EditingControlValueChanged)))) AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then
                 Dim cancelled As Integer = list.Position, shown As Integer = RowCount
+                If IsCurrentCellInEditMode AndAlso current.Y <> NewRowIndex Then MyBase.CancelEdit()
                 list.CancelEdit()
                 If rowIndex > cancelled AndAlso RowCount < shown AndAlso Not _endingRowEdit Then
                     _aimedAt = New Point(columnIndex, rowIndex)

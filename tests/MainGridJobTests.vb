@@ -575,6 +575,8 @@ Public Class MainGridJobTests
                     For Each grid In {CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid, CType(run.Controls("Table1"), CustomTable).Grid}
                         TypeInto(grid, grid.NewRowIndex, "Product", "Nail", Keys.Tab)
                         TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Eve", Keys.Enter)
+                        ' The row the record grid began shows in the main grid, its current cell there: a click on that cell, then on the new row
+                        ClickCell(form.Grid, form.Grid.CurrentCellAddress.Y, "Product")
                         ClickCell(form.Grid, form.Grid.NewRowIndex, "Product")
                         Assert.Equal(form.Grid.NewRowIndex, form.Grid.CurrentCellAddress.Y)
                         TypeInto(form.Grid, form.Grid.NewRowIndex, "Product", "Rod", Keys.Enter)
