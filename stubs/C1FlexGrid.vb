@@ -74,6 +74,8 @@ Namespace C1.Win.C1FlexGrid
         Private _aimedAt, _landedAt As Point
         ' A click on another row made the cell it lands on current before Mono takes the click: Mono does not take it as a click on the current cell
         Private _clickLanded As Boolean
+        ' The column of the new row that Tab past the last cell goes to once the rows are read anew
+        Private _nextColumn As Integer = -1
         ' The row under a press of the mouse button, before the focus that the press moves writes a value that moves rows
         Private _pressed As Object
         ' The row begun last in a grid's new row, and its values then
@@ -173,7 +175,8 @@ Namespace C1.Win.C1FlexGrid
             BeginInvoke(New MethodInvoker(Sub()
                                               Dim cell As Point = CurrentCellAddress
                                               CType(DataSource, BindingSource).ResetBindings(False)
-                                              If cell.Y >= 0 AndAlso NewRowIndex >= 0 Then CurrentCell = Rows(NewRowIndex).Cells(cell.X)
+                                              If cell.Y >= 0 AndAlso NewRowIndex >= 0 Then CurrentCell = Rows(NewRowIndex).Cells(If(_nextColumn >= 0, _nextColumn, cell.X))
+                                              _nextColumn = -1
                                           End Sub))
         End Sub
 
@@ -478,7 +481,8 @@ Namespace C1.Win.C1FlexGrid
             If nextColumn IsNot Nothing Then
                 CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
             ElseIf EndEdit() AndAlso Not back Then
-                CurrentCell = Rows(NewRowIndex).Cells(shown.First().Index)
+                ' A row that left the list with no row in it: the current cell goes there once the rows are read anew
+                If TypeOf DataSource Is BindingSource AndAlso CType(DataSource, BindingSource).Count = 0 Then _nextColumn = shown.First().Index Else CurrentCell = Rows(NewRowIndex).Cells(shown.First().Index)
             End If
             Return True
         End Function

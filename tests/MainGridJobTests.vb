@@ -304,7 +304,8 @@ Public Class MainGridJobTests
                         grid.CurrentCell = grid.Rows(0).Cells("Customer")
                         MainWindowTests.RibbonButton(form, "空值").PerformClick()
                     End If
-                    For Each value In {"Cog", "Dan"}
+                    ' Left with Return, a click below the rows, Tab past the last cell
+                    For Each value In {"Cog", "Dan", "Eve"}
                         ClickCell(grid, grid.NewRowIndex, "Qty")
                         ClickCell(grid, grid.CurrentCellAddress.Y, "Qty")
                         Assert.Equal("Qty", grid.CurrentCell.OwningColumn.Name)
@@ -313,14 +314,19 @@ Public Class MainGridJobTests
                         TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", Nothing, Keys.Tab)
                         TypeInto(grid, grid.CurrentCellAddress.Y, "Price", "2.5", Keys.None)
                         ClickCell(grid, grid.CurrentCellAddress.Y, "Customer")
-                        TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", value, If(value = "Cog", Keys.Enter, Keys.None))
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", value, If(value = "Dan", Keys.None, If(value = "Cog", Keys.Enter, Keys.Tab)))
                         If value = "Dan" Then ClickCell(grid, grid.NewRowIndex + 2, "Qty")
+                        If value = "Eve" Then
+                            TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", Nothing, Keys.Tab)
+                            TypeInto(grid, grid.CurrentCellAddress.Y, "Price", Nothing, Keys.Tab)
+                        End If
                         Application.DoEvents()
-                        Assert.Equal(If(none, {"7 2.5", "7 2.5"}.Take(If(value = "Cog", 1, 2)), {}), ExtendTableJobTests.Shown(grid, "Qty", "Price"))
+                        Assert.Equal(If(none, Enumerable.Repeat("7 2.5", Array.IndexOf({"Cog", "Dan", "Eve"}, value) + 1), {}), ExtendTableJobTests.Shown(grid, "Qty", "Price"))
                     Next
+                    Assert.Equal(New Drawing.Point(0, grid.NewRowIndex), grid.CurrentCellAddress)
                     Save(form)
                 End Using
-                Assert.Equal(If(none, {}, {"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}).Concat({"/Cog/2.5", "/Dan/2.5"}), Saved(path))
+                Assert.Equal(If(none, {}, {"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}).Concat({"/Cog/2.5", "/Dan/2.5", "/Eve/2.5"}), Saved(path))
             Finally
                 File.Delete(path)
             End Try
