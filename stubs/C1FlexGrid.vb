@@ -253,14 +253,7 @@ Namespace C1.Win.C1FlexGrid
             ' new row is no longer in edit, and the row is cancelled unless the list did
             Dim onlyBegun As DataRowView = If(rowIndex < 0 AndAlso current.Y = 0 AndAlso NewRowIndex = 0 AndAlso RowCount = 1, TryCast(Rows.SharedRow(0).DataBoundItem, DataRowView), Nothing)
             If onlyBegun IsNot Nothing AndAlso onlyBegun.Row.RowState = DataRowState.Detached AndAlso list IsNot Nothing Then
-                list.RaiseListChangedEvents = False
-                list.AllowNew = False
-                Try
-                    MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
-                Finally
-                    list.AllowNew = True
-                    list.RaiseListChangedEvents = True
-                End Try
+                MoveSeeingNoNewRow(list, columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
                 NewRowEditing.SetValue(Me, False)
                 If list.Count > 0 AndAlso list.Current Is onlyBegun Then list.CancelEdit()
                 Return True
@@ -326,14 +319,7 @@ Namespace C1.Win.C1FlexGrid
                 ' The row begun stays in the list, in view whatever the list's filter or sort, until it is left: Mono sees no new row while
                 ' the current cell moves in it, and the next cell is edited when the cell left was
                 Dim editing As Boolean = IsCurrentCellInEditMode
-                list.RaiseListChangedEvents = False
-                list.AllowNew = False
-                Try
-                    If Not MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick) Then Return False
-                Finally
-                    list.AllowNew = True
-                    list.RaiseListChangedEvents = True
-                End Try
+                If Not MoveSeeingNoNewRow(list, columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick) Then Return False
                 Return Not editing OrElse BeginEdit(True)
             End If
             ' The row the edit commits may move under the list's sort: the current cell goes to the row aimed at where the list now holds it
@@ -348,6 +334,21 @@ Namespace C1.Win.C1FlexGrid
                 _leavingNewRow = False
             End Try
             Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+        End Function
+
+        ''' <summary>
+        ''' Moves the current cell while Mono sees no new row, the list announcing nothing meanwhile: Mono neither cancels nor begins a
+        ''' row in the new row.
+        ''' </summary>
+        Private Function MoveSeeingNoNewRow(ByVal list As BindingSource, ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+            list.RaiseListChangedEvents = False
+            list.AllowNew = False
+            Try
+                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+            Finally
+                list.AllowNew = True
+                list.RaiseListChangedEvents = True
+            End Try
         End Function
 
         ''' <summary>
