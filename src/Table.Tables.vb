@@ -44,13 +44,19 @@ Partial Public Class Table
     End Sub
 
     ''' <summary>
-    ''' 不再作为子表：视图恢复显示本表全部行
+    ''' 不再作为子表：视图恢复显示本表全部行（显示本表的表格换列表时先脱开，同 LinkParent）
     ''' </summary>
     Friend Sub UnlinkParent()
         Dim bt As System.Data.DataTable = BaseTable
+        Dim shown As Boolean = _grid IsNot Nothing AndAlso _grid.DataSource Is _View
+        If shown Then _grid.DataSource = Nothing
         _parentTable = Nothing
         _View.DataMember = ""
         _View.DataSource = bt
+        If shown Then
+            _grid.DataSource = _View
+            ApplySettingsToGrid()
+        End If
     End Sub
 End Class
 

@@ -419,10 +419,22 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>
         ''' Ends the edit of the current cell. A value typed in the new row that does not fit its column is refused, as on Return: Mono
-        ''' would end the row's edit without it and add the row.
+        ''' would end the row's edit without it and add the row. A row begun there with nothing typed is not added.
         ''' </summary>
         Public Shadows Function EndEdit() As Boolean
             If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return False
+            ' A row begun there and not typed into is not kept: its edit is cancelled, and the row begun anew, as when the cell was
+            ' entered, the grid keeping the keys as its editor had them (Mono's cancel loses the current cell with the grid's only
+            ' row, which stays being typed, as on Esc)
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso list IsNot Nothing AndAlso list.Position = CurrentCellAddress.Y AndAlso list.Current Is _begun AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then
+                If CurrentCellAddress.Y > 0 Then
+                    MyBase.CancelEdit()
+                    OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
+                    Focus()
+                End If
+                Return True
+            End If
             Return MyBase.EndEdit()
         End Function
 

@@ -441,6 +441,30 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
+    Public Sub ARowBegunInTheNewRowWithNothingTypedIsNotSavedAndTheNextRowTypedThereIsKeptOnce()
+        For Each none In {False, True}
+            Dim path = WriteOrders(none)
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    ClickCell(grid, grid.NewRowIndex, "Product")
+                    ClickCell(grid, grid.NewRowIndex, "Product")
+                    Assert.True(grid.IsCurrentCellInEditMode)
+                    Save(form)
+                    Assert.Equal(If(none, 0, 4), Saved(path).Length)
+                    TypeInto(grid, grid.NewRowIndex, "Product", "Tar", Keys.Enter)
+                    ClickCell(grid, grid.NewRowIndex, "Customer")
+                    ClickCell(grid, grid.NewRowIndex, "Customer")
+                    form.Close()
+                End Using
+                Assert.Equal({"Tar//"}, Saved(path).Skip(If(none, 0, 4)))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ANewRowTypedUnderAFilterIsOneRowThatStaysInViewUntilItIsLeft()
         Dim path = WriteOrders()
         Try
@@ -600,6 +624,29 @@ Public Class MainGridJobTests
             End Using
             Dim typed = {"Nail/Eve/", "Rod//", "Bolt/Dan/"}
             Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75"}.Concat(Enumerable.Repeat(typed, 4).SelectMany(Function(t) t)), Saved(path))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingARunWindowWhileTheMainGridStandsOnItsNewRowAddsNoEmptyRow()
+        Dim path = WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                DesignBoxesAndRecordGrid(form)
+                For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
+                    Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                    ClickCell(form.Grid, form.Grid.NewRowIndex, "Product")
+                    run.Close()
+                    ClickCell(form.Grid, 1, "Qty")
+                    Assert.Equal(5, form.Grid.Rows.Count)
+                    If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
+                Next
+                TypeInto(form.Grid, form.Grid.NewRowIndex, "Product", "Tar", Keys.Enter)
+                Save(form)
+            End Using
+            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar//"}, Saved(path))
         Finally
             File.Delete(path)
         End Try

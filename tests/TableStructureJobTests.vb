@@ -321,6 +321,10 @@ Public Class TableStructureJobTests
                 Assert.True(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
                 GlobalProperties.DataTables("产品").BaseTable.Rows(0).Delete()
                 Assert.Equal(1, GlobalProperties.DataTables("订单").BaseTable.Select().Length)
+                ' A row begun in the child page's new row with nothing typed is not kept
+                form.tabControl1.SelectedIndex = 1
+                MainGridJobTests.ClickCell(form.Grid, form.Grid.NewRowIndex, "数量")
+                MainGridJobTests.ClickCell(form.Grid, form.Grid.NewRowIndex, "数量")
 
                 DeleteRelation(form, 0)
                 Assert.Equal(0, GlobalProperties.Relations.Count)

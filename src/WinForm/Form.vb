@@ -498,7 +498,7 @@ Namespace WinForm
                 value = c.Text
             End If
             If value Is Nothing OrElse (TypeOf value Is String AndAlso CStr(value) = "" AndAlso column.DataType IsNot GetType(String)) Then value = DBNull.Value
-            If Object.Equals(_dataRow(column), value) Then Return False
+            If Object.Equals(_dataRow(column), value) OrElse (_dataRow.IsNull(column) AndAlso Object.Equals(value, "")) Then Return False
             _isDataRowLoaded = False
             Try
                 _dataRow(column) = value
