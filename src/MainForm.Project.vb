@@ -8,6 +8,8 @@ Partial Public Class MainForm
     Friend Sub OpenProjectFile(ByVal path As String)
         Grid.EndEdit()
         ProjectFunction.SaveProject()
+        '表格先离开单元格：新行中不合列类型的值连同其行取消，表格换列表时不再留在新行的编辑中
+        Grid.CurrentCell = Nothing
         Grid.DataSource = Nothing
         tabControl1.TabPages.Clear()
         GlobalProperties.DataTables = New DataTableCollection

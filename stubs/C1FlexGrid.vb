@@ -247,6 +247,14 @@ Namespace C1.Win.C1FlexGrid
             Dim current As Point = CurrentCellAddress
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             If Not _endingRowEdit Then _aimedAt = New Point(-1, -1)
+            ' Leaving for no cell (the grid is unbound or disposed), a value left in the new row that does not fit its column is taken
+            ' back, so that the cell can be left, and no row is added with it: its row is cancelled (the only row below, as Mono's cancel
+            ' would lose the current cell with it)
+            Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
+            If rowIndex < 0 AndAlso editor IsNot Nothing AndAlso current.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then
+                editor.EditingControlFormattedValue = CurrentCell.FormattedValue
+                If current.Y > 0 Then MyBase.CancelEdit()
+            End If
             If _clickLanded Then throughMouseClick = False
             ' Leaving the row begun in the new row with no other row for no cell (the grid is unbound or disposed, or the list removed
             ' the row): Mono would cancel the row and lose the current cell with it. The cell is left with Mono seeing no new row, its
@@ -267,7 +275,6 @@ Namespace C1.Win.C1FlexGrid
             End If
             ' A row begun in another grid's new row and not typed into (an editor opened there holds nothing typed) is not added when this grid
             ' moves the list's position, also from that row; the rows below it here, and the new row, move up
-            Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
             If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso (Not IsCurrentCellInEditMode OrElse (editor IsNot Nothing AndAlso Not editor.EditingControlValueChanged)))) AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then
                 Dim cancelled As Integer = list.Position, shown As Integer = RowCount
                 If IsCurrentCellInEditMode AndAlso current.Y <> NewRowIndex Then MyBase.CancelEdit()
@@ -439,6 +446,19 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         ''' <summary>
+        ''' The focus leaving the grid (a click on a ribbon tab) ends an edit of the new row only once its value fits its column, as on
+        ''' Return: Mono would end the row's edit without it and add the row. A value that does not fit stays in its editor, which gets
+        ''' the keys back.
+        ''' </summary>
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then
+                BeginInvoke(New MethodInvoker(Sub() If EditingControl IsNot Nothing Then EditingControl.Focus()))
+                Exit Sub
+            End If
+            MyBase.OnLeave(e)
+        End Sub
+
+        ''' <summary>
         ''' A press of the mouse button first moves the focus, and a value written as a box is left may move the rows under the list's
         ''' sort before Mono takes the press: the row pressed is kept for it.
         ''' </summary>
@@ -529,12 +549,7 @@ Namespace C1.Win.C1FlexGrid
         ''' current cell is left before.
         ''' </summary>
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-            If disposing AndAlso Not IsDisposed Then
-                ' A value left in the new row that does not fit its column is taken back, so that the cell can be left
-                Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
-                If editor IsNot Nothing AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then editor.EditingControlFormattedValue = CurrentCell.FormattedValue
-                CurrentCell = Nothing
-            End If
+            If disposing AndAlso Not IsDisposed Then CurrentCell = Nothing
             MyBase.Dispose(disposing)
         End Sub
 

@@ -440,6 +440,58 @@ Public Class MainGridJobTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Clicks the ribbon's tab as the mouse does, which gives the tab control the focus.
+    ''' </summary>
+    Private Shared Sub ClickRibbonTab(ByVal form As MainForm, ByVal caption As String)
+        Dim tabs = form.Ribbon.Ribbon
+        Dim r = tabs.GetTabRect(tabs.TabPages.IndexOf(tabs.Tabs.Cast(Of C1.Win.C1Ribbon.RibbonTab).First(Function(t) t.Text = caption)))
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each msg In {&H201, &H202}
+            wndProc.Invoke(tabs, {Message.Create(tabs.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr((r.Y + 5) << 16 Or (r.X + 5)))})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub AValueThatDoesNotFitItsColumnInTheNewRowIsRefusedByARibbonTabAndLeftOutByANewProject()
+        For Each sorted In {False, True}
+            Dim path = WriteOrders()
+            Dim folder = Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    If sorted Then ClickCell(grid, -1, "Qty")
+                    For Each product In {"Tar", "Lox"}
+                        TypeInto(grid, grid.NewRowIndex, "Product", product, Keys.Tab)
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Uma", Keys.Tab)
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "x", Keys.None)
+                        grid.EditingControl.Focus()
+                        ClickRibbonTab(form, "项目")
+                        Assert.Equal({"x", "True", If(product = "Tar", "4", "5"), If(product = "Tar", "5", "6")}, {grid.EditingControl.Text, grid.EditingControl.Focused.ToString(), GlobalProperties.DataTables("Orders").BaseTable.Rows.Count.ToString(), grid.Rows.Count.ToString()})
+                        If product = "Lox" Then Exit For
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", Nothing, Keys.Escape)
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "5", Keys.Enter)
+                    Next
+                    ProjectJobTests.WithDialog(Of frmNewFile)(
+                        Sub() MainWindowTests.RibbonButton(form, "新建项目").PerformClick(),
+                        Sub(f)
+                            f.txtFolder.Text = folder
+                            f.txtName.Text = "np1"
+                            f.StructureEditor1.DataTable.Rows.Add("Item", "字符型")
+                            f.btnOK.PerformClick()
+                        End Sub)
+                    Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar/Uma/"}, Saved(path))
+                    TypeInto(form.Grid, form.Grid.NewRowIndex, "Item", "Pen", Keys.Enter)
+                    Assert.Equal({1, 2}, {GlobalProperties.DataTables("表A").BaseTable.Rows.Count, form.Grid.Rows.Count})
+                End Using
+            Finally
+                File.Delete(path)
+                Directory.Delete(folder, True)
+            End Try
+        Next
+    End Sub
+
     <Fact>
     Public Sub ARowBegunInTheNewRowWithNothingTypedIsNotSavedAndTheNextRowTypedThereIsKeptOnce()
         For Each none In {False, True}
