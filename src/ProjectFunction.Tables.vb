@@ -22,7 +22,7 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 按定义行建立关系并加入项目数据；选了级联时建立约束，父表的值须唯一；建不成时项目数据不变。关联方向为父表到子表时，子表只显示父表当前行的子行（link 为 False 时不变）
+    ''' 按定义行建立关系并加入项目数据；选了级联时建立约束，父表的值须唯一；建不成时项目数据不变。关联方向为父表到子表时，子表只显示父表当前行的子行，各表所随的关系与打开项目时相同（link 为 False 时不变）
     ''' </summary>
     Friend Function CreateRelation(ByVal row As DataRow, Optional ByVal link As Boolean = True) As fxDataRelation
         Dim ds As DataSet = FriendProperties.DbDataset
@@ -56,7 +56,7 @@ Partial Module ProjectFunction
             rel.ChildKeyConstraint.UpdateRule = If(cascadeUpdate, Rule.Cascade, Rule.None)
             rel.ChildKeyConstraint.DeleteRule = If(cascadeDelete, Rule.Cascade, Rule.None)
         End If
-        If link AndAlso rel.Path = RelationPathEnum.ParentToChild Then GlobalProperties.Tables(child.TableName).LinkParent(GlobalProperties.Tables(parent.TableName), rel.RelationName)
+        If link Then LinkTables()
         Return rel
     End Function
 
@@ -69,7 +69,7 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 去掉关系及其约束；子表随此关系时改随余下的、在定义表中最后的父表到子表的关系（与打开项目时相同），没有则显示全部行。返回子表是否随此关系
+    ''' 去掉关系及其约束；子表随此关系时各表改随余下的关系，与打开项目时相同（LinkTables）。返回子表是否随此关系
     ''' </summary>
     Friend Function RemoveRelation(ByVal rel As DataRelation) As Boolean
         Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
@@ -84,11 +84,35 @@ Partial Module ProjectFunction
         Dim kept As Boolean = parentKey IsNot Nothing AndAlso parentKey.Columns.Length = 1 AndAlso GlobalProperties.DataTables(rel.ParentTable.TableName).DataCols(parentKey.Columns(0).ColumnName).Settings.Unique
         If parentKey IsNot Nothing AndAlso Not kept AndAlso rel.ParentTable.Constraints.Contains(parentKey.ConstraintName) AndAlso rel.ParentTable.Constraints.CanRemove(parentKey) Then rel.ParentTable.Constraints.Remove(parentKey)
         If Not followed Then Return False
-        Dim rows As DataRowCollection = RelationsTable().Rows
-        Dim other As fxDataRelation = FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).Where(Function(r) r.ChildTable Is rel.ChildTable AndAlso r.Path = RelationPathEnum.ParentToChild).OrderBy(Function(r) rows.IndexOf(r.DataRow)).LastOrDefault()
-        If other IsNot Nothing Then child.LinkParent(GlobalProperties.Tables(other.ParentTable.TableName), other.RelationName)
+        LinkTables()
         Return True
     End Function
+
+    ''' <summary>
+    ''' 各子表随定义表中最后的、父表到子表的关系，没有则显示全部行；会使表随自己的行显示的关系保留而不随。打开项目时如此，去掉一个所随的关系后也如此
+    ''' </summary>
+    Private Sub LinkTables()
+        Dim rows As DataRowCollection = RelationsTable().Rows
+        Dim links As New Dictionary(Of Table, fxDataRelation)
+        Dim parentOf As Func(Of Table, Table) = Function(t) If(links.ContainsKey(t), GlobalProperties.Tables(links(t).ParentTable.TableName), Nothing)
+        For Each rel As fxDataRelation In FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).Where(Function(r) r.Path = RelationPathEnum.ParentToChild).OrderBy(Function(r) rows.IndexOf(r.DataRow))
+            Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
+            Dim t As Table = GlobalProperties.Tables(rel.ParentTable.TableName)
+            Do While t IsNot Nothing AndAlso t IsNot child
+                t = parentOf(t)
+            Loop
+            If t Is Nothing Then links(child) = rel
+        Next
+        '先都脱开，再自上而下随各关系：表换列表时随它显示的表尚未随它（其视图会失去关系名），其间也不会有表随自己
+        For Each t As Table In GlobalProperties.Tables.Where(Function(x) x._parentTable IsNot Nothing).ToList
+            t.UnlinkParent()
+        Next
+        Dim depth As Func(Of Table, Integer) = Nothing
+        depth = Function(t) If(links.ContainsKey(t), 1 + depth(parentOf(t)), 0)
+        For Each t As Table In links.Keys.OrderBy(depth).ToList
+            t.LinkParent(parentOf(t), links(t).RelationName)
+        Next
+    End Sub
 
     ''' <summary>
     ''' 关系加入或去掉时父表和子表的视图重置：显示它们的表格先结束编辑，在新行中开始的行取消
@@ -112,7 +136,7 @@ Partial Module ProjectFunction
     End Sub
 
     ''' <summary>
-    ''' 打开项目时读取各表的停靠设置，按定义表建立各关系（取代项目文件架构中的同名关系）
+    ''' 打开项目时读取各表的停靠设置，按定义表建立各关系（取代项目文件架构中的同名关系），各子表再随其关系
     ''' </summary>
     Friend Sub LoadTables()
         For Each t As Table In GlobalProperties.Tables
@@ -121,8 +145,9 @@ Partial Module ProjectFunction
         If Not FriendProperties.DbDataset.Tables.Contains(SystemTablePrefix & "Relations") Then Exit Sub
         For Each row As DataRow In RelationsTable().Rows
             If FriendProperties.DbDataset.Relations.Contains(CStr(row("Name"))) Then RemoveRelation(FriendProperties.DbDataset.Relations(CStr(row("Name"))))
-            CreateRelation(row)
+            CreateRelation(row, False)
         Next
+        LinkTables()
     End Sub
 End Module
 

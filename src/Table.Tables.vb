@@ -51,8 +51,9 @@ Partial Public Class Table
         Dim shown As Boolean = _grid IsNot Nothing AndAlso _grid.DataSource Is _View
         If shown Then _grid.DataSource = Nothing
         _parentTable = Nothing
-        _View.DataMember = ""
+        '先换列表（Mono 随之清空本表的行所没有的关系名）：视图不经过上级表的行，随本表显示的表不失去关系名
         _View.DataSource = bt
+        _View.DataMember = ""
         If shown Then
             _grid.DataSource = _View
             ApplySettingsToGrid()

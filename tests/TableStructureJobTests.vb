@@ -272,10 +272,10 @@ Public Class TableStructureJobTests
         Click(form, "表间关系")
     End Sub
 
-    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild, Optional ByVal reverse As Boolean = False)
+    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild, Optional ByVal reverse As Boolean = False, Optional ByVal parent As String = "产品")
         OnDialog(Of frmDataRelationList)(Sub(l)
                                              OnDialog(Of frmDataRelationEditor)(Sub(f)
-                                                                                    f.cmbParentTable.SelectedItem = If(reverse, "订单", "产品")
+                                                                                    f.cmbParentTable.SelectedItem = If(reverse, "订单", parent)
                                                                                     f.cmbChildTable.SelectedItem = If(reverse, "产品", "订单")
                                                                                     f.grdCols.Rows.Add(parentCol, childCol)
                                                                                     f.CascateDelete.Checked = Not reverse
@@ -410,6 +410,49 @@ Public Class TableStructureJobTests
                 Assert.Null(GlobalProperties.Tables("产品")._parentTable)
                 form.Grid.CurrentCell = form.Grid(0, 1)
                 Assert.Equal({"5"}, Quantities())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChangingOrDeletingARelationLeavesNoTableFollowingItselfAndOpensAsItWasLeft()
+        Dim path = WriteProject(Sub(ds)
+                                    ds.Tables.Add("目录").Columns.Add("编号", GetType(String))
+                                    ds.Tables("目录").Rows.Add("PD01")
+                                    ds.Tables("目录").Rows.Add("PD02")
+                                End Sub)
+        Dim followed = Function() GlobalProperties.Tables.Select(Function(t) t.View.DataMember).ToArray()
+        Try
+            Using form = Open(path)
+                AddRelation(form, "名称", "产品", Nothing)
+                AddRelation(form, "编号", "产品", Nothing, parent:="目录")
+                AddRelation(form, "产品", "名称", Nothing, reverse:=True)
+                Assert.Equal({"订单_产品", "目录_订单", ""}, followed())
+                ' 修改 with no change: the relation is the last defined, 订单_产品 would make 订单 follow itself once 订单 follows 产品
+                OnDialog(Of frmDataRelationList)(Sub(l)
+                                                     l.lstRelations.SelectedItem = "目录_订单"
+                                                     OnDialog(Of frmDataRelationEditor)(Sub(f) f.btnAccept.PerformClick())
+                                                     l.btnEdit.PerformClick()
+                                                     l.btnClose.PerformClick()
+                                                 End Sub)
+                Click(form, "表间关系")
+                Assert.Equal({"", "目录_订单", ""}, followed())
+                DeleteRelation(form, "目录_订单")
+                Assert.Equal({"", "产品_订单", ""}, followed())
+                form.Grid.CurrentCell = form.Grid(0, 1)
+                Assert.Equal({"5"}, Quantities())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal(2, GlobalProperties.Relations.Count)
+                Assert.Equal({"", "产品_订单", ""}, followed())
+                form.Grid.CurrentCell = form.Grid(0, 1)
+                Assert.Equal({"5"}, Quantities())
+            End Using
+            Using form = Open(path)
+                Assert.Equal(2, GlobalProperties.Relations.Count)
             End Using
         Finally
             File.Delete(path)
