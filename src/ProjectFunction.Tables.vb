@@ -103,13 +103,15 @@ Partial Module ProjectFunction
             Loop
             If t Is Nothing Then links(child) = rel
         Next
-        '先都脱开，再自上而下随各关系：表换列表时随它显示的表尚未随它（其视图会失去关系名），其间也不会有表随自己
-        For Each t As Table In GlobalProperties.Tables.Where(Function(x) x._parentTable IsNot Nothing).ToList
+        '改随别的关系的表和随它们显示的表先脱开，再自上而下随各关系：表换列表时随它显示的表尚未随它（其视图会失去关系名），其间也不会有表随自己
+        Dim changed As List(Of Table) = GlobalProperties.Tables.Where(Function(t) t._parentTable IsNot parentOf(t) OrElse (links.ContainsKey(t) AndAlso t.View.DataMember <> links(t).RelationName)).ToList
+        Dim affected As List(Of Table) = GlobalProperties.Tables.Where(Function(t) changed.Any(Function(c) t Is c OrElse t.IsChildOf(c))).ToList
+        For Each t As Table In affected.Where(Function(x) x._parentTable IsNot Nothing)
             t.UnlinkParent()
         Next
         Dim depth As Func(Of Table, Integer) = Nothing
         depth = Function(t) If(links.ContainsKey(t), 1 + depth(parentOf(t)), 0)
-        For Each t As Table In links.Keys.OrderBy(depth).ToList
+        For Each t As Table In affected.Where(Function(x) links.ContainsKey(x)).OrderBy(depth)
             t.LinkParent(parentOf(t), links(t).RelationName)
         Next
     End Sub
