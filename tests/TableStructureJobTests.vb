@@ -272,6 +272,19 @@ Public Class TableStructureJobTests
         Click(form, "表间关系")
     End Sub
 
+    ''' <summary>
+    ''' Edits the relation listed as name through 表间关系's 修改 and accepts the editor with no change.
+    ''' </summary>
+    Private Shared Sub EditRelation(ByVal form As MainForm, ByVal name As String)
+        OnDialog(Of frmDataRelationList)(Sub(l)
+                                             l.lstRelations.SelectedItem = name
+                                             OnDialog(Of frmDataRelationEditor)(Sub(f) f.btnAccept.PerformClick())
+                                             l.btnEdit.PerformClick()
+                                             l.btnClose.PerformClick()
+                                         End Sub)
+        Click(form, "表间关系")
+    End Sub
+
     Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild, Optional ByVal reverse As Boolean = False, Optional ByVal parent As String = "产品")
         OnDialog(Of frmDataRelationList)(Sub(l)
                                              OnDialog(Of frmDataRelationEditor)(Sub(f)
@@ -430,14 +443,8 @@ Public Class TableStructureJobTests
                 AddRelation(form, "编号", "产品", Nothing, parent:="目录")
                 AddRelation(form, "产品", "名称", Nothing, reverse:=True)
                 Assert.Equal({"订单_产品", "目录_订单", ""}, followed())
-                ' 修改 with no change: the relation is the last defined, 订单_产品 would make 订单 follow itself once 订单 follows 产品
-                OnDialog(Of frmDataRelationList)(Sub(l)
-                                                     l.lstRelations.SelectedItem = "目录_订单"
-                                                     OnDialog(Of frmDataRelationEditor)(Sub(f) f.btnAccept.PerformClick())
-                                                     l.btnEdit.PerformClick()
-                                                     l.btnClose.PerformClick()
-                                                 End Sub)
-                Click(form, "表间关系")
+                ' 修改 with no change makes the relation the last defined: 订单_产品, which would make 产品 follow itself while 订单 follows 产品, is kept but not followed
+                EditRelation(form, "目录_订单")
                 Assert.Equal({"", "目录_订单", ""}, followed())
                 DeleteRelation(form, "目录_订单")
                 Assert.Equal({"", "产品_订单", ""}, followed())
@@ -532,13 +539,7 @@ Public Class TableStructureJobTests
                 AddRelation(form, "替代品", "产品", Nothing)
                 Assert.Equal({"5", "9"}, Quantities())
                 form.Grid.CurrentCell = form.Grid(0, form.Grid.NewRowIndex)
-                OnDialog(Of frmDataRelationList)(Sub(l)
-                                                     l.lstRelations.SelectedItem = "产品_订单"
-                                                     OnDialog(Of frmDataRelationEditor)(Sub(f) f.btnAccept.PerformClick())
-                                                     l.btnEdit.PerformClick()
-                                                     l.btnClose.PerformClick()
-                                                 End Sub)
-                Click(form, "表间关系")
+                EditRelation(form, "产品_订单")
                 Assert.Equal(2, ProjectFunction.RelationsTable().Rows.Count)
                 form.Grid.CurrentCell = form.Grid(0, form.Grid.NewRowIndex)
                 DeleteRelation(form, "产品_订单2")
