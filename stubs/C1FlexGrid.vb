@@ -251,7 +251,7 @@ Namespace C1.Win.C1FlexGrid
             ' back, so that the cell can be left, and no row is added with it: its row is cancelled (the only row below, as Mono's cancel
             ' would lose the current cell with it)
             Dim editor As IDataGridViewEditingControl = TryCast(EditingControl, IDataGridViewEditingControl)
-            If rowIndex < 0 AndAlso editor IsNot Nothing AndAlso current.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then
+            If rowIndex < 0 AndAlso editor IsNot Nothing AndAlso NewRowValueRefused() Then
                 editor.EditingControlFormattedValue = CurrentCell.FormattedValue
                 If current.Y > 0 Then MyBase.CancelEdit()
             End If
@@ -275,7 +275,7 @@ Namespace C1.Win.C1FlexGrid
             End If
             ' A row begun in another grid's new row and not typed into (an editor opened there holds nothing typed) is not added when this grid
             ' moves the list's position, also from that row; the rows below it here, and the new row, move up
-            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso (Not IsCurrentCellInEditMode OrElse (editor IsNot Nothing AndAlso Not editor.EditingControlValueChanged)))) AndAlso list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then
+            If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso (Not IsCurrentCellInEditMode OrElse (editor IsNot Nothing AndAlso Not editor.EditingControlValueChanged)))) AndAlso BegunUntouched(list) Then
                 Dim cancelled As Integer = list.Position, shown As Integer = RowCount
                 If IsCurrentCellInEditMode AndAlso current.Y <> NewRowIndex Then MyBase.CancelEdit()
                 list.CancelEdit()
@@ -341,6 +341,20 @@ Namespace C1.Win.C1FlexGrid
                 _leavingNewRow = False
             End Try
             Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+        End Function
+
+        ''' <summary>
+        ''' A value typed in the new row that does not fit its column is refused, as on Return: the editor keeps it.
+        ''' </summary>
+        Private Function NewRowValueRefused() As Boolean
+            Return IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit)
+        End Function
+
+        ''' <summary>
+        ''' The list's current row is the row begun last in a grid's new row, with nothing typed into it.
+        ''' </summary>
+        Private Shared Function BegunUntouched(ByVal list As BindingSource) As Boolean
+            Return list.Current Is _begun AndAlso _begun.IsNew AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues)
         End Function
 
         ''' <summary>
@@ -429,12 +443,12 @@ Namespace C1.Win.C1FlexGrid
         ''' would end the row's edit without it and add the row. A row begun there with nothing typed is not added.
         ''' </summary>
         Public Shadows Function EndEdit() As Boolean
-            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return False
+            If NewRowValueRefused() Then Return False
             ' A row begun there and not typed into is not kept: its edit is cancelled, and the row begun anew, as when the cell was
             ' entered, the grid keeping the keys as its editor had them (Mono's cancel loses the current cell with the grid's only
             ' row, which stays being typed, as on Esc)
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
-            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso list IsNot Nothing AndAlso list.Position = CurrentCellAddress.Y AndAlso list.Current Is _begun AndAlso _begun.Row.ItemArray.SequenceEqual(_begunValues) Then
+            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso list IsNot Nothing AndAlso list.Position = CurrentCellAddress.Y AndAlso BegunUntouched(list) Then
                 If CurrentCellAddress.Y > 0 Then
                     MyBase.CancelEdit()
                     OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
@@ -451,7 +465,7 @@ Namespace C1.Win.C1FlexGrid
         ''' the keys back.
         ''' </summary>
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)
-            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then
+            If NewRowValueRefused() Then
                 BeginInvoke(New MethodInvoker(Sub() If EditingControl IsNot Nothing Then EditingControl.Focus()))
                 Exit Sub
             End If
@@ -480,7 +494,7 @@ Namespace C1.Win.C1FlexGrid
         ''' A click on a column's header sorts only once a value typed in the new row fits its column, as on Return.
         ''' </summary>
         Protected Overrides Sub OnColumnHeaderMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
-            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Exit Sub
+            If NewRowValueRefused() Then Exit Sub
             MyBase.OnColumnHeaderMouseClick(e)
         End Sub
 
