@@ -108,10 +108,26 @@ Public Class MainGridJobTests
     Friend Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As String)
         Dim r = grid.GetCellDisplayRectangle(If(col Is Nothing, -1, grid.Columns(col).Index), Math.Min(row, grid.RowCount - 1), False)
         r.Offset(0, (row - Math.Min(row, grid.RowCount - 1)) * r.Height)
+        Press(grid, r)
+    End Sub
+
+    ''' <summary>
+    ''' Presses and releases the left mouse button 5 pixels into the rectangle, through the control's window messages.
+    ''' </summary>
+    Private Shared Sub Press(ByVal c As Control, ByVal r As Drawing.Rectangle)
         Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each msg In {&H201, &H202}
-            wndProc.Invoke(grid, {Message.Create(grid.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr((r.Y + 5) << 16 Or (r.X + 5)))})
+            wndProc.Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr((r.Y + 5) << 16 Or (r.X + 5)))})
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Types product Tab Uma Tab into the new row and x, which does not fit the column, into its Qty cell, left in the editor.
+    ''' </summary>
+    Private Shared Sub TypeRowWithQtyX(ByVal grid As DataGridView, ByVal product As String)
+        TypeInto(grid, grid.NewRowIndex, "Product", product, Keys.Tab)
+        TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Uma", Keys.Tab)
+        TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "x", Keys.None)
     End Sub
 
     Private Shared Function Saved(ByVal path As String) As String()
@@ -366,9 +382,7 @@ Public Class MainGridJobTests
                 Using form = MainWindowTests.OpenMainForm(path)
                     Dim grid = form.Grid
                     If sorted Then ClickCell(grid, -1, "Qty")
-                    TypeInto(grid, grid.NewRowIndex, "Product", "Tar", Keys.Tab)
-                    TypeInto(grid, grid.CurrentCell.RowIndex, "Customer", "Uma", Keys.Tab)
-                    TypeInto(grid, grid.CurrentCell.RowIndex, "Qty", "x", Keys.None)
+                    TypeRowWithQtyX(grid, "Tar")
                     ' Under the sort a click on the Price header, else on the empty area below the rows
                     ClickCell(grid, If(sorted, -1, grid.NewRowIndex + 2), "Price")
                     Assert.Equal({"Qty", "x", "True", "4", "5"}, {grid.CurrentCell.OwningColumn.Name, grid.EditingControl.Text, grid.EditingControl.Focused.ToString(), GlobalProperties.DataTables("Orders").BaseTable.Rows.Count.ToString(), grid.Rows.Count.ToString()})
@@ -420,9 +434,7 @@ Public Class MainGridJobTests
                 Using form = MainWindowTests.OpenMainForm(path)
                     Dim grid = form.Grid
                     If sorted Then ClickCell(grid, -1, "Qty")
-                    TypeInto(grid, grid.NewRowIndex, "Product", "Tar", Keys.Tab)
-                    TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Uma", Keys.Tab)
-                    TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "x", Keys.None)
+                    TypeRowWithQtyX(grid, "Tar")
                     Save(form)
                     Assert.Equal({"Qty", "x", "4", "5"}, {grid.CurrentCell.OwningColumn.Name, grid.EditingControl.Text, GlobalProperties.DataTables("Orders").BaseTable.Rows.Count.ToString(), grid.Rows.Count.ToString()})
                     Assert.Equal(4, Saved(path).Length)
@@ -445,11 +457,7 @@ Public Class MainGridJobTests
     ''' </summary>
     Private Shared Sub ClickRibbonTab(ByVal form As MainForm, ByVal caption As String)
         Dim tabs = form.Ribbon.Ribbon
-        Dim r = tabs.GetTabRect(tabs.TabPages.IndexOf(tabs.Tabs.Cast(Of C1.Win.C1Ribbon.RibbonTab).First(Function(t) t.Text = caption)))
-        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        For Each msg In {&H201, &H202}
-            wndProc.Invoke(tabs, {Message.Create(tabs.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr((r.Y + 5) << 16 Or (r.X + 5)))})
-        Next
+        Press(tabs, tabs.GetTabRect(tabs.TabPages.IndexOf(tabs.Tabs.Cast(Of C1.Win.C1Ribbon.RibbonTab).First(Function(t) t.Text = caption))))
         Application.DoEvents()
     End Sub
 
@@ -463,9 +471,7 @@ Public Class MainGridJobTests
                     Dim grid = form.Grid
                     If sorted Then ClickCell(grid, -1, "Qty")
                     For Each product In {"Tar", "Lox"}
-                        TypeInto(grid, grid.NewRowIndex, "Product", product, Keys.Tab)
-                        TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Uma", Keys.Tab)
-                        TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "x", Keys.None)
+                        TypeRowWithQtyX(grid, product)
                         grid.EditingControl.Focus()
                         ClickRibbonTab(form, "项目")
                         Assert.Equal({"x", "True", If(product = "Tar", "4", "5"), If(product = "Tar", "5", "6")}, {grid.EditingControl.Text, grid.EditingControl.Focused.ToString(), GlobalProperties.DataTables("Orders").BaseTable.Rows.Count.ToString(), grid.Rows.Count.ToString()})
