@@ -98,6 +98,8 @@ Public Class MainForm
     Private Sub ShowPage()
         Dim page As C1MainTablePage = TryCast(tabControl1.SelectedTab, C1MainTablePage)
         If page Is Nothing Then Exit Sub
+        '换表时表格先离开单元格：新行中未输入的行不保留，不合列类型的值连同其行取消
+        If Grid.DataSource IsNot page.Table.View Then Grid.CurrentCell = Nothing
         Grid.Table = page.Table
         Grid.DataSource = page.Table.View
         page.Table.ApplySettingsToGrid()

@@ -78,8 +78,8 @@ Namespace C1.Win.C1FlexGrid
         Private _nextColumn As Integer = -1
         ' The row under a press of the mouse button, before the focus that the press moves writes a value that moves rows
         Private _pressed As Object
-        ' The row begun last in a grid's new row, and its values then
-        Private Shared _begun As DataRowView, _begunValues As Object()
+        ' The row begun last in a grid's new row, its values then, and that grid
+        Private Shared _begun As DataRowView, _begunValues As Object(), _begunIn As C1FlexGrid
         ' Mono's mark of its new row in edit, which only its cancel and end of an edit take back
         Private Shared ReadOnly NewRowEditing As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 
@@ -198,8 +198,11 @@ Namespace C1.Win.C1FlexGrid
             End Try
             ' With no row above, Mono comes back at the first cell: the cell aimed at is current
             If CurrentCellAddress.Y = NewRowIndex AndAlso CurrentCellAddress.X <> column AndAlso column >= 0 Then SetCurrentCellAddressCore(column, NewRowIndex, True, False, False)
+            ' A grid with no list (a dialog's grid) begins no row of a list
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
-            _begun = If(list Is Nothing, Nothing, TryCast(list.Current, DataRowView))
+            If list Is Nothing Then Exit Sub
+            _begun = TryCast(list.Current, DataRowView)
+            _begunIn = Me
             If _begun IsNot Nothing Then _begunValues = _begun.Row.ItemArray
         End Sub
 
@@ -258,12 +261,14 @@ Namespace C1.Win.C1FlexGrid
             If _clickLanded Then throughMouseClick = False
             ' Leaving the row begun in the new row with no other row for no cell (the grid is unbound or disposed, or the list removed
             ' the row): Mono would cancel the row and lose the current cell with it. The cell is left with Mono seeing no new row, its
-            ' new row is no longer in edit, and the row is cancelled unless the list did
+            ' new row is no longer in edit, and the row is cancelled unless the list did; the rows are read anew, so that a grid still on the
+            ' list (another grid's row ended) shows its new row again
             Dim onlyBegun As DataRowView = If(rowIndex < 0 AndAlso current.Y = 0 AndAlso NewRowIndex = 0 AndAlso RowCount = 1, TryCast(Rows.SharedRow(0).DataBoundItem, DataRowView), Nothing)
             If onlyBegun IsNot Nothing AndAlso onlyBegun.Row.RowState = DataRowState.Detached AndAlso list IsNot Nothing Then
                 MoveSeeingNoNewRow(list, columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
                 NewRowEditing.SetValue(Me, False)
                 If list.Count > 0 AndAlso list.Current Is onlyBegun Then list.CancelEdit()
+                list.ResetBindings(False)
                 Return True
             End If
             ' Mono moves a current cell whose row the list removed to the next row; when that is the new row of a grid that lags the list
@@ -274,10 +279,12 @@ Namespace C1.Win.C1FlexGrid
                 rowIndex = list.Position
             End If
             ' A row begun in another grid's new row and not typed into (an editor opened there holds nothing typed) is not added when this grid
-            ' moves the list's position, also from that row; the rows below it here, and the new row, move up
+            ' moves the list's position, also from that row; the rows below it here, and the new row, move up. An editor of that grid
+            ' open on the row is cancelled there first, so that its rows follow the list
             If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso (Not IsCurrentCellInEditMode OrElse (editor IsNot Nothing AndAlso Not editor.EditingControlValueChanged)))) AndAlso BegunUntouched(list) Then
                 Dim cancelled As Integer = list.Position, shown As Integer = RowCount
                 If IsCurrentCellInEditMode AndAlso current.Y <> NewRowIndex Then MyBase.CancelEdit()
+                If _begunIn IsNot Me AndAlso _begunIn.IsCurrentCellInEditMode AndAlso _begunIn.CurrentCellAddress.Y = _begunIn.NewRowIndex Then _begunIn.CurrentCell = Nothing
                 list.CancelEdit()
                 If rowIndex > cancelled AndAlso RowCount < shown AndAlso Not _endingRowEdit Then
                     _aimedAt = New Point(columnIndex, rowIndex)
@@ -444,31 +451,37 @@ Namespace C1.Win.C1FlexGrid
         ''' </summary>
         Public Shadows Function EndEdit() As Boolean
             If NewRowValueRefused() Then Return False
-            ' A row begun there and not typed into is not kept: its edit is cancelled, and the row begun anew, as when the cell was
-            ' entered, the grid keeping the keys as its editor had them (Mono's cancel loses the current cell with the grid's only
-            ' row, which stays being typed, as on Esc)
-            Dim list As BindingSource = TryCast(DataSource, BindingSource)
-            If IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso list IsNot Nothing AndAlso list.Position = CurrentCellAddress.Y AndAlso BegunUntouched(list) Then
-                If CurrentCellAddress.Y > 0 Then
-                    MyBase.CancelEdit()
-                    OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
-                    Focus()
-                End If
-                Return True
-            End If
+            If BegunRowLeftUntouched(True) Then Return True
             Return MyBase.EndEdit()
+        End Function
+
+        ''' <summary>
+        ''' An editor open in a row begun in the new row and not typed into: the row is not kept. Its edit is cancelled, and the row
+        ''' begun anew, as when the cell was entered, the grid keeping the keys (focus) as its editor had them; Mono's cancel loses the
+        ''' current cell with the grid's only row, which stays being typed, as on Esc. Returns whether the editor was in such a row.
+        ''' </summary>
+        Private Function BegunRowLeftUntouched(ByVal focus As Boolean) As Boolean
+            Dim list As BindingSource = TryCast(DataSource, BindingSource)
+            If Not (IsCurrentCellInEditMode AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso list IsNot Nothing AndAlso list.Position = CurrentCellAddress.Y AndAlso BegunUntouched(list)) Then Return False
+            If CurrentCellAddress.Y > 0 Then
+                MyBase.CancelEdit()
+                OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
+                If focus Then Me.Focus()
+            End If
+            Return True
         End Function
 
         ''' <summary>
         ''' The focus leaving the grid (a click on a ribbon tab) ends an edit of the new row only once its value fits its column, as on
         ''' Return: Mono would end the row's edit without it and add the row. A value that does not fit stays in its editor, which gets
-        ''' the keys back.
+        ''' the keys back. A row begun there with nothing typed is not kept, as by EndEdit.
         ''' </summary>
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)
             If NewRowValueRefused() Then
                 BeginInvoke(New MethodInvoker(Sub() If EditingControl IsNot Nothing Then EditingControl.Focus()))
                 Exit Sub
             End If
+            If BegunRowLeftUntouched(False) AndAlso IsCurrentCellInEditMode Then Exit Sub
             MyBase.OnLeave(e)
         End Sub
 

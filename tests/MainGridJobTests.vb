@@ -67,9 +67,9 @@ Public Class MainGridJobTests
     End Sub
 
     ''' <summary>
-    ''' Writes a project whose table Orders holds four rows (none: empty).
+    ''' Writes a project whose table Orders holds four rows (none: empty), with a second table Customers (customers).
     ''' </summary>
-    Private Shared Function WriteOrders(Optional ByVal none As Boolean = False) As String
+    Private Shared Function WriteOrders(Optional ByVal none As Boolean = False, Optional ByVal customers As Boolean = False) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim orders = ds.Tables.Add("Orders")
         orders.Columns.Add("Product", GetType(String))
@@ -81,6 +81,7 @@ Public Class MainGridJobTests
         orders.Rows.Add("Widget", "Cid", 1, 2.5)
         orders.Rows.Add("Sprocket", "Ann", 12, 0.75)
         If none Then orders.Rows.Clear()
+        If customers Then ds.Tables.Add("Customers").Columns.Add("Name", GetType(String))
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
         ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Return path
@@ -523,6 +524,40 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
+    Public Sub ARowBegunInTheNewRowIsLeftOutByARibbonTabOrAPageSwitchAndARowWithAValueThatDoesNotFitByAPageSwitch()
+        Dim path = WriteOrders(customers:=True)
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim grid = form.Grid
+                For Each leave In {"ribbon", "page", "value"}
+                    If leave = "value" Then
+                        TypeRowWithQtyX(grid, "Tar")
+                    Else
+                        ClickCell(grid, grid.NewRowIndex, "Product")
+                        ClickCell(grid, grid.NewRowIndex, "Product")
+                    End If
+                    If leave = "ribbon" Then
+                        ClickRibbonTab(form, "表")
+                    Else
+                        For Each page In {1, 0}
+                            Press(form.tabControl1, form.tabControl1.GetTabRect(page))
+                            Application.DoEvents()
+                        Next
+                    End If
+                    Assert.Equal({4, 5}, {GlobalProperties.DataTables("Orders").BaseTable.Rows.Count, grid.Rows.Count})
+                Next
+                Save(form)
+                Assert.Equal(4, Saved(path).Length)
+                TypeInto(grid, grid.NewRowIndex, "Product", "Pen", Keys.Enter)
+                Save(form)
+            End Using
+            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Pen//"}, Saved(path))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ANewRowTypedUnderAFilterIsOneRowThatStaysInViewUntilItIsLeft()
         Dim path = WriteOrders()
         Try
@@ -689,25 +724,32 @@ Public Class MainGridJobTests
 
     <Fact>
     Public Sub ClosingARunWindowWhileTheMainGridStandsOnItsNewRowAddsNoEmptyRow()
-        Dim path = WriteOrders()
-        Try
-            Using form = MainWindowTests.OpenMainForm(path)
-                DesignBoxesAndRecordGrid(form)
-                For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
-                    Dim run = DesignWindowTests.RunWindow(form, "窗口1")
-                    ClickCell(form.Grid, form.Grid.NewRowIndex, "Product")
-                    run.Close()
-                    ClickCell(form.Grid, 1, "Qty")
-                    Assert.Equal(5, form.Grid.Rows.Count)
-                    If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
-                Next
-                TypeInto(form.Grid, form.Grid.NewRowIndex, "Product", "Tar", Keys.Enter)
-                Save(form)
-            End Using
-            Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar//"}, Saved(path))
-        Finally
-            File.Delete(path)
-        End Try
+        For Each none In {False, True}
+            Dim path = WriteOrders(none)
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    DesignBoxesAndRecordGrid(form)
+                    For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
+                        ' A click on the new row begins its row; a second click opens an editor on it
+                        For Each clicks In {1, 2}
+                            Dim run = DesignWindowTests.RunWindow(form, "窗口1")
+                            For i = 1 To clicks
+                                ClickCell(form.Grid, form.Grid.NewRowIndex, "Product")
+                            Next
+                            run.Close()
+                            ClickCell(form.Grid, If(none, 0, 1), "Qty")
+                            Assert.Equal(If(none, 1, 5), form.Grid.Rows.Count)
+                        Next
+                        If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
+                    Next
+                    TypeInto(form.Grid, form.Grid.NewRowIndex, "Product", "Tar", Keys.Enter)
+                    Save(form)
+                End Using
+                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar//"}.Skip(If(none, 4, 0)), Saved(path))
+            Finally
+                File.Delete(path)
+            End Try
+        Next
     End Sub
 
     <Fact>
