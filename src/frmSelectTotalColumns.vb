@@ -72,7 +72,7 @@ Friend Class frmSelectTotalColumns
     End Sub
 
     ''' <summary>
-    ''' Values 为勾选的列，以逗号分隔；表格中各列的标题下显示统计值，没有勾选的列只显示列名
+    ''' Values 为勾选的列，以逗号分隔；表格中各列的标题下显示统计值，没有勾选的列只显示标题
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
         Dim names As New List(Of String)
@@ -81,7 +81,8 @@ Friend Class frmSelectTotalColumns
         Next
         Values = String.Join(",", names)
         For Each column As DataGridViewColumn In CurrentTable.Grid.Columns
-            column.HeaderText = column.DataPropertyName
+            Dim dc As DataCol = CurrentTable.DataTable.DataCols(column.DataPropertyName)
+            If dc IsNot Nothing Then column.HeaderText = dc.BaseColumn.Caption
             If names.Contains(column.DataPropertyName) Then
                 column.HeaderText &= vbCrLf & TotalCaption(AggregateType) & "：" & Convert.ToString(Total(CurrentTable, column.DataPropertyName, AggregateType))
             End If

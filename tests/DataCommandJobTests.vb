@@ -459,6 +459,10 @@ Public Class DataCommandJobTests
     <Fact>
     Public Sub TotalsShowUnderTheChosenColumnsAndGetUniqueKeepsOneRowPerValue()
         Dim path = WriteProject()
+        Dim ds As New System.Data.DataSet()
+        ds.ReadXml(path)
+        ds.Tables("订单").Columns("数量").Caption = "件数"
+        ds.WriteXml(path, System.Data.XmlWriteMode.WriteSchema)
         Try
             Using form = MainWindowTests.OpenMainForm(path)
                 Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
@@ -468,8 +472,8 @@ Public Class DataCommandJobTests
                                                         End Sub)
                     Click(form, "求和")
                 End Using
-                Assert.Equal("数量" & vbCrLf & "求和：13", form.Grid.Columns("数量").HeaderText)
-                Assert.True(form.Grid.ColumnHeadersHeight > TextRenderer.MeasureText("数量" & vbCrLf & "求和：13", form.Grid.ColumnHeadersDefaultCellStyle.Font).Height)
+                Assert.Equal({"产品", "件数" & vbCrLf & "求和：13"}, {form.Grid.Columns("产品").HeaderText, form.Grid.Columns("数量").HeaderText})
+                Assert.True(form.Grid.ColumnHeadersHeight > TextRenderer.MeasureText("件数" & vbCrLf & "求和：13", form.Grid.ColumnHeadersDefaultCellStyle.Font).Height)
                 Using OnDialog(Of frmSelectTotalColumns)(Sub(f)
                                                             Assert.Equal({"产品", "数量", "日期", "附件"}, f.CList.Items.Cast(Of String).ToArray())
                                                             Assert.Equal({"数量"}, f.CList.CheckedItems.Cast(Of String).ToArray())
@@ -479,7 +483,7 @@ Public Class DataCommandJobTests
                     Click(form, "计数")
                 End Using
                 Assert.Equal("产品" & vbCrLf & "计数：3", form.Grid.Columns("产品").HeaderText)
-                Assert.Equal("数量" & vbCrLf & "计数：3", form.Grid.Columns("数量").HeaderText)
+                Assert.Equal("件数" & vbCrLf & "计数：3", form.Grid.Columns("数量").HeaderText)
 
                 SelectCell(form, "数量", 0)
                 Using OnDialog(Of frmGetUnique)(Sub(f)
