@@ -403,7 +403,8 @@ Namespace C1.Win.C1FlexGrid
         ''' The current cell moves there first, and the click is taken where that cell now is. A click in the row being typed in the
         ''' new row moves in it as Tab does: Mono sees no new row meanwhile, and the row stays in view, unended, until it is left. A value
         ''' typed there that does not fit its column is refused first by a click anywhere but its own cell, as on Return: its editor
-        ''' keeps the keys, which the click gave to the grid.
+        ''' keeps the keys, which the click gave to the grid. A plain click on another row's header makes that row's first shown cell
+        ''' current, as a click on the cell would (Mono only selects the row), and the row is selected where it lands.
         ''' </summary>
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             Dim hit As HitTestInfo = HitTest(e.X, e.Y)
@@ -415,7 +416,8 @@ Namespace C1.Win.C1FlexGrid
                 e = New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y - GetCellDisplayRectangle(hit.ColumnIndex, hit.RowIndex, False).Y + GetCellDisplayRectangle(hit.ColumnIndex, moved, False).Y, e.Delta)
                 hit = HitTest(e.X, e.Y)
             End If
-            _clickLanded = hit.Type = DataGridViewHitTestType.Cell AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
+            Dim header As Boolean = hit.Type = DataGridViewHitTestType.RowHeader AndAlso hit.RowIndex >= 0 AndAlso ModifierKeys = Keys.None
+            _clickLanded = (hit.Type = DataGridViewHitTestType.Cell OrElse header) AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
             Dim editingNewRow As Boolean = list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y = NewRowIndex AndAlso list.Position = current.Y AndAlso IsCurrentCellInEditMode
             Dim inNewRow As Boolean = editingNewRow AndAlso hit.Type = DataGridViewHitTestType.Cell AndAlso hit.RowIndex = current.Y
             If editingNewRow AndAlso Not (inNewRow AndAlso hit.ColumnIndex = current.X) AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then
@@ -429,10 +431,10 @@ Namespace C1.Win.C1FlexGrid
             Try
                 If _clickLanded Then
                     Dim aimed As Rectangle = GetCellDisplayRectangle(hit.ColumnIndex, hit.RowIndex, False)
-                    SetCurrentCellAddressCore(hit.ColumnIndex, hit.RowIndex, False, True, False)
+                    SetCurrentCellAddressCore(If(header, Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Index, hit.ColumnIndex), hit.RowIndex, False, True, False)
                     _aimedAt = New Point(-1, -1)
                     If CurrentCellAddress.Y < 0 Then Exit Sub
-                    Dim landed As Rectangle = GetCellDisplayRectangle(CurrentCellAddress.X, CurrentCellAddress.Y, False)
+                    Dim landed As Rectangle = GetCellDisplayRectangle(If(header, -1, CurrentCellAddress.X), CurrentCellAddress.Y, False)
                     e = New MouseEventArgs(e.Button, e.Clicks, e.X - aimed.X + landed.X, e.Y - aimed.Y + landed.Y, e.Delta)
                 End If
                 MyBase.OnMouseDown(e)

@@ -428,6 +428,35 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
+    Public Sub AClickOnARowHeaderMakesThatRowCurrentAndWhatIsTypedNextGoesIntoItAlsoAfterANewRowUnderASort()
+        For Each sorted In {False, True}
+            Dim path = WriteOrders()
+            Try
+                Using form = MainWindowTests.OpenMainForm(path)
+                    Dim grid = form.Grid
+                    If sorted Then ClickCell(grid, -1, "Qty")
+                    ClickCell(grid, 0, "Product")
+                    If sorted Then
+                        ClickCell(grid, grid.NewRowIndex, "Product")
+                        TypeInto(grid, grid.NewRowIndex, "Product", "Ivy", Keys.Tab)
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Customer", "Jan", Keys.Tab)
+                        TypeInto(grid, grid.CurrentCellAddress.Y, "Qty", "6", Keys.None)
+                    End If
+                    ' Widget/Ann's row header under the sort, Widget/Cid's without
+                    ClickCell(grid, If(sorted, 1, 2), Nothing)
+                    Assert.Equal({If(sorted, 1, 2)}, grid.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index).Append(grid.CurrentCellAddress.Y).Distinct())
+                    grid.BeginEdit(True)
+                    grid.EditingControl.Text = "Zed"
+                    TypeInto(grid, 0, Nothing, Nothing, Keys.Enter)
+                    Assert.Equal(If(sorted, {"Widget Cid", "Zed Ann", "Ivy Jan", "Gadget Bob", "Sprocket Ann"}, {"Widget Ann", "Gadget Bob", "Zed Cid", "Sprocket Ann"}), ExtendTableJobTests.Shown(grid, "Product", "Customer"))
+                End Using
+            Finally
+                File.Delete(path)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
     Public Sub SavingOrClosingWithAValueThatDoesNotFitItsColumnLeftInTheNewRowAddsNoRowWithIt()
         For Each sorted In {False, True}
             Dim path = WriteOrders()
