@@ -89,20 +89,37 @@ Partial Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 各子表随定义表中最后的、父表到子表的关系，没有则显示全部行；会使表随自己的行显示的关系保留而不随。打开项目时如此，去掉一个所随的关系后也如此
+    ''' 各子表随定义表中最后的、父表到子表的关系，没有则显示全部行；随的各关系使表随自己的行显示时，其中定义最后的关系保留而不随，
+    ''' 其子表改随它前面的关系。打开项目时如此，增加、修改或去掉一个所随的关系后也如此
     ''' </summary>
     Private Sub LinkTables()
         Dim rows As DataRowCollection = RelationsTable().Rows
         Dim links As New Dictionary(Of Table, fxDataRelation)
         Dim parentOf As Func(Of Table, Table) = Function(t) If(links.ContainsKey(t), GlobalProperties.Tables(links(t).ParentTable.TableName), Nothing)
-        For Each rel As fxDataRelation In FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).Where(Function(r) r.Path = RelationPathEnum.ParentToChild).OrderBy(Function(r) rows.IndexOf(r.DataRow))
-            Dim child As Table = GlobalProperties.Tables(rel.ChildTable.TableName)
-            Dim t As Table = GlobalProperties.Tables(rel.ParentTable.TableName)
-            Do While t IsNot Nothing AndAlso t IsNot child
-                t = parentOf(t)
-            Loop
-            If t Is Nothing Then links(child) = rel
-        Next
+        Dim all As List(Of fxDataRelation) = FriendProperties.DbDataset.Relations.OfType(Of fxDataRelation).Where(Function(r) r.Path = RelationPathEnum.ParentToChild).OrderBy(Function(r) rows.IndexOf(r.DataRow)).ToList
+        Dim unfollowed As New List(Of fxDataRelation)
+        Do
+            links.Clear()
+            For Each rel As fxDataRelation In all.Except(unfollowed)
+                links(GlobalProperties.Tables(rel.ChildTable.TableName)) = rel
+            Next
+            '从一个表沿所随的关系向上回到它自己：这一环中定义最后的关系不随
+            Dim closing As fxDataRelation = Nothing
+            For Each start As Table In links.Keys
+                Dim passed As New List(Of Table)
+                Dim t As Table = start
+                Do While t IsNot Nothing AndAlso Not passed.Contains(t)
+                    passed.Add(t)
+                    t = parentOf(t)
+                Loop
+                If t Is start Then
+                    closing = passed.Select(Function(x) links(x)).OrderBy(Function(r) all.IndexOf(r)).Last()
+                    Exit For
+                End If
+            Next
+            If closing Is Nothing Then Exit Do
+            unfollowed.Add(closing)
+        Loop
         '改随别的关系的表和随它们显示的表先脱开，再自上而下随各关系：表换列表时随它显示的表尚未随它（其视图会失去关系名），其间也不会有表随自己
         Dim changed As List(Of Table) = GlobalProperties.Tables.Where(Function(t) t._parentTable IsNot parentOf(t) OrElse (links.ContainsKey(t) AndAlso t.View.DataMember <> links(t).RelationName)).ToList
         Dim affected As List(Of Table) = GlobalProperties.Tables.Where(Function(t) changed.Any(Function(c) t Is c OrElse t.IsChildOf(c))).ToList

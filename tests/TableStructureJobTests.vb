@@ -443,9 +443,11 @@ Public Class TableStructureJobTests
                 AddRelation(form, "编号", "产品", Nothing, parent:="目录")
                 AddRelation(form, "产品", "名称", Nothing, reverse:=True)
                 Assert.Equal({"订单_产品", "目录_订单", ""}, followed())
-                ' 修改 with no change makes the relation the last defined: 订单_产品, which would make 产品 follow itself while 订单 follows 产品, is kept but not followed
+                ' 修改 with no change makes the relation the last defined and leaves every page as it was: 订单_产品, judged first, makes no
+                ' table follow itself once 订单 follows 目录
                 EditRelation(form, "目录_订单")
-                Assert.Equal({"", "目录_订单", ""}, followed())
+                Assert.Equal({"订单_产品", "目录_订单", ""}, followed())
+                ' With 订单 following 产品, 订单_产品 would make 产品 follow itself: it is kept but not followed
                 DeleteRelation(form, "目录_订单")
                 Assert.Equal({"", "产品_订单", ""}, followed())
                 form.Grid.CurrentCell = form.Grid(0, 1)
