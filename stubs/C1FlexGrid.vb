@@ -279,8 +279,8 @@ Namespace C1.Win.C1FlexGrid
                 rowIndex = list.Position
             End If
             ' A row begun in another grid's new row and not typed into (an editor opened there holds nothing typed) is not added when this grid
-            ' moves the list's position, also from that row; the rows below it here, and the new row, move up. An editor of that grid
-            ' open on the row is cancelled there first, so that its rows follow the list
+            ' moves the list's position, also from that row; the rows below it here, and the new row, move up. That grid, with an editor
+            ' open on the row, first leaves its cell, which ends the row there, so that its rows follow the list
             If list IsNot Nothing AndAlso list.Position >= 0 AndAlso (list.Position <> current.Y OrElse (rowIndex <> current.Y AndAlso current.Y <> NewRowIndex AndAlso (Not IsCurrentCellInEditMode OrElse (editor IsNot Nothing AndAlso Not editor.EditingControlValueChanged)))) AndAlso BegunUntouched(list) Then
                 Dim cancelled As Integer = list.Position, shown As Integer = RowCount
                 If IsCurrentCellInEditMode AndAlso current.Y <> NewRowIndex Then MyBase.CancelEdit()
