@@ -358,6 +358,13 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         ''' <summary>
+        ''' The shown columns, in the order they are shown.
+        ''' </summary>
+        Private Function ShownColumns() As IEnumerable(Of DataGridViewColumn)
+            Return Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex)
+        End Function
+
+        ''' <summary>
         ''' The list's current row is the row begun last in a grid's new row, with nothing typed into it.
         ''' </summary>
         Private Shared Function BegunUntouched(ByVal list As BindingSource) As Boolean
@@ -420,7 +427,7 @@ Namespace C1.Win.C1FlexGrid
             _clickLanded = (hit.Type = DataGridViewHitTestType.Cell OrElse header) AndAlso list IsNot Nothing AndAlso current.Y >= 0 AndAlso hit.RowIndex <> current.Y
             Dim editingNewRow As Boolean = list IsNot Nothing AndAlso current.Y >= 0 AndAlso current.Y = NewRowIndex AndAlso list.Position = current.Y AndAlso IsCurrentCellInEditMode
             Dim inNewRow As Boolean = editingNewRow AndAlso hit.Type = DataGridViewHitTestType.Cell AndAlso hit.RowIndex = current.Y
-            If editingNewRow AndAlso Not (inNewRow AndAlso hit.ColumnIndex = current.X) AndAlso Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then
+            If editingNewRow AndAlso Not (inNewRow AndAlso hit.ColumnIndex = current.X) AndAlso NewRowValueRefused() Then
                 EditingControl.Focus()
                 Exit Sub
             End If
@@ -431,7 +438,7 @@ Namespace C1.Win.C1FlexGrid
             Try
                 If _clickLanded Then
                     Dim aimed As Rectangle = GetCellDisplayRectangle(hit.ColumnIndex, hit.RowIndex, False)
-                    SetCurrentCellAddressCore(If(header, Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Index, hit.ColumnIndex), hit.RowIndex, False, True, False)
+                    SetCurrentCellAddressCore(If(header, ShownColumns().First().Index, hit.ColumnIndex), hit.RowIndex, False, True, False)
                     _aimedAt = New Point(-1, -1)
                     If CurrentCellAddress.Y < 0 Then Exit Sub
                     Dim landed As Rectangle = GetCellDisplayRectangle(If(header, -1, CurrentCellAddress.X), CurrentCellAddress.Y, False)
@@ -531,14 +538,14 @@ Namespace C1.Win.C1FlexGrid
                 editor.EditingControlValueChanged = False
                 Return True
             End If
-            If Not CommitEdit(DataGridViewDataErrorContexts.Commit) Then Return True
+            If NewRowValueRefused() Then Return True
             If keyData = Keys.Enter Then
                 If EndEdit() Then CurrentCell = Rows(NewRowIndex).Cells(cell.X)
                 Return True
             End If
             Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
             Dim order As Integer = Columns(cell.X).DisplayIndex
-            Dim shown As IEnumerable(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex)
+            Dim shown As IEnumerable(Of DataGridViewColumn) = ShownColumns()
             Dim nextColumn As DataGridViewColumn = If(back, shown.LastOrDefault(Function(c) c.DisplayIndex < order), shown.FirstOrDefault(Function(c) c.DisplayIndex > order))
             If nextColumn IsNot Nothing Then
                 CurrentCell = Rows(cell.Y).Cells(nextColumn.Index)
