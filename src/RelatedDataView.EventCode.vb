@@ -14,6 +14,37 @@ Partial Friend Class RelatedDataView
     End Function
 
     ''' <summary>
+    ''' 视图显示的数据表。随上级视图而上级视图没有当前行时（上级表没有行，或其当前行没有子行），Mono 给的列表不是数据视图：取所随关系的子表
+    ''' </summary>
+    Friend ReadOnly Property BaseTable() As System.Data.DataTable
+        Get
+            Dim dv As DataView = TryCast(List, DataView)
+            If dv IsNot Nothing Then Return dv.Table
+            If DataMember = "" OrElse FriendProperties.DbDataset Is Nothing OrElse Not FriendProperties.DbDataset.Relations.Contains(DataMember) Then Return Nothing
+            Return FriendProperties.DbDataset.Relations(DataMember).ChildTable
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 各项的属性：列表不是数据视图时（同 BaseTable）取数据表的，表格仍显示各列，随本视图的视图仍找得到其关系
+    ''' </summary>
+    Public Overrides Function GetItemProperties(ByVal listAccessors() As ComponentModel.PropertyDescriptor) As ComponentModel.PropertyDescriptorCollection
+        If TypeOf List Is DataView OrElse BaseTable Is Nothing Then Return MyBase.GetItemProperties(listAccessors)
+        Return CType(BaseTable.DefaultView, ComponentModel.ITypedList).GetItemProperties(listAccessors)
+    End Function
+
+    ''' <summary>
+    ''' 列表换过（随上级视图的当前行）时先通告列的改变，随本视图的视图据此取本视图的当前行：Mono 的位置仍是旧列表中的，越界或在有行时为-1，
+    ''' 此时回到第一行
+    ''' </summary>
+    Protected Overrides Sub OnListChanged(ByVal e As ComponentModel.ListChangedEventArgs)
+        If e.ListChangedType = ComponentModel.ListChangedType.PropertyDescriptorChanged AndAlso CurrencyManager IsNot Nothing AndAlso (Position >= Count OrElse Position < 0) AndAlso ListPosition IsNot Nothing Then ListPosition.SetValue(CurrencyManager, If(Count > 0, 0, -1))
+        MyBase.OnListChanged(e)
+    End Sub
+
+    Private Shared ReadOnly ListPosition As Reflection.FieldInfo = GetType(CurrencyManager).GetField("listposition", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    ''' <summary>
     ''' 表格结束单元格的编辑和当前行的编辑（当前单元格离开行时才结束），列表通告行的新值：排序、筛选和撤销用输入的值，
     ''' 表格显示表中的行和值。在新行中开始的行不在此结束
     ''' </summary>

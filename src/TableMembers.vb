@@ -88,9 +88,7 @@ Partial Public Class Table
     Friend ReadOnly Property BaseTable() As System.Data.DataTable
         Get
             If _View Is Nothing Then Return Nothing
-            Dim dv As DataView = TryCast(_View.List, DataView)
-            If dv Is Nothing Then Return Nothing
-            Return dv.Table
+            Return _View.BaseTable
         End Get
     End Property
 

@@ -285,13 +285,13 @@ Public Class TableStructureJobTests
         Click(form, "表间关系")
     End Sub
 
-    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild, Optional ByVal reverse As Boolean = False, Optional ByVal parent As String = "产品")
+    Private Shared Sub AddRelation(ByVal form As MainForm, ByVal parentCol As String, ByVal childCol As String, ByVal messages As List(Of String), Optional ByVal path As RelationPathEnum = RelationPathEnum.ParentToChild, Optional ByVal reverse As Boolean = False, Optional ByVal parent As String = "产品", Optional ByVal child As String = "订单", Optional ByVal cascade As Boolean = True)
         OnDialog(Of frmDataRelationList)(Sub(l)
                                              OnDialog(Of frmDataRelationEditor)(Sub(f)
                                                                                     f.cmbParentTable.SelectedItem = If(reverse, "订单", parent)
-                                                                                    f.cmbChildTable.SelectedItem = If(reverse, "产品", "订单")
+                                                                                    f.cmbChildTable.SelectedItem = If(reverse, "产品", child)
                                                                                     f.grdCols.Rows.Add(parentCol, childCol)
-                                                                                    f.CascateDelete.Checked = Not reverse
+                                                                                    f.CascateDelete.Checked = Not reverse AndAlso cascade
                                                                                     f.cmRelationTable.SelectedIndex = CInt(path)
                                                                                     f.btnAccept.PerformClick()
                                                                                     If f.Visible Then f.Close()
@@ -565,6 +565,75 @@ Public Class TableStructureJobTests
                 AddRelation(form, "名称", "产品", Nothing)
                 Assert.True(GlobalProperties.Tables("订单").IsChildOf(GlobalProperties.Tables("产品")))
                 Assert.Equal({"PD01 3", "PD01 7"}, ExtendTableJobTests.Shown(form.Grid, "产品", "数量"))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Three tables in a chain: 目录 to 产品 to 订单.
+    ''' </summary>
+    Private Shared Function WriteChain(ByVal ParamArray catalog() As String) As String
+        Return WriteProject(Sub(ds)
+                                ds.Tables.Add("目录").Columns.Add("编号", GetType(String))
+                                For Each code In catalog
+                                    ds.Tables("目录").Rows.Add(code)
+                                Next
+                            End Sub)
+    End Function
+
+    <Fact>
+    Public Sub ARelationWhoseParentTableIsEmptyIsFollowedAndItsProjectOpensWithEmptyPages()
+        Dim path = WriteChain()
+        Dim messages As New List(Of String)
+        Try
+            Using form = Open(path)
+                AddRelation(form, "名称", "产品", messages)
+                AddRelation(form, "编号", "名称", messages, parent:="目录", child:="产品", cascade:=False)
+                Assert.Empty(messages)
+                Assert.Equal({"目录_产品", "产品_订单", ""}, GlobalProperties.Tables.Select(Function(t) t.View.DataMember).ToArray())
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                Assert.Equal(2, GlobalProperties.Relations.Count)
+                For Each page In {0, 1}
+                    form.tabControl1.SelectedIndex = page
+                    Assert.Empty(ExtendTableJobTests.Shown(form.Grid, "名称"))
+                Next
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APageWhoseParentPageShowsNoRowShowsNoneAndARowTypedThereIsFollowed()
+        Dim path = WriteChain("PD01", "PD09")
+        Try
+            Using form = Open(path)
+                AddRelation(form, "名称", "产品", Nothing)
+                AddRelation(form, "编号", "名称", Nothing, parent:="目录", child:="产品", cascade:=False)
+                form.tabControl1.SelectedIndex = 2
+                form.Grid.CurrentCell = form.Grid(0, 1)
+                form.tabControl1.SelectedIndex = 0
+                Assert.Empty(ExtendTableJobTests.Shown(form.Grid, "名称"))
+                form.tabControl1.SelectedIndex = 1
+                Assert.Empty(ExtendTableJobTests.Shown(form.Grid, "产品"))
+                Assert.Equal({"产品", "数量"}, form.Grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName).ToArray())
+                ' Back to a parent row with children: the pages below follow it again
+                form.tabControl1.SelectedIndex = 2
+                form.Grid.CurrentCell = form.Grid(0, 0)
+                form.tabControl1.SelectedIndex = 1
+                Assert.Equal({"PD01 3", "PD01 7"}, ExtendTableJobTests.Shown(form.Grid, "产品", "数量"))
+                form.tabControl1.SelectedIndex = 2
+                form.Grid.CurrentCell = form.Grid(0, 1)
+                form.tabControl1.SelectedIndex = 0
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "替代品", "PD01", Keys.Enter)
+                Assert.Equal({"PD09 PD01"}, ExtendTableJobTests.Shown(form.Grid, "名称", "替代品"))
+                form.tabControl1.SelectedIndex = 1
+                MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "数量", "9", Keys.Enter)
+                Assert.Equal({"PD09 9"}, ExtendTableJobTests.Shown(form.Grid, "产品", "数量"))
             End Using
         Finally
             File.Delete(path)
