@@ -752,18 +752,19 @@ Public Class MainGridJobTests
     End Sub
 
     <Fact>
-    Public Sub ClosingARunWindowWhileTheMainGridStandsOnItsNewRowAddsNoEmptyRow()
+    Public Sub ClosingARunWindowWhileTheMainOrItsRecordGridStandsOnItsNewRowAddsNoEmptyRow()
         For Each none In {False, True}
             Dim path = WriteOrders(none)
             Try
                 Using form = MainWindowTests.OpenMainForm(path)
                     DesignBoxesAndRecordGrid(form)
                     For Each style In {FormStyleEnum.停靠, FormStyleEnum.并列}
-                        ' A click on the new row begins its row; a second click opens an editor on it
-                        For Each clicks In {1, 2}
+                        ' A click on the new row begins its row; a second click opens an editor on it (negative: the record grid's)
+                        For Each clicks In {1, 2, -1, -2}
                             Dim run = DesignWindowTests.RunWindow(form, "窗口1")
-                            For i = 1 To clicks
-                                ClickCell(form.Grid, form.Grid.NewRowIndex, "Product")
+                            Dim grid = If(clicks > 0, form.Grid, CType(run.Controls("RecordGrid1"), CustomRecordGrid).Grid)
+                            For i = 1 To Math.Abs(clicks)
+                                ClickCell(grid, grid.NewRowIndex, "Product")
                             Next
                             run.Close()
                             ClickCell(form.Grid, If(none, 0, 1), "Qty")
@@ -771,10 +772,15 @@ Public Class MainGridJobTests
                         Next
                         If style = FormStyleEnum.停靠 Then DesignWindowTests.SetFormStyle(form, "窗口1", FormStyleEnum.并列)
                     Next
+                    ' A row typed into the record grid's new row and left there is kept as the window closes
+                    Dim typed = DesignWindowTests.RunWindow(form, "窗口1")
+                    Dim records = CType(typed.Controls("RecordGrid1"), CustomRecordGrid).Grid
+                    TypeInto(records, records.NewRowIndex, "Product", "Uma", Keys.None)
+                    typed.Close()
                     TypeInto(form.Grid, form.Grid.NewRowIndex, "Product", "Tar", Keys.Enter)
                     Save(form)
                 End Using
-                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Tar//"}.Skip(If(none, 4, 0)), Saved(path))
+                Assert.Equal({"Widget/Ann/2.5", "Gadget/Bob/10", "Widget/Cid/2.5", "Sprocket/Ann/0.75", "Uma//", "Tar//"}.Skip(If(none, 4, 0)), Saved(path))
             Finally
                 File.Delete(path)
             End Try

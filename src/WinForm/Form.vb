@@ -287,6 +287,9 @@ Namespace WinForm
             For Each g As Global.Evvivia.RecordGrid In RecordGrids(Pane)
                 '先回到第一列: Mono 去掉列时不收回向右的滚动, 重绘时找已去掉的列
                 If g.CurrentCell IsNot Nothing Then g.CurrentCell = g(g.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index, g.CurrentCell.RowIndex)
+                '表格先结束编辑并离开单元格：在新行中开始而未输入的行不加入（Mono 去掉列表时自行结束编辑，会加入它）
+                g.EndEdit()
+                g.CurrentCell = Nothing
                 g.DataSource = Nothing
             Next
             _view = Nothing
