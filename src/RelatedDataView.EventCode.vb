@@ -29,8 +29,9 @@ Partial Friend Class RelatedDataView
     ''' 各项的属性：列表不是数据视图时（同 BaseTable）取数据表的，表格仍显示各列，随本视图的视图仍找得到其关系
     ''' </summary>
     Public Overrides Function GetItemProperties(ByVal listAccessors() As ComponentModel.PropertyDescriptor) As ComponentModel.PropertyDescriptorCollection
-        If TypeOf List Is DataView OrElse BaseTable Is Nothing Then Return MyBase.GetItemProperties(listAccessors)
-        Return CType(BaseTable.DefaultView, ComponentModel.ITypedList).GetItemProperties(listAccessors)
+        Dim table As System.Data.DataTable = If(TypeOf List Is DataView, Nothing, BaseTable)
+        If table Is Nothing Then Return MyBase.GetItemProperties(listAccessors)
+        Return CType(table.DefaultView, ComponentModel.ITypedList).GetItemProperties(listAccessors)
     End Function
 
     ''' <summary>
