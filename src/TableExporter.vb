@@ -20,13 +20,13 @@ Public Class TableExporter
 
     ''' <summary>
     ''' 把表按当前排序和筛选显示的行的所选列写入文件，作为其中名为 tableName 的表；
-    ''' 文件中已有同名的表时替换它，其他表保留。
+    ''' 文件中已有同名的表时替换它，其他表保留。上级页没有当前行时（列表不是数据视图）只写列。
     ''' </summary>
     Friend Sub Export(ByVal fileName As String, ByVal tableName As String, ByVal columns As String())
         Using ds As New DataSet
             If IO.File.Exists(fileName) Then ds.ReadXml(fileName, XmlReadMode.ReadSchema)
             If ds.Tables.Contains(tableName) Then ds.Tables.Remove(tableName)
-            ds.Tables.Add(CType(_table.View.List, DataView).ToTable(tableName, False, columns))
+            ds.Tables.Add(If(TryCast(_table.View.List, DataView), _table.BaseTable.Clone().DefaultView).ToTable(tableName, False, columns))
             ds.WriteXml(fileName, XmlWriteMode.WriteSchema)
         End Using
         Me.FileName = fileName

@@ -67,7 +67,7 @@ Friend Class frmExportToText
                 If drv IsNot Nothing Then rows.Add(drv.Row)
             Next
         Else
-            For Each drv As DataRowView In CType(t.View.List, DataView)
+            For Each drv As DataRowView In t.View.List
                 rows.Add(drv.Row)
             Next
         End If

@@ -47,7 +47,7 @@ Public Class ImportExportJobTests
     ''' message boxes (their text is returned), runs the next act on each new screen on top and closes a
     ''' screen on top that was already acted on.
     ''' </summary>
-    Private Shared Function Drive(ByVal form As MainForm, ByVal caption As String, ByVal fileName As String, ByVal ParamArray acts As Action(Of Form)()) As List(Of String)
+    Friend Shared Function Drive(ByVal form As MainForm, ByVal caption As String, ByVal fileName As String, ByVal ParamArray acts As Action(Of Form)()) As List(Of String)
         ScreenWatchdog.Awaited = caption & "'s screen"
         Dim messages As New List(Of String)
         Dim acted As New List(Of Form)

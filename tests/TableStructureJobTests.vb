@@ -608,7 +608,7 @@ Public Class TableStructureJobTests
     End Sub
 
     <Fact>
-    Public Sub APageWhoseParentPageShowsNoRowShowsNoneAndARowTypedThereIsFollowed()
+    Public Sub APageWhoseParentPageShowsNoRowShowsAndExportsNoneAndARowTypedThereIsFollowed()
         Dim path = WriteChain("PD01", "PD09")
         Try
             Using form = Open(path)
@@ -621,6 +621,15 @@ Public Class TableStructureJobTests
                 form.tabControl1.SelectedIndex = 1
                 Assert.Empty(ExtendTableJobTests.Shown(form.Grid, "产品"))
                 Assert.Equal({"产品", "数量"}, form.Grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName).ToArray())
+                ' Its exports write its columns and no rows
+                Dim dir = Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+                ImportExportJobTests.Drive(form, "导出到文本文件", IO.Path.Combine(dir, "订单.txt"), Sub(f) CType(f, frmExportToText).Button3.PerformClick())
+                Assert.Equal({"产品" & vbTab & "数量"}, File.ReadAllLines(IO.Path.Combine(dir, "订单.txt")))
+                ImportExportJobTests.Drive(form, "快速导出", IO.Path.Combine(dir, "订单.xml"), Sub(f) CType(f, frmQuickExport).btnExport.PerformClick())
+                Dim exported As New System.Data.DataSet
+                exported.ReadXml(IO.Path.Combine(dir, "订单.xml"), System.Data.XmlReadMode.ReadSchema)
+                Assert.Equal({"产品", "数量"}, exported.Tables("订单").Columns.Cast(Of System.Data.DataColumn).Select(Function(c) c.ColumnName).ToArray())
+                Assert.Empty(exported.Tables("订单").Rows)
                 ' Back to a parent row with children: the pages below follow it again
                 form.tabControl1.SelectedIndex = 2
                 form.Grid.CurrentCell = form.Grid(0, 0)
