@@ -32,6 +32,8 @@ Partial Public Class LockColUndo
             _cols(i).Locked = _lockStates(i)
             _lockStates(i) = Not _lockStates(i)
         Next
+        '表格重绘锁定标记
+        If MainForm.Instance IsNot Nothing Then MainForm.Instance.Grid.Invalidate()
     End Sub
 
     Public Sub Redo() Implements UndoBase.Redo

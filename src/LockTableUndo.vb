@@ -30,6 +30,8 @@ Partial Public Class LockTableUndo
     Public Sub Undo() Implements UndoBase.Undo
         _table.ReadOnly = _locked
         _locked = Not _locked
+        '表格重绘锁定标记
+        If MainForm.Instance IsNot Nothing Then MainForm.Instance.Grid.Invalidate()
     End Sub
 
     Public Sub Redo() Implements UndoBase.Redo

@@ -74,6 +74,9 @@ Public Module ProjectFunction
                 GlobalProperties.Tables.Add(New Table(dt))
             Next
             LoadTables()
+            For Each dt As DataTable In GlobalProperties.DataTables
+                dt.KeepSavedValues()
+            Next
             EventCode.Run(_projectSettings._initHandler, EventArgs.Empty)
         Finally
             OpeningProjectFile = Nothing
@@ -106,6 +109,10 @@ Public Module ProjectFunction
             FriendProperties.DbDataset.ExtendedProperties("PublishDate") = _projectSettings.PublishDate.ToString("s", Globalization.CultureInfo.InvariantCulture)
         End If
         FriendProperties.DbDataset.WriteXml(GlobalProperties.ProjectFile, XmlWriteMode.WriteSchema)
+        For Each dt As DataTable In GlobalProperties.DataTables
+            dt.KeepSavedValues()
+        Next
+        If MainForm.Instance IsNot Nothing Then MainForm.Instance.Grid.Invalidate()
         EventCode.Raise("AfterSaveProject", EventArgs.Empty)
     End Sub
 

@@ -15,6 +15,11 @@ Partial Public Class SubtotalGroup
     Friend Totals As List(Of KeyValuePair(Of String, AggregateEnum))
 
     ''' <summary>
+    ''' 小计表中合计行（-1）和各小计行（分组的层次 0、1…）的层次
+    ''' </summary>
+    Friend Shared ReadOnly Levels As New Runtime.CompilerServices.ConditionalWeakTable(Of DataRow, Object)
+
+    ''' <summary>
     ''' 由文字建立各分组：分组之间以分号分隔，每个分组写成「分组列:统计列,统计列」，前面的分组在外层；分组列为空时为合计，在最外层
     ''' </summary>
     Friend Shared Function Parse(ByVal text As String) As List(Of SubtotalGroup)
@@ -169,6 +174,7 @@ Partial Public Class SubtotalGroup
                 total(outer.GroupOn) = run(0)(outer.GroupOn)
             Next
             If g.GroupOn = "" Then total(0) = "合计" Else total(g.GroupOn) = Convert.ToString(run(0)(g.GroupOn)) & " 小计"
+            Levels.Add(total, If(g.GroupOn = "", -1, groups.Take(level).Count(Function(o) o.GroupOn <> "")))
             For Each t As KeyValuePair(Of String, AggregateEnum) In g.Totals
                 total(t.Key) = Compute(run, t.Key, t.Value)
             Next

@@ -69,7 +69,7 @@ Public Class MainGridJobTests
     ''' <summary>
     ''' Writes a project whose table Orders holds four rows (none: empty), with a second table Customers (customers).
     ''' </summary>
-    Private Shared Function WriteOrders(Optional ByVal none As Boolean = False, Optional ByVal customers As Boolean = False) As String
+    Friend Shared Function WriteOrders(Optional ByVal none As Boolean = False, Optional ByVal customers As Boolean = False) As String
         Dim ds As New System.Data.DataSet("Project")
         Dim orders = ds.Tables.Add("Orders")
         orders.Columns.Add("Product", GetType(String))

@@ -134,6 +134,85 @@ Public Class ProjectJobTests
         End Try
     End Sub
 
+    ''' <summary>Sets the look's properties (name, value) on 表格外观's own sheets, then 确定.</summary>
+    Private Shared Sub SetLook(ByVal form As MainForm, ByVal ParamArray settings As Object())
+        WithDialog(Of frmLookAndFeelProperty)(
+            Sub() MainWindowTests.RibbonButton(form, "表格外观").PerformClick(),
+            Sub(f)
+                For i = 0 To settings.Length - 1 Step 2
+                    SetInGrid(If(FindItem(f.PropertyGrid1, CStr(settings(i))) Is Nothing, f.PropertyGrid2, f.PropertyGrid1), CStr(settings(i)), settings(i + 1))
+                Next
+                f.btnOK.PerformClick()
+            End Sub)
+    End Sub
+
+    ''' <summary>Whether the grid as drawn shows colour c (or near it, as text is smoothed) in cell (col -1: the row's header) of row.</summary>
+    Private Shared Function Shows(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As Integer, ByVal c As Color) As Boolean
+        Dim r = If(col < 0, New Rectangle(0, grid.GetRowDisplayRectangle(row, False).Y, grid.RowHeadersWidth, grid.Rows(row).Height), grid.GetCellDisplayRectangle(col, row, False))
+        Using bmp As New Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(bmp, New Rectangle(0, 0, grid.Width, grid.Height))
+            For x = r.Left To r.Right - 1
+                For y = r.Top To r.Bottom - 1
+                    Dim p = bmp.GetPixel(x, y)
+                    If Math.Abs(CInt(p.R) - c.R) + Math.Abs(CInt(p.G) - c.G) + Math.Abs(CInt(p.B) - c.B) < 100 Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub RowNumbersShowInTheColourOfTheirRowsStateAfterOKAndAfterReopening()
+        Dim path = MainGridJobTests.WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                SetLook(form, "UnchangedRowHeaderForeColor", Color.Blue, "ModifiedRowHeaderForeColor", Color.Lime, "LockedRowHeaderForeColor", Color.Magenta)
+                Dim grid = form.Grid
+                MainGridJobTests.TypeInto(grid, 1, "Qty", "5", Keys.Enter)
+                MainGridJobTests.TypeInto(grid, grid.NewRowIndex, "Product", "Cog", Keys.Enter)
+                grid.CurrentCell = grid.Rows(2).Cells("Product")
+                MainWindowTests.RibbonButton(form, "锁定行").PerformClick()
+                Assert.True(Shows(grid, 0, -1, Color.Blue))
+                Assert.True(Shows(grid, 1, -1, Color.Lime))
+                Assert.True(Shows(grid, 2, -1, Color.Magenta))
+                Assert.True(Shows(grid, 4, -1, Color.Red))
+                form.Close()
+            End Using
+            Using form = MainWindowTests.OpenMainForm(path)
+                Assert.True(Shows(form.Grid, 1, -1, Color.Blue))
+                Assert.True(Shows(form.Grid, 2, -1, Color.Magenta))
+                Assert.True(Shows(form.Grid, 4, -1, Color.Blue))
+                SetLook(form, "ShowLineNumber", False)
+                Assert.False(Shows(form.Grid, 1, -1, Color.Blue))
+                Assert.True(Shows(form.Grid, 2, -1, Color.Black))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheCurrentRowTheCurrentCellAndACellChangedSinceSavingShowTheirColours()
+        Dim path = MainGridJobTests.WriteOrders()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                SetLook(form, "CurrentRowBackColor", Color.Red, "FocusBackColor", Color.Blue, "ModifiedCellBackColor", Color.Lime)
+                Dim grid = form.Grid
+                MainGridJobTests.TypeInto(grid, 1, "Qty", "5", Keys.Enter)
+                Assert.Equal(New Point(2, 2), grid.CurrentCellAddress)
+                Assert.True(Shows(grid, 2, 2, Color.Blue))
+                Assert.True(Shows(grid, 2, 0, Color.Red))
+                Assert.False(Shows(grid, 0, 0, Color.Red))
+                Assert.True(Shows(grid, 1, 2, Color.Lime))
+                Assert.False(Shows(grid, 1, 0, Color.Lime))
+                form.Ribbon.Ribbon.ApplicationMenu.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "保存").PerformClick()
+                Assert.False(Shows(grid, 1, 2, Color.Lime))
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
     ''' <summary>Answers the input box that click opens with text, and closes a message shown after it.</summary>
     Friend Shared Function Answer(ByVal text As String, ByVal click As Action) As Boolean
         ScreenWatchdog.Awaited = "the input box"
