@@ -127,6 +127,8 @@ Partial Public Class C1FlexDataGrid
             If mark <> "" Then parts = DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border
             align = TextFormatFlags.HorizontalCenter
         ElseIf e.ColumnIndex >= 0 Then
+            'Mono 单击列标题排序时画的排序标记不画：排序标记由外观决定
+            If Columns(e.ColumnIndex).HeaderCell.SortGlyphDirection <> SortOrder.None Then Columns(e.ColumnIndex).HeaderCell.SortGlyphDirection = SortOrder.None
             Dim dc As DataCol = Table.DataColOf(Columns(e.ColumnIndex).DataPropertyName)
             If _LF.ShowLockColumnIcon AndAlso dc IsNot Nothing AndAlso dc.IsLocked Then mark = LockMark
             Dim list As ComponentModel.IBindingList = TryCast(DataSource, ComponentModel.IBindingList)
