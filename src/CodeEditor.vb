@@ -82,6 +82,7 @@ Partial Public Class DataCol
     Private _rootDir As String
     Private _ftpClient As FTPClient
     Private _utf8 As Boolean
+    Private _separator As String = ","
     Private _fileFilter As String
     Private _defaultFolder As String
     Private _sourceFolder As String
@@ -686,6 +687,33 @@ Partial Public Class DataCol
     Public WriteOnly Property DefaultFolder() As String
         Set(ByVal value As String)
             _defaultFolder = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 来源目录
+    ''' </summary>
+    Public WriteOnly Property SourceFolder() As String
+        Set(ByVal value As String)
+            _sourceFolder = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 多值分隔符
+    ''' </summary>
+    Public WriteOnly Property Separator() As String
+        Set(ByVal value As String)
+            _separator = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' UTF8编码
+    ''' </summary>
+    Public WriteOnly Property UTF8() As Boolean
+        Set(ByVal value As Boolean)
+            _utf8 = value
         End Set
     End Property
 

@@ -51,6 +51,37 @@ Partial Public Class DataCol
     End Property
 
     ''' <summary>
+    ''' 增加附件时选择文件的起始目录（来源目录），未设时为空
+    ''' </summary>
+    Friend ReadOnly Property AttachSourceFolder() As String
+        Get
+            Return If(_sourceFolder, "")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 单元格中各附件之间的多值分隔符，未设时为逗号
+    ''' </summary>
+    Friend ReadOnly Property AttachSeparator() As String
+        Get
+            Return If(String.IsNullOrEmpty(_separator), ",", _separator)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 远程文件列的FTP客户端：服务器地址、用户名、用户密码、UTF8编码，目录为根目录下的存放目录；不是远程文件列时为Nothing
+    ''' </summary>
+    Friend ReadOnly Property AttachFtp() As FTPClient
+        Get
+            If Not _remote Then Return Nothing
+            Dim dir As String = String.Join("/", {_rootDir, _defaultFolder}.Select(Function(d) If(d, "").Trim("/"c)).Where(Function(d) d <> ""))
+            _ftpClient = New FTPClient With {.Host = _host, .Account = _account, .Password = _password, .UTF8 = _utf8, .RootDir = dir,
+                                             .UploadEnabled = True, .DownloadEnabled = True, .RenameEnabled = True, .DeleteEnabled = True, .MakerDirEnabled = True}
+            Return _ftpClient
+        End Get
+    End Property
+
+    ''' <summary>
     ''' 列是否已锁定
     ''' </summary>
     Friend ReadOnly Property IsLocked() As Boolean

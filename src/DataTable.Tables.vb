@@ -146,11 +146,11 @@ Partial Public Class DataCol
     End Sub
 
     ''' <summary>
-    ''' 把设置表中的各项写入本列的同名设置（目录树表即TreeSourceTable）
+    ''' 把设置表中的各项写入本列的同名设置（目录树表即TreeSourceTable，存放目录即DefaultFolder）
     ''' </summary>
     Friend Sub ApplySettings()
         For Each p As Reflection.PropertyInfo In GetType(ColumnProperties).GetProperties
-            Dim target As Reflection.PropertyInfo = GetType(DataCol).GetProperty(If(p.Name = "TreeDataTable", "TreeSourceTable", p.Name))
+            Dim target As Reflection.PropertyInfo = GetType(DataCol).GetProperty(If(p.Name = "TreeDataTable", "TreeSourceTable", If(p.Name = "FolderName", "DefaultFolder", p.Name)))
             If target IsNot Nothing AndAlso target.CanWrite AndAlso target.PropertyType Is p.PropertyType AndAlso p.CanRead Then target.SetValue(Me, p.GetValue(_setting, Nothing), Nothing)
         Next
     End Sub

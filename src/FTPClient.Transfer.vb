@@ -34,6 +34,15 @@ Partial Public Class FTPClient
     End Property
 
     ''' <summary>
+    ''' 服务器以UTF8编码列出文件名；为False时按系统默认编码读
+    ''' </summary>
+    Public WriteOnly Property UTF8() As Boolean
+        Set(ByVal value As Boolean)
+            _UTF8 = value
+        End Set
+    End Property
+
+    ''' <summary>
     ''' 管理窗口打开时所在的目录
     ''' </summary>
     Public Property RootDir() As String
@@ -132,7 +141,7 @@ Partial Public Class FTPClient
         t.Columns.Add("类型", GetType(String))
         t.Columns.Add("大小", GetType(Long))
         Using response As WebResponse = Request(dir.TrimEnd("/"c) & "/", WebRequestMethods.Ftp.ListDirectoryDetails).GetResponse
-            Using reader As New IO.StreamReader(response.GetResponseStream, System.Text.Encoding.UTF8)
+            Using reader As New IO.StreamReader(response.GetResponseStream, If(_UTF8, System.Text.Encoding.UTF8, System.Text.Encoding.Default))
                 Do
                     Dim line As String = reader.ReadLine
                     If line Is Nothing Then Exit Do

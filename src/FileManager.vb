@@ -51,12 +51,13 @@ Partial Public Class FileManager
     End Sub
 
     ''' <summary>
-    ''' 列出表 table 中当前行的文件列 colName 的文件
+    ''' 列出表 table 中当前行的文件列 colName 的文件；远程文件列的FTP客户端为本控件的FTP客户端
     ''' </summary>
     Friend Sub Bind(ByVal table As Table, ByVal colName As String)
         _Table = table
         _ColName = colName
         _DataColumn = table.DataColOf(colName)
+        FTPclient = _DataColumn.AttachFtp
         Manager.Visible = FTPclient IsNot Nothing
         ShowFiles()
     End Sub
@@ -71,7 +72,7 @@ Partial Public Class FileManager
     ''' ListBox1 列出当前行的文件：文件名，或在“完整路径”之后列出完整路径
     ''' </summary>
     Private Sub ShowFiles()
-        _Files = Table.AttachFiles(CurrentRow(_ColName))
+        _Files = Table.AttachFiles(_ColName, CurrentRow(_ColName))
         _FileString = String.Join(vbCrLf, _Files)
         ListBox1.Items.Clear()
         For Each name As String In _Files
@@ -91,7 +92,7 @@ Partial Public Class FileManager
     End Property
 
     Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Add.Click
-        Using dlg As New OpenFileDialog With {.Multiselect = True, .Filter = DataColumn.AttachFilter}
+        Using dlg As New OpenFileDialog With {.Multiselect = True, .Filter = DataColumn.AttachFilter, .InitialDirectory = DataColumn.AttachSourceFolder}
             If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Exit Sub
             For Each file As String In dlg.FileNames
                 Table.AddAttachFile(CurrentRow, _ColName, file)
@@ -112,13 +113,17 @@ Partial Public Class FileManager
     End Sub
 
     Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click, ListBox1.DoubleClick
-        If SelectedFile IsNot Nothing AndAlso Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Table.OpenAttachFile(Table.AttachFilePath(_ColName, SelectedFile))
+        If SelectedFile Is Nothing OrElse Not Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Exit Sub
+        Dim path As String = Table.FetchAttachFile(_ColName, SelectedFile)
+        If path IsNot Nothing Then Table.OpenAttachFile(path)
     End Sub
 
     Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click
         If SelectedFile Is Nothing Then Exit Sub
         Using dlg As New SaveFileDialog With {.FileName = IO.Path.GetFileName(SelectedFile)}
-            If dlg.ShowDialog(FindForm()) = DialogResult.OK Then IO.File.Copy(Table.AttachFilePath(_ColName, SelectedFile), dlg.FileName, True)
+            If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Exit Sub
+            Dim path As String = Table.FetchAttachFile(_ColName, SelectedFile)
+            If path IsNot Nothing Then IO.File.Copy(path, dlg.FileName, True)
         End Using
     End Sub
 

@@ -73,12 +73,13 @@ Partial Public Class PictureViewer
     End Sub
 
     ''' <summary>
-    ''' 显示表 table 中当前行的图片列 colName 的图片
+    ''' 显示表 table 中当前行的图片列 colName 的图片；远程文件列的FTP客户端为本控件的FTP客户端
     ''' </summary>
     Friend Sub Bind(ByVal table As Table, ByVal colName As String)
         _Table = table
         _ColName = colName
         _DataColumn = table.DataColOf(colName)
+        FTPclient = _DataColumn.AttachFtp
         Manager.Visible = FTPclient IsNot Nothing
         ShowRecord()
     End Sub
@@ -93,7 +94,7 @@ Partial Public Class PictureViewer
     ''' 列出当前行的图片（FlowLayoutPanel2 中每个图片一项，单击显示），显示第一个
     ''' </summary>
     Private Sub ShowRecord()
-        ImageFileList = Table.AttachFiles(CurrentRow(_ColName))
+        ImageFileList = Table.AttachFiles(_ColName, CurrentRow(_ColName))
         _ImageFiles = String.Join(vbCrLf, ImageFileList)
         FlowLayoutPanel2.Controls.Clear()
         For i As Integer = 0 To ImageFileList.Count - 1
@@ -105,7 +106,7 @@ Partial Public Class PictureViewer
     End Sub
 
     ''' <summary>
-    ''' 显示第 index 个图片；index 为 -1 或文件不存在时不显示图片
+    ''' 显示第 index 个图片（远程文件列的先从服务器下载）；index 为 -1 或文件不存在时不显示图片
     ''' </summary>
     Private Sub ShowImage(ByVal index As Integer)
         mImageIndex = index
@@ -114,14 +115,14 @@ Partial Public Class PictureViewer
         C1PictureBox1.Image = Nothing
         If old IsNot Nothing Then old.Dispose()
         If _SelectedItem IsNot Nothing Then
-            Dim path As String = Table.AttachFilePath(_ColName, _SelectedItem)
-            If IO.File.Exists(path) Then C1PictureBox1.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
+            Dim path As String = Table.FetchAttachFile(_ColName, _SelectedItem)
+            If path IsNot Nothing AndAlso IO.File.Exists(path) Then C1PictureBox1.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
         End If
         RaiseEvent SelectedItemChanged(Me)
     End Sub
 
     Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Add.Click
-        Using dlg As New OpenFileDialog With {.Multiselect = True, .Filter = DataColumn.AttachFilter}
+        Using dlg As New OpenFileDialog With {.Multiselect = True, .Filter = DataColumn.AttachFilter, .InitialDirectory = DataColumn.AttachSourceFolder}
             If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Exit Sub
             For Each file As String In dlg.FileNames
                 Table.AddAttachFile(CurrentRow, _ColName, file)
@@ -143,13 +144,17 @@ Partial Public Class PictureViewer
     End Sub
 
     Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click
-        If SelectedItem IsNot Nothing AndAlso Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Table.OpenAttachFile(Table.AttachFilePath(_ColName, SelectedItem))
+        If SelectedItem Is Nothing OrElse Not Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Exit Sub
+        Dim path As String = Table.FetchAttachFile(_ColName, SelectedItem)
+        If path IsNot Nothing Then Table.OpenAttachFile(path)
     End Sub
 
     Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click
         If SelectedItem Is Nothing Then Exit Sub
         Using dlg As New SaveFileDialog With {.FileName = IO.Path.GetFileName(SelectedItem)}
-            If dlg.ShowDialog(FindForm()) = DialogResult.OK Then IO.File.Copy(Table.AttachFilePath(_ColName, SelectedItem), dlg.FileName, True)
+            If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Exit Sub
+            Dim path As String = Table.FetchAttachFile(_ColName, SelectedItem)
+            If path IsNot Nothing Then IO.File.Copy(path, dlg.FileName, True)
         End Using
     End Sub
 

@@ -34,53 +34,115 @@ Partial Public Class Table
     End Function
 
     ''' <summary>
-    ''' 文件列或图片列单元格中的附件，每行一个
+    ''' 列 colName 的多值分隔符，没有该列时为逗号
     ''' </summary>
-    Friend Shared Function AttachFiles(ByVal value As Object) As List(Of String)
+    Private Function AttachSeparator(ByVal colName As String) As String
+        Dim dc As DataCol = DataColOf(colName)
+        Return If(dc Is Nothing, ",", dc.AttachSeparator)
+    End Function
+
+    ''' <summary>
+    ''' 列 colName 的单元格值 value 中的附件，以列的多值分隔符分隔（也认每行一个）
+    ''' </summary>
+    Friend Function AttachFiles(ByVal colName As String, ByVal value As Object) As List(Of String)
         Dim files As New List(Of String)
-        For Each line As String In Convert.ToString(value).Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        For Each line As String In Convert.ToString(value).Split(New String() {AttachSeparator(colName), vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
             If line.Trim() <> "" Then files.Add(line.Trim())
         Next
         Return files
     End Function
 
     ''' <summary>
-    ''' 附件 name 的完整路径：复制到本地的附件在列的附件文件夹中，其余附件记的就是完整路径
+    ''' 附件 name 的完整路径：复制到本地的附件在列的附件文件夹中，远程文件列的附件是服务器上的地址，其余附件记的就是完整路径
     ''' </summary>
     Friend Function AttachFilePath(ByVal colName As String, ByVal name As String) As String
         If IO.Path.IsPathRooted(name) Then Return name
+        Dim ftp As FTPClient = DataColOf(colName).AttachFtp
+        If ftp IsNot Nothing Then Return "ftp://" & ftp.Host & "/" & RemotePath(ftp, name)
         Return IO.Path.Combine(DataColOf(colName).AttachFolder, name)
     End Function
 
     ''' <summary>
-    ''' 把文件 source 加到行 row 的列 colName 的附件中（先执行BeforeAttachFile和BeforeAddFile，代码取消时不加）：列设为自动复制附件时复制到附件文件夹并记下文件名，否则记下完整路径
+    ''' 附件 name 在FTP服务器上的路径：客户端目录中的 name
+    ''' </summary>
+    Private Shared Function RemotePath(ByVal ftp As FTPClient, ByVal name As String) As String
+        Return If(ftp.RootDir = "", name, ftp.RootDir & "/" & name)
+    End Function
+
+    ''' <summary>
+    ''' 打开或显示附件 name 时用的本地文件：远程文件列的附件先从服务器下载到临时文件夹，下载不成时为Nothing
+    ''' </summary>
+    Friend Function FetchAttachFile(ByVal colName As String, ByVal name As String) As String
+        Dim ftp As FTPClient = If(IO.Path.IsPathRooted(name), Nothing, DataColOf(colName).AttachFtp)
+        If ftp Is Nothing Then Return AttachFilePath(colName, name)
+        Dim local As String = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "EvviviaFtp")).FullName, name)
+        Return If(RunFtp(Sub() ftp.Download(RemotePath(ftp, name), local)), local, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' 执行一项FTP操作：服务器连不上或报告错误时显示消息并返回False，程序照常运行
+    ''' </summary>
+    Private Shared Function RunFtp(ByVal action As Action) As Boolean
+        Try
+            action()
+            Return True
+        Catch ex As Net.WebException
+            MessageBox.Show("远程文件操作失败：" & ex.Message, "远程文件")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 把文件 source 加到行 row 的列 colName 的附件中（先执行BeforeAttachFile和BeforeAddFile，代码取消时不加）：远程文件列上传到服务器并记下文件名（上传不成时不加），
+    ''' 列设为自动复制附件时复制到附件文件夹并记下文件名，否则记下完整路径
     ''' </summary>
     Friend Sub AddAttachFile(ByVal row As DataRow, ByVal colName As String, ByVal source As String)
         If Not RunAttachEvents(row, colName, "BeforeAttachFile", "BeforeAddFile") Then Exit Sub
         Dim dc As DataCol = DataColOf(colName)
         Dim name As String = source
-        If dc IsNot Nothing AndAlso dc.CopiesAttachFile AndAlso GlobalProperties.AttachPath IsNot Nothing Then
+        Dim ftp As FTPClient = If(dc Is Nothing, Nothing, dc.AttachFtp)
+        If ftp IsNot Nothing Then
+            name = IO.Path.GetFileName(source)
+            If Not RunFtp(Sub()
+                              MakeRemoteDir(ftp)
+                              ftp.Upload(source, ftp.RootDir)
+                          End Sub) Then Exit Sub
+        ElseIf dc IsNot Nothing AndAlso dc.CopiesAttachFile AndAlso GlobalProperties.AttachPath IsNot Nothing Then
             IO.Directory.CreateDirectory(dc.AttachFolder)
             name = IO.Path.GetFileName(source)
             Dim target As String = IO.Path.Combine(dc.AttachFolder, name)
             If Not String.Equals(IO.Path.GetFullPath(source), IO.Path.GetFullPath(target), StringComparison.OrdinalIgnoreCase) Then IO.File.Copy(source, target, True)
         End If
-        Dim files As List(Of String) = AttachFiles(row(colName))
+        Dim files As List(Of String) = AttachFiles(colName, row(colName))
         If Not files.Contains(name) Then files.Add(name)
-        row(colName) = String.Join(vbCrLf, files)
+        row(colName) = String.Join(AttachSeparator(colName), files)
+    End Sub
+
+    ''' <summary>
+    ''' 在服务器上逐级建立客户端的目录，已有的目录不变
+    ''' </summary>
+    Private Shared Sub MakeRemoteDir(ByVal ftp As FTPClient)
+        Dim dir As String = ""
+        For Each part As String In ftp.RootDir.Split(New Char() {"/"c}, StringSplitOptions.RemoveEmptyEntries)
+            dir &= part & "/"
+            Try
+                ftp.MakeDir(dir)
+            Catch ex As Net.WebException When ex.Response IsNot Nothing
+            End Try
+        Next
     End Sub
     ''' <summary>
     ''' 从行 row 的列 colName 的附件中去掉 names，再按列的设置处理附件文件夹中的这些文件
     ''' </summary>
     Friend Sub RemoveAttachFiles(ByVal row As DataRow, ByVal colName As String, ByVal names As List(Of String))
-        Dim files As List(Of String) = AttachFiles(row(colName))
+        Dim files As List(Of String) = AttachFiles(colName, row(colName))
         files.RemoveAll(Function(n) names.Contains(n))
-        row(colName) = If(files.Count = 0, CObj(DBNull.Value), String.Join(vbCrLf, files))
+        row(colName) = If(files.Count = 0, CObj(DBNull.Value), String.Join(AttachSeparator(colName), files))
         DeleteAttachFiles(colName, names)
     End Sub
 
     ''' <summary>
-    ''' 删除附件或记录时，复制到附件文件夹中的文件：列设为自动删除附件时删除，设为不删除时保留，
+    ''' 删除附件或记录时，复制到附件文件夹（远程文件列为服务器）中的文件：列设为自动删除附件时删除，设为不删除时保留，
     ''' 未设置时在 frmDeleteAttachFile 中询问，勾选以后不再询问时把这次的选择记入列的设置
     ''' </summary>
     Friend Sub DeleteAttachFiles(ByVal colName As String, ByVal names As List(Of String))
@@ -96,8 +158,9 @@ Partial Public Class Table
                 If f.chkAuto.Checked Then dc.AutoDeleteAttachFile = BooleanEnum.TrueString
             End Using
         End If
+        Dim ftp As FTPClient = dc.AttachFtp
         For Each name As String In local
-            IO.File.Delete(AttachFilePath(colName, name))
+            If ftp Is Nothing Then IO.File.Delete(AttachFilePath(colName, name)) Else RunFtp(Sub() ftp.Delete(RemotePath(ftp, name)))
         Next
     End Sub
 
@@ -194,7 +257,7 @@ Partial Public Class Table
         For Each col As DataColumn In BaseTable.Columns
             copy(col.ColumnName) = e.Row(col)
             Dim dc As DataCol = DataColOf(col.ColumnName)
-            If dc IsNot Nothing AndAlso dc.AttachKind <> ExtendColumnTypeEnum.None Then DeleteAttachFiles(col.ColumnName, AttachFiles(e.Row(col)))
+            If dc IsNot Nothing AndAlso dc.AttachKind <> ExtendColumnTypeEnum.None Then DeleteAttachFiles(col.ColumnName, AttachFiles(col.ColumnName, e.Row(col)))
         Next
         recycle.Rows.Add(copy)
     End Sub

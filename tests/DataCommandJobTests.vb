@@ -601,6 +601,132 @@ Public Class DataCommandJobTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Sets the settings (name, value, ...) of a column in 表属性's column sheet, then 确定.
+    ''' </summary>
+    Private Shared Sub SetColumn(ByVal form As MainForm, ByVal col As String, ByVal ParamArray settings As Object())
+        SelectCell(form, col, 0)
+        Using OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                   For i = 0 To settings.Length - 1 Step 2
+                                                       TableStructureJobTests.EditSetting(f.PropertyGrid2, CStr(settings(i)), settings(i + 1))
+                                                   Next
+                                                   f.btnOK.PerformClick()
+                                               End Sub)
+            Click(form, "表属性")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFileColumnKeepsItsFilesInItsFolderSeparatedByItsSeparatorAndPicksThemFromItsSourceFolder()
+        Dim path = WriteProject()
+        '来源目录 is the temporary folder itself: the dialog remembers it, so it must outlast the test
+        Dim source = IO.Path.GetTempPath()
+        Dim note = Guid.NewGuid().ToString("N")
+        File.WriteAllText(IO.Path.Combine(source, note & "1.txt"), "1")
+        File.WriteAllText(IO.Path.Combine(source, note & "2.txt"), "2")
+        Dim docs = IO.Path.Combine(IO.Path.GetDirectoryName(path), "Attachments", "docs1")
+        Dim cell = Function() GlobalProperties.DataTables("订单").BaseTable.Rows(0)("附件")
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                SetColumn(form, "附件", "ExtendColumnType", ExtendColumnTypeEnum.File, "FolderName", "docs1", "Separator", ";", "SourceFolder", source, "AutoDeleteAttachFile", BooleanEnum.TrueString)
+                SelectCell(form, "附件", 0)
+                Using PickFile(note & "1.txt")
+                    Click(form, "插入文件")
+                End Using
+                Using OnDialog(Of frmPictureViewer)(Sub(f)
+                                                       Dim manager = f.Controls.OfType(Of FileManager).Single()
+                                                       Using PickFile(note & "2.txt")
+                                                           ClickLabel(manager.Add)
+                                                       End Using
+                                                       Assert.Equal(note & "1.txt;" & note & "2.txt", cell())
+                                                       ClickLabel(manager.FullView)
+                                                       Assert.Equal({IO.Path.Combine(docs, note & "1.txt"), IO.Path.Combine(docs, note & "2.txt")}, manager.ListBox1.Items.Cast(Of String).ToArray())
+                                                       ClickLabel(manager.Delete)
+                                                       f.Close()
+                                                   End Sub)
+                    Click(form, "附件")
+                End Using
+                Assert.Equal(note & "2.txt", cell())
+                Assert.Equal({note & "2.txt"}, Directory.GetFiles(docs).Select(Function(p) IO.Path.GetFileName(p)))
+            End Using
+        Finally
+            File.Delete(IO.Path.Combine(source, note & "1.txt"))
+            File.Delete(IO.Path.Combine(source, note & "2.txt"))
+            Cleanup(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARemoteColumnAddsShowsAndDeletesItsPicturesOnTheFtpServerAndReportsAServerItCannotReach()
+        Dim path = WriteProject()
+        Dim picture = IO.Path.Combine(EventCodeJobTests.NewFolder(), "pic.png")
+        Using bmp As New Drawing.Bitmap(4, 3)
+            bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim root = EventCodeJobTests.NewFolder()
+        Dim pics = Directory.CreateDirectory(IO.Path.Combine(root, "shop", "pics")).FullName
+        Using bmp As New Drawing.Bitmap(5, 2)
+            bmp.Save(IO.Path.Combine(pics, "old.png"), Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim port As Integer
+        Dim server = FtpJobTests.StartServer(root, port)
+        Dim message As String = Nothing
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                SetColumn(form, "附件", "ExtendColumnType", ExtendColumnTypeEnum.Image, "Remote", True, "Host", "127.0.0.1:" & port, "UTF8", True, "RootDir", "shop", "FolderName", "pics", "AutoDeleteAttachFile", BooleanEnum.TrueString)
+                GlobalProperties.DataTables("订单").BaseTable.Rows(1)("附件") = "old.png"
+                SelectCell(form, "附件", 0)
+                Using OnDialog(Of frmPictureViewer)(Sub(f)
+                                                       Dim viewer = f.PictureViewer1
+                                                       Using PickFile(picture)
+                                                           ClickLabel(viewer.Add)
+                                                       End Using
+                                                       Assert.Equal({"old.png", "pic.png"}, Directory.GetFiles(pics).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n))
+                                                       Assert.Equal("pic.png", viewer.ImageFiles)
+                                                       ClickLabel(viewer.NextRecord)
+                                                       Assert.Equal(5, viewer.C1PictureBox1.Image.Width)
+                                                       Assert.True(viewer.Manager.Visible)
+                                                       ProjectJobTests.WithDialog(Of frmFTPDialog)(Sub() ClickLabel(viewer.Manager),
+                                                                                                    Sub(d)
+                                                                                                        Assert.Equal(2, d.C1FlexGrid1.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                                                                                                        d.btnClose.PerformClick()
+                                                                                                    End Sub)
+                                                       ClickLabel(viewer.Delete)
+                                                       f.Close()
+                                                   End Sub)
+                    Click(form, "附件")
+                End Using
+                Assert.Equal({"pic.png"}, Directory.GetFiles(pics).Select(Function(p) IO.Path.GetFileName(p)))
+                Assert.Equal(DBNull.Value, GlobalProperties.DataTables("订单").BaseTable.Rows(1)("附件"))
+                Assert.False(Directory.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(path), "Attachments")))
+
+                server.Kill()
+                server.WaitForExit()
+                Using closer As New Timer With {.Interval = 100}
+                    AddHandler closer.Tick, Sub()
+                                                Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(b) b.GetType().Name.Contains("MessageBox"))
+                                                If box Is Nothing Then Return
+                                                message = MainWindowTests.MessageText(box)
+                                                box.Close()
+                                            End Sub
+                    closer.Start()
+                    SelectCell(form, "附件", 2)
+                    Using PickFile(picture)
+                        Click(form, "插入文件")
+                    End Using
+                End Using
+                Assert.Contains("远程文件", message)
+                Assert.Equal(DBNull.Value, GlobalProperties.DataTables("订单").BaseTable.Rows(2)("附件"))
+                Assert.True(form.Visible)
+            End Using
+        Finally
+            If Not server.HasExited Then server.Kill()
+            Directory.Delete(root, True)
+            Cleanup(picture)
+            Cleanup(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub FilterRulesEscapeLiteralsNegateWithNullsAndCompareWholeDays()
         Dim t As New System.Data.DataTable

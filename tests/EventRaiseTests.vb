@@ -103,7 +103,7 @@ Public Class EventRaiseTests
                     End Using
                 Next
                 Dim rows = GlobalProperties.DataTables("订单").BaseTable.Rows
-                Assert.Equal("PD01" & vbCrLf & "合同.txt", rows(0)("产品"))
+                Assert.Equal("PD01,合同.txt", rows(0)("产品"))
                 Assert.Equal("PD02", rows(1)("产品"))
                 Assert.Equal("产品", GlobalProperties.Vars("附件"))
             End Using

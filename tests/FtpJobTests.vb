@@ -6,7 +6,7 @@ Imports Evvivia
 ''' </summary>
 Public Class FtpJobTests
 
-    Private Shared Function StartServer(ByVal root As String, ByRef port As Integer) As Process
+    Friend Shared Function StartServer(ByVal root As String, ByRef port As Integer) As Process
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         l.Start()
         port = CType(l.LocalEndpoint, Net.IPEndPoint).Port

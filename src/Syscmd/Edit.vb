@@ -14,7 +14,7 @@ Partial Public Module Edit
         If drv Is Nothing Then Exit Sub
         Dim dc As DataCol = Table.DataColOf(Table.CurrentColName)
         Using dlg As New OpenFileDialog
-            If dc IsNot Nothing Then dlg.Filter = dc.AttachFilter
+            If dc IsNot Nothing Then dlg.Filter = dc.AttachFilter : dlg.InitialDirectory = dc.AttachSourceFolder
             If dlg.ShowDialog(MainForm.Instance) <> DialogResult.OK Then Exit Sub
             ' 文件列和图片列把文件加为附件，其他列填入文件的完整路径
             If dc IsNot Nothing AndAlso dc.AttachKind <> ExtendColumnTypeEnum.None Then

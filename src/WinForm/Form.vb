@@ -396,8 +396,8 @@ Namespace WinForm
                     list.SelectedIndex = list.FindStringExact(Convert.ToString(value))
                 ElseIf TypeOf item.Key Is CustomPictureBox Then
                     '图片框显示列中的第一个附件
-                    Dim files As List(Of String) = Table.AttachFiles(value)
-                    CType(item.Key, CustomPictureBox).ImageFile = If(files.Count = 0, Nothing, GlobalProperties.Tables(_tableName).AttachFilePath(item.Value, files(0)))
+                    Dim files As List(Of String) = GlobalProperties.Tables(_tableName).AttachFiles(item.Value, value)
+                    CType(item.Key, CustomPictureBox).ImageFile = If(files.Count = 0, Nothing, GlobalProperties.Tables(_tableName).FetchAttachFile(item.Value, files(0)))
                 ElseIf TypeOf item.Key Is C1.Win.C1Input.C1TextBox Then
                     CType(item.Key, C1.Win.C1Input.C1TextBox).Value = value
                 ElseIf TypeOf item.Key Is CustomBarCode Then
