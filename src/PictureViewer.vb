@@ -91,9 +91,9 @@ Partial Public Class PictureViewer
     End Property
 
     ''' <summary>
-    ''' 列出当前行的图片（FlowLayoutPanel2 中每个图片一项，单击显示），显示第一个
+    ''' 列出当前行的图片（FlowLayoutPanel2 中每个图片一项，单击显示），显示第 index 个（超出时最后一个）
     ''' </summary>
-    Private Sub ShowRecord()
+    Private Sub ShowRecord(Optional ByVal index As Integer = 0)
         ImageFileList = Table.AttachFiles(_ColName, CurrentRow(_ColName))
         _ImageFiles = String.Join(vbCrLf, ImageFileList)
         FlowLayoutPanel2.Controls.Clear()
@@ -102,7 +102,7 @@ Partial Public Class PictureViewer
             AddHandler item.Click, Sub(sender, e) ShowImage(CInt(CType(sender, Label).Tag))
             FlowLayoutPanel2.Controls.Add(item)
         Next
-        ShowImage(If(ImageFileList.Count > 0, 0, -1))
+        ShowImage(Math.Min(index, ImageFileList.Count - 1))
     End Sub
 
     ''' <summary>
@@ -128,8 +128,7 @@ Partial Public Class PictureViewer
                 Table.AddAttachFile(CurrentRow, _ColName, file)
             Next
         End Using
-        ShowRecord()
-        ShowImage(ImageFileList.Count - 1)
+        ShowRecord(Integer.MaxValue)
     End Sub
 
     Private Sub Delete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Delete.Click

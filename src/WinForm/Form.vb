@@ -112,6 +112,8 @@ Namespace WinForm
             Dim field As String = If(pd Is Nothing, Nothing, TryCast(pd.GetValue(sheet), String))
             If String.IsNullOrEmpty(field) Then Exit Sub
             _bindingMap(c) = field
+            '图片管理器和文件管理器自己改变行中的附件, 不写回文字
+            If TypeOf c Is PictureViewer OrElse TypeOf c Is FileManager Then Exit Sub
             If TypeOf c Is CheckBox Then
                 AddHandler CType(c, CheckBox).CheckedChanged, AddressOf Control_ValueChanged
             ElseIf TypeOf c Is RadioButton Then
@@ -400,6 +402,11 @@ Namespace WinForm
                     CType(item.Key, CustomPictureBox).ImageFile = If(files.Count = 0, Nothing, GlobalProperties.Tables(_tableName).FetchAttachFile(item.Value, files(0)))
                 ElseIf TypeOf item.Key Is C1.Win.C1Input.C1TextBox Then
                     CType(item.Key, C1.Win.C1Input.C1TextBox).Value = value
+                ElseIf TypeOf item.Key Is PictureViewer Then
+                    '图片管理器和文件管理器列出当前行中该列的附件
+                    If _dataRow IsNot Nothing Then CType(item.Key, PictureViewer).Bind(GlobalProperties.Tables(_tableName), item.Value)
+                ElseIf TypeOf item.Key Is FileManager Then
+                    If _dataRow IsNot Nothing Then CType(item.Key, FileManager).Bind(GlobalProperties.Tables(_tableName), item.Value)
                 ElseIf TypeOf item.Key Is CustomBarCode Then
                     '条码控件绑定的是条码内容
                     CType(item.Key, CustomBarCode).Code = Convert.ToString(value)
