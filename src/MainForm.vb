@@ -86,6 +86,10 @@ Public Class MainForm
         Ribbon.ShowProjectRibbon()
         EventCode.Raise("AfterOpenProject", EventArgs.Empty)
         If SharedState._projectSettings IsNot Nothing Then EventCode.Run(SharedState._projectSettings._loadSettingHandler, EventArgs.Empty)
+        '设为自动打开的窗口在表显示之后运行
+        For Each f As WinForm.Form In GlobalProperties.Forms.Where(Function(x) x.AutoOpen).ToArray
+            f.Show()
+        Next
     End Sub
 
     Private Sub tabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabControl1.SelectedIndexChanged

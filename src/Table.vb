@@ -179,6 +179,8 @@ Namespace WinForm
         Private _isModal As Boolean
 
         Private _formStyle As FormStyleEnum
+        '打开项目时是否自动打开
+        Private _autoOpen As Boolean
 
         '是否允许缩放
         Private _allowResize As Boolean

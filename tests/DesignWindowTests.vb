@@ -795,4 +795,26 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AWindowSetToOpenAutomaticallyRunsWhenItsProjectIsOpened()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.True(EditInGrid(w, "AutoOpen", True))
+                w.Close()
+                form.Close()
+            End Using
+            Using form = MainWindowTests.OpenMainForm(path)
+                Dim run = GlobalProperties.Forms("窗口1")
+                Assert.True(run.Opened)
+                Assert.Equal("PD01", form.Grid.Rows(0).Cells("产品").Value)
+                run.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class

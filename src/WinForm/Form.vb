@@ -34,6 +34,7 @@ Namespace WinForm
                 Dim sheet As FormProperty = design.MyFormProperty
                 _caption = If(String.IsNullOrEmpty(sheet.Text), _mmName, sheet.Text)
                 _formStyle = sheet.FormStyle
+                _autoOpen = sheet.AutoOpen
                 _isModal = (_formStyle = FormStyleEnum.模式)
                 _dockArea = sheet.DockArea
                 _startPosition = sheet.StartPosition
@@ -141,6 +142,15 @@ Namespace WinForm
         Public ReadOnly Property Name() As String
             Get
                 Return _mmName
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 打开项目时是否自动打开此窗口
+        ''' </summary>
+        Friend ReadOnly Property AutoOpen() As Boolean
+            Get
+                Return _autoOpen
             End Get
         End Property
 
