@@ -34,6 +34,31 @@ Partial Public Class CustomTable
     Private Sub ShowTable()
         Grid.ShowTable(CustomRecordGrid.FindTable(TablePro))
     End Sub
+
+    ''' <summary>
+    ''' 显示的列及其列宽, 如 日期|90|产品|120; 为空时显示表在记录窗口中显示的列
+    ''' </summary>
+    Public Property ColumnList() As String
+
+    ''' <summary>
+    ''' 单击列标题是否排序
+    ''' </summary>
+    Public Property AllowClickSort() As Boolean = True
+
+    ''' <summary>
+    ''' 绑定时生成的列: 设了显示列时只显示其中的列, 用其列宽; 不允许单击排序时不排序
+    ''' </summary>
+    Private Sub Grid_ColumnAdded(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Grid.ColumnAdded
+        If Not AllowClickSort Then e.Column.SortMode = DataGridViewColumnSortMode.NotSortable
+        If String.IsNullOrEmpty(ColumnList) Then Exit Sub
+        Dim parts As String() = ColumnList.Split("|"c)
+        e.Column.Visible = False
+        For i As Integer = 0 To parts.Length - 1 Step 2
+            If parts(i).Trim() <> e.Column.DataPropertyName Then Continue For
+            e.Column.Visible = True
+            If i + 1 < parts.Length AndAlso IsNumeric(parts(i + 1)) Then e.Column.Width = CInt(parts(i + 1))
+        Next
+    End Sub
 End Class
 
 Partial Public Class CustomWebBrowser

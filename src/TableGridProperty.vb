@@ -33,6 +33,13 @@ Public Class TableGridProperty
     <PropertyOrder(3)> _
     <System.ComponentModel.Description("确定用户按Tab键时，该控件获得焦点的顺序。")> _
     Public Property TabIndex() As Integer
+        Get
+            Return Me._Holder.ChildControl.TabIndex
+        End Get
+        Set(ByVal value As Integer)
+            Me._Holder.ChildControl.TabIndex = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' 1.9 sits just below RelationTable's 2 in the 基本 category. The fractional values from 2.1 to
@@ -122,13 +129,15 @@ Public Class TableGridProperty
     <DisplayName("允许编辑")> _
     Public Property AllowEdit() As Boolean
         Get
-            Return _allowEdit
+            Return Not Grid.ReadOnly
         End Get
         Set(ByVal value As Boolean)
-            _allowEdit = value
+            '不允许编辑时单元格只读, 不能增加和删除行
+            Grid.ReadOnly = Not value
+            Grid.AllowUserToAddRows = value
+            Grid.AllowUserToDeleteRows = value
         End Set
     End Property
-    Private _allowEdit As Boolean
 
 
     ''' <summary>
@@ -141,13 +150,12 @@ Public Class TableGridProperty
     <PropertyOrder(2.5)> _
     Public Property AllowClickSort() As Boolean
         Get
-            Return _allowClickSort
+            Return TableControl.AllowClickSort
         End Get
         Set(ByVal value As Boolean)
-            _allowClickSort = value
+            TableControl.AllowClickSort = value
         End Set
     End Property
-    Private _allowClickSort As Boolean
 
     ''' <summary>
     ''' The value is a flat list of name|width pairs. For example, 日期|90|产品|120|客户|120|数量|60 gives
@@ -161,6 +169,13 @@ Public Class TableGridProperty
     <PropertyOrder(5)> _
     <Description("批量设置要显示的列及其列宽，例如：日期|90|产品|120|客户|120|数量|60。")> _
     Public Property ColumnList As String
+        Get
+            Return TableControl.ColumnList
+        End Get
+        Set(ByVal value As String)
+            TableControl.ColumnList = value
+        End Set
+    End Property
 
 #End Region
 
@@ -176,25 +191,25 @@ Public Class TableGridProperty
 <DisplayName("字体")> _
     <System.ComponentModel.DefaultValue("宋体,9")> _
     Public Overridable Property Font() As System.Drawing.Font
+        Get
+            Return TableControl.Font
+        End Get
+        Set(ByVal value As System.Drawing.Font)
+            TableControl.Font = value
+        End Set
+    End Property
 
     <PropertyOrder(2)> _
     <Category("外观")> _
     <DisplayName("显示行号列")> _
         Public Property RowHeaderVisible() As Boolean
         Get
-            Return _rowHeaderVisible
+            Return Grid.RowHeadersVisible
         End Get
         Set(ByVal value As Boolean)
-            ' The early return skips everything after it when the value does not change. Any work
-            ' added below the assignment runs only on a real change. The same applies to
-            ' ShowCheckBox.
-            If _rowHeaderVisible = value Then
-                Return
-            End If
-            _rowHeaderVisible = value
+            Grid.RowHeadersVisible = value
         End Set
     End Property
-    Private _rowHeaderVisible As Boolean
 
     <PropertyOrder(3)> _
     <Category("外观")> _
@@ -218,38 +233,60 @@ Public Class TableGridProperty
     <System.ComponentModel.DefaultValue(GridLineDirectionEnum.None)> _
     Public Property GridLineDirection() As GridLineDirectionEnum
         Get
-            Return _gridLineDirection
+            Select Case Grid.CellBorderStyle
+                Case DataGridViewCellBorderStyle.None : Return GridLineDirectionEnum.None
+                Case DataGridViewCellBorderStyle.SingleHorizontal : Return GridLineDirectionEnum.Horizontal
+                Case DataGridViewCellBorderStyle.SingleVertical : Return GridLineDirectionEnum.Vertical
+            End Select
+            Return GridLineDirectionEnum.All
         End Get
         Set(ByVal value As GridLineDirectionEnum)
-            _gridLineDirection = value
+            Select Case value
+                Case GridLineDirectionEnum.None : Grid.CellBorderStyle = DataGridViewCellBorderStyle.None
+                Case GridLineDirectionEnum.Horizontal : Grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleHorizontal
+                Case GridLineDirectionEnum.Vertical : Grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleVertical
+                Case Else : Grid.CellBorderStyle = DataGridViewCellBorderStyle.Single
+            End Select
         End Set
     End Property
-    Private _gridLineDirection As GridLineDirectionEnum
 
     <Category("外观")> _
     <DisplayName("网格线颜色")> _
     <PropertyOrder(5)> _
     Public Property GridColor() As Color
         Get
-            Return _gridColor
+            Return Grid.GridColor
         End Get
         Set(ByVal Value As Color)
-            _gridColor = Value
+            Grid.GridColor = Value
         End Set
     End Property
-    Private _gridColor As Color
 
     <DisplayName("整行突出")> _
     <PropertyOrder(5.1)> _
     <Category("外观")> _
     <Description("是否突出显示选定行")> _
     Public Property ListMode() As Boolean
+        Get
+            Return Grid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+        End Get
+        Set(ByVal value As Boolean)
+            Grid.SelectionMode = If(value, DataGridViewSelectionMode.FullRowSelect, DataGridViewSelectionMode.RowHeaderSelect)
+        End Set
+    End Property
 
     <Category("外观")> _
     <DisplayName("显示焦点框")> _
     <PropertyOrder(5.11)> _
     <Description("是否显示焦点框")> _
     Public Property FocusRect() As Boolean
+        Get
+            Return Grid.FocusRect
+        End Get
+        Set(ByVal value As Boolean)
+            Grid.FocusRect = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Per its description, this color applies to the selected row in list mode, which ListMode
@@ -262,13 +299,12 @@ Public Class TableGridProperty
     Public Property CurrentRowBackColor() As Color
 
         Get
-            Return _currentRowBackColor
+            Return Grid.DefaultCellStyle.SelectionBackColor
         End Get
         Set(ByVal Value As Color)
-            _currentRowBackColor = Value
+            Grid.DefaultCellStyle.SelectionBackColor = Value
         End Set
     End Property
-    Private _currentRowBackColor As Color
 
     <DisplayName("选定行字体颜色")> _
     <Category("外观")> _
@@ -277,13 +313,12 @@ Public Class TableGridProperty
     Public Property CurrentRowForeColor() As Color
 
         Get
-            Return _currentRowForeColor
+            Return Grid.DefaultCellStyle.SelectionForeColor
         End Get
         Set(ByVal Value As Color)
-            _currentRowForeColor = Value
+            Grid.DefaultCellStyle.SelectionForeColor = Value
         End Set
     End Property
-    Private _currentRowForeColor As Color
 
     <Category("行为")> _
     <PropertyOrder(2)> _
@@ -291,6 +326,16 @@ Public Class TableGridProperty
     <MergableProperty(True)> _
     <System.ComponentModel.DefaultValue(True)> _
     Public Property Visible() As Boolean
+        Get
+            '页面未显示时控件的 Visible 也为 False: 记下设置的值
+            Return _visible
+        End Get
+        Set(ByVal value As Boolean)
+            _visible = value
+            Me._Holder.ChildControl.Visible = value
+        End Set
+    End Property
+    Private _visible As Boolean = True
 
     ''' <summary>
     ''' MergableProperty(True) lets one edit set the left edge of every selected control at once.
@@ -363,6 +408,13 @@ Public Class TableGridProperty
     <DisplayName("锚定")> _
     <Category("位置")> _
     Public Property Anchor() As System.Windows.Forms.AnchorStyles
+        Get
+            Return Me._Holder.ChildControl.Anchor
+        End Get
+        Set(ByVal value As System.Windows.Forms.AnchorStyles)
+            Me._Holder.ChildControl.Anchor = value
+        End Set
+    End Property
 
 
     ''' <summary>
@@ -375,6 +427,13 @@ Public Class TableGridProperty
     <Description("停靠到容器的指定边框。")> _
     <Category("位置")> _
         Public Property Dock() As System.Windows.Forms.DockStyle
+        Get
+            Return Me._Holder.ChildControl.Dock
+        End Get
+        Set(ByVal value As System.Windows.Forms.DockStyle)
+            Me._Holder.ChildControl.Dock = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Printable defaults to True, so a grid is printed with its window unless this is switched
@@ -397,6 +456,21 @@ Public Class TableGridProperty
     Public Property NewPage() As Boolean
 
 #End Region
+
+    ''' <summary>
+    ''' 设计的表格控件和其中的表格
+    ''' </summary>
+    Private ReadOnly Property TableControl() As CustomTable
+        Get
+            Return CType(Me._Holder.ChildControl, CustomTable)
+        End Get
+    End Property
+
+    Private ReadOnly Property Grid() As RecordGrid
+        Get
+            Return TableControl.Grid
+        End Get
+    End Property
 
 #Region "修改的属性Begin"
 

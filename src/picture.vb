@@ -79,6 +79,17 @@ Partial Public Class RecordGrid
     Public ReadOnly Property DroppedDown As Boolean
 
     ''' <summary>
+    ''' 当前单元格是否画焦点框
+    ''' </summary>
+    Friend FocusRect As Boolean = True
+
+    Protected Overrides ReadOnly Property ShowFocusCues() As Boolean
+        Get
+            Return FocusRect AndAlso MyBase.ShowFocusCues
+        End Get
+    End Property
+
+    ''' <summary>
     ''' 表的规则拒绝输入的值（如禁止重复的列中已有的值）：说明原因，单元格留在编辑中，表中的值不变
     ''' </summary>
     Private Sub RecordGrid_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles Me.DataError

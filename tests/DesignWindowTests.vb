@@ -817,4 +817,33 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ATableControlShowsOnlyItsListedColumnsAndTakesNoEditWhereEditingIsNotAllowed()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                w.InsertControl(ControlTypeEnum.Table)
+                Assert.True(EditInGrid(w, "RelationTable", "订单"))
+                Assert.True(EditInGrid(w, "AllowEdit", False))
+                Assert.True(EditInGrid(w, "ColumnList", "数量|90|产品|120"))
+                w.Close()
+                Dim run = RunWindow(form, "窗口1")
+                Dim grid = CType(run.Controls("Table1"), CustomTable).Grid
+                Assert.Equal({"产品 120", "数量 90"}, grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName & " " & c.Width).ToArray())
+                grid.CurrentCell = grid.Rows(0).Cells("产品")
+                If grid.BeginEdit(True) Then
+                    grid.EditingControl.Text = "PD09"
+                    grid.EndEdit()
+                End If
+                Assert.Equal("PD01", GlobalProperties.DataTables("订单").BaseTable.Rows(0)("产品"))
+                Assert.False(grid.AllowUserToAddRows)
+                run.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class
