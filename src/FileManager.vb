@@ -18,6 +18,10 @@ Partial Public Class FileManager
     Public WriteOnly Property [ReadOnly]() As BooleanEnum
         Set(ByVal value As BooleanEnum)
             mReadOnly = value
+            '只读时不能增加、删除和清除
+            Add.Enabled = (value <> BooleanEnum.TrueString)
+            Delete.Enabled = Add.Enabled
+            Clear.Enabled = Add.Enabled
         End Set
     End Property
 

@@ -11,17 +11,8 @@ Partial Friend Class FileManagerProperty
     Private _Settings As FileManagerSettings
     Private _readonly As BooleanEnum
     Private _BindingField As String
-    Private _CommandVisible As Boolean
-    Private _OpenEnabled As Boolean
     Private _EventCode As EventString
-    Private _Visible As Boolean
-    Private _TabIndex As Integer
-    Private _Left As Integer
-    Private _Top As Integer
-    Private _Width As Integer
-    Private _Height As Integer
-    Private _Anchor As System.Windows.Forms.AnchorStyles
-    Private _Dock As DockStyle
+    Private _Visible As Boolean = True
 
     ''' <summary>
     ''' This is not mergeable, so a multi-selection can never bind several file managers to one
@@ -44,6 +35,8 @@ Partial Friend Class FileManagerProperty
         End Get
         Set(ByVal Value As BooleanEnum)
             _readonly = Value
+            '默认时随窗口的表
+            Control.ReadOnly = If(Value <> BooleanEnum.Default, Value, If(Me._Holder.TableLayout.MainTable.ReadOnly, BooleanEnum.TrueString, BooleanEnum.FalseString))
         End Set
     End Property
     <System.ComponentModel.DefaultValue(True), DisplayName("可见"), PropertyOrder(2), System.ComponentModel.MergableProperty(True), Category("行为")> Public Property Visible() As Boolean
@@ -52,6 +45,7 @@ Partial Friend Class FileManagerProperty
         End Get
         Set(ByVal Value As Boolean)
             _Visible = Value
+            Me._Holder.ChildControl.Visible = Value
         End Set
     End Property
     ''' <summary>
@@ -60,18 +54,18 @@ Partial Friend Class FileManagerProperty
     ''' </summary>
     <DefaultValue(True), Category("行为"), PropertyOrder(2.1), Description("是否显示操作命令"), DisplayName("显示命令"), MergableProperty(True)> Public Property CommandVisible() As Boolean
         Get
-            Return _CommandVisible
+            Return Not Control.SplitContainer1.Panel2Collapsed
         End Get
         Set(ByVal Value As Boolean)
-            _CommandVisible = Value
+            Control.SplitContainer1.Panel2Collapsed = Not Value
         End Set
     End Property
     <Description("是否允许打开文件"), DisplayName("允许打开"), PropertyOrder(2.5), DefaultValue(True), Category("行为"), MergableProperty(True)> Public Property OpenEnabled() As Boolean
         Get
-            Return _OpenEnabled
+            Return Control.Open.Enabled
         End Get
         Set(ByVal Value As Boolean)
-            _OpenEnabled = Value
+            Control.Open.Enabled = Value
         End Set
     End Property
     ''' <summary>
@@ -80,49 +74,49 @@ Partial Friend Class FileManagerProperty
     ''' </summary>
     <Category("行为"), Description("确定用户按Tab键时，该控件获得焦点的顺序。"), DisplayName("Tab键顺序"), PropertyOrder(3), System.ComponentModel.MergableProperty(False)> Public Property TabIndex() As Integer
         Get
-            Return _TabIndex
+            Return Me._Holder.ChildControl.TabIndex
         End Get
         Set(ByVal Value As Integer)
-            _TabIndex = Value
+            Me._Holder.ChildControl.TabIndex = Value
         End Set
     End Property
     <Category("位置"), PropertyOrder(1), DisplayName("左"), System.ComponentModel.MergableProperty(True)> _
    Public Property Left() As Integer
         Get
-            Return _Left
+            Return Me._Holder.Left + Me._Holder.ChildControl.Left
         End Get
         Set(ByVal Value As Integer)
-            _Left = Value
+            Me._Holder.ChildControl.Left = Value - Me._Holder.Left
         End Set
     End Property
 
     <Category("位置"), PropertyOrder(2), DisplayName("上"), System.ComponentModel.MergableProperty(True)> _
     Public Property Top() As Integer
         Get
-            Return _Top
+            Return Me._Holder.Top + Me._Holder.ChildControl.Top
         End Get
         Set(ByVal Value As Integer)
-            _Top = Value
+            Me._Holder.ChildControl.Top = Value - Me._Holder.Top
         End Set
     End Property
 
     <Category("位置"), PropertyOrder(3), DisplayName("宽"), System.ComponentModel.MergableProperty(True)> _
     Public Property Width() As Integer
         Get
-            Return _Width
+            Return Me._Holder.ChildControl.Width
         End Get
         Set(ByVal Value As Integer)
-            _Width = Value
+            Me._Holder.ChildControl.Width = Value
         End Set
     End Property
 
     <Category("位置"), PropertyOrder(4), DisplayName("高"), System.ComponentModel.MergableProperty(True)> _
     Public Property Height() As Integer
         Get
-            Return _Height
+            Return Me._Holder.ChildControl.Height
         End Get
         Set(ByVal Value As Integer)
-            _Height = Value
+            Me._Holder.ChildControl.Height = Value
         End Set
     End Property
 
@@ -133,10 +127,10 @@ Partial Friend Class FileManagerProperty
     <Category("位置"), PropertyOrder(5), DisplayName("锚定"), System.ComponentModel.MergableProperty(True), Description("在调整容器大小时，使控件的指定边缘和容器边缘的距离保持不变。")> _
     Public Property Anchor() As System.Windows.Forms.AnchorStyles
         Get
-            Return _Anchor
+            Return Me._Holder.ChildControl.Anchor
         End Get
         Set(ByVal Value As System.Windows.Forms.AnchorStyles)
-            _Anchor = Value
+            Me._Holder.ChildControl.Anchor = Value
         End Set
     End Property
 
@@ -147,10 +141,19 @@ Partial Friend Class FileManagerProperty
     <Category("位置"), Description("停靠到容器的指定边框。"), DisplayName("停靠"), PropertyOrder(5.1), System.ComponentModel.MergableProperty(False)> _
     Public Property Dock() As DockStyle
         Get
-            Return _Dock
+            Return Me._Holder.ChildControl.Dock
         End Get
         Set(ByVal Value As DockStyle)
-            _Dock = Value
+            Me._Holder.ChildControl.Dock = Value
         End Set
+    End Property
+
+    ''' <summary>
+    ''' 设计的控件
+    ''' </summary>
+    Private ReadOnly Property Control() As FileManager
+        Get
+            Return CType(Me._Holder.ChildControl, FileManager)
+        End Get
     End Property
 End Class

@@ -846,4 +846,24 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub APictureViewerStandsWhereItsSheetsLeftAndTopPutItInTheDesignerAndTheRunWindow()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim viewer = w.InsertControl(ControlTypeEnum.PictureViewer)
+                Assert.True(EditInGrid(w, "Left", 200))
+                Assert.True(EditInGrid(w, "Top", 150))
+                Assert.Equal(New Point(200, 150), viewer.Location)
+                w.Close()
+                Assert.Equal(New Point(200, 150), RunWindow(form, "窗口1").Controls("PictureViewer1").Location)
+                GlobalProperties.Forms("窗口1").Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class
