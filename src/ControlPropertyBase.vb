@@ -6,8 +6,8 @@ Imports System.ComponentModel
     ''' <summary>
     ''' Base property sheet shared by every control. Position, appearance and behaviour read and
     ''' write ParentControl.Control directly, so that control must exist before they are used.
-    ''' TopMost, BackMost, Printable, NewPage, Cursor and all event scripts are only held in fields.
-    ''' Nothing here applies them to the control.
+    ''' TopMost, BackMost, Printable, NewPage and all event scripts are held in fields; the run
+    ''' window reads them.
     ''' </summary>
     Friend ChildCtl As System.Windows.Forms.Control
     Private flag1 As Boolean
@@ -203,11 +203,11 @@ Imports System.ComponentModel
      <PropertyOrder(0.9)> _
     Public Property Cursor() As System.Windows.Forms.Cursor
         Get
-            ' Only stored. The control's own Cursor is not changed here.
             Return cursorValue
         End Get
         Set(ByVal value As System.Windows.Forms.Cursor)
             cursorValue = value
+            Me.ParentControl.Control.Cursor = value
         End Set
     End Property
 
@@ -504,7 +504,7 @@ Imports System.ComponentModel
   <Description("打印窗口时是否打印此控件。")> _
     Public Property Printable() As Boolean
         Get
-            ' Printable and NewPage are only stored. Nothing in this class reads them.
+            ' Printable and NewPage are only stored here; printing the run window reads Printable.
             Return printableValue
         End Get
         Set(ByVal value As Boolean)

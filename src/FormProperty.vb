@@ -386,6 +386,13 @@ Friend Class FormProperty
     <PropertyOrder(1)> _
     <System.ComponentModel.MergableProperty(False)> _
     Public Property ShowToolTipIcon() As System.Windows.Forms.ToolTipIcon
+        Get
+            Return Me.ControlHolder.TableLayout.tooltip.ToolTipIcon
+        End Get
+        Set(ByVal value As System.Windows.Forms.ToolTipIcon)
+            Me.ControlHolder.TableLayout.tooltip.ToolTipIcon = value
+        End Set
+    End Property
 
 
     ''' <summary>
@@ -397,6 +404,13 @@ Friend Class FormProperty
     <PropertyOrder(2)> _
     <System.ComponentModel.MergableProperty(False)> _
     Public Property TootlTipTitle() As String
+        Get
+            Return Me.ControlHolder.TableLayout.tooltip.ToolTipTitle
+        End Get
+        Set(ByVal value As String)
+            Me.ControlHolder.TableLayout.tooltip.ToolTipTitle = value
+        End Set
+    End Property
 
 
     ''' <summary>
@@ -409,6 +423,13 @@ Friend Class FormProperty
     <System.ComponentModel.MergableProperty(False)> _
     <System.ComponentModel.DefaultValue(False)> _
     Public Property ToolTipBalloon() As Boolean
+        Get
+            Return Me.ControlHolder.TableLayout.tooltip.IsBalloon
+        End Get
+        Set(ByVal value As Boolean)
+            Me.ControlHolder.TableLayout.tooltip.IsBalloon = value
+        End Set
+    End Property
 
 
     ''' <summary>

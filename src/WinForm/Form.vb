@@ -20,6 +20,12 @@ Namespace WinForm
         Private _dropDownBox As Control
         '正在键入的输入框: 键入的文字离开时才写入行
         Private _typing As Control
+        '打印窗口时不打印的控件（允许打印为否）
+        Private _notPrinted As New List(Of Control)
+        '窗口的图标、是否显示图标、是否在最顶层
+        Private _icon As String
+        Private _showIcon As Boolean
+        Private _topMost As Boolean
 
         ''' <summary>
         ''' 按窗口设计建立窗口: 设计的控件放在窗口板中, 绑定了列的控件记在 _bindingMap 中
@@ -28,7 +34,7 @@ Namespace WinForm
             _mmName = CStr(row("Name"))
             _tableName = CStr(row("TableName"))
             _bindingMap = New Dictionary(Of Control, String)
-            Pane = New FormPanel With {.Name = _mmName, .AutoScroll = True}
+            Pane = New FormPanel With {.Name = _mmName}
             Using design As New frmChild
                 design.OpenDesign(row)
                 Dim sheet As FormProperty = design.MyFormProperty
@@ -47,13 +53,17 @@ Namespace WinForm
                 _showDockCaption = sheet.ShowDockCaption
                 _showCloseButton = sheet.ShowCloseButton
                 _autoHide = sheet.AutoHide
+                _icon = sheet.ImageFile
+                _showIcon = sheet.ShowIcon
+                _topMost = sheet.TopMost
                 _timerInterval = If(sheet.TimerEnabled, sheet.TimerInterval, 0)
                 If sheet.TimerTick IsNot Nothing Then _timerCode = sheet.TimerTick.ToString
                 _page = sheet.Page
-                '窗口板的背景颜色、背景图片及其布局、扩展尺寸
+                '窗口板的背景颜色、背景图片及其布局、自动滚动和扩展尺寸
                 Pane.BackColor = sheet.BackColor
                 If Not String.IsNullOrEmpty(sheet.BackGroundImageFile) Then Pane.BackgroundImage = Globals.Images(sheet.BackGroundImageFile)
                 Pane.BackgroundImageLayout = sheet.BackgroundImageLayout
+                Pane.AutoScroll = sheet.AutoScroll
                 Pane.AutoScrollMinSize = sheet.ExtendSize
                 For Each h As ControlHolder In design.ListContols.ToArray
                     Dim container As Control = If(h.Parent Is design, Pane, h.Parent)
@@ -85,6 +95,7 @@ Namespace WinForm
         ''' </summary>
         Private Sub Bind(ByVal c As Control, ByVal sheet As PropertyBase)
             Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(sheet)
+            If props("Printable") IsNot Nothing AndAlso Not CBool(props("Printable").GetValue(sheet)) Then _notPrinted.Add(c)
             '自定义项目, 以 | 分隔; 设了数据表时再加上该表(按过滤条件)各行显示列的值
             Dim list As PropertyDescriptor = props("ComboList")
             Dim items As String = If(list Is Nothing, Nothing, TryCast(list.GetValue(sheet), String))
@@ -203,7 +214,9 @@ Namespace WinForm
                 If IsDocument() Then page.ShowDocument(_caption) Else page.ShowDockAreas(GlobalProperties.CurrentTable)
                 Exit Sub
             End If
-            _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ControlBox = _controlBox, .FormBorderStyle = If(_allowResize, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), .ShowInTaskbar = False}
+            _host = New System.Windows.Forms.Form With {.Text = _caption, .ClientSize = Pane.Size, .StartPosition = _startPosition, .Location = New Point(_formLeft, _formTop), .MaximizeBox = _maximizeBox, .MinimizeBox = _minimizeBox, .ControlBox = _controlBox, .FormBorderStyle = If(_allowResize, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle), .ShowInTaskbar = False, .ShowIcon = _showIcon, .TopMost = _topMost}
+            Dim image As Image = If(String.IsNullOrEmpty(_icon), Nothing, Globals.Images(_icon))
+            If image IsNot Nothing Then _host.Icon = Icon.FromHandle(New Bitmap(image).GetHicon())
             If _dropDownBox IsNot Nothing Then
                 '下拉窗口: 无边框, 在下拉框下面, 离开它时关闭
                 _host.FormBorderStyle = FormBorderStyle.None
@@ -349,9 +362,9 @@ Namespace WinForm
         End Sub
 
         ''' <summary>
-        ''' 画控件, 再在它上面画其中的控件（后面的先画）
+        ''' 画控件, 再在它上面画其中的控件（后面的先画; 不打印的控件不画）
         ''' </summary>
-        Private Shared Sub DrawControl(ByVal c As Control, ByVal image As Bitmap, ByVal location As Point)
+        Private Sub DrawControl(ByVal c As Control, ByVal image As Bitmap, ByVal location As Point)
             If c.Width <= 0 OrElse c.Height <= 0 Then Exit Sub
             Using part As New Bitmap(c.Width, c.Height)
                 c.DrawToBitmap(part, New Rectangle(Point.Empty, c.Size))
@@ -361,7 +374,7 @@ Namespace WinForm
             End Using
             For i As Integer = c.Controls.Count - 1 To 0 Step -1
                 Dim child As Control = c.Controls(i)
-                If child.Visible Then DrawControl(child, image, location + CType(child.Location, Size))
+                If child.Visible AndAlso Not _notPrinted.Contains(child) Then DrawControl(child, image, location + CType(child.Location, Size))
             Next
         End Sub
 
