@@ -180,10 +180,26 @@ Friend Class CheckedComboBoxProperty
     End Property
 
     <DisplayName("最多显示项目数"), Category("列表项目"), MergableProperty(True), Description("每次最多显示的下拉项目数，超出范围的项目需要滚动才能显示，仅在单列显示的时候有效"), DefaultValue(11), PropertyOrder(11)> _
-    Public Property MaxDropDownItems() As Integer = 11
+    Public Property MaxDropDownItems() As Integer
+        Get
+            Return _maxDropDownItems
+        End Get
+        Set(ByVal value As Integer)
+            _maxDropDownItems = value
+            CType(_Extender, CustomCheckedComboBox).MaxDropDownItems = value
+        End Set
+    End Property
+    Private _maxDropDownItems As Integer = 11
 
     <DisplayName("允许直接输入"), Category("列表项目"), MergableProperty(True), Description("允许用户直接输入不在列表项目中的值"), DefaultValue(True), PropertyOrder(12)> _
-    Public Property AllowEditValue() As Boolean = True
+    Public Property AllowEditValue() As Boolean
+        Get
+            Return _Extender.AllowEditValue
+        End Get
+        Set(ByVal value As Boolean)
+            CType(_Extender, CustomCheckedComboBox).AllowEditValue = value
+        End Set
+    End Property
 
     <DisplayName("自动选中"), Category("列表项目"), MergableProperty(True), Description("复选框是否在首次单击某项时切换。"), DefaultValue(True), PropertyOrder(13)> _
     Public Property CheckOnClick() As Boolean = True

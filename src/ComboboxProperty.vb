@@ -150,6 +150,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Boolean)
             _AllowEditValue = value
+            _Combobox.AllowEditValue = value
         End Set
     End Property
     <DisplayName("启用输入助手"), DefaultValue(False), Description("在手工输入的时候，是否启用输入助手，以提高用户输入效率。"), Category("列表项目"), MergableProperty(False), PropertyOrderAttribute(13.1)> _
@@ -263,8 +264,7 @@ Friend Class ComboboxProperty
         End Set
     End Property
     ''' <summary>
-    ''' DefaultValue(11) only drives bold display and Reset in the grid. Like every DefaultValue in
-    ''' this class, it does not initialise the field, which starts at 0 as any Integer does.
+    ''' DefaultValue(11) only drives bold display and Reset in the grid; the field starts at 11 too.
     ''' </summary>
     <DefaultValue(11), Description("每次最多显示的下拉项目数，超出范围的项目需要滚动才能显示"), MergableProperty(True), DisplayName("最多显示项目数"), PropertyOrderAttribute(12), Category("列表项目")> _
     Public Property MaxDropDownItems() As Integer
@@ -273,6 +273,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As Integer)
             _MaxDropDownItems = value
+            CType(_Combobox, CustomComboBox).MaxDropDownItems = value
         End Set
     End Property
     ''' <summary>

@@ -742,6 +742,7 @@ Public Class CustomCheckedComboBox
 
         Set(ByVal value As Boolean)
             Me.mAllowEdit = value
+            MyBase.AllowEditValue = value
         End Set
     End Property
 
@@ -956,8 +957,9 @@ Public Class CustomCheckedComboBox
         MultiEditor = New frmMultiValueEditor
         MultiEditor.Location = PointToScreen(New Point(0, Height))
         MultiEditor.Size = New Size(Math.Max(Math.Max(Me.Width, Me.mdropDownWidth), MultiEditor.Width), Math.Max(Me.mdropDownHeight, MultiEditor.Height))
-        '本控件的列表放在下拉窗体自己的列表的位置
+        '本控件的列表放在下拉窗体自己的列表的位置; 单列显示时列表最多显示 MaxDropDownItems 项
         Dim own As CustomCheckedListBox = MultiEditor.CheckedListBox
+        If Me.mMaxDropDownItems > 0 AndAlso Me.mdropDownHeight = 0 AndAlso Not CheckedListBox.MultiColumn Then MultiEditor.Height += CheckedListBox.ItemHeight * Math.Max(1, Math.Min(CheckedListBox.Items.Count, Me.mMaxDropDownItems)) + 4 - own.Height
         CheckedListBox.Bounds = own.Bounds
         CheckedListBox.Anchor = own.Anchor
         MultiEditor.Controls.Remove(own)
@@ -1078,6 +1080,7 @@ Public Class CustomComboBox
 
         Set(ByVal value As Boolean)
             Me.mAllowEdit = value
+            MyBase.AllowEditValue = value
         End Set
     End Property
 

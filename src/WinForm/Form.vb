@@ -22,6 +22,8 @@ Namespace WinForm
         Private _typing As Control
         '打印窗口时不打印的控件（允许打印为否）
         Private _notPrinted As New List(Of Control)
+        '复选列表的值中分隔各项的符号
+        Private _separators As New Dictionary(Of Control, Char)
         '窗口的图标、是否显示图标、是否在最顶层
         Private _icon As String
         Private _showIcon As Boolean
@@ -133,6 +135,7 @@ Namespace WinForm
             ElseIf TypeOf c Is TrackBar Then
                 AddHandler CType(c, TrackBar).ValueChanged, AddressOf Control_ValueChanged
             ElseIf TypeOf c Is CheckedListBox Then
+                _separators(c) = CChar(props("Separator").GetValue(sheet))
                 'ItemCheck 在勾选改变之前发生: 改变之后再写入
                 AddHandler CType(c, CheckedListBox).ItemCheck, Sub(sender As Object, e As ItemCheckEventArgs)
                                                                     If c.IsHandleCreated Then c.BeginInvoke(New EventHandler(AddressOf Control_ValueChanged), c, EventArgs.Empty)
@@ -410,9 +413,9 @@ Namespace WinForm
                     Dim bar As ProgressBar = CType(item.Key, ProgressBar)
                     bar.Value = Math.Min(bar.Maximum, Math.Max(bar.Minimum, If(IsNumeric(value), CInt(value), bar.Minimum)))
                 ElseIf TypeOf item.Key Is CheckedListBox Then
-                    '勾选值中以逗号分隔的各项
+                    '勾选值中以分隔符分隔的各项
                     Dim list As CheckedListBox = CType(item.Key, CheckedListBox)
-                    Dim values As String() = Convert.ToString(value).Split(","c)
+                    Dim values As String() = Convert.ToString(value).Split(_separators(item.Key))
                     For i As Integer = 0 To list.Items.Count - 1
                         list.SetItemChecked(i, values.Contains(list.GetItemText(list.Items(i))))
                     Next
@@ -524,7 +527,7 @@ Namespace WinForm
                 Return False
             ElseIf TypeOf c Is CheckedListBox Then
                 Dim list As CheckedListBox = CType(c, CheckedListBox)
-                value = String.Join(",", list.CheckedItems.Cast(Of Object).Select(Function(x) list.GetItemText(x)))
+                value = String.Join(_separators(c).ToString, list.CheckedItems.Cast(Of Object).Select(Function(x) list.GetItemText(x)))
             ElseIf TypeOf c Is C1.Win.C1Input.C1TextBox Then
                 value = CType(c, C1.Win.C1Input.C1TextBox).Value
             Else
