@@ -213,6 +213,13 @@ Friend Class CheckedComboBoxProperty
 
     <DisplayName("格式符号"), Category("输入控制"), MergableProperty(True), PropertyOrder(2.1)> _
     Public Property FormatString() As String
+        Get
+            Return _Extender.CustomFormat
+        End Get
+        Set(ByVal value As String)
+            _Extender.CustomFormat = value
+        End Set
+    End Property
 
     <DisplayName("中文输入"), Category("输入控制"), MergableProperty(True), PropertyOrder(3), DefaultValue(0)> _
     Public Property ImeMode() As BooleanEnum

@@ -297,6 +297,7 @@ Friend Class ComboboxProperty
         End Get
         Set(ByVal value As String)
             _FormatString = value
+            _Combobox.CustomFormat = value
         End Set
     End Property
     <DisplayName("中文输入"), DefaultValue(0), PropertyOrderAttribute(3), Category("输入控制"), MergableProperty(True)> _

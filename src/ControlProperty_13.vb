@@ -206,12 +206,11 @@ Friend Class TextBoxProperty
     <PropertyOrder(2.1), DisplayName("格式符号"), Category("输入控制"), MergableProperty(True)> _
     Public Property FormatString() As String
         Get
-            ' This is field-backed like EditMask. The control's format is not changed here,
-            ' only recorded.
             Return _FormatString
         End Get
         Set(ByVal Value As String)
             _FormatString = Value
+            _TextBox.CustomFormat = Value
             SetProperty("FormatString", Value)
         End Set
     End Property
@@ -655,9 +654,10 @@ Friend Class DateTimePickerProperty
             Return _DateTimeFormat
         End Get
         Set(ByVal Value As DateTimeFormatEnum)
-            ' Only the field and the recorded property change. The picker's display format is
-            ' not touched here.
             _DateTimeFormat = Value
+            '日期、日期和时间、日期和长时间、短时间、长时间; 默认时日期 (有时间时带时间)
+            Dim formats As String() = {Nothing, "d", "g", "G", "t", "T"}
+            _DateTimePicker.CustomFormat = formats(Value)
             SetProperty("DateTimeFormat", Value)
         End Set
     End Property
@@ -931,6 +931,7 @@ Friend Class NumericComboBoxProperty
                     ' rejected format throws before either happens, so the previous format
                     ' stays in place.
                     _FormatString = Value
+                    _NumericComboBox.CustomFormat = Value
                     SetProperty("FormatString", Value)
                 Case Else
                     Throw New ArgumentException("无效的格式符号。")
@@ -980,6 +981,7 @@ Friend Class NumericComboBoxProperty
             ' The step is stored and recorded without a range check, so 0 or a negative
             ' increment is accepted here.
             _Increment = Value
+            CType(_NumericComboBox, C1NumericEdit).Increment = Value
             SetProperty("Increment", Value)
         End Set
     End Property

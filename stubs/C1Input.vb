@@ -17,7 +17,7 @@ Namespace C1.Win.C1Input
         Inherits TextBox
 
         ''' <summary>
-        ''' The value shown; here the text itself.
+        ''' The value shown; here the text itself, a number or date written in CustomFormat when one is set.
         ''' </summary>
         Public Overridable Property Value() As Object
             Get
@@ -25,8 +25,18 @@ Namespace C1.Win.C1Input
             End Get
             Set(ByVal value As Object)
                 Text = Convert.ToString(value)
+                If String.IsNullOrEmpty(CustomFormat) OrElse Not TypeOf value Is IFormattable Then Return
+                Try
+                    Text = CType(value, IFormattable).ToString(CustomFormat, Nothing)
+                Catch ex As FormatException
+                End Try
             End Set
         End Property
+
+        ''' <summary>
+        ''' The .NET format string the value is shown in; empty: its plain text.
+        ''' </summary>
+        Public Property CustomFormat() As String
 
         ''' <summary>
         ''' Leading spaces are removed when the box is left.
@@ -175,17 +185,27 @@ Namespace C1.Win.C1Input
                 Else
                     Dim d As Date = CDate(value)
                     _value = d
-                    Text = If(d.TimeOfDay = TimeSpan.Zero, d.ToShortDateString(), d.ToString())
+                    Text = Shown(d)
                 End If
             End Set
         End Property
 
         ''' <summary>
-        ''' Parses the text into Value; text that is not a date is replaced by the last Value.
+        ''' The date's text: in CustomFormat, or without its time when the time is midnight.
+        ''' </summary>
+        Private Function Shown(ByVal d As Date) As String
+            If Not String.IsNullOrEmpty(CustomFormat) Then Return d.ToString(CustomFormat)
+            Return If(d.TimeOfDay = TimeSpan.Zero, d.ToShortDateString(), d.ToString())
+        End Function
+
+        ''' <summary>
+        ''' Parses the text into Value; text that is not a date is replaced by the last Value, and the text the Value shows keeps it.
         ''' </summary>
         Public Sub UpdateValueWithCurrentText()
             Dim d As Date
-            If Text.Trim() = "" Then
+            If IsDate(_value) AndAlso Text = Shown(CDate(_value)) Then
+                Return
+            ElseIf Text.Trim() = "" Then
                 Value = DBNull.Value
             ElseIf Date.TryParse(Text, d) Then
                 Value = d
@@ -219,10 +239,12 @@ Namespace C1.Win.C1Input
     End Class
 
     ''' <summary>
-    ''' Number box; its up/down buttons add or take one.
+    ''' Number box; its up/down buttons add or take Increment.
     ''' </summary>
     Public Class C1NumericEdit
         Inherits C1DropDownControl
+
+        Public Property Increment() As Decimal = 1
 
         Public Sub New()
             ShowDropDownButton = False
@@ -232,12 +254,13 @@ Namespace C1.Win.C1Input
         End Sub
 
         ''' <summary>
-        ''' A Decimal, or DBNull when the text is not a number.
+        ''' A Decimal, or DBNull when the text is not a number; the text of a percent, currency or exponent format is read as the number it shows.
         ''' </summary>
         Public Overrides Property Value() As Object
             Get
                 Dim n As Decimal
-                If Decimal.TryParse(Text, n) Then Return n
+                Dim percent As Boolean = Text.Contains("%")
+                If Decimal.TryParse(Text.Replace("%", ""), Globalization.NumberStyles.Any, Nothing, n) Then Return If(percent, n / 100, n)
                 Return DBNull.Value
             End Get
             Set(ByVal value As Object)
@@ -247,9 +270,8 @@ Namespace C1.Win.C1Input
 
         Private Sub Spin(ByVal delta As Integer)
             If Me.ReadOnly Then Return
-            Dim n As Decimal
-            Decimal.TryParse(Text, n)
-            Value = n + delta
+            Dim n As Object = Value
+            Value = If(IsDBNull(n), 0D, CDec(n)) + delta * Increment
         End Sub
     End Class
 
