@@ -45,10 +45,37 @@ Partial Public Class CustomTable
     ''' </summary>
     Public Property AllowClickSort() As Boolean = True
 
+    '显示复选框时行前的复选框列
+    Private _checkColumn As DataGridViewCheckBoxColumn
+
     ''' <summary>
-    ''' 绑定时生成的列: 设了显示列时只显示其中的列, 用其列宽; 不允许单击排序时不排序
+    ''' 是否在各行前显示复选框
+    ''' </summary>
+    Public Property ShowCheckBox() As Boolean
+        Get
+            Return _checkColumn IsNot Nothing
+        End Get
+        Set(ByVal value As Boolean)
+            If value = ShowCheckBox Then Return
+            If value Then
+                _checkColumn = New DataGridViewCheckBoxColumn With {.Name = "CheckBox", .HeaderText = "", .Width = 24}
+                Grid.Columns.Insert(0, _checkColumn)
+                _checkColumn.Frozen = True
+            Else
+                Grid.Columns.Remove(_checkColumn)
+                _checkColumn = Nothing
+            End If
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 绑定时生成的列: 设了显示列时只显示其中的列, 用其列宽; 不允许单击排序时不排序; 复选框列总是显示
     ''' </summary>
     Private Sub Grid_ColumnAdded(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Grid.ColumnAdded
+        If e.Column Is _checkColumn Then
+            e.Column.Visible = True
+            Exit Sub
+        End If
         If Not AllowClickSort Then e.Column.SortMode = DataGridViewColumnSortMode.NotSortable
         If String.IsNullOrEmpty(ColumnList) Then Exit Sub
         Dim parts As String() = ColumnList.Split("|"c)

@@ -216,16 +216,12 @@ Public Class TableGridProperty
     <DisplayName("显示复选框")> _
         Public Property ShowCheckBox() As Boolean
         Get
-            Return _showCheckBox
+            Return TableControl.ShowCheckBox
         End Get
         Set(ByVal value As Boolean)
-            If _showCheckBox = value Then
-                Return
-            End If
-            _showCheckBox = value
+            TableControl.ShowCheckBox = value
         End Set
     End Property
-    Private _showCheckBox As Boolean
 
     <PropertyOrder(4)> _
     <Category("外观")> _
@@ -445,7 +441,7 @@ Public Class TableGridProperty
     <Description("打印窗口时是否打印此控件。")> _
     <MergableProperty(True)> _
     <System.ComponentModel.DefaultValue(True)> _
-    Public Property Printable() As Boolean
+    Public Property Printable() As Boolean = True
 
     <Category("输出")> _
     <DisplayName("另起一页")> _
