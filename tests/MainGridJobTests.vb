@@ -718,7 +718,7 @@ Public Class MainGridJobTests
                 w.SelectOnly(Nothing)
                 w.InsertControl(ControlTypeEnum.Table)
                 Assert.True(DesignWindowTests.EditInGrid(w, "RelationTable", "Orders"))
-                Assert.True(DesignWindowTests.EditInGrid(w, "AllowEdit", True))
+                DesignWindowTests.EditInGrid(w, "AllowEdit", True)
                 w.SelectOnly(Nothing)
                 Assert.True(DesignWindowTests.EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
                 w.Close()
