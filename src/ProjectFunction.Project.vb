@@ -24,6 +24,31 @@ Partial Public Module ProjectFunction
     End Sub
 
     ''' <summary>
+    ''' 打开项目时按项目设置备份：备份目录已设、备份周期不为 None，且自上次备份（LastBackUpdate）起已过一天、一周或一月（或从未备份）时，
+    ''' 把项目文件复制到备份目录，文件名带上日期，包括附件时附件文件夹复制在它旁边，并记下备份日期；备份目录不能用时提示
+    ''' </summary>
+    Friend Sub BackupProject(ByVal path As String)
+        Dim settings As ProjectSettings = _projectSettings
+        If String.IsNullOrEmpty(settings.BackupPath) OrElse settings.BackPeriod = PeriodEnum.None Then Exit Sub
+        Dim last As Date = settings.LastBackUpdate
+        Dim due As Date = If(settings.BackPeriod = PeriodEnum.Day, last.AddDays(1), If(settings.BackPeriod = PeriodEnum.Week, last.AddDays(7), last.AddMonths(1)))
+        If last <> Date.MinValue AndAlso Now < due Then Exit Sub
+        Try
+            Dim folder As String = IO.Path.Combine(IO.Path.GetDirectoryName(path), settings.BackupPath)
+            Dim name As String = IO.Path.Combine(folder, IO.Path.GetFileNameWithoutExtension(path) & "_" & Now.ToString("yyyyMMdd"))
+            IO.Directory.CreateDirectory(folder)
+            IO.File.Copy(path, name & IO.Path.GetExtension(path), True)
+            Dim attachments As String = CommonFunction.GetAttachPath()
+            If settings.IncludeAttatchMents AndAlso IO.Directory.Exists(attachments) Then My.Computer.FileSystem.CopyDirectory(attachments, name & "_Attachments", True)
+        Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is ArgumentException OrElse TypeOf ex Is NotSupportedException
+            MessageBox.Show("无法备份项目到 " & settings.BackupPath & "：" & ex.Message, "备份")
+            Exit Sub
+        End Try
+        settings.LastBackUpdate = Now
+        StoreProjectSettings()
+    End Sub
+
+    ''' <summary>
     ''' 读出项目文件中保存的表格外观；没有保存过的属性取其默认值
     ''' </summary>
     Friend Function LoadLookAndFeel() As LookAndFeelProperty

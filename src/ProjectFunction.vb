@@ -61,6 +61,7 @@ Public Module ProjectFunction
             If ds.ExtendedProperties.Contains("PublishDate") Then
                 _projectSettings.PublishDate = Date.Parse(CStr(ds.ExtendedProperties("PublishDate")), Globalization.CultureInfo.InvariantCulture)
             End If
+            BackupProject(path)
             If MainForm.Instance IsNot Nothing Then MainForm.Instance.ApplyProjectSettings()
             EventCode.Compile()
             Dim before As New System.ComponentModel.CancelEventArgs

@@ -102,6 +102,38 @@ Public Class ProjectJobTests
     End Sub
 
     <Fact>
+    Public Sub ABackupSetInProjectPropertiesIsWrittenOnOpeningOncePerPeriodWithTheAttachments()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Directory.CreateDirectory(IO.Path.Combine(folder, "Attachments"))
+        File.WriteAllText(IO.Path.Combine(folder, "Attachments", "a.txt"), "a")
+        Dim bak = IO.Path.Combine(folder, "bak")
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                WithDialog(Of frmProjectProperty)(
+                    Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
+                    Sub(f)
+                        SetInGrid(f.PropertyGrid6, "BackupPath", bak)
+                        SetInGrid(f.PropertyGrid6, "BackPeriod", PeriodEnum.Day)
+                        f.btnOK.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            Dim name = "orders_" & Date.Now.ToString("yyyyMMdd")
+            For Each written In {True, False}
+                Using form = MainWindowTests.OpenMainForm(path)
+                    form.Close()
+                End Using
+                Assert.Equal(written, File.Exists(IO.Path.Combine(bak, name & ".xml")))
+                Assert.Equal(written, File.Exists(IO.Path.Combine(bak, name & "_Attachments", "a.txt")))
+                If written Then Directory.Delete(bak, True)
+            Next
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ALookAndFeelChangeShowsInTheGridAndIsKeptWithTheProject()
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
