@@ -84,6 +84,7 @@ Public Class MainForm
         End If
         Ribbon.ShowWindows()
         Ribbon.ShowProjectRibbon()
+        Ribbon.ShowDevelop()
         EventCode.Raise("AfterOpenProject", EventArgs.Empty)
         If SharedState._projectSettings IsNot Nothing Then EventCode.Run(SharedState._projectSettings._loadSettingHandler, EventArgs.Empty)
         '设为自动打开的窗口在表显示之后运行

@@ -145,9 +145,14 @@ Public Class RibbonCreateor
         AddButton(groupCode, "导出代码", Sub(sender, e) If GlobalProperties.ProjectFile IsNot Nothing Then GlobalProperties.ExportEventCode())
         AddButton(AddGroup(tabProject, "帮助"), "主页", AddressOf btnHomePage_Click)
         AddButton(AddGroup(tabProject, "用户"), "用户管理", AddressOf btnUsers_Click)
+        ProjectTab = tabProject
+        ProjectItems = groupProject
+        DevelopButtons = groupProject.Skip(1).ToArray()
+        CodeGroup = tabProject.Groups("代码")
 
         '设计：窗口和功能区设计
         Dim tabDesign As C1.Win.C1Ribbon.RibbonTab = AddTab("设计")
+        DesignTab = tabDesign
         WindowGroup = AddGroup(tabDesign, "窗口")
         AddButton(WindowGroup, "新建窗口", AddressOf btnNewWindow_Click)
         AddButton(WindowGroup, "编辑节点", AddressOf btnEditNodes_Click)
@@ -842,6 +847,34 @@ Public Class RibbonCreateor
     Private Sub btnOpenWindow_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim name As String = CType(sender, ToolStripItem).Text
         OpenWindow(frmChild.FormsTable().Select("Name = '" & name.Replace("'", "''") & "'")(0))
+    End Sub
+
+    ''' <summary>
+    ''' 开发功能：设计功能区、项目功能区的代码组，以及项目组中新建项目之外的按钮
+    ''' </summary>
+    Private DesignTab As C1.Win.C1Ribbon.RibbonTab
+    Private ProjectTab As C1.Win.C1Ribbon.RibbonTab
+    Private CodeGroup As GroupBox
+    Private ProjectItems As RibbonItemCollection
+    Private DevelopButtons As ToolStripItem()
+
+    ''' <summary>
+    ''' 登录之后：项目属性设了关闭开发功能而登录的用户不是开发者时，不提供开发功能；开发者和没有用户的项目照常提供
+    ''' </summary>
+    Friend Sub ShowDevelop()
+        Dim settings As ProjectSettings = SharedState._projectSettings
+        Dim offer As Boolean = settings Is Nothing OrElse Not settings.DisableDevelop OrElse GlobalProperties.User Is Nothing OrElse GlobalProperties.User.Type = UserTypeEnum.Developer
+        If offer = Ribbon.Tabs.Contains(DesignTab) Then Exit Sub
+        If offer Then
+            Ribbon.Tabs.Insert(Ribbon.Tabs.IndexOf(ProjectTab) + 1, DesignTab)
+            ProjectTab.Groups.Insert(1, CodeGroup)
+        Else
+            Ribbon.Tabs.Remove(DesignTab)
+            ProjectTab.Groups.Remove(CodeGroup)
+        End If
+        For Each button As ToolStripItem In DevelopButtons
+            If offer Then ProjectItems.Add(button) Else ProjectItems.Remove(button)
+        Next
     End Sub
 
     ''' <summary>

@@ -7,12 +7,26 @@ Partial Public Class UserInfo
     Private ReadOnly _Name As String
     Private ReadOnly _Group As String
     Private ReadOnly _Role As String
+    Private ReadOnly _Type As UserTypeEnum
 
+    ''' <summary>
+    ''' 用户表有类型列（TypeColumn）时，其中的 User、Administrator 或 Developer 为用户类型，否则为 User
+    ''' </summary>
     Friend Sub New(ByVal row As DataRow)
         _Name = row(UserInfos.NameColumn).ToString()
         _Group = row(UserInfos.GroupColumn).ToString()
         _Role = row(UserInfos.RoleColumn).ToString()
+        If row.Table.Columns.Contains(UserInfos.TypeColumn) Then [Enum].TryParse(row(UserInfos.TypeColumn).ToString(), True, _Type)
     End Sub
+
+    ''' <summary>
+    ''' 用户类型：普通用户、管理员或开发者
+    ''' </summary>
+    Public ReadOnly Property [Type]() As UserTypeEnum
+        Get
+            Return _Type
+        End Get
+    End Property
 
     ''' <summary>
     ''' 用户名
@@ -53,6 +67,7 @@ Partial Public Class UserInfos
     Friend Const GroupColumn As String = "分组"
     Friend Const RoleColumn As String = "角色"
     Friend Const FingerColumn As String = "指纹"
+    Friend Const TypeColumn As String = "类型"
     '分组表和角色表的唯一列
     Friend Const ItemNameColumn As String = "名称"
     Private Const UserTableName As String = "Users"

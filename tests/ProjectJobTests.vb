@@ -41,7 +41,7 @@ Public Class ProjectJobTests
     End Function
 
     ''' <summary>Sets a property shown in grid as the user does, raising the grid's PropertyValueChanged.</summary>
-    Private Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
+    Friend Shared Sub SetInGrid(ByVal grid As PropertyGrid, ByVal name As String, ByVal value As Object)
         Dim item = FindItem(grid, name)
         Dim pd = item.PropertyDescriptor
         Dim owner = grid.SelectedObject

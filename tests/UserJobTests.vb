@@ -54,7 +54,7 @@ Public Class UserJobTests
     End Class
 
     ''' <summary>
-    ''' A project with the table 订单 and, when given as name/password/group/roles, its users.
+    ''' A project with the table 订单 and, when given as name/password/group/roles(/finger/type), its users.
     ''' </summary>
     Private Shared Function WriteProject(ByVal ParamArray users()() As String) As String
         Dim ds As New System.Data.DataSet("Project")
@@ -63,7 +63,7 @@ Public Class UserJobTests
         orders.Rows.Add("PD01")
         If users.Length > 0 Then
             Dim ut = ds.Tables.Add("DYNA_Users")
-            For Each c In {"用户名", "密码", "分组", "角色", "指纹"}
+            For Each c In {"用户名", "密码", "分组", "角色", "指纹", "类型"}
                 ut.Columns.Add(c)
             Next
             For Each u In users
@@ -203,6 +203,36 @@ Public Class UserJobTests
                 Assert.Equal("财务", GlobalProperties.User.Group)
                 Assert.Equal({"tom", "ann"}, GlobalProperties.Users.Select(Function(u) u.Name).ToArray())
             End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DisabledDevelopmentTakesTheDesignTabAndTheProjectAndCodeButtonsFromUsersButNotFromDevelopers()
+        Dim path = WriteProject({"dev", "a", "开发", "设计", "", "Developer"}, {"tom", "a", "财务", "录入"})
+        Try
+            For Each name In {"dev", "tom", "dev"}
+                Dim d As New Driver
+                LogOn(d, name, "a")
+                Dim form As MainForm = Nothing
+                d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
+                Using form
+                    Dim offered = name = "dev"
+                    Assert.Equal(offered, form.Ribbon.Ribbon.Tabs("设计") IsNot Nothing)
+                    For Each b In {"项目属性", "表格外观", "自定义样式", "发布", "自定义函数", "代码片段", "导出结构", "导出代码"}
+                        Assert.Equal(offered, MainWindowTests.RibbonButton(form, b) IsNot Nothing)
+                    Next
+                    Assert.NotNull(MainWindowTests.RibbonButton(form, "新建项目"))
+                    If SharedState._projectSettings.DisableDevelop Then Continue For
+                    d.On(Of frmProjectProperty)(Sub(f)
+                                                    ProjectJobTests.SetInGrid(f.PropertyGrid6, "DisableDevelop", True)
+                                                    f.btnOK.PerformClick()
+                                                End Sub)
+                    d.Run(Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick())
+                    form.Close()
+                End Using
+            Next
         Finally
             File.Delete(path)
         End Try
