@@ -370,17 +370,45 @@ Friend Module EventCode
         watcher.EnableRaisingEvents = True
     End Sub
 
+    '等待文件安静下来的事件：事件名|文件路径，及其计时器
+    Private ReadOnly _quietTimers As New Dictionary(Of String, Timer)
+
     ''' <summary>
-    ''' 文件监视器的事件在主窗口的线程上执行FileCreated、FileDeleted或FileChanged
+    ''' 文件监视器的事件在主窗口的线程上执行FileCreated、FileDeleted或FileChanged，见 RaiseWhenQuiet
     ''' </summary>
     Private Sub OnFileEvent(ByVal sender As Object, ByVal e As IO.FileSystemEventArgs)
         Dim name As String = If(e.ChangeType = IO.WatcherChangeTypes.Created, "FileCreated", If(e.ChangeType = IO.WatcherChangeTypes.Deleted, "FileDeleted", "FileChanged"))
         Dim form As MainForm = MainForm.Instance
         If form IsNot Nothing AndAlso form.IsHandleCreated AndAlso form.InvokeRequired Then
-            form.BeginInvoke(New MethodInvoker(Sub() Raise(name, e)))
+            form.BeginInvoke(New MethodInvoker(Sub() RaiseWhenQuiet(name, e)))
         Else
             Raise(name, e)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' 项目设置的延迟时间（FWDelay）为0时立即执行文件事件；否则同一文件的同一事件安静了这么多毫秒之后才执行，其间再有的只执行一次
+    ''' </summary>
+    Private Sub RaiseWhenQuiet(ByVal name As String, ByVal e As IO.FileSystemEventArgs)
+        Dim delay As Integer = If(SharedState._projectSettings Is Nothing, 0, SharedState._projectSettings.FWDelay)
+        If delay <= 0 Then
+            Raise(name, e)
+            Exit Sub
+        End If
+        Dim key As String = name & "|" & e.FullPath
+        Dim timer As Timer = Nothing
+        If Not _quietTimers.TryGetValue(key, timer) Then
+            timer = New Timer
+            _quietTimers(key) = timer
+            AddHandler timer.Tick, Sub()
+                                       _quietTimers.Remove(key)
+                                       timer.Dispose()
+                                       Raise(name, e)
+                                   End Sub
+        End If
+        timer.Stop()
+        timer.Interval = delay
+        timer.Start()
     End Sub
 
     ''' <summary>

@@ -290,6 +290,38 @@ Public Class EventCodeJobTests
     End Sub
 
     <Fact>
+    Public Sub AWatchedFileChangedThreeTimesWithinTheDelayRunsFileChangedOnceItIsQuiet()
+        Dim folder = NewFolder()
+        Dim watched = Directory.CreateDirectory(IO.Path.Combine(folder, "in")).FullName
+        Dim file = IO.Path.Combine(watched, "a.txt")
+        IO.File.WriteAllText(file, "0")
+        Dim messages As New List(Of String)
+        Try
+            Using form = OpenMainForm(WriteProject(folder, New Dictionary(Of String, String)), messages)
+                ProjectJobTests.WithDialog(Of frmProjectProperty)(
+                    Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
+                    Sub(f)
+                        SetInGrid(f.PropertyGrid5, "FWEnabled", True)
+                        SetInGrid(f.PropertyGrid5, "FWPath", watched)
+                        SetInGrid(f.PropertyGrid5, "FWDelay", 1000)
+                        SetInGrid(f.PropertyGrid5, "FileChanged", New EventString("Vars(""n"") = CInt(Vars(""n"")) + 1"))
+                        f.btnOK.PerformClick()
+                    End Sub)
+                For i = 1 To 3
+                    IO.File.AppendAllText(file, "x")
+                    RunWindowJobTests.Wait(300)
+                Next
+                Assert.Null(GlobalProperties.Vars("n"))
+                RunWindowJobTests.Wait(1500)
+                Assert.Equal(1, GlobalProperties.Vars("n"))
+            End Using
+            Assert.Empty(messages)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TablePropertiesShowAndEditATableEventsCodeKeptBefore()
         Dim folder = NewFolder()
         Dim path = WriteProject(folder, New Dictionary(Of String, String), Nothing, New Dictionary(Of String, String) From {

@@ -497,7 +497,7 @@ Public Class RunWindowJobTests
     ''' <summary>
     ''' Lets the program run (timers tick) for the given time.
     ''' </summary>
-    Private Shared Sub Wait(ByVal milliseconds As Integer)
+    Friend Shared Sub Wait(ByVal milliseconds As Integer)
         Dim limit = Date.Now.AddMilliseconds(milliseconds)
         Do While Date.Now < limit
             Application.DoEvents()
