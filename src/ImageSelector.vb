@@ -23,6 +23,7 @@ Public Class ImageSelector
             If dlg.ShowDialog = DialogResult.OK Then
                 Dim name As String = Path.GetFileName(dlg.FileName)
                 If Not String.IsNullOrEmpty(FriendProperties.ImagePath) AndAlso Path.GetDirectoryName(dlg.FileName) <> FriendProperties.ImagePath.TrimEnd("\"c) Then
+                    Directory.CreateDirectory(FriendProperties.ImagePath)
                     File.Copy(dlg.FileName, Path.Combine(FriendProperties.ImagePath, name), True)
                 End If
                 Return name

@@ -78,6 +78,7 @@ Public Class MainForm
             t.Grid = Grid
             tabControl1.TabPages.Add(page)
         Next
+        ShowTableIcons()
         If tabControl1.TabPages.Count > 0 Then
             GlobalProperties.MainTable = CType(tabControl1.TabPages(0), C1MainTablePage).Table
             ShowPage()
@@ -90,6 +91,21 @@ Public Class MainForm
         '设为自动打开的窗口在表显示之后运行
         For Each f As WinForm.Form In GlobalProperties.Forms.Where(Function(x) x.AutoOpen).ToArray
             f.Show()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 项目设置显示图标时，每个表的页面显示其表属性中的自定义图标（项目图片目录中的图片），没有的不显示；否则都不显示
+    ''' </summary>
+    Friend Sub ShowTableIcons()
+        Dim settings As ProjectSettings = SharedState._projectSettings
+        If tabControl1.ImageList Is Nothing Then tabControl1.ImageList = New ImageList
+        tabControl1.ImageList.Images.Clear()
+        For Each page As C1MainTablePage In tabControl1.TabPages.OfType(Of C1MainTablePage)()
+            Dim name As String = page.Table.DataTable.Settings.CustomImage
+            Dim icon As Image = If(settings Is Nothing OrElse Not settings.ShowTableIcon OrElse String.IsNullOrEmpty(name), Nothing, Globals.Images(name))
+            If icon IsNot Nothing Then tabControl1.ImageList.Images.Add(page.Table.DataTable.Name, icon)
+            page.ImageKey = If(icon Is Nothing, "", page.Table.DataTable.Name)
         Next
     End Sub
 

@@ -55,6 +55,8 @@ Public Module ProjectFunction
             Dim ds As New DataSet
             ds.ReadXml(path, XmlReadMode.ReadSchema)
             GlobalProperties.ProjectFile = path
+            '项目图片目录：项目文件夹中的 Images 文件夹
+            FriendProperties.ImagePath = IO.Path.Combine(IO.Path.GetDirectoryName(IO.Path.GetFullPath(path)), "Images")
             FriendProperties.DbDataset = ds
             GlobalProperties.Relations = ds.Relations
             _projectSettings = LoadProjectSettings()
