@@ -20,7 +20,7 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' 把项目设置中主窗口所用的各项用到主窗口：界面风格、窗口大小及按钮、在线升级、表页面的图标，以及保存过的表格外观
+    ''' 把项目设置中主窗口所用的各项用到主窗口：界面风格、窗口大小及按钮、在线升级、表页面的图标、开发功能，以及保存过的表格外观
     ''' </summary>
     Friend Sub ApplyProjectSettings()
         Dim settings As ProjectSettings = SharedState._projectSettings
@@ -44,6 +44,7 @@ Partial Public Class MainForm
         End Try
         Grid.lf = ProjectFunction.LoadLookAndFeel()
         ShowTableIcons()
+        Ribbon.ShowDevelop()
     End Sub
 
 End Class

@@ -70,6 +70,7 @@ Friend Class frmDataTableProperty
         m_DataTable.ApplySettings()
         If PropertyGrid2.SelectedObject IsNot Nothing Then CurrentCol.ApplySettings()
         GlobalProperties.CurrentTable.ApplySettingsToGrid()
+        MainForm.Instance.ShowTableIcons()
     End Sub
 
     ''' <summary>
@@ -116,6 +117,7 @@ Friend Class frmDataTableProperty
             m_DataTable.ReloadSettings()
             If PropertyGrid2.SelectedObject IsNot Nothing Then CurrentCol.ReloadSettings()
             GlobalProperties.CurrentTable.ApplySettingsToGrid()
+            MainForm.Instance.ShowTableIcons()
         End If
     End Sub
 End Class

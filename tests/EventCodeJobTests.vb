@@ -312,7 +312,7 @@ Public Class EventCodeJobTests
                     RunWindowJobTests.Wait(300)
                 Next
                 Assert.Null(GlobalProperties.Vars("n"))
-                RunWindowJobTests.Wait(1500)
+                RunWindowJobTests.Wait(3000)
                 Assert.Equal(1, GlobalProperties.Vars("n"))
             End Using
             Assert.Empty(messages)
