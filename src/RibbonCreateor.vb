@@ -353,7 +353,7 @@ Public Class RibbonCreateor
     End Sub
 
     ''' <summary>
-    ''' 锁定选定的行（没有选定时为当前行），第一行已锁定时则解锁；表中没有锁定列时先加上
+    ''' 锁定选定的行（没有选定时为当前行），第一行已锁定时则解锁（表属性不允许锁定或解锁行时不改）；表中没有锁定列时先加上
     ''' </summary>
     Private Sub btnLockRow_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim table As Table = GlobalProperties.CurrentTable
@@ -362,6 +362,7 @@ Public Class RibbonCreateor
         If rows.Count = 0 Then Exit Sub
         If Not table.BaseTable.Columns.Contains(SysLockKey) Then table.BaseTable.Columns.Add(SysLockKey, GetType(Boolean))
         Dim locked As Boolean = Not Table.IsRowLocked(rows(0))
+        If Not If(locked, table.DataTable.Settings.AllowLockRow, table.DataTable.Settings.AllowUnLockRow) Then Exit Sub
         Dim values As New List(Of Object)
         For i As Integer = 1 To rows.Count
             values.Add(locked)

@@ -805,6 +805,7 @@ Public Class DataCommandJobTests
                 Next
                 grid.Rows(4).Selected = True
                 grid.Rows(5).Selected = True
+                TableStructureJobTests.Answer("Yes")
                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New System.Windows.Forms.KeyEventArgs(Keys.Delete)})
                 Assert.Equal({"PD01", "PD02", "XB*1", ""}, Shown(form, "产品"))
                 Assert.Equal(4, GlobalProperties.DataTables("订单").BaseTable.Rows.Count)

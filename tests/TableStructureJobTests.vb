@@ -1205,4 +1205,64 @@ Public Class TableStructureJobTests
             File.Delete(path)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Answers the next message box with its button answer (Yes, No), its text kept in messages.
+    ''' </summary>
+    Friend Shared Sub Answer(ByVal answer As String, Optional ByVal messages As List(Of String) = Nothing)
+        OnDialog(Of Form)(Sub(f)
+                              If messages IsNot Nothing Then messages.Add(MainWindowTests.MessageText(f))
+                              f.Controls.OfType(Of Button).First(Function(b) b.Text = answer).PerformClick()
+                          End Sub, match:=Function(f) f.GetType().Name.Contains("MessageBox"))
+    End Sub
+
+    ''' <summary>
+    ''' Chooses a row by its header and presses Delete; a question that comes is answered with reply.
+    ''' </summary>
+    Private Shared Sub DeleteRow(ByVal form As MainForm, ByVal row As Integer, ByVal messages As List(Of String), Optional ByVal reply As String = Nothing)
+        If reply IsNot Nothing Then Answer(reply, messages)
+        form.Grid.ClearSelection()
+        form.Grid.Rows(row).Selected = True
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.Grid, {New System.Windows.Forms.KeyEventArgs(Keys.Delete)})
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAsksUnlessTheTableSaysNotAndLockRowKeepsToTheTablesLockSwitchesAlsoAfterARestart()
+        Dim path = WriteProject()
+        Dim messages As New List(Of String)
+        Dim rows = Function() GlobalProperties.DataTables("订单").BaseTable.Rows
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                DeleteRow(form, 1, messages, "No")
+                Assert.Equal(3, rows().Count)
+                DeleteRow(form, 1, messages, "Yes")
+                Assert.Equal({3, 7}, rows().Cast(Of System.Data.DataRow).Select(Function(r) CInt(r("数量"))).ToArray())
+                Assert.Equal(2, messages.Count)
+                form.Grid.CurrentCell = form.Grid(0, 0)
+                Click(form, "锁定行")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid1, "DeleteRowPrompt", False)
+                                                      EditSetting(f.PropertyGrid1, "AllowLockRow", False)
+                                                      EditSetting(f.PropertyGrid1, "AllowUnLockRow", False)
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                For Each row In {0, 1}
+                    form.Grid.CurrentCell = form.Grid(0, row)
+                    Click(form, "锁定行")
+                Next
+                Assert.Equal({True, False}, rows().Cast(Of System.Data.DataRow).Select(Function(r) Table.IsRowLocked(r)).ToArray())
+                DeleteRow(form, 1, messages)
+                Assert.Equal(1, rows().Count)
+                Assert.Equal(2, messages.Count)
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class
