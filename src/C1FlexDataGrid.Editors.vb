@@ -93,6 +93,30 @@ Partial Public Class C1FlexDataGrid
     End Sub
 
     ''' <summary>
+    ''' 设了逻辑格式的逻辑列显示真、假对应的文字
+    ''' </summary>
+    Private Sub Editors_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
+        Dim column As DataCol = EditedColumn(e.ColumnIndex)
+        If column Is Nothing OrElse Not TypeOf e.Value Is Boolean OrElse column.BooleanTexts Is Nothing Then Exit Sub
+        e.Value = column.BooleanTexts(If(CBool(e.Value), 0, 1))
+        e.FormattingApplied = True
+    End Sub
+
+    ''' <summary>
+    ''' 输入的值：逻辑格式的文字取为真、假；不允许直接输入的列，不在自定义项目中的值不被接受，单元格留在编辑中
+    ''' </summary>
+    Private Sub Editors_CellParsing(ByVal sender As Object, ByVal e As DataGridViewCellParsingEventArgs) Handles Me.CellParsing
+        Dim column As DataCol = EditedColumn(e.ColumnIndex)
+        If column Is Nothing OrElse Not column.HasSettings Then Exit Sub
+        Dim text As String = Convert.ToString(e.Value)
+        Dim items As String = column.Settings.ComboList
+        If Not column.Settings.AllowEditValue AndAlso Not String.IsNullOrEmpty(items) AndAlso text <> "" AndAlso Not items.Split("|"c).Contains(text) Then Throw New FormatException()
+        If column.BooleanTexts Is Nothing OrElse Not column.BooleanTexts.Contains(text) Then Exit Sub
+        e.Value = (text = column.BooleanTexts(0))
+        e.ParsingApplied = True
+    End Sub
+
+    ''' <summary>
     ''' 表格第 col 列所显示的数据列；不是数据列时为Nothing
     ''' </summary>
     Private Function EditedColumn(ByVal col As Integer) As DataCol

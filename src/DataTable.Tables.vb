@@ -121,6 +121,17 @@ Partial Public Class DataCol
     End Property
 
     ''' <summary>
+    ''' 逻辑格式的两段文字（真;假）；没有设置或不是两段时为Nothing
+    ''' </summary>
+    Friend ReadOnly Property BooleanTexts() As String()
+        Get
+            If Not HasSettings Then Return Nothing
+            Dim texts() As String = (Settings.BooleanFormat & "").Split(";"c)
+            Return If(texts.Length = 2, texts, Nothing)
+        End Get
+    End Property
+
+    ''' <summary>
     ''' 本列设置的保存名：表名.列名
     ''' </summary>
     Friend ReadOnly Property SettingsOwner() As String

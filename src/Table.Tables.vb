@@ -74,6 +74,8 @@ Partial Public Class Table
         _grid.AllowUserToResizeColumns = s.AllowResizeColumn
         _grid.AllowUserToResizeRows = s.AllowResizeRow
         _grid.AllowUserToOrderColumns = s.AllowDragColumn
+        _grid.EnableHeadersVisualStyles = s.SystemVisualStyle AndAlso _grid.ColumnHeadersDefaultCellStyle.BackColor.IsEmpty AndAlso _grid.ColumnHeadersDefaultCellStyle.ForeColor.IsEmpty
+        ShowBooleanFormats()
         ApplyViewToGrid()
         For Each c As DataGridViewColumn In _grid.Columns
             Dim dc As DataCol = DataTable.DataCols(c.DataPropertyName)
@@ -81,6 +83,7 @@ Partial Public Class Table
             c.HeaderText = dc.BaseColumn.Caption
             c.ReadOnly = dc.BaseColumn.ReadOnly
             c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
+            c.HeaderCell.Style.Alignment = DataGridViewContentAlignment.NotSet
             c.DefaultCellStyle.Format = ""
             If Not dc.HasSettings Then Continue For
             Dim cs As ColumnProperties = dc.Settings
@@ -90,6 +93,7 @@ Partial Public Class Table
                 Case TextAlignEnum.Center : c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case TextAlignEnum.Right : c.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End Select
+            c.HeaderCell.Style.Alignment = {DataGridViewContentAlignment.NotSet, DataGridViewContentAlignment.MiddleLeft, DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.MiddleRight}(cs.TextAlignFixed)
             Select Case Type.GetTypeCode(dc.BaseColumn.DataType)
                 Case TypeCode.Byte, TypeCode.Int16, TypeCode.Int32, TypeCode.Int64, TypeCode.Single, TypeCode.Double, TypeCode.Decimal
                     '数值格式：货币符号、千位分隔符、固定整数位数、最多（或固定）Decimals位小数、百分比
@@ -101,6 +105,26 @@ Partial Public Class Table
         Next
         _grid.Invalidate()
         ShowSubtotals()
+    End Sub
+
+    ''' <summary>
+    ''' 逻辑列设了逻辑格式（如 男;女）时以文字列显示，否则以复选框列显示；换列时列的位置、宽度和显示与否不变
+    ''' </summary>
+    Private Sub ShowBooleanFormats()
+        For Each c As DataGridViewColumn In _grid.Columns.Cast(Of DataGridViewColumn).ToList
+            Dim dc As DataCol = DataTable.DataCols(c.DataPropertyName)
+            If dc Is Nothing OrElse dc.BaseColumn.DataType IsNot GetType(Boolean) OrElse (dc.BooleanTexts IsNot Nothing) <> TypeOf c Is DataGridViewCheckBoxColumn Then Continue For
+            Dim n As DataGridViewColumn = If(dc.BooleanTexts IsNot Nothing, New C1.Win.C1FlexGrid.Column, New DataGridViewCheckBoxColumn)
+            n.Name = c.Name
+            n.DataPropertyName = c.DataPropertyName
+            n.ValueType = GetType(Boolean)
+            n.Width = c.Width
+            n.Visible = c.Visible
+            Dim shownAt As Integer = c.DisplayIndex
+            _grid.Columns.Insert(c.Index, n)
+            _grid.Columns.Remove(c)
+            n.DisplayIndex = shownAt
+        Next
     End Sub
 End Class
 

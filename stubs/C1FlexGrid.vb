@@ -43,15 +43,23 @@ Namespace C1.Win.C1FlexGrid
     ''' </summary>
     Public Class Column
         Inherits DataGridViewTextBoxColumn
+
+        Public Sub New()
+            CellTemplate = New TextCell()
+        End Sub
     End Class
 
     ''' <summary>
     ''' A text cell whose emptied editor leaves a cell of another type without a value, where Mono fails to convert the empty text.
+    ''' Mono parses what was typed without the grid's CellParsing: the grid raises it first, as Windows does.
     ''' </summary>
     Friend Class TextCell
         Inherits DataGridViewTextBoxCell
 
         Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal valueTypeConverter As System.ComponentModel.TypeConverter) As Object
+            Dim e As New DataGridViewCellParsingEventArgs(RowIndex, ColumnIndex, formattedValue, ValueType, cellStyle)
+            If TypeOf DataGridView Is C1FlexGrid Then CType(DataGridView, C1FlexGrid).RaiseCellParsing(e)
+            If e.ParsingApplied Then Return e.Value
             If ValueType IsNot GetType(String) AndAlso Object.Equals(formattedValue, "") Then Return DBNull.Value
             Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter)
         End Function
@@ -115,6 +123,10 @@ Namespace C1.Win.C1FlexGrid
                 Next
             End Set
         End Property
+
+        Friend Sub RaiseCellParsing(ByVal e As DataGridViewCellParsingEventArgs)
+            OnCellParsing(e)
+        End Sub
 
         Protected Overrides Sub OnColumnAdded(ByVal e As DataGridViewColumnEventArgs)
             If e.Column.CellTemplate IsNot Nothing AndAlso e.Column.CellTemplate.GetType() Is GetType(DataGridViewTextBoxCell) Then e.Column.CellTemplate = New TextCell()

@@ -1265,4 +1265,53 @@ Public Class TableStructureJobTests
             File.Delete(path)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub HeaderAlignmentBooleanFormatAndListOnlyValuesTakeEffectInTheGridAfterARestart()
+        Dim path = WriteProject(Sub(ds)
+                                    ds.Tables("订单").Columns.Add("付清", GetType(Boolean))
+                                    ds.Tables("订单").Rows(0)("付清") = True
+                                    ds.Tables("订单").Rows(1)("付清") = False
+                                End Sub)
+        Dim rows = Function() GlobalProperties.DataTables("订单").BaseTable.Rows
+        Try
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                SelectColumn(form, "付清")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "TextAlignFixed", TextAlignEnum.Center)
+                                                      EditSetting(f.PropertyGrid2, "BooleanFormat", "Yes;No")
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                SelectColumn(form, "产品")
+                OnDialog(Of frmDataTableProperty)(Sub(f)
+                                                      EditSetting(f.PropertyGrid2, "ComboList", "PD01|PD02")
+                                                      EditSetting(f.PropertyGrid2, "AllowEditValue", False)
+                                                      f.btnOK.PerformClick()
+                                                  End Sub)
+                Click(form, "表属性")
+                Click(form, "保存")
+            End Using
+            Using form = Open(path)
+                form.tabControl1.SelectedIndex = 1
+                Dim grid = form.Grid
+                Assert.Equal(DataGridViewContentAlignment.MiddleCenter, grid.Columns("付清").HeaderCell.Style.Alignment)
+                Assert.Equal({"Yes", "No"}, {0, 1}.Select(Function(r) CStr(grid(grid.Columns("付清").Index, r).FormattedValue)).ToArray())
+                MainGridJobTests.TypeInto(grid, 2, "付清", "Yes", Keys.Enter)
+                MainGridJobTests.TypeInto(grid, 1, "付清", "No", Keys.Enter)
+                Assert.Equal({True, False, True}, rows().Cast(Of System.Data.DataRow).Select(Function(r) CBool(r("付清"))).ToArray())
+                MainGridJobTests.TypeInto(grid, 0, "产品", "PD09", Keys.Enter)
+                Assert.True(grid.IsCurrentCellInEditMode)
+                grid.CancelEdit()
+                MainGridJobTests.TypeInto(grid, grid.NewRowIndex, "产品", "PD09", Keys.Enter)
+                Assert.True(grid.IsCurrentCellInEditMode)
+                grid.CancelEdit()
+                MainGridJobTests.TypeInto(grid, 2, "产品", "PD02", Keys.Enter)
+                Assert.Equal({"PD01", "PD02", "PD02"}, rows().Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("产品"))).ToArray())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class
