@@ -30,7 +30,7 @@ Partial Public Class C1FlexDataGrid
     ''' 按Delete键删除选定的行：表设置了删除行需要确认时，先问一次，答否则各行都保留
     ''' </summary>
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As System.Windows.Forms.KeyEventArgs) As Boolean
-        If e.KeyCode = Keys.Delete AndAlso AllowUserToDeleteRows AndAlso Table IsNot Nothing AndAlso SelectedRows.Cast(Of DataGridViewRow).Any(Function(r) Not r.IsNewRow) AndAlso
+        If e.KeyCode = Keys.Delete AndAlso AllowUserToDeleteRows AndAlso Table IsNot Nothing AndAlso Table.DataTable IsNot Nothing AndAlso SelectedRows.Cast(Of DataGridViewRow).Any(Function(r) Not r.IsNewRow) AndAlso
             Table.DataTable.Settings.DeleteRowPrompt AndAlso MessageBox.Show(FindForm(), "确定要删除选定的行吗？", "删除行", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return True
         Return MyBase.ProcessDataGridViewKey(e)
     End Function

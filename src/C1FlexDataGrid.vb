@@ -64,6 +64,17 @@ Partial Public Class C1FlexDataGrid
     End Sub
 
 
+    ''' <summary>
+    ''' 表不允许分别调整行高时，用鼠标调整的行高成为各行（及以后各行）的行高
+    ''' </summary>
+    Private Sub C1FlexDataGrid_AfterResizeRow(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.AfterResizeRow
+        If Table Is Nothing OrElse Table.DataTable Is Nothing OrElse e.Row < 0 OrElse e.Row >= RowCount OrElse Table.DataTable.Settings.AllowResizeSingleRow Then Exit Sub
+        RowTemplate.Height = Rows(e.Row).Height
+        For Each r As DataGridViewRow In Rows
+            r.Height = RowTemplate.Height
+        Next
+    End Sub
+
     Private Sub C1FlexDataGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
         Me.StartEditCell(sender, e, Nothing)
     End Sub

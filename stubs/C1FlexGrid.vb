@@ -101,6 +101,11 @@ Namespace C1.Win.C1FlexGrid
         Public Event AfterRowColChange(ByVal sender As Object, ByVal e As RowColEventArgs)
         ''' <summary>Raised on a mouse button release in the cell's editor.</summary>
         Public Event EditMouseUp(ByVal sender As Object, ByVal e As EventArgs)
+        ''' <summary>Raised when the mouse has resized a row (e.Row).</summary>
+        Public Event AfterResizeRow(ByVal sender As Object, ByVal e As RowColEventArgs)
+        ' Mono's mark of a row being resized by the mouse, and that row
+        Private Shared ReadOnly RowResizing As Reflection.FieldInfo = GetType(DataGridView).GetField("row_resize_active", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Private Shared ReadOnly ResizedRow As Reflection.FieldInfo = GetType(DataGridView).GetField("resize_band", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 
         ''' <summary>
         ''' Column layout as text: a head up to "Columns:", then the column captions split by tabs.
@@ -606,6 +611,12 @@ Namespace C1.Win.C1FlexGrid
         Protected Overrides Sub OnCurrentCellChanged(ByVal e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
             RaiseEvent AfterRowColChange(Me, New RowColEventArgs(CurrentCellAddress.Y, CurrentCellAddress.X))
+        End Sub
+
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            Dim resizing As Boolean = RowResizing IsNot Nothing AndAlso CBool(RowResizing.GetValue(Me))
+            MyBase.OnMouseUp(e)
+            If resizing Then RaiseEvent AfterResizeRow(Me, New RowColEventArgs(CInt(ResizedRow.GetValue(Me)), -1))
         End Sub
 
         Private Sub EditorMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _editor.MouseUp
