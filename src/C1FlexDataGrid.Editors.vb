@@ -3,8 +3,8 @@ Option Compare Text
 Partial Public Class C1FlexDataGrid
 
     ''' <summary>
-    ''' 按列的设置帮助输入: 有自定义项目（以 | 分隔）的列, 输入时下拉列出这些项目;
-    ''' 有目录树表和目录树列的列, 下拉目录树（frmDropTree）, 选定的节点写入接收列;
+    ''' 按列的设置帮助输入: 编辑框按中文输入设置输入法; 有自定义项目（以 | 分隔）的列, 输入时在单元格下列出这些项目, 启用输入助手时并按这些项目补全输入;
+    ''' 有目录树表和目录树列的列, 下拉目录树（frmDropTree，按目录树宽度和高度）, 选定的节点写入接收列;
     ''' 有数据表的列, 下拉该表各行（frmJoinColumnSelecter）, 选定行的取值列填入单元格;
     ''' 使用内置输入器的日期列下拉日历（frmMonthCalendar）, 数值列下拉数值输入器（BuiltInNumericEditor）,
     ''' 备注列在 frmEditMemo 中编辑多行文字
@@ -17,13 +17,28 @@ Partial Public Class C1FlexDataGrid
         Dim cell As Rectangle = GetCellDisplayRectangle(e.Col, e.Row, False)
         Dim under As Point = PointToScreen(New Point(cell.Left, cell.Bottom))
         box.AutoCompleteMode = AutoCompleteMode.None
+        box.ImeMode = {ImeMode.Off, ImeMode.On, ImeMode.NoControl}(settings.ImeMode)
         If Not String.IsNullOrEmpty(settings.ComboList) Then
-            box.AutoCompleteCustomSource = New AutoCompleteStringCollection
-            box.AutoCompleteCustomSource.AddRange(settings.ComboList.Split("|"c))
-            box.AutoCompleteSource = AutoCompleteSource.CustomSource
-            box.AutoCompleteMode = AutoCompleteMode.SuggestAppend
+            If settings.AutoComplete Then
+                box.AutoCompleteCustomSource = New AutoCompleteStringCollection
+                box.AutoCompleteCustomSource.AddRange(settings.ComboList.Split("|"c))
+                box.AutoCompleteSource = AutoCompleteSource.CustomSource
+                box.AutoCompleteMode = AutoCompleteMode.SuggestAppend
+            End If
+            If _itemList Is Nothing Then
+                _itemList = New ListBox With {.TabStop = False, .Visible = False}
+                Controls.Add(_itemList)
+            End If
+            _itemList.Items.Clear()
+            _itemList.Items.AddRange(settings.ComboList.Split("|"c))
+            Dim height As Integer = _itemList.ItemHeight * Math.Min(_itemList.Items.Count, 8) + 4
+            _itemList.Bounds = New Rectangle(cell.Left, If(cell.Bottom + height > ClientSize.Height, cell.Top - height, cell.Bottom), Math.Max(cell.Width, 80), height)
+            _itemList.Show()
+            _itemList.BringToFront()
+            _itemBox = box
         ElseIf GlobalProperties.DataTables(settings.TreeDataTable & "") IsNot Nothing AndAlso Not String.IsNullOrEmpty(settings.TreeBuildCols) Then
             Using tree As New frmDropTree
+                tree.ClientSize = New Size(If(settings.TreeWidth > 0, settings.TreeWidth, tree.ClientSize.Width), If(settings.TreeHeight > 0, settings.TreeHeight, tree.ClientSize.Height))
                 tree.TreeSourceTable = GlobalProperties.DataTables(settings.TreeDataTable)
                 tree.TreeBuildCols = settings.TreeBuildCols
                 tree.TreeSourceCols = settings.TreeSourceCols
@@ -78,6 +93,28 @@ Partial Public Class C1FlexDataGrid
                     End Using
             End Select
         End If
+    End Sub
+
+    '自定义项目的下拉列表，编辑有自定义项目的列时显示在单元格下；其单元格的编辑框
+    Private WithEvents _itemList As ListBox
+    Private WithEvents _itemBox As TextBox
+
+    ''' <summary>
+    ''' 单击下拉列表中的项目：填入单元格的编辑框，列表收起
+    ''' </summary>
+    Private Sub ItemList_Click(ByVal sender As Object, ByVal e As EventArgs) Handles _itemList.Click
+        If _itemList.SelectedItem Is Nothing OrElse EditingControl Is Nothing Then Exit Sub
+        EditingControl.Text = CStr(_itemList.SelectedItem)
+        _itemList.Hide()
+        EditingControl.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' 编辑结束或取消（表格移去编辑框），下拉列表收起
+    ''' </summary>
+    Private Sub ItemBox_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles _itemBox.Disposed
+        _itemList.Hide()
+        _itemBox = Nothing
     End Sub
 
     ''' <summary>

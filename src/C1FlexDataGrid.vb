@@ -75,6 +75,19 @@ Partial Public Class C1FlexDataGrid
         Next
     End Sub
 
+    ''' <summary>
+    ''' 设了标题对齐的列标题按其对齐显示标题（Mono 总是靠左显示标题）；有排序标记的列标题照常显示
+    ''' </summary>
+    Private Sub C1FlexDataGrid_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles Me.CellPainting
+        If e.RowIndex <> -1 OrElse e.ColumnIndex < 0 OrElse e.Handled OrElse Columns(e.ColumnIndex).HeaderCell.SortGlyphDirection <> SortOrder.None Then Exit Sub
+        Dim align As DataGridViewContentAlignment = Columns(e.ColumnIndex).HeaderCell.Style.Alignment
+        If align = DataGridViewContentAlignment.NotSet Then Exit Sub
+        e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
+        Dim flags As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or If(align = DataGridViewContentAlignment.MiddleCenter, TextFormatFlags.HorizontalCenter, If(align = DataGridViewContentAlignment.MiddleRight, TextFormatFlags.Right, TextFormatFlags.Left))
+        TextRenderer.DrawText(e.Graphics, Convert.ToString(e.FormattedValue), e.CellStyle.Font, Rectangle.Inflate(e.CellBounds, -2, 0), e.CellStyle.ForeColor, flags)
+        e.Handled = True
+    End Sub
+
     Private Sub C1FlexDataGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
         Me.StartEditCell(sender, e, Nothing)
     End Sub

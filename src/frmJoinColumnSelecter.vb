@@ -25,7 +25,8 @@ Public Class frmJoinColumnSelecter
     Friend Column As ColumnProperties
 
     ''' <summary>
-    ''' 数据表中符合过滤条件的各行按排序方式各为一个节点，显示显示列，记下取值列（只设其一时两者相同）
+    ''' 数据表中符合过滤条件的各行按排序方式各为一个节点，显示显示列，记下取值列（只设其一时两者相同）；
+    ''' 宽度为下拉宽度，高度为下拉高度（为0时按节点数，最多显示最多显示项目数个）
     ''' </summary>
     Private Sub frmJoinColumnSelecter_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Dim display As String = If(String.IsNullOrEmpty(Column.DisplayMember), Column.ValueMember, Column.DisplayMember)
@@ -33,6 +34,8 @@ Public Class frmJoinColumnSelecter
         For Each r As DataRow In GlobalProperties.DataTables(Column.DataSource).BaseTable.Select(Column.DataFilter, Column.DataSort)
             tre.Nodes.Add(Convert.ToString(r(display))).Tag = r(valueMember)
         Next
+        Dim shown As Integer = Math.Max(1, If(Column.MaxDropDownItems > 0, Math.Min(tre.Nodes.Count, Column.MaxDropDownItems), tre.Nodes.Count))
+        ClientSize = New Size(If(Column.DropDownWidth > 0, Column.DropDownWidth, ClientSize.Width), If(Column.DropDownHeight > 0, Column.DropDownHeight, tre.ItemHeight * shown + 4))
     End Sub
 
     Private Sub Pick(ByVal node As TreeNode)

@@ -54,10 +54,12 @@ Partial Public Class RecordGrid
     End Sub
 
     ''' <summary>
-    ''' 列（绑定时生成）只在 Names 中时显示
+    ''' 列（绑定时生成）只在 Names 中时显示，标题为列的缩写标题（有设置时）
     ''' </summary>
     Private Sub RecordGrid_ColumnAdded(ByVal sender As Object, ByVal e As DataGridViewColumnEventArgs) Handles Me.ColumnAdded
         e.Column.Visible = Names IsNot Nothing AndAlso Names.Contains(e.Column.DataPropertyName)
+        Dim dc As DataCol = If(DataTable Is Nothing, Nothing, DataTable.DataCols(e.Column.DataPropertyName))
+        If dc IsNot Nothing AndAlso Not String.IsNullOrEmpty(dc.Settings.ShortCaption) Then e.Column.HeaderText = dc.Settings.ShortCaption
     End Sub
 
     ''' <summary>

@@ -327,6 +327,7 @@ Public Class RunWindowJobTests
             Using form = MainWindowTests.OpenMainForm(path)
                 Dim columns = GlobalProperties.DataTables("订单").DataCols
                 columns("类别").Settings.ComboList = "食品|饮料|日用"
+                columns("类别").Settings.AutoComplete = True
                 columns("日期").Settings.UsetBuildInEditor = True
                 Dim grid = form.Grid
                 grid.CurrentCell = grid.Rows(0).Cells("类别")
