@@ -80,12 +80,23 @@ Partial Public Class C1FlexDataGrid
     ''' </summary>
     Private Sub C1FlexDataGrid_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles Me.CellPainting
         If e.RowIndex <> -1 OrElse e.ColumnIndex < 0 OrElse e.Handled OrElse Columns(e.ColumnIndex).HeaderCell.SortGlyphDirection <> SortOrder.None Then Exit Sub
+        If Columns(e.ColumnIndex).HeaderCell.Style.Alignment = DataGridViewContentAlignment.NotSet Then Exit Sub
+        PaintHeader(e)
+        e.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' 画列标题，设了标题对齐时按其对齐显示标题
+    ''' </summary>
+    Private Sub PaintHeader(ByVal e As DataGridViewCellPaintingEventArgs)
         Dim align As DataGridViewContentAlignment = Columns(e.ColumnIndex).HeaderCell.Style.Alignment
-        If align = DataGridViewContentAlignment.NotSet Then Exit Sub
+        If align = DataGridViewContentAlignment.NotSet Then
+            e.Paint(e.ClipBounds, e.PaintParts)
+            Exit Sub
+        End If
         e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
         Dim flags As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or If(align = DataGridViewContentAlignment.MiddleCenter, TextFormatFlags.HorizontalCenter, If(align = DataGridViewContentAlignment.MiddleRight, TextFormatFlags.Right, TextFormatFlags.Left))
         TextRenderer.DrawText(e.Graphics, Convert.ToString(e.FormattedValue), e.CellStyle.Font, Rectangle.Inflate(e.CellBounds, -2, 0), e.CellStyle.ForeColor, flags)
-        e.Handled = True
     End Sub
 
     Private Sub C1FlexDataGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
