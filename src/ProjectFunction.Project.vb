@@ -40,7 +40,7 @@ Partial Public Module ProjectFunction
             IO.File.Copy(path, name & IO.Path.GetExtension(path), True)
             Dim attachments As String = CommonFunction.GetAttachPath()
             If settings.IncludeAttatchMents AndAlso IO.Directory.Exists(attachments) Then My.Computer.FileSystem.CopyDirectory(attachments, name & "_Attachments", True)
-        Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is ArgumentException OrElse TypeOf ex Is NotSupportedException
+        Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is ArgumentException OrElse TypeOf ex Is NotSupportedException OrElse TypeOf ex Is InvalidOperationException
             MessageBox.Show("无法备份项目到 " & settings.BackupPath & "：" & ex.Message, "备份")
             Exit Sub
         End Try

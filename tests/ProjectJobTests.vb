@@ -134,6 +134,34 @@ Public Class ProjectJobTests
     End Sub
 
     <Fact>
+    Public Sub ABackupFolderThatCannotTakeTheBackupIsReportedAndTheProjectOpens()
+        Dim folder = TempFolder()
+        Dim path = WriteProject(folder)
+        Dim attachments = Directory.CreateDirectory(IO.Path.Combine(folder, "Attachments")).FullName
+        File.WriteAllText(IO.Path.Combine(attachments, "a.txt"), "a")
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                WithDialog(Of frmProjectProperty)(
+                    Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
+                    Sub(f)
+                        SetInGrid(f.PropertyGrid6, "BackupPath", attachments)
+                        SetInGrid(f.PropertyGrid6, "BackPeriod", PeriodEnum.Day)
+                        f.btnOK.PerformClick()
+                    End Sub)
+                form.Close()
+            End Using
+            ' The attachment folder cannot take a copy of itself
+            Dim messages As New List(Of String)
+            Using form = EventCodeJobTests.OpenMainForm(path, messages)
+                Assert.Equal(1, form.tabControl1.TabPages.Count)
+            End Using
+            Assert.Contains(messages, Function(m) m.Contains("无法备份"))
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ALookAndFeelChangeShowsInTheGridAndIsKeptWithTheProject()
         Dim folder = TempFolder()
         Dim path = WriteProject(folder)
