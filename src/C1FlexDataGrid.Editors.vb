@@ -124,6 +124,8 @@ Partial Public Class C1FlexDataGrid
         Dim column As DataCol = EditedColumn(e.ColumnIndex)
         If e.Cancel OrElse column Is Nothing OrElse column.AttachKind = ExtendColumnTypeEnum.None Then Exit Sub
         e.Cancel = True
+        '新行先写入表, 否则取消编辑后离开该行时 Mono 丢弃它
+        If Rows(e.RowIndex).IsNewRow AndAlso DataSource IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
         Using viewer As New frmPictureViewer(Table, column.Name)
             viewer.ShowDialog(FindForm())
         End Using
