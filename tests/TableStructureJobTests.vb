@@ -1298,6 +1298,10 @@ Public Class TableStructureJobTests
                 Dim grid = form.Grid
                 Assert.Equal(DataGridViewContentAlignment.MiddleCenter, grid.Columns("付清").HeaderCell.Style.Alignment)
                 Assert.Equal({"Yes", "No"}, {0, 1}.Select(Function(r) CStr(grid(grid.Columns("付清").Index, r).FormattedValue)).ToArray())
+                form.tabControl1.SelectedIndex = 0
+                Assert.False(grid.Columns.Contains("付清"))
+                form.tabControl1.SelectedIndex = 1
+                Assert.Equal("付清", grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).Last().Name)
                 MainGridJobTests.TypeInto(grid, 2, "付清", "Yes", Keys.Enter)
                 MainGridJobTests.TypeInto(grid, 1, "付清", "No", Keys.Enter)
                 Assert.Equal({True, False, True}, rows().Cast(Of System.Data.DataRow).Select(Function(r) CBool(r("付清"))).ToArray())
