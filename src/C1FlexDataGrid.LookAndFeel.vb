@@ -141,7 +141,7 @@ Partial Public Class C1FlexDataGrid
             align = TextFormatFlags.HorizontalCenter
         End If
         If mark = "" AndAlso parts = DataGridViewPaintParts.All AndAlso Not (_chosenRows.Contains(e.RowIndex) OrElse _chosenCols.Contains(e.ColumnIndex)) Then Exit Sub
-        If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then PaintHeader(e) Else e.Paint(e.ClipBounds, parts)
+        If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then PaintHeader(e, mark) Else e.Paint(e.ClipBounds, parts)
         If color.IsEmpty Then color = e.CellStyle.ForeColor
         If mark <> "" Then TextRenderer.DrawText(e.Graphics, mark, If(e.CellStyle.Font, Font), e.CellBounds, color, align Or TextFormatFlags.VerticalCenter)
         e.Handled = True

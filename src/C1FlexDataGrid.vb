@@ -86,9 +86,9 @@ Partial Public Class C1FlexDataGrid
     End Sub
 
     ''' <summary>
-    ''' 画列标题，设了标题对齐时按其对齐显示标题
+    ''' 画列标题，设了标题对齐时按其对齐显示标题，右边留出外观的标记 mark 的位置
     ''' </summary>
-    Private Sub PaintHeader(ByVal e As DataGridViewCellPaintingEventArgs)
+    Private Sub PaintHeader(ByVal e As DataGridViewCellPaintingEventArgs, Optional ByVal mark As String = "")
         Dim align As DataGridViewContentAlignment = Columns(e.ColumnIndex).HeaderCell.Style.Alignment
         If align = DataGridViewContentAlignment.NotSet Then
             e.Paint(e.ClipBounds, e.PaintParts)
@@ -96,7 +96,7 @@ Partial Public Class C1FlexDataGrid
         End If
         e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
         Dim flags As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or If(align = DataGridViewContentAlignment.MiddleCenter, TextFormatFlags.HorizontalCenter, If(align = DataGridViewContentAlignment.MiddleRight, TextFormatFlags.Right, TextFormatFlags.Left))
-        TextRenderer.DrawText(e.Graphics, Convert.ToString(e.FormattedValue), e.CellStyle.Font, Rectangle.Inflate(e.CellBounds, -2, 0), e.CellStyle.ForeColor, flags)
+        TextRenderer.DrawText(e.Graphics, Convert.ToString(e.FormattedValue), e.CellStyle.Font, New Rectangle(e.CellBounds.X + 2, e.CellBounds.Y, e.CellBounds.Width - 4 - If(mark = "", 0, TextRenderer.MeasureText(mark, e.CellStyle.Font).Width), e.CellBounds.Height), e.CellStyle.ForeColor, flags)
     End Sub
 
     Private Sub C1FlexDataGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles Me.StartEdit
