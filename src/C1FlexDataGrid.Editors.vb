@@ -124,11 +124,15 @@ Partial Public Class C1FlexDataGrid
         Dim column As DataCol = EditedColumn(e.ColumnIndex)
         If e.Cancel OrElse column Is Nothing OrElse column.AttachKind = ExtendColumnTypeEnum.None Then Exit Sub
         e.Cancel = True
-        '新行先写入表, 否则取消编辑后离开该行时 Mono 丢弃它
-        If Rows(e.RowIndex).IsNewRow AndAlso DataSource IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
         Using viewer As New frmPictureViewer(Table, column.Name)
             viewer.ShowDialog(FindForm())
         End Using
+        '新行键入过值或加了附件时写入表, 否则离开该行时 Mono 丢弃它；没有键入的新行照旧不留
+        Dim cm As BindingManagerBase = If(DataSource Is Nothing, Nothing, BindingContext(DataSource, DataMember))
+        Dim drv As DataRowView = If(cm Is Nothing OrElse cm.Position < 0, Nothing, TryCast(cm.Current, DataRowView))
+        If drv Is Nothing OrElse Not drv.IsNew Then Exit Sub
+        Dim rel As DataRelation = If(Table.View.DataMember = "", Nothing, FriendProperties.DbDataset.Relations(Table.View.DataMember))
+        If drv.Row.Table.Columns.Cast(Of DataColumn).Any(Function(c) Not c.AutoIncrement AndAlso Not (rel IsNot Nothing AndAlso rel.ChildColumns.Contains(c)) AndAlso Not Object.Equals(drv.Row(c), c.DefaultValue)) Then cm.EndCurrentEdit()
     End Sub
 
     ''' <summary>

@@ -128,6 +128,35 @@ Public Class GridEditorJobTests
     End Sub
 
     <Fact>
+    Public Sub ARowTypedIntoTheNewRowIsKeptOnceItsPictureCellOpensItsAttachmentsAndARowNotTypedIsNot()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                For Each typed In {Nothing, "新单"}
+                    If typed IsNot Nothing Then MainGridJobTests.TypeInto(form.Grid, form.Grid.NewRowIndex, "品名", typed, Keys.None)
+                    Dim shown = 0
+                    Using timer As New Timer With {.Interval = 50}
+                        AddHandler timer.Tick, Sub()
+                                                   For Each f In Application.OpenForms.OfType(Of frmPictureViewer).ToArray()
+                                                       shown += 1
+                                                       f.Close()
+                                                   Next
+                                               End Sub
+                        timer.Start()
+                        MainGridJobTests.ClickCell(form.Grid, form.Grid.NewRowIndex, "图片")
+                        form.Grid.BeginEdit(True)
+                    End Using
+                    Assert.NotEqual(0, shown)
+                    MainGridJobTests.ClickCell(form.Grid, 0, "品名")
+                Next
+                Assert.Equal({"", "新单"}, GlobalProperties.Tables("订单").BaseTable.Rows.Cast(Of System.Data.DataRow).Select(Function(r) Convert.ToString(r("品名"))).ToArray())
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NumberMemoAndPictureColumnsEditInTheirOwnEditors()
         Dim path = WriteProject()
         Try
