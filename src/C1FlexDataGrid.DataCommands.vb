@@ -15,7 +15,7 @@ Partial Public Class C1FlexDataGrid
     ''' </summary>
     Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
         If Table IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-            Dim dt As DataTable = GlobalProperties.DataTables(Table.BaseTable.TableName)
+            Dim dt As DataTable = Table.DataTable
             Dim dc As DataCol = Table.DataColOf(Columns(e.ColumnIndex).DataPropertyName)
             Dim drv As DataRowView = TryCast(Rows(e.RowIndex).DataBoundItem, DataRowView)
             If (dt IsNot Nothing AndAlso dt.IsReadOnly) OrElse (dc IsNot Nothing AndAlso dc.IsLocked) OrElse (drv IsNot Nothing AndAlso Table.IsRowLocked(drv.Row)) Then

@@ -50,7 +50,7 @@ Partial Public Class C1FlexDataGrid
     ''' </summary>
     Private Function SavedTable(ByVal row As DataRow) As DataTable
         If row Is Nothing OrElse Table Is Nothing OrElse row.Table IsNot Table.BaseTable Then Return Nothing
-        Return GlobalProperties.DataTables(Table.BaseTable.TableName)
+        Return Table.DataTable
     End Function
 
     Private Shared Sub SetColors(ByVal style As DataGridViewCellStyle, ByVal back As Color, ByVal fore As Color)
@@ -136,7 +136,7 @@ Partial Public Class C1FlexDataGrid
                 mark &= If(list.SortDirection = ComponentModel.ListSortDirection.Descending, "▼", "▲")
             End If
         Else
-            Dim dt As DataTable = GlobalProperties.DataTables(Table.BaseTable.TableName)
+            Dim dt As DataTable = Table.DataTable
             If _LF.ShowLockTableIcon AndAlso dt IsNot Nothing AndAlso dt.IsReadOnly Then mark = LockMark
             align = TextFormatFlags.HorizontalCenter
         End If

@@ -101,6 +101,22 @@ Public Class ProjectJobTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Opens the project and sets a daily backup into folder in 项目属性, 确定.
+    ''' </summary>
+    Private Shared Sub SetDailyBackup(ByVal path As String, ByVal folder As String)
+        Using form = MainWindowTests.OpenMainForm(path)
+            WithDialog(Of frmProjectProperty)(
+                Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
+                Sub(f)
+                    SetInGrid(f.PropertyGrid6, "BackupPath", folder)
+                    SetInGrid(f.PropertyGrid6, "BackPeriod", PeriodEnum.Day)
+                    f.btnOK.PerformClick()
+                End Sub)
+            form.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ABackupSetInProjectPropertiesIsWrittenOnOpeningOncePerPeriodWithTheAttachments()
         Dim folder = TempFolder()
@@ -109,16 +125,7 @@ Public Class ProjectJobTests
         File.WriteAllText(IO.Path.Combine(folder, "Attachments", "a.txt"), "a")
         Dim bak = IO.Path.Combine(folder, "bak")
         Try
-            Using form = MainWindowTests.OpenMainForm(path)
-                WithDialog(Of frmProjectProperty)(
-                    Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
-                    Sub(f)
-                        SetInGrid(f.PropertyGrid6, "BackupPath", bak)
-                        SetInGrid(f.PropertyGrid6, "BackPeriod", PeriodEnum.Day)
-                        f.btnOK.PerformClick()
-                    End Sub)
-                form.Close()
-            End Using
+            SetDailyBackup(path, bak)
             Dim name = "orders_" & Date.Now.ToString("yyyyMMdd")
             For Each written In {True, False}
                 Using form = MainWindowTests.OpenMainForm(path)
@@ -140,16 +147,7 @@ Public Class ProjectJobTests
         Dim attachments = Directory.CreateDirectory(IO.Path.Combine(folder, "Attachments")).FullName
         File.WriteAllText(IO.Path.Combine(attachments, "a.txt"), "a")
         Try
-            Using form = MainWindowTests.OpenMainForm(path)
-                WithDialog(Of frmProjectProperty)(
-                    Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick(),
-                    Sub(f)
-                        SetInGrid(f.PropertyGrid6, "BackupPath", attachments)
-                        SetInGrid(f.PropertyGrid6, "BackPeriod", PeriodEnum.Day)
-                        f.btnOK.PerformClick()
-                    End Sub)
-                form.Close()
-            End Using
+            SetDailyBackup(path, attachments)
             ' The attachment folder cannot take a copy of itself
             Dim messages As New List(Of String)
             Using form = EventCodeJobTests.OpenMainForm(path, messages)
