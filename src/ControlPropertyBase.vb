@@ -208,19 +208,29 @@ Imports System.ComponentModel
         Set(ByVal value As System.Windows.Forms.Cursor)
             cursorValue = value
             Me.ParentControl.Control.Cursor = value
+            Dim name As String = [Enum].GetNames(GetType(CursorEnum)).FirstOrDefault(Function(n) GetType(Cursors).GetProperty(n).GetValue(Nothing, Nothing) Is value)
+            _CursorType = If(name Is Nothing, CursorEnum.Arrow, CType([Enum].Parse(GetType(CursorEnum), name), CursorEnum))
         End Set
     End Property
 
 
     ''' <summary>
-    ''' 获取或设置控件的形状
+    ''' 获取或设置控件的形状（鼠标形状的名称, 随设计保存）
     ''' </summary>
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
     <Browsable(False)> _
     <DefaultValue(CursorEnum.Arrow)> _
-    Public Property CursorType() As CursorEnum = CursorEnum.Arrow
+    Public Property CursorType() As CursorEnum
+        Get
+            Return _CursorType
+        End Get
+        Set(ByVal value As CursorEnum)
+            Cursor = CType(GetType(Cursors).GetProperty(value.ToString).GetValue(Nothing, Nothing), System.Windows.Forms.Cursor)
+        End Set
+    End Property
+    Private _CursorType As CursorEnum = CursorEnum.Arrow
 
 
     ''' <summary>

@@ -63,7 +63,7 @@ Partial Public Class RecordGrid
     End Sub
 
     ''' <summary>
-    ''' 显示一个表的记录: 在记录窗口显示设置不为否的列
+    ''' 显示一个表的记录: 在记录窗口显示设置不为否的列（锁定列除外）
     ''' </summary>
     Friend Sub ShowTable(ByVal t As Table)
         ClearSetting()
@@ -72,7 +72,7 @@ Partial Public Class RecordGrid
         If t IsNot Nothing Then
             DataTable = t.DataTable
             For Each c As DataCol In DataTable.DataCols
-                If c.Settings.ShowInRecordGrid <> BooleanEnum.FalseString Then Names.Add(c.Name)
+                If c.Settings.ShowInRecordGrid <> BooleanEnum.FalseString AndAlso c.Name <> SysLockKey Then Names.Add(c.Name)
             Next
         End If
         RefreshView()

@@ -866,4 +866,66 @@ Public Class DesignWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ADockedWindowsAreaIsAsWideOrAsHighAsTheLargestPaneDockedInIt()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                For Each name In {"窗口1", "窗口2"}
+                    MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                    Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                    w.InsertControl(ControlTypeEnum.Button)
+                    If name = "窗口1" Then Assert.True(EditInGrid(w, "Width", 420))
+                    w.SelectOnly(Nothing)
+                    Assert.True(EditInGrid(w, "FormStyle", FormStyleEnum.停靠))
+                    Assert.True(EditInGrid(w, "DockArea", DockAreaEnum.Right))
+                    w.Close()
+                Next
+                Dim wide = RunWindow(form, "窗口1")
+                Dim area = CType(form.tabControl1.TabPages(0), C1MainTablePage).RightDockArea
+                Assert.True(wide.Pane.Width >= 420)
+                Assert.Equal(wide.Pane.Width, area.Width)
+                RunWindow(form, "窗口2")
+                Assert.Equal(wide.Pane.Width, area.Width)
+                wide.Close()
+                GlobalProperties.Forms("窗口2").Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                Dim design = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.True(EditInGrid(design, "DockArea", DockAreaEnum.Bottom))
+                design.Close()
+                Dim high = RunWindow(form, "窗口1")
+                Assert.Equal(high.Pane.Parent.Height, CType(form.tabControl1.TabPages(0), C1MainTablePage).BottomDockArea.Height)
+                high.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACursorSetInTheSheetIsTheControlsCursorInTheDesignerAndTheRunWindowAndIsKeptOverAReopening()
+        Dim path = WriteProject()
+        Try
+            Using form = MainWindowTests.OpenMainForm(path)
+                MainWindowTests.RibbonButton(form, "新建窗口").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Dim button = w.InsertControl(ControlTypeEnum.Button)
+                Assert.True(EditInGrid(w, "Cursor", Cursors.Hand))
+                Assert.Same(Cursors.Hand, button.ChildControl.Cursor)
+                w.Close()
+                form.Close()
+            End Using
+            Using form = MainWindowTests.OpenMainForm(path)
+                Assert.Same(Cursors.Hand, RunWindow(form, "窗口1").Controls("Button1").Cursor)
+                GlobalProperties.Forms("窗口1").Close()
+                MainWindowTests.RibbonButton(form, "窗口1").PerformClick()
+                Dim w = Application.OpenForms.OfType(Of frmChild).Single()
+                Assert.Same(Cursors.Hand, CType(w.ListConrolProperty("Button1"), ControlPropertyBase).Cursor)
+                w.Close()
+            End Using
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
 End Class

@@ -381,6 +381,7 @@ Public Class RunWindowJobTests
                                                relations.Columns.Add("CascadeDelete", GetType(Boolean))
                                                relations.Columns.Add("RelationPath", GetType(Integer))
                                                relations.Rows.Add("订单明细", "订单", "明细", "产品", "产品", False, False, 0)
+                                               ds.Tables("订单").Columns.Add("_Locked", GetType(Boolean)).Table.Rows(0)("_Locked") = True
                                                ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "RecordGrid1", "", CInt(ControlTypeEnum.RecordGrid).ToString, "150,10,300,200", "")
                                                ds.Tables("DYNA_FormControls").Rows.Add("订单窗口", "Table1", "", CInt(ControlTypeEnum.Table).ToString, "150,220,300,100", "RelationTable=" & Uri.EscapeDataString("明细") & vbLf)
                                            End Sub)
