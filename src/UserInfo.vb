@@ -95,7 +95,7 @@ Partial Public Class UserInfos
     ''' 项目的用户表
     ''' </summary>
     Friend Shared Function UserTable() As System.Data.DataTable
-        Return SystemTable(UserTableName, NameColumn, PassWordColumn, GroupColumn, RoleColumn, FingerColumn)
+        Return SystemTable(UserTableName, NameColumn, PassWordColumn, GroupColumn, RoleColumn, FingerColumn, TypeColumn)
     End Function
 
     ''' <summary>

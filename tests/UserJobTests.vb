@@ -63,7 +63,7 @@ Public Class UserJobTests
         orders.Rows.Add("PD01")
         If users.Length > 0 Then
             Dim ut = ds.Tables.Add("DYNA_Users")
-            For Each c In {"用户名", "密码", "分组", "角色", "指纹", "类型"}
+            For Each c In {"用户名", "密码", "分组", "角色", "指纹"}
                 ut.Columns.Add(c)
             Next
             For Each u In users
@@ -209,29 +209,31 @@ Public Class UserJobTests
     End Sub
 
     <Fact>
-    Public Sub DisabledDevelopmentTakesTheDesignTabAndTheProjectAndCodeButtonsFromUsersButNotFromDevelopers()
-        Dim path = WriteProject({"dev", "a", "开发", "设计", "", "Developer"}, {"tom", "a", "财务", "录入"})
+    Public Sub DisabledDevelopmentTakesTheDesignTabAndTheProjectAndCodeButtonsFromUsersButNotFromADeveloperMarkedInTheSavedFile()
+        Dim path = WriteProject({"dev", "a", "开发", "设计"}, {"tom", "a", "财务", "录入"})
         Try
-            For Each name In {"dev", "tom", "dev"}
+            For Each name In {"tom", "dev", "dev", "tom"}
                 Dim d As New Driver
                 LogOn(d, name, "a")
                 Dim form As MainForm = Nothing
                 d.Run(Sub() form = MainWindowTests.OpenMainForm(path))
                 Using form
-                    Dim offered = name = "dev"
+                    Dim offered = name = "dev" OrElse Not SharedState._projectSettings.DisableDevelop
                     Assert.Equal(offered, form.Ribbon.Ribbon.Tabs("设计") IsNot Nothing)
                     For Each b In {"项目属性", "表格外观", "自定义样式", "发布", "自定义函数", "代码片段", "导出结构", "导出代码"}
                         Assert.Equal(offered, MainWindowTests.RibbonButton(form, b) IsNot Nothing)
                     Next
                     Assert.NotNull(MainWindowTests.RibbonButton(form, "新建项目"))
-                    If SharedState._projectSettings.DisableDevelop Then Continue For
-                    d.On(Of frmProjectProperty)(Sub(f)
-                                                    ProjectJobTests.SetInGrid(f.PropertyGrid6, "DisableDevelop", True)
-                                                    f.btnOK.PerformClick()
-                                                End Sub)
-                    d.Run(Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick())
+                    If Not SharedState._projectSettings.DisableDevelop Then
+                        d.On(Of frmProjectProperty)(Sub(f)
+                                                        ProjectJobTests.SetInGrid(f.PropertyGrid6, "DisableDevelop", True)
+                                                        f.btnOK.PerformClick()
+                                                    End Sub)
+                        d.Run(Sub() MainWindowTests.RibbonButton(form, "项目属性").PerformClick())
+                    End If
                     form.Close()
                 End Using
+                If name = "tom" Then File.WriteAllText(path, File.ReadAllText(path).Replace("<用户名>dev</用户名>", "<用户名>dev</用户名><类型>Developer</类型>"))
             Next
         Finally
             File.Delete(path)
