@@ -19,16 +19,22 @@ Partial Public Class C1FlexDataGrid
         If Not _LF.GridColor.IsEmpty Then GridColor = _LF.GridColor
         If Not _LF.EmptyBackColor.IsEmpty Then BackgroundColor = _LF.EmptyBackColor
         '网格线类型 Flat、Raised、Inset 依次为单线、凸起、凹陷
-        Dim kind As Integer = Math.Max(0, Math.Min(2, CInt(_LF.GridStyle)))
-        Select Case _LF.GridLineDirection
-            Case GridLineDirectionEnum.None : CellBorderStyle = DataGridViewCellBorderStyle.None
-            Case GridLineDirectionEnum.Horizontal : CellBorderStyle = {DataGridViewCellBorderStyle.SingleHorizontal, DataGridViewCellBorderStyle.RaisedHorizontal, DataGridViewCellBorderStyle.SunkenHorizontal}(kind)
-            Case GridLineDirectionEnum.Vertical : CellBorderStyle = {DataGridViewCellBorderStyle.SingleVertical, DataGridViewCellBorderStyle.RaisedVertical, DataGridViewCellBorderStyle.SunkenVertical}(kind)
-            Case Else : CellBorderStyle = {DataGridViewCellBorderStyle.Single, DataGridViewCellBorderStyle.Raised, DataGridViewCellBorderStyle.Sunken}(kind)
-        End Select
+        CellBorderStyle = CellBorderOf(_LF.GridLineDirection, Math.Max(0, Math.Min(2, CInt(_LF.GridStyle))))
         ApplyUserStyle()
         Invalidate()
     End Sub
+
+    ''' <summary>
+    ''' 网格线方向 direction 和类型 kind（0 单线、1 凸起、2 凹陷）的单元格边框
+    ''' </summary>
+    Friend Shared Function CellBorderOf(ByVal direction As GridLineDirectionEnum, ByVal kind As Integer) As DataGridViewCellBorderStyle
+        Select Case direction
+            Case GridLineDirectionEnum.None : Return DataGridViewCellBorderStyle.None
+            Case GridLineDirectionEnum.Horizontal : Return {DataGridViewCellBorderStyle.SingleHorizontal, DataGridViewCellBorderStyle.RaisedHorizontal, DataGridViewCellBorderStyle.SunkenHorizontal}(kind)
+            Case GridLineDirectionEnum.Vertical : Return {DataGridViewCellBorderStyle.SingleVertical, DataGridViewCellBorderStyle.RaisedVertical, DataGridViewCellBorderStyle.SunkenVertical}(kind)
+            Case Else : Return {DataGridViewCellBorderStyle.Single, DataGridViewCellBorderStyle.Raised, DataGridViewCellBorderStyle.Sunken}(kind)
+        End Select
+    End Function
 
     '锁定的表、列和行在标题处的标记
     Private Const LockMark As String = "锁"
@@ -89,6 +95,10 @@ Partial Public Class C1FlexDataGrid
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+        If _LF Is Nothing Then
+            MyBase.OnPaint(e)
+            Exit Sub
+        End If
         Dim chosen As List(Of DataGridViewCell) = SelectedCells.Cast(Of DataGridViewCell).ToList
         _chosenRows = New HashSet(Of Integer)(chosen.Select(Function(c) c.RowIndex))
         _chosenCols = New HashSet(Of Integer)(chosen.Select(Function(c) c.ColumnIndex))

@@ -237,12 +237,7 @@ Public Class TableGridProperty
             Return GridLineDirectionEnum.All
         End Get
         Set(ByVal value As GridLineDirectionEnum)
-            Select Case value
-                Case GridLineDirectionEnum.None : Grid.CellBorderStyle = DataGridViewCellBorderStyle.None
-                Case GridLineDirectionEnum.Horizontal : Grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleHorizontal
-                Case GridLineDirectionEnum.Vertical : Grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleVertical
-                Case Else : Grid.CellBorderStyle = DataGridViewCellBorderStyle.Single
-            End Select
+            Grid.CellBorderStyle = C1FlexDataGrid.CellBorderOf(value, 0)
         End Set
     End Property
 

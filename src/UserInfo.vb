@@ -10,13 +10,13 @@ Partial Public Class UserInfo
     Private ReadOnly _Type As UserTypeEnum
 
     ''' <summary>
-    ''' 用户表有类型列（TypeColumn）时，其中的 User、Administrator 或 Developer 为用户类型，否则为 User
+    ''' 用户表的类型列（TypeColumn）中的 User、Administrator 或 Developer 为用户类型，其余（如空）为 User
     ''' </summary>
     Friend Sub New(ByVal row As DataRow)
         _Name = row(UserInfos.NameColumn).ToString()
         _Group = row(UserInfos.GroupColumn).ToString()
         _Role = row(UserInfos.RoleColumn).ToString()
-        If row.Table.Columns.Contains(UserInfos.TypeColumn) Then [Enum].TryParse(row(UserInfos.TypeColumn).ToString(), True, _Type)
+        [Enum].TryParse(row(UserInfos.TypeColumn).ToString(), True, _Type)
     End Sub
 
     ''' <summary>
