@@ -14,16 +14,8 @@ Partial Public Class C1FlexDataGrid
     ''' 锁定的表、列和行不能编辑
     ''' </summary>
     Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
-        If Table IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-            Dim dt As DataTable = Table.DataTable
-            Dim dc As DataCol = Table.DataColOf(Columns(e.ColumnIndex).DataPropertyName)
-            Dim drv As DataRowView = TryCast(Rows(e.RowIndex).DataBoundItem, DataRowView)
-            If (dt IsNot Nothing AndAlso dt.IsReadOnly) OrElse (dc IsNot Nothing AndAlso dc.IsLocked) OrElse (drv IsNot Nothing AndAlso Table.IsRowLocked(drv.Row)) Then
-                e.Cancel = True
-                Return
-            End If
-        End If
-        MyBase.OnCellBeginEdit(e)
+        e.Cancel = Table IsNot Nothing AndAlso Table.IsCellLocked(Me, e.RowIndex, e.ColumnIndex)
+        If Not e.Cancel Then MyBase.OnCellBeginEdit(e)
     End Sub
 
     ''' <summary>

@@ -195,6 +195,17 @@ Partial Public Class Table
     End Function
 
     ''' <summary>
+    ''' 显示本表的表格 grid 中第rowIndex行、第colIndex列的单元格是否不能编辑：表锁定、列锁定或行锁定（主表格和记录表格共用）
+    ''' </summary>
+    Friend Function IsCellLocked(ByVal grid As DataGridView, ByVal rowIndex As Integer, ByVal colIndex As Integer) As Boolean
+        If rowIndex < 0 OrElse colIndex < 0 Then Return False
+        Dim dt As DataTable = DataTable
+        Dim dc As DataCol = DataColOf(grid.Columns(colIndex).DataPropertyName)
+        Dim drv As DataRowView = TryCast(grid.Rows(rowIndex).DataBoundItem, DataRowView)
+        Return (dt IsNot Nothing AndAlso dt.IsReadOnly) OrElse (dc IsNot Nothing AndAlso dc.IsLocked) OrElse (drv IsNot Nothing AndAlso IsRowLocked(drv.Row))
+    End Function
+
+    ''' <summary>
     ''' 表格中选定单元格所在的列（没有选定时为当前列）的列名
     ''' </summary>
     Friend Function SelectedColNames() As List(Of String)

@@ -92,6 +92,14 @@ Partial Public Class RecordGrid
     End Property
 
     ''' <summary>
+    ''' 锁定的表、列和行的单元格不能编辑（与主表格同一规则）
+    ''' </summary>
+    Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+        e.Cancel = Table IsNot Nothing AndAlso Table.IsCellLocked(Me, e.RowIndex, e.ColumnIndex)
+        If Not e.Cancel Then MyBase.OnCellBeginEdit(e)
+    End Sub
+
+    ''' <summary>
     ''' 表的规则拒绝输入的值（如禁止重复的列中已有的值）：说明原因，单元格留在编辑中，表中的值不变
     ''' </summary>
     Private Sub RecordGrid_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles Me.DataError
