@@ -75,9 +75,8 @@ Partial Public Class DataCol
         Get
             If Not _remote Then Return Nothing
             Dim dir As String = String.Join("/", {_rootDir, _defaultFolder}.Select(Function(d) If(d, "").Trim("/"c)).Where(Function(d) d <> ""))
-            _ftpClient = New FTPClient With {.Host = _host, .Account = _account, .Password = _password, .UTF8 = _utf8, .RootDir = dir,
-                                             .UploadEnabled = True, .DownloadEnabled = True, .RenameEnabled = True, .DeleteEnabled = True, .MakerDirEnabled = True}
-            Return _ftpClient
+            Return New FTPClient With {.Host = _host, .Account = _account, .Password = _password, .UTF8 = _utf8, .RootDir = dir,
+                                       .UploadEnabled = True, .DownloadEnabled = True, .RenameEnabled = True, .DeleteEnabled = True, .MakerDirEnabled = True}
         End Get
     End Property
 

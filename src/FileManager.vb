@@ -117,9 +117,7 @@ Partial Public Class FileManager
     End Sub
 
     Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click, ListBox1.DoubleClick
-        If SelectedFile Is Nothing OrElse Not Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Exit Sub
-        Dim path As String = Table.FetchAttachFile(_ColName, SelectedFile)
-        If path IsNot Nothing Then Table.OpenAttachFile(path)
+        If SelectedFile IsNot Nothing Then Table.OpenAttachFile(CurrentRow, _ColName, SelectedFile)
     End Sub
 
     Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click

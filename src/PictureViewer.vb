@@ -147,9 +147,7 @@ Partial Public Class PictureViewer
     End Sub
 
     Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click
-        If SelectedItem Is Nothing OrElse Not Table.RunAttachEvents(CurrentRow, _ColName, "BeforeOpenFile") Then Exit Sub
-        Dim path As String = Table.FetchAttachFile(_ColName, SelectedItem)
-        If path IsNot Nothing Then Table.OpenAttachFile(path)
+        If SelectedItem IsNot Nothing Then Table.OpenAttachFile(CurrentRow, _ColName, SelectedItem)
     End Sub
 
     Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click

@@ -165,9 +165,12 @@ Partial Public Class Table
     End Sub
 
     ''' <summary>
-    ''' 用系统中与文件关联的程序打开文件 path
+    ''' 用系统中与文件关联的程序打开行 row 的列 colName 的附件 name（先执行BeforeOpenFile；代码取消或远程文件下载不成时不打开）
     ''' </summary>
-    Friend Shared Sub OpenAttachFile(ByVal path As String)
+    Friend Sub OpenAttachFile(ByVal row As DataRow, ByVal colName As String, ByVal name As String)
+        If Not RunAttachEvents(row, colName, "BeforeOpenFile") Then Exit Sub
+        Dim path As String = FetchAttachFile(colName, name)
+        If path Is Nothing Then Exit Sub
         If Environment.OSVersion.Platform = PlatformID.Unix Then
             Process.Start(New ProcessStartInfo("xdg-open", """" & path & """") With {.UseShellExecute = False})
         Else
