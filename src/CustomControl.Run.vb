@@ -18,6 +18,14 @@ Partial Public Class CustomRecordGrid
     End Sub
 
     ''' <summary>
+    ''' 子表的页面占记录表格高度的一半, 以显示子表的几行记录
+    ''' </summary>
+    Protected Overrides Sub OnResize(ByVal e As EventArgs)
+        Tabs.Height = Height \ 2
+        MyBase.OnResize(e)
+    End Sub
+
+    ''' <summary>
     ''' 项目中的表（没有时为 Nothing）
     ''' </summary>
     Friend Shared Function FindTable(ByVal name As String) As Table

@@ -202,10 +202,17 @@ Partial Public Class Table
     ''' </summary>
     Friend Function IsCellLocked(ByVal grid As DataGridView, ByVal rowIndex As Integer, ByVal colIndex As Integer) As Boolean
         If rowIndex < 0 OrElse colIndex < 0 Then Return False
-        Dim dt As DataTable = DataTable
-        Dim dc As DataCol = DataColOf(grid.Columns(colIndex).DataPropertyName)
         Dim drv As DataRowView = TryCast(grid.Rows(rowIndex).DataBoundItem, DataRowView)
-        Return (dt IsNot Nothing AndAlso dt.IsReadOnly) OrElse (dc IsNot Nothing AndAlso dc.IsLocked) OrElse (drv IsNot Nothing AndAlso IsRowLocked(drv.Row))
+        Return IsCellLocked(If(drv Is Nothing, Nothing, drv.Row), grid.Columns(colIndex).DataPropertyName)
+    End Function
+
+    ''' <summary>
+    ''' 行 row（没有时为 Nothing）中列 colName 的值是否不能编辑：表锁定、列锁定或行锁定（表格和窗口的输入框共用）
+    ''' </summary>
+    Friend Function IsCellLocked(ByVal row As DataRow, ByVal colName As String) As Boolean
+        Dim dt As DataTable = DataTable
+        Dim dc As DataCol = DataColOf(colName)
+        Return (dt IsNot Nothing AndAlso dt.IsReadOnly) OrElse (dc IsNot Nothing AndAlso dc.IsLocked) OrElse (row IsNot Nothing AndAlso IsRowLocked(row))
     End Function
 
     ''' <summary>

@@ -106,6 +106,8 @@ Namespace C1.Win.C1FlexGrid
         ' Mono's mark of a row being resized by the mouse, and that row
         Private Shared ReadOnly RowResizing As Reflection.FieldInfo = GetType(DataGridView).GetField("row_resize_active", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Private Shared ReadOnly ResizedRow As Reflection.FieldInfo = GetType(DataGridView).GetField("resize_band", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ' Mono's first row in view, from which it counts the rows to scroll after a move
+        Private Shared ReadOnly FirstRowIndex As Reflection.FieldInfo = GetType(DataGridView).GetField("first_row_index", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 
         ''' <summary>
         ''' Column layout as text: a head up to "Columns:", then the column captions split by tabs.
@@ -257,13 +259,27 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>
+        ''' With no whole row in view, Mono's scroll after a move by keys or the list counts the rows from the one before the first in view
+        ''' (failing when the first row is on top) and from where its scroll bar stands: the scroll starts from the row below the row moved to
+        ''' (the row itself when it is the last), first and at the top of the bar, so that Mono's scroll up puts the row moved to on top.
+        ''' </summary>
+        Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+            If Not MoveCurrentCellAddress(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick) Then Return False
+            Dim row As Integer = CurrentCellAddress.Y
+            If validateCurrentCell OrElse row < 0 OrElse DisplayedRowCount(False) > 0 Then Return True
+            FirstRowIndex.SetValue(Me, row + 1)
+            VerticalScrollBar.Value = Math.Min(VerticalScrollBar.Maximum, Rows.Cast(Of DataGridViewRow).Take(Math.Min(row + 1, RowCount - 1)).Sum(Function(r) r.Height))
+            Return True
+        End Function
+
+        ''' <summary>
         ''' Leaving the new row, Mono cancels the row begun in it and enters the new row again: no row is begun then.
         ''' A move to another cell of the new row with no row begun there goes through the row above. An edit of the new row ends before
         ''' the current cell leaves for another row: the row it commits may leave the list, and Mono would move by the old rows.
         ''' Leaving another row, its edit ends first, the list announcing the row's move, and the current cell goes to the row aimed at
         ''' where the list now holds it.
         ''' </summary>
-        Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+        Private Function MoveCurrentCellAddress(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             Dim current As Point = CurrentCellAddress
             Dim list As BindingSource = TryCast(DataSource, BindingSource)
             If Not _endingRowEdit Then _aimedAt = New Point(-1, -1)

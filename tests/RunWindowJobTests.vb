@@ -51,7 +51,7 @@ Public Class RunWindowJobTests
 
     <Fact>
     Public Sub ARunWindowShowsTheCurrentRowFollowsTheGridAndWritesEditsIntoTheTable()
-        Dim path = WriteProject("订单窗口", "")
+        Dim path = WriteProject("订单窗口", "", Sub(ds) ds.Tables("订单").Columns.Add("_Locked", GetType(Boolean)).Table.Rows(0)("_Locked") = True)
         Try
             Using form = MainWindowTests.OpenMainForm(path)
                 Assert.Null(GlobalProperties.Forms("没有的窗口"))
@@ -75,6 +75,11 @@ Public Class RunWindowJobTests
                 Dim table = GlobalProperties.Tables("订单").BaseTable
                 Assert.Equal("PD09", table.Rows(1)("产品"))
                 Assert.Equal("PD01", table.Rows(0)("产品"))
+                ' A locked row is not written: the box shows the row's value again
+                form.Grid.CurrentCell = form.Grid.Rows(0).Cells(0)
+                text.Text = "PD05"
+                Assert.Equal("PD01", table.Rows(0)("产品"))
+                Assert.Equal("PD01", text.Text)
                 w.Close()
                 Assert.False(w.Opened)
             End Using
@@ -399,12 +404,22 @@ Public Class RunWindowJobTests
                 Assert.True(records.Grid.BeginEdit(True))
                 records.Grid.CancelEdit()
                 Assert.Equal({5, 7}, page.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                Assert.True(page.Grid.DisplayedRowCount(False) >= 2)
+                Dim down = Sub(g As DataGridView) GetType(DataGridView).GetMethod("ProcessDownKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {Keys.Down})
+                page.Grid.CurrentCell = page.Grid.Rows(0).Cells("数量")
+                down(page.Grid)
+                Assert.Equal(7, CInt(page.Grid.CurrentRow.Cells("数量").Value))
                 records.Grid.CurrentCell = records.Grid.Rows(0).Cells("产品")
                 Assert.Equal("PD01", w.Controls("TextBox1").Text)
                 Assert.False(records.Grid.BeginEdit(True))
                 Assert.Equal({3}, page.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
                 Dim items = CType(w.Controls("Table1"), CustomTable)
                 Assert.Equal({3}, items.Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("数量").Value)).ToArray())
+                ' A record grid too low to show a whole row moves down a row, and the window follows
+                records.Height = 50
+                Assert.Equal(0, records.Grid.DisplayedRowCount(False))
+                down(records.Grid)
+                Assert.Equal("PD02", w.Controls("TextBox1").Text)
                 w.Close()
             End Using
         Finally

@@ -511,7 +511,7 @@ Namespace WinForm
         End Sub
 
         ''' <summary>
-        ''' 控件的值写入控件显示的行; 返回是否试着写入（值与行中的不同）
+        ''' 控件的值写入控件显示的行; 返回是否试着写入（值与行中的不同, 锁定时不写入）
         ''' </summary>
         Private Function WriteValue(ByVal c As Control) As Boolean
             Dim column As System.Data.DataColumn = _dataRow.Table.Columns(_bindingMap(c))
@@ -535,6 +535,8 @@ Namespace WinForm
             End If
             If value Is Nothing OrElse (TypeOf value Is String AndAlso CStr(value) = "" AndAlso column.DataType IsNot GetType(String)) Then value = DBNull.Value
             If Object.Equals(_dataRow(column), value) OrElse (_dataRow.IsNull(column) AndAlso Object.Equals(value, "")) Then Return False
+            '锁定的表、列和行的值不写入（与表格同一规则），控件重新显示行中的值
+            If GlobalProperties.Tables(_tableName).IsCellLocked(_dataRow, column.ColumnName) Then Return True
             _isDataRowLoaded = False
             Try
                 _dataRow(column) = value
