@@ -139,7 +139,7 @@ Friend Class BarCodeProperty
     <Category("条码设置")> _
     <DisplayName("静区宽度")> _
     <MergableProperty(True)> _
-    <DefaultValue(0)> _
+    <DefaultValue(0.0)> _
     <PropertyOrder(5.1)> _
     Public Property QuietZoneWidth As Double
 
@@ -249,14 +249,14 @@ Friend Class BarCodeProperty
     <Category("条码设置 - 文本")> _
       <DisplayName("上文本间距")> _
       <MergableProperty(True)> _
-      <DefaultValue(0)> _
+      <DefaultValue(0.0)> _
       <PropertyOrder(8)> _
     Public Property TopMargin() As Double
 
     <Category("条码设置 - 文本")> _
           <DisplayName("下文本间距")> _
           <MergableProperty(True)> _
-          <DefaultValue(0)> _
+          <DefaultValue(0.0)> _
       <PropertyOrder(9)> _
     Public Property BottomMargin() As Double
 
@@ -269,7 +269,7 @@ Friend Class BarCodeProperty
     <Category("条码设置 - 文本")> _
            <DisplayName("文本字体")> _
             <MergableProperty(True)> _
-            <DefaultValue("宋体,9")> _
+            <DefaultValue(GetType(System.Drawing.Font), "宋体,9")> _
       <PropertyOrder(10)> _
     Public Overrides Property Font As Font
 
@@ -281,7 +281,7 @@ Friend Class BarCodeProperty
     <Category("条码设置 - 文本")> _
          <DisplayName("文本颜色")> _
          <MergableProperty(True)> _
-         <DefaultValue(-16777216)> _
+         <DefaultValue(GetType(System.Drawing.Color), "-16777216")> _
          <PropertyOrder(11)> _
     Public Overrides Property ForeColor As Color
 
@@ -291,7 +291,7 @@ Friend Class BarCodeProperty
     <Category("条码设置 - 文本")> _
      <DisplayName("说明字体")> _
      <MergableProperty(True)> _
-     <DefaultValue("宋体,9")> _
+     <DefaultValue(GetType(System.Drawing.Font), "宋体,9")> _
      <PropertyOrder(12)> _
     Public Property TextFont() As Font
 
@@ -302,7 +302,7 @@ Friend Class BarCodeProperty
     <Category("条码设置 - 文本")> _
      <DisplayName("说明颜色")> _
      <MergableProperty(True)> _
-     <DefaultValue(-16777216)> _
+     <DefaultValue(GetType(System.Drawing.Color), "-16777216")> _
      <PropertyOrder(13)> _
     Public Property TextForeColor() As Color
 
@@ -586,7 +586,7 @@ Friend Class BarCodeProperty
     <Category("条码设置 - PDF417")> _
        <DisplayName("高度比例")> _
        <MergableProperty(True)> _
-       <DefaultValue(0)> _
+       <DefaultValue(0.0)> _
           <PropertyOrder(3)> _
     Public Property Pdf417AspectRatio() As Double
 
