@@ -113,7 +113,7 @@ Class ColorLabelProperty
     ''' <returns></returns>
     ''' <remarks></remarks>
     <Category("外观")> _
-        <DefaultValue(0)> _
+        <DefaultValue(System.Drawing.ContentAlignment.TopLeft)> _
     <MergableProperty(True)> _
     <DisplayName("文本位置")> _
      <PropertyOrder(0.1)> _
