@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Public Class KeyEventArgs : Inherits System.Windows.Forms.KeyEventArgs
+Partial Public Class KeyEventArgs : Inherits System.Windows.Forms.KeyEventArgs
 
 #Region "Define variable"
     Private currentTable As Table
