@@ -10,7 +10,7 @@ Friend Class RibbonColorPicker
     Inherits RibbonSplitButton
 #Region "属性"
 
-    <Category("属性"), DisplayName("颜色"), DefaultValue(-65536), PropertyOrder(1.2)> _
+    <Category("属性"), DisplayName("颜色"), DefaultValue(GetType(System.Drawing.Color), "-65536"), PropertyOrder(1.2)> _
     Public Property Color As System.Drawing.Color
 
 #End Region
