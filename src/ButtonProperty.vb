@@ -164,7 +164,7 @@ Friend Class ButtonProperty
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    <DefaultValue(0)> _
+    <DefaultValue(GetType(Color), "")> _
            <MergableProperty(True)> _
      <DisplayName("边框颜色")> _
     <Category("样式")> _
@@ -236,7 +236,7 @@ Friend Class ButtonProperty
     <PropertyOrder(3)> _
     <Category("样式")> _
          <MergableProperty(True)> _
-         <DefaultValue(0)> _
+         <DefaultValue(GetType(Color), "")> _
     <DisplayName("鼠标按下时的背景颜色")> _
     Public Property MouseDownBackColor() As Color
         Get
@@ -257,7 +257,7 @@ Friend Class ButtonProperty
     ''' <remarks></remarks>
     <Category("样式")> _
          <MergableProperty(True)> _
-         <DefaultValue(0)> _
+         <DefaultValue(GetType(Color), "")> _
     <DisplayName("鼠标经过时的背景颜色")> _
     <PropertyOrder(4)> _
     Public Property MouseOverBackColor() As Color

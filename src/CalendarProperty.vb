@@ -148,7 +148,7 @@ Class CalendarProperty
     ''' <remarks></remarks>
     <Category("外观")> _
     <DisplayName("标题背景颜色")> _
- <DefaultValue((&HFF000000))> _
+ <DefaultValue(GetType(System.Drawing.Color), "-16777216")> _
    <MergableProperty(True)> _
          <PropertyOrder(2.1)> _
     Public Property TitleBackColor() As System.Drawing.Color
@@ -172,7 +172,7 @@ Class CalendarProperty
     <DisplayName("标题字体颜色")> _
      <MergableProperty(True)> _
     <PropertyOrder(2.2)> _
-     <DefaultValue((&HFF000000))> _
+     <DefaultValue(GetType(System.Drawing.Color), "-16777216")> _
     Public Property TitleForeColor() As System.Drawing.Color
         Get
             Return Me.Cal.TitleForeColor
@@ -190,7 +190,7 @@ Class CalendarProperty
     ''' <remarks></remarks>
     <PropertyOrder(2.3)> _
       <MergableProperty(True)> _
- <DefaultValue((&HFF000000))> _
+ <DefaultValue(GetType(System.Drawing.Color), "-16777216")> _
    <Category("外观")> _
   <DisplayName("非本月日期颜色")> _
     Public Property TrailingForeColor() As System.Drawing.Color

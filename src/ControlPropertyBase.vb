@@ -264,7 +264,7 @@ Imports System.ComponentModel
     ''' <remarks></remarks>
          <DisplayName("字体")> _
               <Category("外观")> _
-              <DefaultValue("宋体,9")> _
+              <DefaultValue(GetType(System.Drawing.Font), "宋体,9")> _
               <MergableProperty(True)> _
               <PropertyOrder(3)> _
     Public Overridable Property Font() As System.Drawing.Font

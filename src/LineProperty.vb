@@ -53,7 +53,7 @@ Friend Class LineProperty
     ''' <returns></returns>
     ''' <remarks></remarks>
     <Category("外观")> _
-    <DefaultValue((&HFF000000))> _
+    <DefaultValue(GetType(System.Drawing.Color), "-16777216")> _
     <MergableProperty(True)> _
         <DisplayName("颜色")> _
     <PropertyOrder(2.0)> _

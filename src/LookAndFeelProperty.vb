@@ -41,7 +41,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 行标题字体颜色
     ''' </summary>
-    <DisplayName("普通行"), Category("行号颜色"), DefaultValue(-12156236), PropertyOrder(3)> _
+    <DisplayName("普通行"), Category("行号颜色"), DefaultValue(GetType(Color), "-12156236"), PropertyOrder(3)> _
     Public Property UnchangedRowHeaderForeColor() As Color
         Get
             Return Me.clrUnchangedRowHeaderForeColor
@@ -58,7 +58,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 行标题字体颜色(新增行)
     ''' </summary>
-    <DisplayName("新增行"), Category("行号颜色"), DefaultValue(-65536), PropertyOrder(4)> _
+    <DisplayName("新增行"), Category("行号颜色"), DefaultValue(GetType(Color), "-65536"), PropertyOrder(4)> _
     Public Property AddedRowHeaderForeColor() As Color
         Get
             Return Me.clrAddedRowHeaderForeColor
@@ -72,7 +72,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 行标题字体颜色(已修改行)
     ''' </summary>
-    <DisplayName("已修改行"), Category("行号颜色"), DefaultValue(-23296), PropertyOrder(5)> _
+    <DisplayName("已修改行"), Category("行号颜色"), DefaultValue(GetType(Color), "-23296"), PropertyOrder(5)> _
     Public Property ModifiedRowHeaderForeColor() As Color
         Get
             Return Me.clrModifiedRowHeaderForeColor
@@ -86,7 +86,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 锁定行标题字体颜色
     ''' </summary>
-    <DisplayName("普通行(锁定)"), Category("行号颜色"), DefaultValue(-4144960), PropertyOrder(6)> _
+    <DisplayName("普通行(锁定)"), Category("行号颜色"), DefaultValue(GetType(Color), "-4144960"), PropertyOrder(6)> _
     Public Property LockedRowHeaderForeColor() As Color
         Get
             Return Me.clrLockedRowHeaderForeColor
@@ -102,7 +102,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 锁定行标题字体颜色(新增行)
     ''' </summary>
-    <DisplayName("新增行(锁定)"), Category("行号颜色"), DefaultValue(-360334), PropertyOrder(7), _
+    <DisplayName("新增行(锁定)"), Category("行号颜色"), DefaultValue(GetType(Color), "-360334"), PropertyOrder(7), _
     Description("被锁定的新增行")> _
     Public Property LockedAddedRowHeaderForeColor() As Color
         Get
@@ -117,7 +117,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 锁定行标题字体颜色(已修改行)
     ''' </summary>
-    <DisplayName("已修改行(锁定)"), Category("行号颜色"), DefaultValue(-2180985), PropertyOrder(8), _
+    <DisplayName("已修改行(锁定)"), Category("行号颜色"), DefaultValue(GetType(Color), "-2180985"), PropertyOrder(8), _
     Description("被锁定的已修改行")> _
     Public Property LockedModifiedRowHeaderForeColor() As Color
         Get
@@ -185,7 +185,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 网格线颜色
     ''' </summary>
-    <DisplayName("颜色"), Category("网格线"), DefaultValue(-1250856), PropertyOrder(10), _
+    <DisplayName("颜色"), Category("网格线"), DefaultValue(GetType(Color), "-1250856"), PropertyOrder(10), _
     Description("只有在网格类型为Flat、Dotted、Double的时候，网格线的颜色设置才有效。")> _
     Public Property GridColor() As Color
         Get
@@ -203,7 +203,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 单元格背景颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("A.数据区"), DefaultValue(-1), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("A.数据区"), DefaultValue(GetType(Color), "-1"), PropertyOrder(11)> _
     Public Property BackColor() As Color
     ''' <summary>
     ''' The letters A. to Q. at the start of these category names keep the colour groups in this
@@ -214,7 +214,7 @@ Public Class LookAndFeelProperty
     '''<summary>
     ''' 单元格字体颜色
     '''</summary>
-    <DisplayName("字体颜色"), Category("A.数据区"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("A.数据区"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property ForeColor() As Color
     Private clrForeColor As Color
 
@@ -222,7 +222,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 选中单元格颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("B.选定区"), DefaultValue(-13538619), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("B.选定区"), DefaultValue(GetType(Color), "-13538619"), PropertyOrder(11)> _
     Public Property HighlightBackColor() As Color
         Get
             Return Me.clrHighlightBackColor
@@ -237,7 +237,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 选中单元格字体颜色
     ''' </summary>
-    <DisplayName("字体颜色"), Category("B.选定区"), DefaultValue(-1), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("B.选定区"), DefaultValue(GetType(Color), "-1"), PropertyOrder(12)> _
     Public Property HighlightForeColor() As Color
         Get
             Return Me.clrHighlightForeColor
@@ -252,7 +252,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 固定单元格背景颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("C.标题区"), DefaultValue(-1250856), PropertyOrder(12)> _
+    <DisplayName("背景颜色"), Category("C.标题区"), DefaultValue(GetType(Color), "-1250856"), PropertyOrder(12)> _
     Public Property FixedBackColor() As Color
         Get
             Return Me.clrFixedBackColor
@@ -266,7 +266,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 固定单元格字体颜色
     ''' </summary>
-    <DisplayName("字体颜色"), Category("C.标题区"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("C.标题区"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property FixedForeColor() As Color
         Get
             Return Me.clrFixedForeColor
@@ -281,7 +281,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' Declares the same defaults as FixedBackColor and FixedForeColor in the C.标题区 group.
     ''' </summary>
-    <DisplayName("背景颜色"), Category("D.选定标题区"), DefaultValue(-1250856), PropertyOrder(12)> _
+    <DisplayName("背景颜色"), Category("D.选定标题区"), DefaultValue(GetType(Color), "-1250856"), PropertyOrder(12)> _
     Public Property SelectedHeaderBackColor() As Color
         Get
             Return Me.bSelectedHeaderBackColor
@@ -295,7 +295,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 选定标题字体颜色
     ''' </summary>
-    <DisplayName("字体颜色"), Category("D.选定标题区"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("D.选定标题区"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property SelectedHeaderForeColor() As Color
         Get
             Return Me.bSelectedHeaderForeColor
@@ -309,7 +309,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 交替行背景颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("E.交替行"), DefaultValue(-1), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("E.交替行"), DefaultValue(GetType(Color), "-1"), PropertyOrder(11)> _
     Public Property AlterRowBackColor() As Color
         Get
             Return Me.clrAlterRowBackColor
@@ -323,7 +323,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 交替行字体颜色
     ''' </summary>
-    <DisplayName("字体颜色"), Category("E.交替行"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("E.交替行"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property AlterRowForeColor() As Color
         Get
             Return Me.clrAlterRowForeColor
@@ -334,7 +334,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrAlterRowForeColor As Color
 
-    <DisplayName("背景颜色"), Category("F.冻结区"), DefaultValue(-657956), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("F.冻结区"), DefaultValue(GetType(Color), "-657956"), PropertyOrder(11)> _
     Public Property FrozenBackColor() As Color
         Get
             Return Me.clrFrozenBackColor
@@ -346,7 +346,7 @@ Public Class LookAndFeelProperty
     Private clrFrozenBackColor As Color
 
 
-    <DisplayName("字体颜色"), Category("F.冻结区"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("F.冻结区"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property frozenForeColor() As Color
         Get
             Return Me.clrFrozenForeColor
@@ -357,7 +357,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrFrozenForeColor As Color
 
-    <DisplayName("背景颜色"), Category("G.焦点单元格"), DefaultValue(-1), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("G.焦点单元格"), DefaultValue(GetType(Color), "-1"), PropertyOrder(11)> _
     Public Property FocusBackColor() As Color
         Get
             Return Me.clrFocusBackColor
@@ -368,7 +368,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrFocusBackColor As Color
 
-    <DisplayName("字体颜色"), Category("G.焦点单元格"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("G.焦点单元格"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property FocusForeColor() As Color
         Get
             Return Me.clrFocusForeColor
@@ -382,7 +382,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' The modified-cell background declares the same default as AddedRowHeaderForeColor.
     ''' </summary>
-    <DisplayName("背景颜色"), Category("H.已修改单元格"), DefaultValue(-65536), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("H.已修改单元格"), DefaultValue(GetType(Color), "-65536"), PropertyOrder(11)> _
     Public Property ModifiedCellBackColor() As Color
         Get
             Return Me.clrModifiedCellBackColor
@@ -393,7 +393,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrModifiedCellBackColor As Color
 
-    <DisplayName("字体颜色"), Category("H.已修改单元格"), DefaultValue(-1), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("H.已修改单元格"), DefaultValue(GetType(Color), "-1"), PropertyOrder(12)> _
     Public Property ModifiedCellForeColor() As Color
         Get
             Return Me.clrModifiedCellForeColor
@@ -404,7 +404,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrModifiedCellForeColor As Color
 
-    <DisplayName("背景颜色"), Category("I.当前行"), DefaultValue(-1296), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("I.当前行"), DefaultValue(GetType(Color), "-1296"), PropertyOrder(11)> _
     Public Property CurrentRowBackColor() As Color
         Get
             Return Me.clrCurrentRowBackColor
@@ -415,7 +415,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrCurrentRowBackColor As Color
 
-    <DisplayName("字体颜色"), Category("I.当前行"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("I.当前行"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property CurrentRowForeColor() As Color
         Get
             Return Me.clrCurrentRowForeColor
@@ -430,7 +430,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 总计行颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("J.总计行"), DefaultValue(-6751336), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("J.总计行"), DefaultValue(GetType(Color), "-6751336"), PropertyOrder(11)> _
     Public Property GrandTotalBackColor() As Color
         Get
             Return Me.bGrandTotalBackColor
@@ -443,7 +443,7 @@ Public Class LookAndFeelProperty
     End Property
     Private bGrandTotalBackColor As Color
 
-    <DisplayName("字体颜色"), Category("J.总计行"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("J.总计行"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property GrandTotalForeColor() As Color
         Get
             Return Me.bGrandTotalForeColor
@@ -458,7 +458,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     '''  0层结算行颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("K.小计行0"), DefaultValue(-64), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("K.小计行0"), DefaultValue(GetType(Color), "-64"), PropertyOrder(11)> _
     Public Property Subtotal0BackColor() As Color
         Get
             Return Me.bSubtotal0BackColor
@@ -469,7 +469,7 @@ Public Class LookAndFeelProperty
     End Property
     Private bSubtotal0BackColor As Color
 
-    <DisplayName("字体颜色"), Category("K.小计行0"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("K.小计行0"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property Subtotal0ForeColor() As Color
         Get
             Return Me.bSubtotal0ForeColor
@@ -484,7 +484,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     '''  1层结算行颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("L.小计行1"), DefaultValue(-2031617), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("L.小计行1"), DefaultValue(GetType(Color), "-2031617"), PropertyOrder(11)> _
     Public Property Subtotal1BackColor() As Color
         Get
             Return Me.clrSubtotal1BackColor
@@ -495,7 +495,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrSubtotal1BackColor As Color
 
-    <DisplayName("字体颜色"), Category("L.小计行1"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("L.小计行1"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property Subtotal1ForeColor() As Color
         Get
             Return Me.clrSubtotal1ForeColor
@@ -510,7 +510,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     '''  2层结算行颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("M.小计行2"), DefaultValue(-5004601), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("M.小计行2"), DefaultValue(GetType(Color), "-5004601"), PropertyOrder(11)> _
     Public Property Subtotal2BackColor() As Color
         Get
             Return Me.clrSubtotal2BackColor
@@ -521,7 +521,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrSubtotal2BackColor As Color
 
-    <DisplayName("字体颜色"), Category("M.小计行2"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("M.小计行2"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property Subtotal2ForeColor() As Color
         Get
             Return Me.clrSubtotal2ForeColor
@@ -536,7 +536,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     '''  3层结算行颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("N.小计行3"), DefaultValue(-2517356), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("N.小计行3"), DefaultValue(GetType(Color), "-2517356"), PropertyOrder(11)> _
     Public Property Subtotal3BackColor() As Color
         Get
             Return Me.clrSubtotal3BackColor
@@ -547,7 +547,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrSubtotal3BackColor As Color
 
-    <DisplayName("字体颜色"), Category("N.小计行3"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("N.小计行3"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property Subtotal3ForeColor() As Color
         Get
             Return Me.clrSubtotal3ForeColor
@@ -562,7 +562,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     '''  4层结算行颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("O.小计行4"), DefaultValue(-343920), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("O.小计行4"), DefaultValue(GetType(Color), "-343920"), PropertyOrder(11)> _
     Public Property Subtotal4BackColor() As Color
         Get
             Return Me.clrSubtotal4BackColor
@@ -573,7 +573,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrSubtotal4BackColor As Color
 
-    <DisplayName("字体颜色"), Category("O.小计行4"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("O.小计行4"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property Subtotal4ForeColor() As Color
         Get
             Return Me.clrSubtotal4ForeColor
@@ -588,7 +588,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     '''  5层结算行颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("P.小计行5"), DefaultValue(-3942757), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("P.小计行5"), DefaultValue(GetType(Color), "-3942757"), PropertyOrder(11)> _
         Public Property Subtotal5BackColor() As Color
         Get
             Return Me.clrSubtotal5BackColor
@@ -599,7 +599,7 @@ Public Class LookAndFeelProperty
     End Property
     Private clrSubtotal5BackColor As Color
 
-    <DisplayName("字体颜色"), Category("P.小计行5"), DefaultValue(-16777216), PropertyOrder(12)> _
+    <DisplayName("字体颜色"), Category("P.小计行5"), DefaultValue(GetType(Color), "-16777216"), PropertyOrder(12)> _
     Public Property Subtotal5ForeColor() As Color
         Get
             Return Me.clrSubtotal5ForeColor
@@ -613,7 +613,7 @@ Public Class LookAndFeelProperty
     ''' <summary>
     ''' 空白区颜色
     ''' </summary>
-    <DisplayName("背景颜色"), Category("Q.空白区"), DefaultValue(-8355712), PropertyOrder(11)> _
+    <DisplayName("背景颜色"), Category("Q.空白区"), DefaultValue(GetType(Color), "-8355712"), PropertyOrder(11)> _
     Public Property EmptyBackColor() As Color
         Get
             Return Me.clrEmptyBackColor

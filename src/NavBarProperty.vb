@@ -15,7 +15,7 @@ Partial Friend Class NavBarProperty
     Private _StackButtonCount As Integer
     Private _StripHeight As Integer
 
-    <Category("外观"), PropertyOrder(4), DisplayName("按钮字体"), System.ComponentModel.DefaultValue("宋体,9"), System.ComponentModel.MergableProperty(True)> _
+    <Category("外观"), PropertyOrder(4), DisplayName("按钮字体"), System.ComponentModel.DefaultValue(GetType(Font), "宋体,9"), System.ComponentModel.MergableProperty(True)> _
     Public Property ButtonFont() As Font
         Get
             Return _ButtonFont
@@ -45,7 +45,7 @@ Partial Friend Class NavBarProperty
         End Set
     End Property
 
-    <Category("外观"), PropertyOrder(7), DisplayName("标题字体"), System.ComponentModel.DefaultValue("宋体,9"), System.ComponentModel.MergableProperty(True)> _
+    <Category("外观"), PropertyOrder(7), DisplayName("标题字体"), System.ComponentModel.DefaultValue(GetType(Font), "宋体,9"), System.ComponentModel.MergableProperty(True)> _
     Public Property HeaderFont() As Font
         Get
             Return _HeaderFont

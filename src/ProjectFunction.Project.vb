@@ -59,17 +59,13 @@ Partial Public Module ProjectFunction
     End Function
 
     ''' <summary>
-    ''' 把各个带默认值（DefaultValue）的可写属性设为默认值；颜色的默认值写作 ARGB 整数
+    ''' 把各个带默认值（DefaultValue）的可写属性设为默认值
     ''' </summary>
     Private Sub ResetToDefaults(ByVal target As Object)
         For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(target)
             Dim attr As DefaultValueAttribute = CType(pd.Attributes(GetType(DefaultValueAttribute)), DefaultValueAttribute)
             If attr Is Nothing OrElse pd.IsReadOnly Then Continue For
-            If pd.PropertyType Is GetType(Color) AndAlso TypeOf attr.Value Is Integer Then
-                pd.SetValue(target, Color.FromArgb(CInt(attr.Value)))
-            Else
-                pd.SetValue(target, attr.Value)
-            End If
+            pd.SetValue(target, attr.Value)
         Next
     End Sub
 

@@ -33,7 +33,7 @@ Friend Class RibbonNumericBox
 	''' Lower end of the allowed range. The designer default is 0.
 	''' </summary>
 	<PropertyOrder(1.31)> _
-	<DefaultValue(0)> _
+	<DefaultValue(GetType(Decimal), "0")> _
 	<Category("属性")> _
 	<DisplayName("最小值")> _
 	Public Property Minimum() As Decimal
@@ -44,7 +44,7 @@ Friend Class RibbonNumericBox
 	''' </summary>
 	<PropertyOrder(1.32)> _
 	<Category("属性")> _
-	<DefaultValue(100)> _
+	<DefaultValue(GetType(Decimal), "100")> _
 	<DisplayName("最大值")> _
 	Public Property Maximum() As Decimal
 
@@ -61,7 +61,7 @@ Friend Class RibbonNumericBox
 	''' 0 to 100 takes 100 steps.
 	''' </summary>
 	<PropertyOrder(1.5)> _
-	<DefaultValue(1)> _
+	<DefaultValue(GetType(Decimal), "1")> _
 	<Category("属性")> _
 	<DisplayName("微调增幅")> _
 	Public Property Increment() As Decimal

@@ -189,7 +189,7 @@ Public Class TableGridProperty
     <PropertyOrder(1)>
     <MergableProperty(True)> _
 <DisplayName("字体")> _
-    <System.ComponentModel.DefaultValue("宋体,9")> _
+    <System.ComponentModel.DefaultValue(GetType(System.Drawing.Font), "宋体,9")> _
     Public Overridable Property Font() As System.Drawing.Font
         Get
             Return TableControl.Font
