@@ -157,23 +157,23 @@ Public Class MyCodeEditor
 
 
     Private Sub lstConfigs_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstConfigs.DoubleClick
-        O000lOlO()
+        InsertSelectedConfig()
     End Sub
 
     Private Sub ConfigPage_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfigPage.Enter
-        OO1O101()
+        ListConfigFunctions()
     End Sub
 
     Private Sub indexBox_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles indexBox.GotFocus
-        OOlllllOl()
+        SelectIndexText()
     End Sub
 
     Private Sub SelectAllMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectAllMenuItem.Click
-        OOO0()
+        SelectAllEditorText()
     End Sub
 
     Private Sub lstFunctions_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFunctions.GotFocus
-        O100()
+        ListCommonFunctions()
     End Sub
 
     Private Sub lstDynaItems_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstDynaItems.GotFocus
@@ -181,7 +181,7 @@ Public Class MyCodeEditor
     End Sub
 
     Private Sub MenuTree_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MenuTree.MouseUp
-        OO0OlOlO0lOO1()
+        InsertMenuNodeText()
     End Sub
 
     Private Sub SelectAllText(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -191,7 +191,7 @@ Public Class MyCodeEditor
     ''' <summary>
     ''' 双击配置项：把选中的名称插入到光标处
     ''' </summary>
-    Private Sub O000lOlO()
+    Private Sub InsertSelectedConfig()
         If lstConfigs.SelectedItem Is Nothing Then Return
         Editor.SelectedText = lstConfigs.SelectedItem.ToString
         Editor.Focus()
@@ -200,7 +200,7 @@ Public Class MyCodeEditor
     ''' <summary>
     ''' 进入配置页：列出 ConfigFunctions 的公共成员
     ''' </summary>
-    Private Sub OO1O101()
+    Private Sub ListConfigFunctions()
         If lstConfigs.Items.Count > 0 Then Return
         For Each m As Reflection.MethodInfo In GetType(ConfigFunctions).GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
             If Not m.IsSpecialName AndAlso Not lstConfigs.Items.Contains(m.Name) Then lstConfigs.Items.Add(m.Name)
@@ -210,18 +210,18 @@ Public Class MyCodeEditor
     ''' <summary>
     ''' 索引框获得焦点时全选，输入即替换原来的查找文字
     ''' </summary>
-    Private Sub OOlllllOl()
+    Private Sub SelectIndexText()
         indexBox.SelectAll()
     End Sub
 
-    Private Sub OOO0()
+    Private Sub SelectAllEditorText()
         SelectAllText(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>
     ''' 函数列表获得焦点时列出 CommonFunction 的公共函数
     ''' </summary>
-    Private Sub O100()
+    Private Sub ListCommonFunctions()
         If lstFunctions.Items.Count > 0 Then Return
         For Each m As Reflection.MethodInfo In GetType(CommonFunction).GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
             If Not m.IsSpecialName AndAlso Not lstFunctions.Items.Contains(m.Name) Then lstFunctions.Items.Add(m.Name)
@@ -239,7 +239,7 @@ Public Class MyCodeEditor
     ''' <summary>
     ''' 单击菜单树的末级节点：把节点名称插入到光标处
     ''' </summary>
-    Private Sub OO0OlOlO0lOO1()
+    Private Sub InsertMenuNodeText()
         Dim node As TreeNode = MenuTree.SelectedNode
         If node Is Nothing OrElse node.Nodes.Count > 0 Then Return
         Editor.SelectedText = node.Text
