@@ -46,10 +46,10 @@ Friend Class TreeViewUndoAction
 
 #Region "撤消"
   Public Sub Undo() Implements IUndoBase.Undo
-    ' holder.OOl0l0O01 is True only while the removal runs and is set back to False right after.
-    holder.OOl0l0O01() = True
+    ' holder.UndoingTreeChange is True only while the removal runs and is set back to False right after.
+    holder.UndoingTreeChange() = True
     addedNode.Remove()
-    holder.OOl0l0O01() = False
+    holder.UndoingTreeChange() = False
   End Sub
 #End Region
 
@@ -89,11 +89,11 @@ Friend Class NodeCollectionUndoAction
 
 #Region "撤消"
   Public Sub Undo() Implements IUndoBase.Undo
-    holder.OOl0l0O01() = True
+    holder.UndoingTreeChange() = True
     ' Puts the node back at its old position. For example, a node deleted from index 2 of five
     ' children goes back in as the third child.
     parentNodes.Insert(insertIndex, deletedNode)
-    holder.OOl0l0O01() = False
+    holder.UndoingTreeChange() = False
   End Sub
 #End Region
 
@@ -129,7 +129,7 @@ Friend Class NodeUndoAction
 
 #Region "撤消"
   Public Sub Undo() Implements IUndoBase.Undo
-    holder.OOl0l0O01() = True
+    holder.UndoingTreeChange() = True
     ' The collection must be taken before Remove. Afterwards both Parent and TreeView are
     ' Nothing, and this would fail.
     Dim nodes As TreeNodeCollection
@@ -146,7 +146,7 @@ Friend Class NodeUndoAction
     ' The node is re-inserted under its current parent at the old index. For example, a node
     ' moved from index 4 to index 1 goes back to index 4.
     nodes.Insert(insertIndex, movedNode)
-    holder.OOl0l0O01() = False
+    holder.UndoingTreeChange() = False
   End Sub
 #End Region
 

@@ -190,7 +190,7 @@ Partial Public Class ControlHolder
     ''' 撤消步骤改动树时为 True
     ''' </summary>
     <Browsable(False)> _
-    Public Property OOl0l0O01() As Boolean
+    Public Property UndoingTreeChange() As Boolean
 
     ''' <summary>
     ''' 嵌套的分区控件的分隔位置
