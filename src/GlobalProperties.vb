@@ -450,7 +450,7 @@ Public Module GlobalProperties
 
     Public ReadOnly Property Users() As UserInfos
         Get
-            Return OOl0OO111.Instance
+            Return UserStore.Instance
         End Get
     End Property
 

@@ -22,8 +22,8 @@ Friend Class frmLogon
     ''' </summary>
     Friend Shared Function Logon() As Boolean
         GlobalProperties.User = Nothing
-        OOl0OO111.Instance.Load()
-        If OOl0OO111.Instance.Count = 0 Then Return True
+        UserStore.Instance.Load()
+        If UserStore.Instance.Count = 0 Then Return True
         Using f As New frmLogon
             If f.ShowDialog() <> DialogResult.OK Then Return False
             GlobalProperties.User = f.UserInfo
@@ -49,7 +49,7 @@ Friend Class frmLogon
             txtPassWord.SelectAll()
             Return
         End If
-        UserInfo = OOl0OO111.Instance(row(UserInfos.NameColumn).ToString())
+        UserInfo = UserStore.Instance(row(UserInfos.NameColumn).ToString())
         DialogResult = DialogResult.OK
     End Sub
 

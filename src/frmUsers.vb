@@ -17,7 +17,7 @@ Friend Class frmUsers
     End Sub
 
     Private Sub frmUsers_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        OOl0OO111.Instance.Load()
+        UserStore.Instance.Load()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
