@@ -2,7 +2,7 @@ Imports System.IO
 Imports Evvivia
 
 ''' <summary>
-''' Issue 11 job 7: extended settings (subtotal mode, group, cross and join tables) of the 表 tab, and the rules they build by.
+''' Extended settings (subtotal mode, group, cross and join tables) of the 表 tab, and the rules they build by.
 ''' </summary>
 <Collection("GlobalProperties")>
 Public Class ExtendTableJobTests

@@ -3,7 +3,7 @@ Imports System.IO
 Imports Evvivia
 
 ''' <summary>
-''' Reports, printing, barcodes and the chart builder (issue 18).
+''' Reports, printing, barcodes and the chart builder.
 ''' </summary>
 <Collection("GlobalProperties")>
 Public Class ReportJobTests

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Evvivia
 
 ''' <summary>
-''' Issue 11: tables and columns, through the 表 tab of the main window and the screens' own buttons.
+''' Tables and columns, through the 表 tab of the main window and the screens' own buttons.
 ''' </summary>
 <Collection("GlobalProperties")>
 Public Class TableStructureJobTests
