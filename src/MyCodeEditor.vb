@@ -95,8 +95,16 @@ Public Class MyCodeEditor
         End Sub
 
         Public ReadOnly Property Name() As String
+            Get
+                Return CStr(mRow("Name"))
+            End Get
+        End Property
 
         Public ReadOnly Property Row() As DataRow
+            Get
+                Return mRow
+            End Get
+        End Property
 
     End Class
     
